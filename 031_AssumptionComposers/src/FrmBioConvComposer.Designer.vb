@@ -1,0 +1,59 @@
+Partial Class FrmBioConvComposer
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents b_sap As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents a_sap As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents cap_nonmerch As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents k_nonmerch As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents b_nonmerch As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents a_nonmerch As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbSpecies As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cbSpus As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents btnUpdateVb As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents B As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents A As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents btnEditBioPar As System.Windows.Forms.Button
+    Friend WithEvents dgBioToCarbon As System.Windows.Forms.DataGrid
+    Friend WithEvents btnUpdateBc As System.Windows.Forms.Button
+    Friend WithEvents ContainerControl2 As System.Windows.Forms.ContainerControl
+    Friend WithEvents lstBioConver As System.Windows.Forms.ListBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ContainerControl1 As System.Windows.Forms.ContainerControl
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents high_branches_prop As System.Windows.Forms.TextBox
+    Friend WithEvents low_branches_prop As System.Windows.Forms.TextBox
+    Friend WithEvents high_foliage_prop As System.Windows.Forms.TextBox
+    Friend WithEvents low_foliage_prop As System.Windows.Forms.TextBox
+    Friend WithEvents low_stembark_prop As System.Windows.Forms.TextBox
+    Friend WithEvents high_stembark_prop As System.Windows.Forms.TextBox
+    Friend WithEvents low_stemwood_prop As System.Windows.Forms.TextBox
+    Friend WithEvents high_stemwood_prop As System.Windows.Forms.TextBox
+    Friend WithEvents min_volume As System.Windows.Forms.TextBox
+    Friend WithEvents max_volume As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+
+End Class

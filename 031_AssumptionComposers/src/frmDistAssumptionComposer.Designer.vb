@@ -1,0 +1,52 @@
+Partial Public Class FrmDistAssumptionComposer
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents lstTr As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbDtTree As System.Windows.Forms.ComboBox
+    Friend WithEvents tvDisturbance As System.Windows.Forms.TreeView
+    Friend WithEvents errPro As System.Windows.Forms.ErrorProvider
+    Friend WithEvents rdoBy As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoAll As System.Windows.Forms.RadioButton
+    Friend WithEvents btnEdtTranRule As System.Windows.Forms.Button
+    Friend WithEvents btnEditDE As System.Windows.Forms.Button
+    Friend WithEvents btnDelTr As System.Windows.Forms.Button
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents conMnu As System.Windows.Forms.ContextMenu
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnDelRds As System.Windows.Forms.Button
+    Friend WithEvents btnEdtRds As System.Windows.Forms.Button
+    Friend WithEvents btnSaveRds As System.Windows.Forms.Button
+    Friend WithEvents btnCopyRds As System.Windows.Forms.Button
+    Friend WithEvents btnNewRds As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents lblSpuIds As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txtMultiplier As System.Windows.Forms.TextBox
+    Friend WithEvents txtRdsDesc As System.Windows.Forms.TextBox
+    Friend WithEvents txtRdsName As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ckSpuGrp As System.Windows.Forms.CheckBox
+    Friend WithEvents ckDt As System.Windows.Forms.CheckBox
+    Friend WithEvents cbDtRds As System.Windows.Forms.ComboBox
+    Friend WithEvents cbSpuGrpRds As System.Windows.Forms.ComboBox
+    Friend WithEvents lstAvaDgs As System.Windows.Forms.ListBox
+    Friend WithEvents lstAppDgs As System.Windows.Forms.ListBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnRmvDgs As System.Windows.Forms.Button
+    Friend WithEvents btnAddDgs As System.Windows.Forms.Button
+    Friend WithEvents btnCancelDgs As System.Windows.Forms.Button
+    Friend WithEvents btnCancelTr As System.Windows.Forms.Button
+    Friend WithEvents tips As System.Windows.Forms.ToolTip
+    Friend WithEvents cbForestType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+End Class

@@ -1,0 +1,35 @@
+using System;
+
+namespace GeneratedDataSetWrapper
+{
+	/// <summary>
+	/// Summary description for GCGroupLookupForm.
+	/// </summary>
+	public class GCGroupLookupForm : GeneratedDataset.GCGroupLookupForm
+	{
+		/// <summary>
+		/// The pair GCGroupID and GCID is the key that undo deletes by.
+		/// </summary>
+		public static bool AddRow(short GCGroupID, int GCID)
+		{
+			bool retVal = GeneratedDataset.GCGroupLookupForm.AddRow(GCGroupID, GCID);
+
+			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
+			undobuf.AddItem(new UndoAction(AffectedTable.GCGroupLookup, ActionType.AddRow, new object[]{GCGroupID, GCID}));
+
+      return retVal;
+    }
+
+
+		public static void UndoAction(UndoAction Action)
+		{
+      switch(Action.Actiontype)
+      {
+        case ActionType.AddRow:
+          // Group as short and GCID as int, the same order as recorded.
+          GeneratedDataset.GCGroupLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (int)Convert.ToInt32(Action.Parameters[1]));
+          break;
+			}
+		}
+	}
+}

@@ -1,0 +1,4 @@
+namespace GeneratedDataset.GCGroupDataTableAdapters {
+    public class GCGroupData {
+    }
+}

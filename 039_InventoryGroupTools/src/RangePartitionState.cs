@@ -1,0 +1,7 @@
+namespace InventoryGroupTools
+{
+    /// <summary>
+    /// States a range partition can be in while classifying its parts.
+    /// </summary>
+    public enum RangePartitionState { Variable, Operand, Operator};
+}

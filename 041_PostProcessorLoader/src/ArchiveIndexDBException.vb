@@ -1,0 +1,20 @@
+''' <summary>Exception class for ArchiveIndexDB.</summary>
+Public Class ArchiveIndexDBException
+    Inherits PostProcessorException
+
+    ''' <summary>Basic exception.</summary>
+    Public Sub New()
+        MyBase.New()
+    End Sub
+    ''' <summary>Basic exception with a message.</summary>
+    Public Sub New(ByVal message As String)
+        MyBase.New(message)
+    End Sub
+    ''' <summary>Basic exception with a message and an Inner Exception.</summary>
+    Public Sub New(ByVal message As String, ByVal innerException As Exception)
+        ' Keeps the original error as InnerException so the underlying cause survives being
+        ' rethrown as an ArchiveIndexDBException.
+        MyBase.New(message, innerException)
+    End Sub
+
+End Class

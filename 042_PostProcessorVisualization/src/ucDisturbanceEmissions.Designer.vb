@@ -1,0 +1,125 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ucDisturbanceEmissions
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents clbTopLeft As System.Windows.Forms.CheckedListBox
+    Friend WithEvents clbTopRight As System.Windows.Forms.CheckedListBox
+    Friend WithEvents clbBottomRight As System.Windows.Forms.CheckedListBox
+    Friend WithEvents clbBottomLeft As System.Windows.Forms.CheckedListBox
+    Friend WithEvents grbBottomLeft As System.Windows.Forms.GroupBox
+    Friend WithEvents grbBottomRight As System.Windows.Forms.GroupBox
+    Friend WithEvents grbTopRight As System.Windows.Forms.GroupBox
+    Friend WithEvents grbTopLeft As System.Windows.Forms.GroupBox
+    Friend WithEvents ttQDescription As System.Windows.Forms.ToolTip
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer. 
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ucDisturbanceEmissions))
+        Me.grbBottomLeft = New System.Windows.Forms.GroupBox()
+        Me.clbBottomLeft = New System.Windows.Forms.CheckedListBox()
+        Me.grbBottomRight = New System.Windows.Forms.GroupBox()
+        Me.clbBottomRight = New System.Windows.Forms.CheckedListBox()
+        Me.grbTopRight = New System.Windows.Forms.GroupBox()
+        Me.clbTopRight = New System.Windows.Forms.CheckedListBox()
+        Me.grbTopLeft = New System.Windows.Forms.GroupBox()
+        Me.clbTopLeft = New System.Windows.Forms.CheckedListBox()
+        Me.ttQDescription = New System.Windows.Forms.ToolTip(Me.components)
+        Me.grbBottomLeft.SuspendLayout
+        Me.grbBottomRight.SuspendLayout
+        Me.grbTopRight.SuspendLayout
+        Me.grbTopLeft.SuspendLayout
+        Me.SuspendLayout
+        '
+        'grbBottomLeft
+        '
+        resources.ApplyResources(Me.grbBottomLeft, "grbBottomLeft")
+        Me.grbBottomLeft.Controls.Add(Me.clbBottomLeft)
+        Me.grbBottomLeft.Name = "grbBottomLeft"
+        Me.grbBottomLeft.TabStop = false
+        Me.ttQDescription.SetToolTip(Me.grbBottomLeft, resources.GetString("grbBottomLeft.ToolTip"))
+        '
+        'clbBottomLeft
+        '
+        resources.ApplyResources(Me.clbBottomLeft, "clbBottomLeft")
+        Me.clbBottomLeft.CheckOnClick = true
+        Me.clbBottomLeft.Name = "clbBottomLeft"
+        Me.ttQDescription.SetToolTip(Me.clbBottomLeft, resources.GetString("clbBottomLeft.ToolTip"))
+        '
+        'grbBottomRight
+        '
+        resources.ApplyResources(Me.grbBottomRight, "grbBottomRight")
+        Me.grbBottomRight.Controls.Add(Me.clbBottomRight)
+        Me.grbBottomRight.Name = "grbBottomRight"
+        Me.grbBottomRight.TabStop = false
+        Me.ttQDescription.SetToolTip(Me.grbBottomRight, resources.GetString("grbBottomRight.ToolTip"))
+        '
+        'clbBottomRight
+        '
+        resources.ApplyResources(Me.clbBottomRight, "clbBottomRight")
+        Me.clbBottomRight.CheckOnClick = true
+        Me.clbBottomRight.Name = "clbBottomRight"
+        Me.ttQDescription.SetToolTip(Me.clbBottomRight, resources.GetString("clbBottomRight.ToolTip"))
+        '
+        'grbTopRight
+        '
+        resources.ApplyResources(Me.grbTopRight, "grbTopRight")
+        Me.grbTopRight.Controls.Add(Me.clbTopRight)
+        Me.grbTopRight.Name = "grbTopRight"
+        Me.grbTopRight.TabStop = false
+        Me.ttQDescription.SetToolTip(Me.grbTopRight, resources.GetString("grbTopRight.ToolTip"))
+        '
+        'clbTopRight
+        '
+        resources.ApplyResources(Me.clbTopRight, "clbTopRight")
+        Me.clbTopRight.CheckOnClick = true
+        Me.clbTopRight.Name = "clbTopRight"
+        Me.ttQDescription.SetToolTip(Me.clbTopRight, resources.GetString("clbTopRight.ToolTip"))
+        '
+        'grbTopLeft
+        '
+        resources.ApplyResources(Me.grbTopLeft, "grbTopLeft")
+        Me.grbTopLeft.Controls.Add(Me.clbTopLeft)
+        Me.grbTopLeft.Name = "grbTopLeft"
+        Me.grbTopLeft.TabStop = false
+        Me.ttQDescription.SetToolTip(Me.grbTopLeft, resources.GetString("grbTopLeft.ToolTip"))
+        '
+        'clbTopLeft
+        '
+        resources.ApplyResources(Me.clbTopLeft, "clbTopLeft")
+        Me.clbTopLeft.CheckOnClick = true
+        Me.clbTopLeft.Name = "clbTopLeft"
+        Me.ttQDescription.SetToolTip(Me.clbTopLeft, resources.GetString("clbTopLeft.ToolTip"))
+        '
+        'ucDisturbanceEmissions
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.Controls.Add(Me.grbTopRight)
+        Me.Controls.Add(Me.grbTopLeft)
+        Me.Controls.Add(Me.grbBottomLeft)
+        Me.Controls.Add(Me.grbBottomRight)
+        Me.Name = "ucDisturbanceEmissions"
+        Me.ttQDescription.SetToolTip(Me, resources.GetString("$this.ToolTip"))
+        Me.grbBottomLeft.ResumeLayout(false)
+        Me.grbBottomRight.ResumeLayout(false)
+        Me.grbTopRight.ResumeLayout(false)
+        Me.grbTopLeft.ResumeLayout(false)
+        Me.ResumeLayout(false)
+
+End Sub
+
+End Class
