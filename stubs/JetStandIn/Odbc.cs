@@ -1,10 +1,11 @@
-// Stand-in for System.Data.Odbc (Access driver): the types and members the project calls, on SQLite through JetStandIn.
+// Stand-in for the ODBC provider (Microsoft.Data.Odbc, the API of System.Data.Odbc; Access driver): the types and members the project calls, on SQLite through JetStandIn.
 using System;
+using System.Data;
 using System.Data;
 using System.Data.Common;
 using JetStandIn;
 
-namespace System.Data.Odbc
+namespace Microsoft.Data.Odbc
 {
     public sealed class OdbcConnection : JetConnection
     {
