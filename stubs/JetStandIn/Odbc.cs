@@ -1,7 +1,6 @@
 // Stand-in for the ODBC provider (Microsoft.Data.Odbc, the API of System.Data.Odbc; Access driver): the types and members the project calls, on SQLite through JetStandIn.
 using System;
 using System.Data;
-using System.Data;
 using System.Data.Common;
 using JetStandIn;
 
