@@ -184,9 +184,9 @@ namespace GeneratedDataset
 		}
 
 		/// <summary>
-		/// Runs a change on the table and saves it; on failure the pending changes are rejected and false is returned.
+		/// Runs a change on the table, saves it and commits the input-DB transaction as asked; on failure the pending changes are rejected and false is returned.
 		/// </summary>
-		static protected bool Save(Action change, bool doUpdate = true)
+		static protected bool Save(Action change, bool doUpdate = true, bool doCommit = false)
 		{
 			try
 			{
@@ -194,6 +194,10 @@ namespace GeneratedDataset
 				if (doUpdate)
 				{
 					GetInstance.UpdateDataSet();
+				}
+				if (doCommit)
+				{
+					Utilities.CommitTransaction();
 				}
 				return true;
 			}
