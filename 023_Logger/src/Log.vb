@@ -293,6 +293,47 @@ Public Module EnumModule
         Info = 1
         Question = 2
         Warning = 3
+        Failed = [Error]
+        ErrorException = [Error]
+        Error_log = [Error]
+        Error_Renamed = [Error]
+        Err = [Error]
+        LOGFILE_ERROR = [Error]
+        iconError = [Error]
+        Error_Icon = [Error]
+        Exception = [Error]
+        ERROR_MESSAGE = [Error]
+        LogError = [Error]
+        errormessageicon = [Error]
+        Critical = [Error]
+        Errors = [Error]
+        SevereError = [Error]
+        ERRORICON = [Error]
+        Icon_Error = [Error]
+        Error_Red = [Error]
+        cross = [Error]
+        bad = [Error]
+        Fatal = [Error]
+        Failure = [Error]
+        AttentionError = [Error]
+        LogIconError = [Error]
+        Information = Info
+        text = Info
+        Information_log = Info
+        Normal = Info
+        Detail = Info
+        INFO_MESSAGE = Info
+        Transaction = Info
+        ImportantInformation = Info
+        stepicon = Info
+        okey = Info
+        Success = Info
+        Unknown = Info
+        Exclamation = Warning
+        AlertMessage = Warning
+        sign_warning = Warning
+        Warnings = Warning
+        WarningGreen = Warning
     End Enum
 
 End Module

@@ -74,7 +74,7 @@ Public Class frmLog
             ' The list row index is used as the collection index, so rows must stay in the same
             ' order as the collection. With no selection, reading index 0 throws and the details
             ' box is blanked.
-            txtDetails.Text = _ljc.Item(lvLog.SelectedIndices.Item(0)).Trim
+            txtDetails.Text = _ljc.Message(lvLog.SelectedIndices.Item(0)).Trim
         Catch
             txtDetails.Text = String.Empty
         End Try

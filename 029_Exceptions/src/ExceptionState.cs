@@ -11,7 +11,24 @@ namespace Exceptions
             CancelFeature,
             ShutDownApplication,
             RebootRecommended,
-            NotSet
+            NotSet,
+            IgnorableException,
+            ThisIsNotAProblem,
+            WarnTheUser,
+            Reset,
+            NeedsAChangeOrAClarification,
+            NeedsAClarification,
+            Param,
+            Data,
+            Database,
+            External_Database,
+            Exception,
+            Programming,
+            NeedsAnIssue,
+            AbortProcess,
+            SevereExceptionThrown,
+            Critical,
+            Fatal
         }
 
         /// <summary>

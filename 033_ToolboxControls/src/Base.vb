@@ -29,5 +29,8 @@ Public MustInherit Class Base
     Public Function Frm() As Control Implements Interfaces.IToolBoxItem.Frm
         Return UserControlForm
     End Function
+    Public Function ContainerCtrl() As Control
+        Return UserControlForm
+    End Function
 
 End Class
