@@ -78,8 +78,7 @@ namespace SoftwareFX.ChartFX
             set
             {
                 _dataSource = value;
-                _editor.DataSource = value;
-                Invalidate(true);
+                LayoutParts();
             }
         }
 
@@ -90,6 +89,7 @@ namespace SoftwareFX.ChartFX
         internal void LayoutParts()
         {
             _editor.Visible = _dataEditor;
+            if (_dataEditor && _editor.DataSource != _dataSource) _editor.DataSource = _dataSource;
             _editor.Height = Math.Max(40, Math.Min(DataEditorObj.Height, Math.Max(40, Height - 20)));
             Invalidate(true);
         }
@@ -267,7 +267,7 @@ namespace SoftwareFX.ChartFX
                 {
                     if (x - font.Height / 2f < lastRight) continue;
                     var state = g.Save();
-                    g.TranslateTransform(x - font.Height / 2f, plot.Bottom + 3);
+                    g.TranslateTransform(x + font.Height / 2f, plot.Bottom + 3);
                     g.RotateTransform(90);
                     g.DrawString(labels[i], font, Brushes.Black, 0, 0);
                     g.Restore(state);

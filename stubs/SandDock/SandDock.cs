@@ -17,7 +17,12 @@ namespace TD.SandDock
     /// <summary>Knows the owner form and the dock containers that name it as their manager.</summary>
     public class SandDockManager : Component
     {
+        internal static readonly List<SandDockManager> All = new List<SandDockManager>();
         internal readonly List<DockContainer> Containers = new List<DockContainer>();
+
+        public SandDockManager() { All.Add(this); }
+
+        protected override void Dispose(bool disposing) { All.Remove(this); base.Dispose(disposing); }
 
         public DockingManager DockingManager { get; set; }
         public Form OwnerForm { get; set; }
@@ -157,6 +162,7 @@ namespace TD.SandDock
         private SandDockManager _manager;
         private DockControl _active;
         private Point? _dragFrom;
+        private Padding _insets;
         private readonly List<KeyValuePair<Rectangle, DockControl>> _tabs = new List<KeyValuePair<Rectangle, DockControl>>();
 
         public DockContainer()
@@ -256,12 +262,21 @@ namespace TD.SandDock
             Invalidate();
         }
 
+        public override Rectangle DisplayRectangle
+        {
+            get
+            {
+                var r = ClientRectangle;
+                return Rectangle.FromLTRB(r.Left + _insets.Left, r.Top + _insets.Top, Math.Max(r.Left + _insets.Left, r.Right - _insets.Right), Math.Max(r.Top + _insets.Top, r.Bottom - _insets.Bottom));
+            }
+        }
+
         protected override void OnDockChanged(EventArgs e) { base.OnDockChanged(e); UpdatePadding(); }
 
         internal void UpdatePadding()
         {
             int n = OpenWindows.Count();
-            if (IsDocumentArea) { Padding = new Padding(0, n > 0 ? TabHeight : 0, 0, 0); return; }
+            if (IsDocumentArea) { _insets = new Padding(0, n > 0 ? TabHeight : 0, 0, 0); PerformLayout(); Invalidate(); return; }
             var p = new Padding(0, CaptionHeight, 0, n > 1 ? TabHeight : 0);
             switch (Dock)
             {
@@ -270,7 +285,8 @@ namespace TD.SandDock
                 case DockStyle.Top: p.Bottom += Edge; break;
                 case DockStyle.Bottom: p.Top += Edge; break;
             }
-            Padding = p;
+            _insets = p;
+            PerformLayout();
             Invalidate();
         }
 
@@ -324,7 +340,7 @@ namespace TD.SandDock
                 TextRenderer.DrawText(g, Caption(_active), Font, new Rectangle(cap.X + 4, cap.Y, cap.Width - 26, cap.Height), SystemColors.ActiveCaptionText, TextFormatFlags.VerticalCenter | TextFormatFlags.EndEllipsis | TextFormatFlags.Left);
                 if (windows.Count > 1)
                 {
-                    int x = 2, y = Height - Padding.Bottom;
+                    int x = 2, y = Height - _insets.Bottom;
                     foreach (var w in windows) x = DrawTab(g, w, x, y, false);
                 }
             }
@@ -454,7 +470,9 @@ namespace TD.SandDock
             {
                 var c = Parent as DockContainer ?? Home;
                 while (c != null && c.Manager == null) c = c.Parent as DockContainer ?? (c.Parent is DockControl ? ((DockControl)c.Parent).Parent as DockContainer : null);
-                return c != null ? c.Manager : null;
+                if (c != null) return c.Manager;
+                var form = FindForm();
+                return SandDockManager.All.FirstOrDefault(m => m.OwnerForm != null && m.OwnerForm == form);
             }
         }
 
