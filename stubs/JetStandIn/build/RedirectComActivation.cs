@@ -27,7 +27,7 @@ static class RedirectComActivation
                     if (!progId && !release) continue;
                     var target = new MethodReference(callee.Name, callee.ReturnType, activation);
                     target.Parameters.Add(new ParameterDefinition(callee.Parameters[0].ParameterType));
-                    ins.Operand = module.ImportReference(target);
+                    ins.Operand = module.Import(target);
                     changed = true;
                 }
         if (changed) module.Write(args[0]);
