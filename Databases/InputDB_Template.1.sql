@@ -1,14 +1,14 @@
 -- Project input DB template, tables A..M (gendata1): the typed DataSets' columns and the plainest default rows.
 CREATE TABLE tblAdminBoundary (
   [AdminBoundaryID] SMALLINT NOT NULL,
-  [AdminBoundaryName] VARCHAR(255),
+  [AdminBoundaryName] VARCHAR(255) COLLATE NOCASE,
   [DefaultAdminBoundaryID] SMALLINT,
   PRIMARY KEY ([AdminBoundaryID])
 );
 CREATE TABLE tblAfforestationPreType (
   [DefaultPreTypeID] INTEGER,
-  [Description] VARCHAR(255),
-  [Name] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
+  [Name] VARCHAR(255) COLLATE NOCASE,
   [PreTypeID] INTEGER NOT NULL,
   PRIMARY KEY ([PreTypeID])
 );
@@ -16,7 +16,7 @@ CREATE TABLE tblAgeClass (
   [AgeClassID] SMALLINT NOT NULL,
   [AgeClassNo] SMALLINT,
   [AgeClassSize] SINGLE,
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   [EndingAge] INTEGER,
   [StartingAge] INTEGER,
   PRIMARY KEY ([AgeClassID])
@@ -27,7 +27,7 @@ CREATE TABLE tblAgeClassLookup (
   PRIMARY KEY ([Age], [AgeClassID])
 );
 CREATE TABLE tblBiomassComponent (
-  [BiomassComponentName] VARCHAR(255),
+  [BiomassComponentName] VARCHAR(255) COLLATE NOCASE,
   [BiomassID] SMALLINT NOT NULL,
   PRIMARY KEY ([BiomassID])
 );
@@ -91,8 +91,8 @@ CREATE TABLE tblBioTotalStemwoodSpeciesTypeDefault (
 CREATE TABLE tblClassifierAggregate (
   [AggregateID] INTEGER NOT NULL,
   [ClassifierID] SMALLINT,
-  [Name] VARCHAR(255),
-  [Description] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  [Description] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([AggregateID])
 );
 CREATE TABLE tblClassifierAggregateLookup (
@@ -103,7 +103,7 @@ CREATE TABLE tblClassifierAggregateLookup (
 );
 CREATE TABLE tblClassifiers (
   [ClassifierID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   [RepdOrderDist] BYTE,
   [RepdOrderInd] BYTE,
   [RepdOrderSVOs] BYTE,
@@ -113,7 +113,7 @@ CREATE TABLE tblClassifiers (
 CREATE TABLE tblClassifierSets (
   [ClassifierSetID] INTEGER NOT NULL,
   [HasGrowthCurve] BIT,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([ClassifierSetID])
 );
 CREATE TABLE tblClassifierSetValues (
@@ -130,8 +130,8 @@ CREATE TABLE tblClassifiersOnOff (
 CREATE TABLE tblClassifierValues (
   [ClassifierID] SMALLINT NOT NULL,
   [ClassifierValueID] SMALLINT NOT NULL,
-  [Description] VARCHAR(255),
-  [Name] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([ClassifierID], [ClassifierValueID])
 );
 CREATE TABLE tblClimate (
@@ -157,7 +157,7 @@ CREATE TABLE tblClimateEffects (
 );
 CREATE TABLE tblDisturbanceEventCriteria (
   [CriteriaID] INTEGER NOT NULL,
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([CriteriaID])
 );
 CREATE TABLE tblDisturbanceEventCriteriaLookup (
@@ -168,7 +168,7 @@ CREATE TABLE tblDisturbanceEventCriteriaLookup (
 );
 CREATE TABLE tblDisturbanceEventCriteriaType (
   [CriteriaTypeID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([CriteriaTypeID])
 );
 CREATE TABLE tblDisturbanceEvents (
@@ -200,12 +200,12 @@ CREATE TABLE tblDisturbanceEventsTemplate (
 CREATE TABLE tblDisturbanceGroupScenario (
   [ClassifierSetID] INTEGER,
   [CriteriaID] INTEGER,
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   [DisturbanceGenerationStartYear] INTEGER,
   [DisturbanceGroupScenarioID] SMALLINT NOT NULL,
   [DistTypeID] SMALLINT,
   [IsMonteCarlo] BIT,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   [SimulationStartYear] INTEGER,
   [SPUGroupID] SMALLINT,
   [SPUGroupTRScenarioID] INTEGER,
@@ -214,9 +214,9 @@ CREATE TABLE tblDisturbanceGroupScenario (
 );
 CREATE TABLE tblDisturbanceType (
   [DefaultDistTypeID] SMALLINT,
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   [DistTypeID] SMALLINT NOT NULL,
-  [DistTypeName] VARCHAR(255),
+  [DistTypeName] VARCHAR(255) COLLATE NOCASE,
   [IsMonteCarlo] BIT,
   [IsMultiYear] BIT,
   [IsStandReplacing] BIT,
@@ -226,7 +226,7 @@ CREATE TABLE tblDisturbanceType (
 );
 CREATE TABLE tblDisturbanceTypeAggregate (
   [DistTypeAggregateID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([DistTypeAggregateID])
 );
 CREATE TABLE tblDisturbanceTypeAggregateLookup (
@@ -235,18 +235,18 @@ CREATE TABLE tblDisturbanceTypeAggregateLookup (
   PRIMARY KEY ([DistTypeAggregateID], [DistTypeID])
 );
 CREATE TABLE tblDM (
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   [DMID] SMALLINT NOT NULL,
   [DMStructureID] SMALLINT,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([DMID])
 );
 CREATE TABLE tblDMAssociation (
   [AnnualOrder] SMALLINT,
-  [Description] VARCHAR(255),
+  [Description] VARCHAR(255) COLLATE NOCASE,
   [DistTypeID] SMALLINT NOT NULL,
   [DMID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   [SPUGroupDMScenarioID] INTEGER NOT NULL,
   PRIMARY KEY ([DistTypeID], [DMID], [SPUGroupDMScenarioID])
 );
@@ -277,7 +277,7 @@ CREATE TABLE tblDOMParameters (
 CREATE TABLE tblEcoBoundary (
   [DefaultEcoBoundaryID] SMALLINT,
   [EcoBoundaryID] SMALLINT NOT NULL,
-  [EcoBoundaryName] VARCHAR(255),
+  [EcoBoundaryName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([EcoBoundaryID])
 );
 CREATE TABLE tblGC (
@@ -286,7 +286,7 @@ CREATE TABLE tblGC (
   [GCID] INTEGER NOT NULL,
   [Managed] BIT,
   [MaxAge] INTEGER,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([GCID])
 );
 CREATE TABLE tblGC2Factors (
@@ -323,7 +323,7 @@ CREATE TABLE tblGCBiomassEquations (
 );
 CREATE TABLE tblGCFilters (
   [GCFilterID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([GCFilterID])
 );
 CREATE TABLE tblGCFilterValueLookup (
@@ -332,14 +332,14 @@ CREATE TABLE tblGCFilterValueLookup (
   PRIMARY KEY ([GCFilterValueID], [GCID])
 );
 CREATE TABLE tblGCFilterValues (
-  [Desc] VARCHAR(255),
+  [Desc] VARCHAR(255) COLLATE NOCASE,
   [GCFilterID] SMALLINT,
   [GCFilterValueID] SMALLINT NOT NULL,
   PRIMARY KEY ([GCFilterValueID])
 );
 CREATE TABLE tblGCGroup (
   [GCGroupID] SMALLINT NOT NULL,
-  [GCGroupName] VARCHAR(255),
+  [GCGroupName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([GCGroupID])
 );
 CREATE TABLE tblGCGroupLookup (
@@ -376,7 +376,7 @@ CREATE TABLE tblInventory (
 );
 CREATE TABLE tblInventoryGroup (
   [InventoryGroupID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([InventoryGroupID])
 );
 CREATE TABLE tblInventoryGroupLookup (
@@ -386,22 +386,22 @@ CREATE TABLE tblInventoryGroupLookup (
 );
 CREATE TABLE tblManagementType (
   [MgmtTypeID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MgmtTypeID])
 );
 CREATE TABLE tblMapSheet (
   [MapsheetID] INTEGER NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MapsheetID])
 );
 CREATE TABLE tblMaturityType (
   [MaturityTypeID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MaturityTypeID])
 );
 CREATE TABLE tblMerchantability (
   [MerchantabilityID] SMALLINT NOT NULL,
-  [Name] VARCHAR(255),
+  [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MerchantabilityID])
 );
 CREATE TABLE tblRunBiomassTurnoverScenarioLookup (
