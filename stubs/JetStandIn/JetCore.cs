@@ -64,7 +64,7 @@ namespace JetStandIn
             catch (SqliteException e)
             {
                 Inner = null;
-                throw MakeError(e.Message, e);
+                throw MakeError(JetCommand.Message(e), e);
             }
             state = ConnectionState.Open;
             OnStateChange(new StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open));
@@ -100,7 +100,7 @@ namespace JetStandIn
             if (InnerTransaction != null)
                 throw new InvalidOperationException("Nested transactions are not supported.");
             try { InnerTransaction = Inner.BeginTransaction(); }
-            catch (SqliteException e) { throw MakeError(e.Message, e); }
+            catch (SqliteException e) { throw MakeError(JetCommand.Message(e), e); }
             return NewTransaction(isolationLevel);
         }
 
@@ -260,7 +260,7 @@ namespace JetStandIn
             if (t == null) throw new InvalidOperationException("This transaction has completed; it is no longer usable.");
             connection.InnerTransaction = null;
             try { if (commit) t.Commit(); else t.Rollback(); }
-            catch (SqliteException e) { throw connection.MakeError(e.Message, e); }
+            catch (SqliteException e) { throw connection.MakeError(JetCommand.Message(e), e); }
         }
         protected override void Dispose(bool disposing)
         {
@@ -378,6 +378,12 @@ namespace JetStandIn
 
         delegate int Step(SqliteCommand c);
 
+        internal static string Message(SqliteException e)
+        {
+            string m = e.Message;
+            return m.StartsWith("SQLite error") ? m.Substring("SQLite error".Length).Trim() : m.Replace(Environment.NewLine, " ");
+        }
+
         int Run(Step final, bool disposeFinal)
         {
             if (connection == null) throw new InvalidOperationException("ExecuteReader: Connection property has not been initialized.");
@@ -392,7 +398,7 @@ namespace JetStandIn
                 else
                     statements = JetSql.Translate(connection, sql);
             }
-            catch (SqliteException e) { throw connection.MakeError(e.Message, e); }
+            catch (SqliteException e) { throw connection.MakeError(Message(e), e); }
             int p = 0, result = 0;
             for (int s = 0; s < statements.Count; s++)
             {
@@ -413,7 +419,7 @@ namespace JetStandIn
                     if (isLast) result = final(c);
                     else c.ExecuteNonQuery();
                 }
-                catch (SqliteException e) { c.Dispose(); throw connection.MakeError(e.Message + " [" + st.Sql + "]", e); }
+                catch (SqliteException e) { c.Dispose(); throw connection.MakeError(Message(e) + " [" + st.Sql + "]", e); }
                 if (!isLast || disposeFinal) c.Dispose();
             }
             return result;

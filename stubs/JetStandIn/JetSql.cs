@@ -204,7 +204,16 @@ namespace JetStandIn
             {
                 var k = t[i];
                 bool call = i + 1 < t.Count && t[i + 1].IsOp("(") && !(i > 0 && t[i - 1].IsOp("."));
-                if (k.IsOp("&")) k.Text = "||";
+                if (k.Kind == TokenKind.Quoted && i + 1 < t.Count && t[i + 1].IsOp(".") && k.Name.TrimStart().StartsWith("SELECT ", StringComparison.OrdinalIgnoreCase))
+                {
+                    var inner = Tokenize(k.Name);
+                    inner.Insert(0, new Token(TokenKind.Op, "(", k.Space));
+                    inner.Add(new Token(TokenKind.Op, ")", false));
+                    t.RemoveRange(i, 2);
+                    t.InsertRange(i, inner);
+                    i--;
+                }
+                else if (k.IsOp("&")) k.Text = "||";
                 else if (k.Kind == TokenKind.Word && (k.Is("True") || k.Is("Yes") && !call && i > 0 && (t[i - 1].IsOp("=") || t[i - 1].IsOp("<>")))) { k.Kind = TokenKind.Num; k.Text = "1"; }
                 else if (k.Kind == TokenKind.Word && (k.Is("False") || k.Is("No") && !call && i > 0 && (t[i - 1].IsOp("=") || t[i - 1].IsOp("<>")))) { k.Kind = TokenKind.Num; k.Text = "0"; }
                 else if (k.Is("DISTINCTROW")) { t.RemoveAt(i); i--; }
@@ -433,7 +442,7 @@ namespace JetStandIn
             int open = agg.FindIndex(k => k.IsOp("("));
             string fn = Render(agg.GetRange(0, open));
             if (fn == "jet_first" || fn == "jet_last") fn += "_nn";
-            string inner = Render(agg.GetRange(open + 1, agg.Count - open - 2));
+            string inner = Render(agg.GetRange(open + 1, Close(agg, open) - open - 1));
             var cols = new StringBuilder();
             foreach (string v in values)
             {
