@@ -107,7 +107,6 @@ CREATE TABLE tblClassifiers (
   [RepdOrderDist] BYTE,
   [RepdOrderInd] BYTE,
   [RepdOrderSVOs] BYTE,
-  [ImportRow] SMALLINT,
   PRIMARY KEY ([ClassifierID])
 );
 CREATE TABLE tblClassifierSets (
@@ -139,6 +138,8 @@ CREATE TABLE tblClimate (
   [MeanAnnualTemp] SINGLE,
   [SPUGroupClimateScenarioID] INTEGER NOT NULL,
   [TimeStep] SMALLINT NOT NULL,
+  [RunClimateScenarioID] SMALLINT,
+  [SPUID] INTEGER,
   PRIMARY KEY ([SPUGroupClimateScenarioID], [TimeStep])
 );
 CREATE TABLE tblClimateEffects (
@@ -187,6 +188,8 @@ CREATE TABLE tblDisturbanceEvents (
   [SVOID] INTEGER,
   [TimeStepFinish] SMALLINT,
   [TimeStepStart] SMALLINT,
+  [DistGroupID] INTEGER,
+  [DistTypeScenarioID] INTEGER,
   PRIMARY KEY ([DisturbanceEventID])
 );
 CREATE TABLE tblDisturbanceEventsTemplate (
