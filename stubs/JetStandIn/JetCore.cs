@@ -46,7 +46,7 @@ namespace JetStandIn
             if (string.IsNullOrEmpty(path))
                 throw MakeError("No data source was given in the connection string.", null);
             string file = JetConnectionString.Resolve(path);
-            if (!File.Exists(file))
+            if (!File.Exists(file) && !JetConnectionString.IsExcel(connectionString))
                 throw MakeError("Could not find file '" + path + "'.", null);
             FilePath = file;
             SavedQueries = null;
@@ -225,6 +225,14 @@ namespace JetStandIn
             string p;
             if (d.TryGetValue("Data Source", out p) || d.TryGetValue("DBQ", out p)) return p;
             return null;
+        }
+
+        // The Excel driver makes the workbook it is pointed at; here it is a SQLite file too.
+        internal static bool IsExcel(string s)
+        {
+            var d = Parse(s ?? "");
+            string v;
+            return (d.TryGetValue("Driver", out v) || d.TryGetValue("Extended Properties", out v)) && v.IndexOf("Excel", StringComparison.OrdinalIgnoreCase) >= 0;
         }
 
         // Windows paths: backslashes become slashes, and each part is matched without regard to case
