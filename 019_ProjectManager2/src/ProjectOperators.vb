@@ -23,6 +23,7 @@ Public Class ProjectOperators
       Connect
       Disconnect
       Validate
+      CreateArchiveIndexRecord
    End Enum
 
 #End Region
@@ -734,6 +735,8 @@ Public Class ProjectOperators
             Return Relocate(proj, destPath, aiDB)
          Case ProjectOperationType.delete
             Call Delete(proj)
+         Case ProjectOperationType.CreateArchiveIndexRecord
+            Call UpdateInputDBTable(proj)
       End Select
    End Function
 

@@ -602,6 +602,7 @@ Public Class frmProjectManager
             selectedInvalidProjects.Add(proj)
         Next proj
         PerformOperation(ProjectOperators.ProjectOperationType.Connect, lstDisconnecteds, lstConnecteds, selectedInvalidProjects)
+        cmuValidate_Activate(sender, e)
 
         Me.Cursor = Cursors.Default
     End Sub

@@ -20,5 +20,14 @@ Public Class frmLanguageSelectorFromMenu
     End Enum
 
     Private Sub btnSelectLanguage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectLanguage.Click
+        Select Case CType(ComboBoxAvailableLanguages.SelectedIndex, Languages)
+            Case Languages.fr_CA
+                [Global].Options.getInstance("", True).StartupLanguage = "french"
+            Case Languages.ru_RU
+                [Global].Options.getInstance("", True).StartupLanguage = "russian"
+            Case Else
+                [Global].Options.getInstance("", True).StartupLanguage = "english"
+        End Select
+        [Global].Options.getInstance("", True).save()
     End Sub
 End Class

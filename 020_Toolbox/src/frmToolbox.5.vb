@@ -163,7 +163,9 @@ Partial Public Class frmToolbox
         ' Chaining with an empty project file sets up options with no opened project. The
         ' InitialProject block then runs only when that value is not empty.
         Me.New("")
+    End Sub
 
+    Private Sub OpenInitialProject()
         ' Quick hack for opening a project on startup for development
         If InitialProject <> "" Then
             ' Any .cbmproj beside the startup project is deleted before the archive index record

@@ -21,7 +21,7 @@ Partial Public Class frmToolbox
 
 #Region "Closing"
 
-    Private Sub frmToolbox_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmToolbox_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' Closing is cancelled unless the user answers Yes. Open forms are disposed only on Yes.
         e.Cancel = True

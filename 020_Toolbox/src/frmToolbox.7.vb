@@ -202,10 +202,28 @@ Partial Public Class frmToolbox
 
 #Region " Explorers Tools - Launch"
     Private Sub LaunchProjExplorer()
+        If _ucProjExp Is Nothing Then
+            _ucProjExp = New ProjectSimulationExplorer.FrmProjExplorer([Global].Options.getInstance("", True).ProjectFile)
+            AddHandler _ucProjExp.EditItemEvent, AddressOf invokeComposer
+            AddHandler _ucProjExp.GotFocus, AddressOf CallSetToolbarUserFromSystemEventHandler
+            dcProjExp.Controls.Add(_ucProjExp)
+            _ucProjExp.Dock = System.Windows.Forms.DockStyle.Fill
+        End If
+        dcProjExp.Open()
+        mnuProjExp.Checked = True
     End Sub
 
     ' This is called from LaunchExplorers
     Private Sub LaunchSimExplore()
+        If _ucSimExp Is Nothing Then
+            _ucSimExp = New ProjectSimulationExplorer.FrmSimuExplorer([Global].Options.getInstance("", True).ProjectFile)
+            AddHandler _ucSimExp.EditItemEvent, AddressOf Me.invokeComposer
+            AddHandler _ucSimExp.GotFocus, AddressOf CallSetToolbarUserFromSystemEventHandler
+            dcSimExp.Controls.Add(_ucSimExp)
+            _ucSimExp.Dock = System.Windows.Forms.DockStyle.Fill
+        End If
+        dcSimExp.Open()
+        mnuSimExp.Checked = True
     End Sub
 
     Private Sub LaunchResultsExplorer()
@@ -714,9 +732,21 @@ Partial Public Class frmToolbox
     End Sub
 
     Private Sub mnuProjExp_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuProjExp.Activate
+        If mnuProjExp.Checked Then
+            dcProjExp.Close()
+            mnuProjExp.Checked = False
+        Else
+            LaunchProjExplorer()
+        End If
     End Sub
 
     Private Sub mnuSimExp_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSimExp.Activate
+        If mnuSimExp.Checked Then
+            dcSimExp.Close()
+            mnuSimExp.Checked = False
+        Else
+            LaunchSimExplore()
+        End If
     End Sub
 
     Private Sub mnuResExp_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuResExp.Activate
