@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Collections;
 using GeneratedDataset;
 using System.Windows.Forms;
-using StringUtilities;
 namespace GeneratedDataSetWrapper
 {
     public class StandInitNonForestLookupForm : GeneratedDataset.StandInitNonForestLookupForm
