@@ -15,6 +15,13 @@ namespace ArchiveIndexDataset
         public int KeyId;
         public int Status;
 
+        public enum Editable
+        {
+            Completed = Utilities.ScheduleStatus.Done,
+            Referenced = Utilities.ScheduleStatus.InProgress,
+            Partial = Utilities.ScheduleStatus.CompletedWithWarnings
+        }
+
         public CompStatus(int keyId, int status)
         {
             this.KeyId = keyId;

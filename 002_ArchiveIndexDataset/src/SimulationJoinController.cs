@@ -2,7 +2,6 @@ using System.Data;
 using System.Data.OleDb;
 using Logger;
 using System.Windows.Forms;
-using StringUtilities;
 
 namespace ArchiveIndexDataset {
     /// <summary>

@@ -10,7 +10,6 @@ using System.Xml.XPath;
 using System.Globalization;
 using System.Threading;
 using Logger;
-using StringUtilities;
 using Global;
 using DBXMLUtilities;
 
