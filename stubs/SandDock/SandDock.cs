@@ -329,8 +329,7 @@ namespace TD.SandDock
             if (IsDocumentArea)
             {
                 if (windows.Count == 0) return;
-                int x = 2;
-                foreach (var w in windows) x = DrawTab(g, w, x, 2, true);
+                DrawTabs(g, windows, 2);
             }
             else if (_active != null)
             {
@@ -340,22 +339,27 @@ namespace TD.SandDock
                 TextRenderer.DrawText(g, Caption(_active), Font, new Rectangle(cap.X + 4, cap.Y, cap.Width - 26, cap.Height), SystemColors.ActiveCaptionText, TextFormatFlags.VerticalCenter | TextFormatFlags.EndEllipsis | TextFormatFlags.Left);
                 if (windows.Count > 1)
                 {
-                    int x = 2, y = Height - _insets.Bottom;
-                    foreach (var w in windows) x = DrawTab(g, w, x, y, false);
+                    DrawTabs(g, windows, Height - _insets.Bottom);
                 }
             }
             if (_active != null) DrawClose(g, CloseRect);
         }
 
-        private int DrawTab(Graphics g, DockControl w, int x, int y, bool top)
+        private void DrawTabs(Graphics g, List<DockControl> windows, int y)
         {
-            int width = TextRenderer.MeasureText(Caption(w), Font).Width + 12;
-            var r = new Rectangle(x, y, width, TabHeight - 2);
-            g.FillRectangle(w == _active ? SystemBrushes.Window : SystemBrushes.ControlLight, r);
-            g.DrawRectangle(SystemPens.ControlDark, r);
-            TextRenderer.DrawText(g, Caption(w), Font, r, SystemColors.ControlText, TextFormatFlags.VerticalCenter | TextFormatFlags.HorizontalCenter);
-            _tabs.Add(new KeyValuePair<Rectangle, DockControl>(r, w));
-            return x + width + 1;
+            var widths = windows.Select(w => TextRenderer.MeasureText(Caption(w), Font).Width + 12).ToList();
+            int room = Width - (IsDocumentArea ? 26 : 4), total = widths.Sum() + widths.Count;
+            int x = 2;
+            for (int i = 0; i < windows.Count; i++)
+            {
+                int width = total > room ? Math.Max(24, room / windows.Count - 1) : widths[i];
+                var r = new Rectangle(x, y, width, TabHeight - 2);
+                g.FillRectangle(windows[i] == _active ? SystemBrushes.Window : SystemBrushes.ControlLight, r);
+                g.DrawRectangle(SystemPens.ControlDark, r);
+                TextRenderer.DrawText(g, Caption(windows[i]), Font, r, SystemColors.ControlText, TextFormatFlags.VerticalCenter | TextFormatFlags.HorizontalCenter | TextFormatFlags.EndEllipsis);
+                _tabs.Add(new KeyValuePair<Rectangle, DockControl>(r, windows[i]));
+                x += width + 1;
+            }
         }
 
         private static void DrawClose(Graphics g, Rectangle r)
@@ -398,6 +402,20 @@ namespace TD.SandDock
         public DocumentContainer() { Dock = DockStyle.Fill; Visible = true; UpdatePadding(); }
 
         protected override bool IsDocumentArea { get { return true; } }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            var form = Parent as Form;
+            if (form == null || !form.IsMdiContainer) return;
+            BeginInvoke((Action)(() =>
+            {
+                form.SuspendLayout();
+                SendToBack();
+                BringToFront();
+                form.ResumeLayout();
+            }));
+        }
 
         public DockControl[] Documents { get { return OpenWindows.ToArray(); } }
 
