@@ -379,12 +379,36 @@ namespace JetStandIn
             {
                 last = c;
                 reader = NewReader(c.ExecuteReader(behavior & ~CommandBehavior.CloseConnection), c, behavior);
+                reader.ViewChanges = LastViewChanges;
                 return 0;
             }, false);
             return reader;
         }
 
         delegate int Step(SqliteCommand c);
+
+        // Rows written through an updatable view (INSTEAD OF triggers), which SQLite's change count leaves out.
+        internal Func<int> LastViewChanges;
+
+        bool IsView(string name)
+        {
+            using (var c = connection.Inner.CreateCommand())
+            {
+                c.CommandText = "SELECT count(*) FROM sqlite_master WHERE type = 'view' AND name = ? COLLATE NOCASE";
+                c.Parameters.Add(new SqliteParameter { Value = name });
+                return Convert.ToInt64(c.ExecuteScalar()) > 0;
+            }
+        }
+
+        long TotalChanges()
+        {
+            using (var c = connection.Inner.CreateCommand())
+            {
+                c.CommandText = "SELECT total_changes()";
+                if (connection.InnerTransaction != null) c.Transaction = connection.InnerTransaction;
+                return Convert.ToInt64(c.ExecuteScalar());
+            }
+        }
 
         internal static string Message(SqliteException e)
         {
@@ -424,8 +448,16 @@ namespace JetStandIn
                 bool isLast = s == statements.Count - 1;
                 try
                 {
-                    if (isLast) result = final(c);
-                    else c.ExecuteNonQuery();
+                    Func<int> viewChanges = null;
+                    if (isLast && st.Target != null && IsView(st.Target))
+                    {
+                        long before = TotalChanges();
+                        viewChanges = () => (int)(TotalChanges() - before);
+                    }
+                    LastViewChanges = viewChanges;
+                    if (!isLast) c.ExecuteNonQuery();
+                    else if (viewChanges != null && disposeFinal) { final(c); result = viewChanges(); }
+                    else result = final(c);
                 }
                 catch (SqliteException e) { c.Dispose(); throw connection.MakeError(Message(e) + " [" + st.Sql + "]", e); }
                 if (!isLast || disposeFinal) c.Dispose();
@@ -460,7 +492,8 @@ namespace JetStandIn
         public override int FieldCount { get { return inner.FieldCount; } }
         public override bool HasRows { get { return inner.HasRows; } }
         public override bool IsClosed { get { return inner.IsClosed; } }
-        public override int RecordsAffected { get { return inner.RecordsAffected; } }
+        internal Func<int> ViewChanges;
+        public override int RecordsAffected { get { return ViewChanges != null ? ViewChanges() : inner.RecordsAffected; } }
         public override bool Read() { return inner.Read(); }
         public override bool NextResult() { types = null; return inner.NextResult(); }
         public override void Close()

@@ -12,6 +12,7 @@ namespace JetStandIn
     {
         public string Sql;
         public int ParameterCount;
+        public string Target;
         public JetStatement(string sql, int parameterCount) { Sql = sql; ParameterCount = parameterCount; }
     }
 
@@ -81,10 +82,19 @@ namespace JetStandIn
                 else if (tokens.Count > 0 && tokens[0].Is("UPDATE")) tokens = Update(tokens);
                 else if (tokens.Count > 0 && (tokens[0].Is("CREATE") || tokens[0].Is("ALTER"))) Ddl(tokens);
                 Top(tokens);
-                result.Add(Statement(tokens));
+                var st = Statement(tokens);
+                st.Target = DmlTarget(tokens);
+                result.Add(st);
             }
             result.AddRange(after);
             return result;
+        }
+
+        // The table or view an INSERT, UPDATE or DELETE writes to.
+        static string DmlTarget(List<Token> t)
+        {
+            int i = t.Count > 0 && t[0].Is("UPDATE") ? 1 : t.Count > 1 && t[0].Is("INSERT") && t[1].Is("INTO") ? 2 : t.Count > 1 && t[0].Is("DELETE") && t[1].Is("FROM") ? 2 : -1;
+            return i > 0 && i < t.Count && t[i].IsName && !(i + 1 < t.Count && t[i + 1].IsOp(".")) ? t[i].Name : null;
         }
 
         static JetStatement Statement(List<Token> tokens)
