@@ -13,7 +13,7 @@ namespace GeneratedDataset
 
 		public static bool AddRow(short Age, short AgeClassID)
 		{
-			return Save(delegate { Table.AddtblAgeClassLookupRow(Age, AgeClassID); }, false);
+			return Save(delegate { Table.AddtblAgeClassLookupRow(Age, AgeClassID); });
 		}
 
 		public static bool AddRowWithoutUpdate(short Age, short AgeClassID)
