@@ -69,11 +69,14 @@ Namespace [Global]
         Private _file As String
         Private _doc As XmlDocument
 
-        Friend Sub New(ByVal file As String)
+        Friend Sub New(ByVal file As String, Optional ByVal current As Options = Nothing)
             _file = file
             _doc = New XmlDocument
             If IO.File.Exists(file) Then
                 _doc.Load(file)
+            ElseIf current IsNot Nothing Then
+                _doc.LoadXml("<CBM/>")
+                _doc.DocumentElement.AppendChild(_doc.ImportNode(current._doc.SelectSingleNode("/CBM/Options"), True))
             Else
                 _doc.LoadXml("<CBM><Options/></CBM>")
                 SetDefaults()
@@ -81,15 +84,15 @@ Namespace [Global]
         End Sub
 
         ''' <summary>
-        ''' With no file, the current options (the toolbox options at first). With a file, that file's
-        ''' options become current: read again when loadProjectOptions is True or another file is current.
+        ''' With no file, the current options (the toolbox options at first). With another file than the
+        ''' current one, that file's options become current; a file not yet written starts from the current options.
         ''' </summary>
         Public Shared Function getInstance(Optional ByVal pathToProjectFile As String = "", Optional ByVal loadProjectOptions As Boolean = True) As Options
             If pathToProjectFile Is Nothing OrElse pathToProjectFile = "" Then
                 If _instance Is Nothing Then _instance = New Global.Options(ToolboxOptionsFile)
-            ElseIf _instance Is Nothing OrElse loadProjectOptions OrElse _
+            ElseIf _instance Is Nothing OrElse _
                     Not String.Equals(Path.GetFullPath(_instance._file), Path.GetFullPath(pathToProjectFile), StringComparison.OrdinalIgnoreCase) Then
-                _instance = New Global.Options(pathToProjectFile)
+                _instance = New Global.Options(pathToProjectFile, _instance)
             End If
             Return _instance
         End Function
@@ -496,8 +499,8 @@ End Namespace
 Public Class Options
     Inherits Global.Global.Options
 
-    Friend Sub New(ByVal file As String)
-        MyBase.New(file)
+    Friend Sub New(ByVal file As String, Optional ByVal current As Global.Global.Options = Nothing)
+        MyBase.New(file, current)
     End Sub
 
     Public Shared Shadows Function getInstance(Optional ByVal pathToProjectFile As String = "", Optional ByVal loadProjectOptions As Boolean = True) As Options
