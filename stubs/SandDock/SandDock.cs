@@ -394,6 +394,10 @@ namespace TD.SandDock
         }
 
         protected override void OnMouseUp(MouseEventArgs e) { base.OnMouseUp(e); _dragFrom = null; }
+
+        protected override void OnEnter(EventArgs e) { base.OnEnter(e); Invalidate(); }
+
+        protected override void OnLeave(EventArgs e) { base.OnLeave(e); Invalidate(); }
     }
 
     /// <summary>The tabbed document area: every open window is a tab along the top.</summary>
