@@ -99,7 +99,7 @@ namespace JetStandIn
             CheckOpen();
             if (InnerTransaction != null)
                 throw new InvalidOperationException("Nested transactions are not supported.");
-            try { InnerTransaction = Inner.BeginTransaction(); }
+            try { InnerTransaction = Inner.BeginTransaction(IsolationLevel.ReadCommitted); }
             catch (SqliteException e) { throw MakeError(JetCommand.Message(e), e); }
             return NewTransaction(isolationLevel);
         }
