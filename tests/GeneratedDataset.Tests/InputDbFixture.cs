@@ -24,6 +24,7 @@ namespace GeneratedDataset.Tests
 		private static void DisposeForms()
 		{
 			AdminBoundaryForm.DisposeFrm();
+			AgeClassForm.DisposeFrm();
 			GCForm.DisposeFrm();
 			ClassifiersForm.DisposeFrm();
 			ClassifierSetsForm.DisposeFrm();

@@ -25,6 +25,19 @@ namespace GeneratedDataset.Tests
 		}
 
 		[Test]
+		public void AgeClassesAddedWithoutUpdateAreSavedByTheNextUpdate()
+		{
+			Assert.IsTrue(AgeClassForm.AddRowWithoutUpdate(1, 0, 0, "Age class 0", 0, 0));
+			Assert.IsTrue(AgeClassForm.AddRowWithoutUpdate(2, 1, 20, "Age class 1", 1, 20));
+			Assert.AreEqual(2, AgeClassForm.Table.Rows.Count);
+			AgeClassForm.GetInstance.UpdateDataSet();
+
+			AgeClassForm.DisposeFrm();
+			Assert.AreEqual(20, AgeClassForm.Table.FindByAgeClassID(2).EndingAge);
+			Assert.AreEqual(20, Utilities.GetColumnMaxValue(AgeClassForm.Table, "EndingAge"));
+		}
+
+		[Test]
 		public void TemplateDefaultRowsLoadIntoTheTypedTables()
 		{
 			Assert.IsNotNull(GCForm.Table.FindByGCID(-1));
