@@ -7,16 +7,17 @@ Namespace [Global]
     Public Class StringUtilities
 
         Private Shared _resources As New ResourceManager("StringTable", GetType(StringUtilities).Assembly)
-        Private Shared _ci As CultureInfo = New CultureInfo("en-CA")
+        Private Shared _ci As CultureInfo
         Private Shared _instance As StringUtilities
         Private _isInteractive As Boolean = True
 
         Protected Sub New()
         End Sub
 
-        ''' <summary>The culture of the user interface, chosen at start-up.</summary>
+        ''' <summary>The culture of the user interface: the saved start-up language until one is chosen.</summary>
         Public Shared Property ci() As CultureInfo
             Get
+                If _ci Is Nothing Then _ci = New CultureInfo(LanguageCulture(Options.getInstance("").StartupLanguage))
                 Return _ci
             End Get
             Set(ByVal value As CultureInfo)
@@ -24,10 +25,20 @@ Namespace [Global]
             End Set
         End Property
 
+        Private Shared Function LanguageCulture(ByVal language As String) As String
+            Select Case language
+                Case "french" : Return "fr-CA"
+                Case "russian" : Return "ru-RU"
+                Case "spanish" : Return "es-MX"
+                Case "polish" : Return "pl-PL"
+                Case Else : Return "en-CA"
+            End Select
+        End Function
+
         ''' <summary>The string of that key in the language of ci; the key itself when the table lacks it.</summary>
         Public Shared Function GetStringResource(ByVal key As String) As String
             Dim s As String = Nothing
-            If key IsNot Nothing Then s = _resources.GetString(key, _ci)
+            If key IsNot Nothing Then s = _resources.GetString(key, ci)
             If s Is Nothing Then Return key
             Return s
         End Function
