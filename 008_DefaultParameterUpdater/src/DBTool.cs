@@ -273,18 +273,19 @@ namespace DefaultParameterUpdater {
         }
         /// <summary>
         /// Compacts into a fixed temporary file, then replaces the original with it, so the target
-        /// path must not be open elsewhere and C:\tempdb.mdb must not already exist.
+        /// path must not be open elsewhere and tempdb.mdb in the temporary folder must not already exist.
         /// </summary>
         static void CompactAccessDB(string connectionString, string mdwfilename) {
+            string tempdb = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "tempdb.mdb");
             object jro = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));
             
             jro.GetType().InvokeMember("CompactDatabase", System.Reflection.BindingFlags.InvokeMethod, null, jro,
-                new object[] { connectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\\tempdb.mdb;Jet OLEDB:Engine Type=5" });
+                new object[] { connectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + tempdb + ";Jet OLEDB:Engine Type=5" });
 
             // The delete and move run only after CompactDatabase returns; if compaction throws,
             // the original file is left in place.
             System.IO.File.Delete(mdwfilename);
-            System.IO.File.Move("C:\\tempdb.mdb", mdwfilename);
+            System.IO.File.Move(tempdb, mdwfilename);
             System.Runtime.InteropServices.Marshal.ReleaseComObject(jro);
             jro = null;
         }

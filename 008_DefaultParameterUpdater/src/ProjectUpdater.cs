@@ -1,7 +1,7 @@
 using System;
 using System.Collections;
 using System.Data;
-using StringUtilities;
+using static StringUtilities;
 
 
 namespace DefaultParameterUpdater

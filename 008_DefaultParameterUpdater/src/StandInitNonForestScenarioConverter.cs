@@ -3,12 +3,11 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text;
 
-using SIT;
 using System.Data;
 using System.Data.SqlClient;
 using System.Windows.Forms;
 
-using StringUtilities;
+using static StringUtilities;
 
 namespace DefaultParameterUpdater
 {

@@ -151,7 +151,7 @@ namespace WoodStockImportTool
         {
             // The compacted copy goes to a fixed path, so two compactions at the same time would
             // collide. A leftover file at that path makes the compaction fail.
-            string tempmdwfilename = @"C:\tempdb.mdb";
+            string tempmdwfilename = Path.Combine(Path.GetTempPath(), "tempdb.mdb");
             string providerString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + tempmdwfilename + ";Jet OLEDB:Engine Type=5";
 
             //Create an instance of the Microsoft Jet Replication Object COM object
