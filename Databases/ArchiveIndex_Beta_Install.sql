@@ -431,6 +431,19 @@ CREATE TABLE tblNewDefaultSPUIDLookup (
   [NewDefaultSPUID] INTEGER,
   PRIMARY KEY ([OldDefaultSPUID])
 );
+CREATE TABLE tblInputTable4RRDBTable (
+  [MappingID] INTEGER NOT NULL,
+  [RulesVersionID] INTEGER,
+  [TableNameInPreDB] VARCHAR(255) COLLATE NOCASE,
+  [TableNameInPostDB] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([MappingID])
+);
+CREATE TABLE tblInput2OutputColMapping (
+  [MappingID] INTEGER NOT NULL,
+  [SourceColName] VARCHAR(255) COLLATE NOCASE NOT NULL,
+  [DestinationColName] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([MappingID], [SourceColName])
+);
 -- Saved queries the program reads: the join views of the scheduler, in the key order of their tables.
 CREATE VIEW qrySimulationJoin AS
 SELECT tblSimulation.AllSPUsProcessed, tblSimulation.Author, tblSimulation.CBMInputFilesPath, tblSimulation.CBMOutputFilesPath,
