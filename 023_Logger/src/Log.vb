@@ -205,12 +205,15 @@ Public Class Log
     ''' Hides the log
     ''' </summary>
     Public Shared Sub Hide()
+        LogForm.Hide()
     End Sub
 
     ''' <summary>
     ''' Unhides the log
     ''' </summary>
     Public Shared Sub Show(Optional ByVal frmParent As Form = Nothing)
+        If LogForm.Visible Then Return
+        If frmParent Is Nothing Then LogForm.Show() Else LogForm.Show(frmParent)
     End Sub
 
     ''' <summary>

@@ -109,6 +109,11 @@ Public Class FoundationTests
         Assert.That(Log.Saved, [Is].True)
         Assert.That(File.ReadAllLines(saved), Has.Some.StartsWith("[WARNING] ").And.EndsWith(message))
 
+        Log.Show()
+        Log.Activate()
+        Assert.That(frmLog.getInstance().Visible, [Is].True)
+        Log.Hide()
+
         Log.getInstance().Clear()
         Assert.That(LogJamCollection.GetInstance.Count, [Is].EqualTo(0))
     End Sub
