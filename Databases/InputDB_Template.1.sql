@@ -35,7 +35,7 @@ CREATE TABLE tblBiomassToCarbon (
   [BiomassID] SMALLINT NOT NULL,
   [Multiplier] SINGLE,
   [RunBiomassConversionScenarioID] SMALLINT NOT NULL,
-  [Softwood] BIT NOT NULL,
+  [Softwood] BIT DEFAULT 0 NOT NULL,
   PRIMARY KEY ([BiomassID], [RunBiomassConversionScenarioID], [Softwood])
 );
 CREATE TABLE tblBioTotalStemwood (
@@ -111,7 +111,7 @@ CREATE TABLE tblClassifiers (
 );
 CREATE TABLE tblClassifierSets (
   [ClassifierSetID] INTEGER NOT NULL,
-  [HasGrowthCurve] BIT,
+  [HasGrowthCurve] BIT DEFAULT 0,
   [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([ClassifierSetID])
 );
@@ -123,7 +123,7 @@ CREATE TABLE tblClassifierSetValues (
 );
 CREATE TABLE tblClassifiersOnOff (
   [ClassifierID] SMALLINT NOT NULL,
-  [OnOffSwitch] BIT,
+  [OnOffSwitch] BIT DEFAULT 0,
   PRIMARY KEY ([ClassifierID])
 );
 CREATE TABLE tblClassifierValues (
@@ -182,7 +182,7 @@ CREATE TABLE tblDisturbanceEvents (
   [Efficiency] SINGLE,
   [MerchCarbonToDisturb] SINGLE,
   [OptionID] INTEGER,
-  [OverrideStaticTR] BIT,
+  [OverrideStaticTR] BIT DEFAULT 0,
   [PropOfRecordToDisturb] SINGLE,
   [SortingCondition] SMALLINT,
   [SVOID] INTEGER,
@@ -207,7 +207,7 @@ CREATE TABLE tblDisturbanceGroupScenario (
   [DisturbanceGenerationStartYear] INTEGER,
   [DisturbanceGroupScenarioID] SMALLINT NOT NULL,
   [DistTypeID] SMALLINT,
-  [IsMonteCarlo] BIT,
+  [IsMonteCarlo] BIT DEFAULT 0,
   [Name] VARCHAR(255) COLLATE NOCASE,
   [SimulationStartYear] INTEGER,
   [SPUGroupID] SMALLINT,
@@ -220,11 +220,11 @@ CREATE TABLE tblDisturbanceType (
   [Description] VARCHAR(255) COLLATE NOCASE,
   [DistTypeID] SMALLINT NOT NULL,
   [DistTypeName] VARCHAR(255) COLLATE NOCASE,
-  [IsMonteCarlo] BIT,
-  [IsMultiYear] BIT,
-  [IsStandReplacing] BIT,
+  [IsMonteCarlo] BIT DEFAULT 0,
+  [IsMultiYear] BIT DEFAULT 0,
+  [IsStandReplacing] BIT DEFAULT 0,
   [MultiYearCount] INTEGER,
-  [OnOffSwitch] BIT,
+  [OnOffSwitch] BIT DEFAULT 0,
   PRIMARY KEY ([DistTypeID])
 );
 CREATE TABLE tblDisturbanceTypeAggregate (
@@ -287,7 +287,7 @@ CREATE TABLE tblGC (
   [ClassifierSetID] INTEGER,
   [DefaultSPUGroup] SMALLINT,
   [GCID] INTEGER NOT NULL,
-  [Managed] BIT,
+  [Managed] BIT DEFAULT 0,
   [MaxAge] INTEGER,
   [Name] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([GCID])
@@ -374,7 +374,7 @@ CREATE TABLE tblInventory (
   [LandClass] SMALLINT,
   [PolygonID] INTEGER,
   [SPUID] INTEGER,
-  [IsNonForest] BIT,
+  [IsNonForest] BIT DEFAULT 0,
   PRIMARY KEY ([InventoryID])
 );
 CREATE TABLE tblInventoryGroup (
