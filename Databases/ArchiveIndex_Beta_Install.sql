@@ -444,7 +444,6 @@ CREATE TABLE tblInput2OutputColMapping (
   [DestinationColName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MappingID], [SourceColName])
 );
--- Saved queries the program reads: the join views of the scheduler, in the key order of their tables.
 CREATE VIEW qrySimulationJoin AS
 SELECT tblSimulation.AllSPUsProcessed, tblSimulation.Author, tblSimulation.CBMInputFilesPath, tblSimulation.CBMOutputFilesPath,
   tblSimulation.CBMRunID, tblCBMRun.Name AS CBMRunName, tblSimulation.CompletedAt, tblSimulation.Description,
@@ -479,9 +478,6 @@ FROM tblCBMRun
   LEFT JOIN tblCBMVersion ON tblCBMRun.CBMVersionID = tblCBMVersion.CBMVersionID
   LEFT JOIN tblInputDB ON tblCBMRun.InputDBID = tblInputDB.InputDBID
 ORDER BY tblCBMRun.CBMRunID;
--- The action query qryResetCbmRunStatus(simulation_id) queues a simulation again with its stand initialization and CBM run:
--- status 2 (queued), no start or end time, no SPU processed. Access updates the three joined tables in one query; here it
--- writes through a view whose update trigger does the three updates.
 CREATE VIEW qrySimulationStages AS
 SELECT tblSimulation.SimulationID, tblSimulation.Status FROM tblSimulation;
 CREATE TRIGGER qrySimulationStages_Update INSTEAD OF UPDATE ON qrySimulationStages
@@ -500,8 +496,6 @@ CREATE TABLE MSysJetQueries (
   PRIMARY KEY ([Name])
 );
 INSERT INTO MSysJetQueries (Name, SQL) VALUES ('qryResetCbmRunStatus', 'UPDATE qrySimulationStages SET Status = 2 WHERE SimulationID = @simulation_id');
--- Default rows: the plainest set the jobs need (two admin and two eco boundaries, three spatial units, five species,
--- three disturbance types with their matrices, the statuses, one CBM and one makelist version).
 INSERT INTO tblStatus (StatusID, Name) VALUES (0, 'Done');
 INSERT INTO tblStatus (StatusID, Name) VALUES (1, 'In Progress');
 INSERT INTO tblStatus (StatusID, Name) VALUES (2, 'Queued For Processing');
