@@ -24,12 +24,10 @@ namespace GeneratedDataset
 			if (rows.Length == 0) return false;
 			return Save(delegate
 			{
-				foreach (SPUGroupTRScenarioLookupData.tblSPUGroupTRScenarioLookupRow row in rows)
+				foreach (DataRow row in rows)
 				{
-					row.BeginSWAge = BeginSWAge;
-					row.EndSWAge = EndSWAge;
-					row.BeginHWAge = BeginHWAge;
-					row.EndHWAge = EndHWAge;
+					row.Delete();
+					Table.AddtblSPUGroupTRScenarioLookupRow(BeginHWAge, BeginSWAge, ClassifierSetID, EndHWAge, EndSWAge, OptionID, SPUGroupTRScenarioID);
 				}
 			});
 		}
