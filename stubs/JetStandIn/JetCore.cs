@@ -57,14 +57,15 @@ namespace JetStandIn
                 Inner.Open();
                 using (var c = Inner.CreateCommand())
                 {
-                    c.CommandText = "PRAGMA busy_timeout=30000; PRAGMA case_sensitive_like=0";
+                    c.CommandText = "PRAGMA busy_timeout=30000; PRAGMA case_sensitive_like=0; SELECT count(*) FROM sqlite_master";
                     c.ExecuteNonQuery();
                 }
             }
             catch (SqliteException e)
             {
+                if (Inner != null) Inner.Dispose();
                 Inner = null;
-                throw MakeError(JetCommand.Message(e), e);
+                throw MakeError(e.ErrorCode == SQLiteErrorCode.NotADatabase ? "Unrecognized database format '" + path + "'." : JetCommand.Message(e), e);
             }
             state = ConnectionState.Open;
             OnStateChange(new StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open));
