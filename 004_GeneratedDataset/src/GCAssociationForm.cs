@@ -59,9 +59,9 @@ namespace GeneratedDataset
 			return Distinct("GCID", "SPUGroupGrowthScenarioID = " + SPUGroupGrowthScenarioID);
 		}
 
-		public static ArrayList GetGCIDsBySPUGroupGrothAssumptionAndForestTypes(short SPUGroupGrowthScenarioID, int ClassifierSetID)
+		public static ArrayList GetGCIDsBySPUGroupGrothAssumptionAndForestTypes(short SPUGroupGrowthScenarioID, ArrayList ClassifierSetIDs)
 		{
-			return Distinct("GCID", "SPUGroupGrowthScenarioID = " + SPUGroupGrowthScenarioID + " AND ClassifierSetID = " + ClassifierSetID);
+			return Distinct("GCID", "SPUGroupGrowthScenarioID = " + SPUGroupGrowthScenarioID + " AND " + Utilities.SetDataviewRowFilterStr("ClassifierSetID", ClassifierSetIDs));
 		}
 
 		public static ArrayList GetSPUGroupGrowthAssumptionsByGCID(int GCID)

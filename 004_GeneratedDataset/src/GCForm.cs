@@ -26,10 +26,10 @@ namespace GeneratedDataset
 			return AddRow(ref GCID, name, ClassifierSetID, DefaultSPUGroup, false, 0) ? GCID : Utilities.UN_DEFINED;
 		}
 
-		public static ArrayList GetGCIDsBySpuGroupAndForestTypes(short DefaultSPUGroup, int ClassifierSetID)
+		public static ArrayList GetGCIDsBySpuGroupAndForestTypes(short DefaultSPUGroup, ArrayList ClassifierSetIDs)
 		{
 			ArrayList ids = new ArrayList();
-			foreach (GCData.tblGCRow row in Table.Select("DefaultSPUGroup = " + DefaultSPUGroup + " AND ClassifierSetID = " + ClassifierSetID))
+			foreach (GCData.tblGCRow row in Table.Select("DefaultSPUGroup = " + DefaultSPUGroup + " AND " + Utilities.SetDataviewRowFilterStr("ClassifierSetID", ClassifierSetIDs)))
 			{
 				ids.Add(row.GCID);
 			}
