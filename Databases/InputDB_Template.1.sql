@@ -73,21 +73,6 @@ CREATE TABLE tblBioTotalStemwood (
   [high_foliage_prop] DOUBLE,
   PRIMARY KEY ([RunBiomassConversionScenarioID], [SPUID], [SpeciesTypeID])
 );
-CREATE TABLE tblBioTotalStemwoodForestTypeDefault (
-  [DefaultSPUID] INTEGER NOT NULL,
-  [ForestTypeID] SMALLINT NOT NULL,
-  PRIMARY KEY ([DefaultSPUID], [ForestTypeID])
-);
-CREATE TABLE tblBioTotalStemwoodGenusDefault (
-  [DefaultSPUID] INTEGER NOT NULL,
-  [GenusID] SMALLINT NOT NULL,
-  PRIMARY KEY ([DefaultSPUID], [GenusID])
-);
-CREATE TABLE tblBioTotalStemwoodSpeciesTypeDefault (
-  [DefaultSPUID] INTEGER NOT NULL,
-  [DefaultSpeciesTypeID] SMALLINT NOT NULL,
-  PRIMARY KEY ([DefaultSPUID], [DefaultSpeciesTypeID])
-);
 CREATE TABLE tblClassifierAggregate (
   [AggregateID] INTEGER NOT NULL,
   [ClassifierID] SMALLINT,

@@ -1,4 +1,4 @@
-// Data form of tblBioTotalStemwoodForestTypeDefault.
+// Data form of the archive index table tblBioTotalStemwoodForestTypeDefault.
 
 namespace GeneratedDataset
 {
@@ -9,6 +9,16 @@ namespace GeneratedDataset
 		public static BioTotalStemwoodForestTypeDefaultData.tblBioTotalStemwoodForestTypeDefaultDataTable Table
 		{
 			get { return GetInstance.DataSet.tblBioTotalStemwoodForestTypeDefault; }
+		}
+
+		protected override void ConnectToDataSource()
+		{
+			ArchiveIndexDataset.Utilities.ConnectToGlobalArchiveIndexDb(oleDbConnection1);
+		}
+
+		protected override bool DataSourceChanged()
+		{
+			return ArchiveIndexDataset.Utilities.ConnectionChangedRequiresReload(oleDbConnection1, oleDbDataAdapter1, null);
 		}
 	}
 }

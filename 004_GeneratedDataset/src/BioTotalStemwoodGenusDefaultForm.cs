@@ -1,4 +1,4 @@
-// Data form of tblBioTotalStemwoodGenusDefault.
+// Data form of the archive index table tblBioTotalStemwoodGenusDefault.
 
 namespace GeneratedDataset
 {
@@ -9,6 +9,16 @@ namespace GeneratedDataset
 		public static BioTotalStemwoodGenusDefaultData.tblBioTotalStemwoodGenusDefaultDataTable Table
 		{
 			get { return GetInstance.DataSet.tblBioTotalStemwoodGenusDefault; }
+		}
+
+		protected override void ConnectToDataSource()
+		{
+			ArchiveIndexDataset.Utilities.ConnectToGlobalArchiveIndexDb(oleDbConnection1);
+		}
+
+		protected override bool DataSourceChanged()
+		{
+			return ArchiveIndexDataset.Utilities.ConnectionChangedRequiresReload(oleDbConnection1, oleDbDataAdapter1, null);
 		}
 	}
 }

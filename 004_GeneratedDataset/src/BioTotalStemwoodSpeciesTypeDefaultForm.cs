@@ -1,4 +1,4 @@
-// Data form of tblBioTotalStemwoodSpeciesTypeDefault.
+// Data form of the archive index table tblBioTotalStemwoodSpeciesTypeDefault.
 
 namespace GeneratedDataset
 {
@@ -9,6 +9,16 @@ namespace GeneratedDataset
 		public static BioTotalStemwoodSpeciesTypeDefaultData.tblBioTotalStemwoodSpeciesTypeDefaultDataTable Table
 		{
 			get { return GetInstance.DataSet.tblBioTotalStemwoodSpeciesTypeDefault; }
+		}
+
+		protected override void ConnectToDataSource()
+		{
+			ArchiveIndexDataset.Utilities.ConnectToGlobalArchiveIndexDb(oleDbConnection1);
+		}
+
+		protected override bool DataSourceChanged()
+		{
+			return ArchiveIndexDataset.Utilities.ConnectionChangedRequiresReload(oleDbConnection1, oleDbDataAdapter1, null);
 		}
 	}
 }

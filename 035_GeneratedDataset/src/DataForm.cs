@@ -38,7 +38,17 @@ namespace GeneratedDataset
 						AddParameters(command, table.Columns, DataRowVersion.Original, 2);
 				}
 			}
+			ConnectToDataSource();
+		}
+
+		protected virtual void ConnectToDataSource()
+		{
 			Utilities.ConnectToGlobalInputDb(oleDbConnection1);
+		}
+
+		protected virtual bool DataSourceChanged()
+		{
+			return Utilities.ConnectionChangedRequiresReload(oleDbConnection1, oleDbDataAdapter1, null);
 		}
 
 		private OleDbCommand NewCommand(string sql)
@@ -107,7 +117,7 @@ namespace GeneratedDataset
 					theForm = (TForm)Activator.CreateInstance(typeof(TForm), true);
 					theForm.LoadDataSet();
 				}
-				else if (Utilities.ConnectionChangedRequiresReload(theForm.oleDbConnection1, theForm.oleDbDataAdapter1, null))
+				else if (theForm.DataSourceChanged())
 				{
 					theForm.LoadDataSet();
 				}

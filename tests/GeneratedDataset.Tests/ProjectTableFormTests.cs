@@ -70,6 +70,14 @@ namespace GeneratedDataset.Tests
 		}
 
 		[Test]
+		public void StemwoodDefaultsAreReadFromTheArchiveIndex()
+		{
+			BioTotalStemwoodSpeciesTypeDefaultForm.DisposeFrm();
+			StringAssert.Contains("ArchiveIndex", BioTotalStemwoodSpeciesTypeDefaultForm.Connection.DataSource);
+			Assert.IsNotNull(BioTotalStemwoodSpeciesTypeDefaultForm.Table.Columns["high_foliage_prop"]);
+		}
+
+		[Test]
 		public void InventoryIsSpatialOnlyWithPolygonIds()
 		{
 			int id = 0;
