@@ -188,7 +188,6 @@ namespace GeneratedDataset
 			if (null != changedRows)
 			{
 				UpdateDataSource(changedRows);
-				objData.Merge(changedRows);
 				objData.AcceptChanges();
 			}
 		}

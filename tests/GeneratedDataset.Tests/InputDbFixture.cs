@@ -25,6 +25,7 @@ namespace GeneratedDataset.Tests
 		{
 			AdminBoundaryForm.DisposeFrm();
 			AgeClassForm.DisposeFrm();
+			DMAssociationForm.DisposeFrm();
 			GCForm.DisposeFrm();
 			ClassifiersForm.DisposeFrm();
 			ClassifierSetsForm.DisposeFrm();

@@ -78,6 +78,17 @@ namespace GeneratedDataset.Tests
 		}
 
 		[Test]
+		public void AssociationMovesToAnotherMatrix()
+		{
+			Assert.IsTrue(DMAssociationForm.AddRow(3, 1, 1, 1, "fire", "fire", true, false));
+			Assert.IsTrue(DMAssociationForm.UpdateAssociationDMID(4, 3, 1, 1, 1, "fire", "fire", true, false));
+
+			DMAssociationForm.DisposeFrm();
+			Assert.IsNull(DMAssociationForm.Table.FindByDistTypeIDDMIDSPUGroupDMScenarioID(1, 3, 1));
+			Assert.IsNotNull(DMAssociationForm.Table.FindByDistTypeIDDMIDSPUGroupDMScenarioID(1, 4, 1));
+		}
+
+		[Test]
 		public void InventoryIsSpatialOnlyWithPolygonIds()
 		{
 			int id = 0;
