@@ -15,8 +15,8 @@ namespace ProjectStatus
         #region private data members
 
         /// <summary>
-        /// These static lists are shared by every caller in the process and nothing here fills or
-        /// clears them, so they stay empty.
+        /// These static lists are shared by every caller in the process; updateProjectStatus refills
+        /// them with the archive's CompStatus entries of the project.
         /// </summary>
         static private System.Collections.ArrayList standInits = new System.Collections.ArrayList();
         static private System.Collections.ArrayList runs = new System.Collections.ArrayList();
@@ -26,69 +26,132 @@ namespace ProjectStatus
 
         #region private methods
         
+        static private void addStatus(string tableName, int id)
+        {
+            if (ProjectStatusForm.Table.FindByTableNameRecordID(tableName, id) == null)
+                ProjectStatusForm.Table.AddtblProjectStatusRow(id, tableName);
+        }
+
         static private void addSimulationStatus()
         {
+            foreach (ArchiveIndexDataset.CompStatus sim in simulations)
+                addStatus(DBName.TBL_SIMULATION_ARC, sim.KeyId);
         } // end addSimulationStatus
 
         static private void addCBMRunStatus()
         {
+            foreach (ArchiveIndexDataset.CompStatus run in runs)
+                addStatus(DBName.TBL_RUN_ARC, run.KeyId);
         } // end addCBMRunStatus
 
         static private void addStandInitializationStatus() 
         {
+            foreach (ArchiveIndexDataset.CompStatus stand in standInits)
+                addStatus(DBName.TBL_STAND_INIT_ARC, stand.KeyId);
         }
 
         static private void addRunComponentStatus()
         {
+            foreach (ArchiveIndexDataset.CompStatus run in runs)
+            {
+                ArchiveIndexDataset.CBMRunData.tblCBMRunRow archiveRow = ArchiveIndexDataset.CbmRunController.Table.FindByCBMRunID(run.KeyId);
+                if (archiveRow == null || archiveRow.IsInputCBMRunIDNull()) continue;
+                GeneratedDataset.RunTableData.tblRunTableRow row = RunTableForm.Table.FindByRunID(archiveRow.InputCBMRunID);
+                if (row != null) addRunComponentsStatus(row, run.Status);
+            }
         }
 
         static private void addStandComponentStatus()
         {
+            foreach (ArchiveIndexDataset.CompStatus stand in standInits)
+            {
+                ArchiveIndexDataset.StandInitializationData.tblStandInitializationRow archiveRow = ArchiveIndexDataset.StandInitController.Table.FindByStandInitializationID(stand.KeyId);
+                if (archiveRow == null || archiveRow.IsInputStandInitializationIDNull()) continue;
+                GeneratedDataset.StandInitializationData.tblStandInitializationRow row = StandInitializationForm.Table.FindByStandInitID(archiveRow.InputStandInitializationID);
+                if (row != null) addStandComponentsStatus(row, stand.Status);
+            }
         }
 
         /// <summary>
-        /// The add...Status helpers all have empty bodies, so the status values passed to them are
-        /// discarded.
+        /// The status values passed along are not stored: tblProjectStatus only lists the records.
         /// </summary>
         static private void addRunComponentsStatus(GeneratedDataset.RunTableData.tblRunTableRow row, int status)
         {
+            addStatus(DBName.TBL_RUN_GROWTH_SCENARIO, row.RunGrowthScenarioID);
+            addSPUGroupGrowthScenarioStatus(row.RunGrowthScenarioID, status);
+            addStatus(DBName.TBL_RUN_CLIMATE_SCENARIO, row.RunClimateScenarioID);
+            addSPUGroupClimateScenarioStatus(row.RunClimateScenarioID, status);
+            addStatus(DBName.TBL_RUN_BIO_CONV_SCENARIO, row.RunBiomassConversionScenarioID);
+            addStatus(DBName.TBL_RUN_BIO_TURN_SCENARIO, row.RunBiomassTurnoverScenarioID);
+            addStatus(DBName.TBL_RUN_DOM_TURN_SCENARIO, row.RunDOMTurnoverScenarioID);
+            addStatus(DBName.TBL_RUN_DM_SCENARIO, row.RunDMScenarioID);
+            addSPUGroupDMScenarioStatus(row.RunDMScenarioID, status);
+            addStatus(DBName.TBL_RUN_DIST_MAN_SCENARIO, row.RunDisturbanceScenarioID);
+            addDisturbanceGroupScenarioStatus(row.RunDisturbanceScenarioID, status);
         } // end addRunComponentsStatus
 
         static private void addStandComponentsStatus(GeneratedDataset.StandInitializationData.tblStandInitializationRow row, int status)
         {
+            addStatus(DBName.TBL_RUN_GROWTH_SCENARIO, row.RunGrowthScenarioID);
+            addSPUGroupGrowthScenarioStatus(row.RunGrowthScenarioID, status);
+            addStatus(DBName.TBL_RUN_CLIMATE_SCENARIO, row.RunClimateScenarioID);
+            addSPUGroupClimateScenarioStatus(row.RunClimateScenarioID, status);
+            addStatus(DBName.TBL_RUN_BIO_CONV_SCENARIO, row.RunBiomassConversionScenarioID);
+            addStatus(DBName.TBL_RUN_BIO_TURN_SCENARIO, row.RunBiomassTurnoverScenarioID);
+            addStatus(DBName.TBL_RUN_DOM_TURN_SCENARIO, row.RunDOMTurnoverScenarioID);
+            addStatus(DBName.TBL_RUN_DM_SCENARIO, row.RunDMScenarioID);
+            addSPUGroupDMScenarioStatus(row.RunDMScenarioID, status);
         } // end addStandComponentsStatus
 
         static private void addDisturbanceGroupScenarioStatus(int runDistScenarioID, int status)
         {
+            foreach (RunDisturbanceScenarioLookupData.tblRunDisturbanceScenarioLookupRow lookup in RunDisturbanceScenarioLookupForm.Table.Select("RunDisturbanceScenarioID = " + runDistScenarioID))
+            {
+                addStatus(DBName.TBL_DIST_GROUP_SCENARIO, lookup.DisturbanceGroupScenarioID);
+                addSpuGroupTansitionStatus(lookup.DisturbanceGroupScenarioID, status);
+            }
         } // end addDisturbanceGroupScenarioStatus
 
 
         static private void addSpuGroupTansitionStatus(int distGrpScenarioId, int status)
         {
+            DisturbanceGroupScenarioData.tblDisturbanceGroupScenarioRow group = DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID((short)distGrpScenarioId);
+            if (group != null && !group.IsSPUGroupTRScenarioIDNull())
+                addStatus(DBName.TBL_SPU_GROUP_TR_SCENARIO, group.SPUGroupTRScenarioID);
         } // end addSpuGroupTansitionStatus
 
         static private void addSPUGroupGrowthScenarioStatus(int runGrowthId, int status)
         {
+            foreach (RunGrowthScenarioLookupData.tblRunGrowthScenarioLookupRow lookup in RunGrowthScenarioLookupForm.Table.Select("RunGrowthScenarioID = " + runGrowthId))
+                addStatus(DBName.TBL_RUN_SPU_GROUP_GROWTH_SCENARIO, lookup.SPUGroupGrowthScenarioID);
         } // end addSPUGroupGrowthScenarioStatus
 
         static private void addSPUGroupClimateScenarioStatus(int runClimateId, int status)
         {
+            foreach (RunClimateScenarioLookupData.tblRunClimateScenarioLookupRow lookup in RunClimateScenarioLookupForm.Table.Select("RunClimateScenarioID = " + runClimateId))
+                addStatus(DBName.TBL_SPU_GRP_CLIMATE_SCENARIO, lookup.SPUGroupClimateScenarioID);
         } // end addSPUGroupClimateScenarioStatus
 
         static private void addSPUGroupDMScenarioStatus(int runDMScenarioId, int status)
         {
+            foreach (RunDMScenarioLookupData.tblRunDMScenarioLookupRow lookup in RunDMScenarioLookupForm.Table.Select("RunDMScenarioID = " + runDMScenarioId))
+            {
+                addStatus(DBName.TBL_SPU_GRP_DM_SCENARIO, lookup.SPUGroupDMScenarioID);
+                addDMStatus(lookup.SPUGroupDMScenarioID, status);
+            }
         } // end addSPUGroupDMScenario 
 
         static private void addDMStatus(int spuGroupDMId, int status) 
         {
+            foreach (DMAssociationData.tblDMAssociationRow association in DMAssociationForm.Table.Select("SPUGroupDMScenarioID = " + spuGroupDMId))
+                addStatus(DBName.TBL_DM, association.DMID);
         } // end addDMStatus
         #endregion
 
         #region public methods
 
         /// <summary>
-        /// Entry point that triggers a status refresh for project 1; updateProjectStatus has an
-        /// empty body, so running it changes nothing.
+        /// Entry point that triggers a status refresh for project 1.
         /// </summary>
         public static void Main()
         {
@@ -96,10 +159,23 @@ namespace ProjectStatus
         } // end main
 
         /// <summary>
-        /// Empty body: calling this has no effect on the shared lists or on any stored status.
+        /// Records in tblProjectStatus every record that the project's running, queued or completed
+        /// simulations, runs and stand initializations use; those are the ones the is...Editable checks refuse.
         /// </summary>
         public static void updateProjectStatus(int projectId)
         {
+            ArchiveIndexDataset.SimulationController.getNonEditableSimulations(projectId, ref simulations);
+            ArchiveIndexDataset.CbmRunController.getProjectNonEditableRuns(projectId, ref runs);
+            ArchiveIndexDataset.StandInitController.getProjectNonEditableStanInits(projectId, ref standInits);
+
+            foreach (System.Data.DataRow row in ProjectStatusForm.Table.Select())
+                row.Delete();
+            addSimulationStatus();
+            addCBMRunStatus();
+            addStandInitializationStatus();
+            addRunComponentStatus();
+            addStandComponentStatus();
+            ProjectStatusForm.GetInstance.UpdateDataSet();
         } // end updateProjectStatus
 
         /// <summary>

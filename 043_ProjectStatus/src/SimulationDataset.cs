@@ -1,0 +1,4 @@
+// The namespace ProjectStatus.cs imports; no part holds types in it.
+namespace SimulationDataset
+{
+}
