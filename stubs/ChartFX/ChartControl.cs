@@ -90,8 +90,16 @@ namespace SoftwareFX.ChartFX
         {
             _editor.Visible = _dataEditor;
             if (_dataEditor && _editor.DataSource != _dataSource) _editor.DataSource = _dataSource;
-            _editor.Height = Math.Max(40, Math.Min(DataEditorObj.Height, Math.Max(40, Height - 20)));
+            SizeEditor();
             Invalidate(true);
+        }
+
+        private void SizeEditor() { _editor.Height = Math.Max(40, Math.Min(DataEditorObj.Height, Height - 60)); }
+
+        protected override void OnResize(EventArgs e)
+        {
+            if (_editor != null) SizeEditor();
+            base.OnResize(e);
         }
 
         private void RefreshToolBar()
@@ -196,7 +204,7 @@ namespace SoftwareFX.ChartFX
             if (_gallery == Gallery.Bar) numericX = false;
             if (numericX) rows = rows.Where(r => r[xCol] != DBNull.Value).ToList();
             int n = rows.Count;
-            bool stack = _stacked == Stacked.Normal && _gallery != Gallery.Lines;
+            bool stack = _stacked == Stacked.Normal;
 
             var values = series.Select(c => rows.Select(r => r[c] == DBNull.Value ? (double?)null : Convert.ToDouble(r[c])).ToArray()).ToList();
             var xs = rows.Select((r, i) => numericX ? Convert.ToDouble(r[xCol]) : i).ToArray();
@@ -325,7 +333,9 @@ namespace SoftwareFX.ChartFX
                         for (int i = 0; i < n; i++)
                         {
                             if (v[i] == null) { prev = null; continue; }
-                            var p = new PointF(px(i), py(v[i].Value));
+                            double y = v[i].Value;
+                            if (stack) { baseline[i] += y; y = baseline[i]; }
+                            var p = new PointF(px(i), py(y));
                             if (prev != null) g.DrawLine(pen, prev.Value, p);
                             if (n <= 60) g.FillEllipse(b, p.X - 2.5f, p.Y - 2.5f, 5, 5);
                             prev = p;
