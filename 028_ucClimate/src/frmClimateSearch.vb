@@ -1,5 +1,4 @@
 Imports Logger.Log
-Imports Interfaces.IToolBarButtons
 Imports GeneratedDataset
 ''' <summary>
 ''' Search form for climate scenarios. Pick an SPU group, press Search, then Edit raises
@@ -23,6 +22,14 @@ Public Class frmClimateSearch
 #End Region
 
 #Region " Public Methods "
+
+    Public Enum DisplayState
+        SearchOnly
+    End Enum
+
+    Public Sub New(ByVal state As DisplayState)
+        Me.New()
+    End Sub
 
     Public Sub New(Optional ByVal intSPUGroupClimScenID As Int32 = 1)
         ' Set before InitializeComponent so ApplyResources loads the resources for this UI
@@ -120,7 +127,7 @@ Public Class frmClimateSearch
 
 #Region " lbSPU_SelectedIndexChanged "
 
-    Private Sub lbSPU_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lbSPU_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbSPUGroups.SelectedIndexChanged
         'Filter the list box by the previously selected SPU group
         Try
 
