@@ -225,6 +225,14 @@ Public Class frmDMAssociation
 
     End Sub
 
+    Private Sub menuSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuSelectAll.Click, menuDeselectAll.Click
+        Dim lst As ListBox = TryCast(ContextMenu1.SourceControl, ListBox)
+        If lst Is Nothing Then Exit Sub
+        For i As Integer = 0 To lst.Items.Count - 1
+            lst.SetSelected(i, sender Is menuSelectAll)
+        Next
+    End Sub
+
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
 
