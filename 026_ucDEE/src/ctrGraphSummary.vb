@@ -18,8 +18,8 @@ Public Class ctrGraphSummary
             _deeGraphVU.Dock = System.Windows.Forms.DockStyle.Fill
             pnlContainer.Controls.Add(_deeGraphVU)
         Catch ex As Exception
-            Logger.WriteLine(GetStringResource("ErrorLaunchDeeSummaryGraph"))
-            Logger.WriteLine(ex.ToString)
+            Logger.Log.WriteLine(GetStringResource("ErrorLaunchDeeSummaryGraph"))
+            Logger.Log.WriteLine(ex.ToString)
         End Try
 
         Try
@@ -27,8 +27,8 @@ Public Class ctrGraphSummary
             _deeSummaryVU.Dock = System.Windows.Forms.DockStyle.Fill
             pnlContainer.Controls.Add(_deeSummaryVU)
         Catch ex As Exception
-            Logger.WriteLine(GetStringResource("ErrorLaunchEventViewer"))
-            Logger.WriteLine(ex.ToString)
+            Logger.Log.WriteLine(GetStringResource("ErrorLaunchEventViewer"))
+            Logger.Log.WriteLine(ex.ToString)
         End Try
 
         Try
@@ -48,7 +48,7 @@ Public Class ctrGraphSummary
             Me.rdiGraph.Checked = True
             Me.rdiGraph.Select()
         Catch ex As Exception
-            Logger.WriteLine(ex.ToString)
+            Logger.Log.WriteLine(ex.ToString)
         End Try
 
     End Sub
