@@ -6,7 +6,6 @@ using System.IO;
 
 using System.Data;
 using CBMSIT.ProjectCreation;
-using CBMSIT.Controllers;
 
 namespace MergeComposer.ObjectModel
 {
