@@ -1,0 +1,90 @@
+' Each test works on a fresh copy of the shipped input DB template (and of the archive DB), as a project the toolbox opened.
+Imports System.IO
+Imports System.Reflection
+Imports System.Data.OleDb
+Imports NUnit.Framework
+
+Public MustInherit Class ProjectFixture
+
+    Protected dbDir As String
+    Private archiveCopy As String
+    Private savedArchive As String
+
+    <SetUp>
+    Public Sub CopyTemplate()
+        Dim options As [Global].Options = [Global].Options.getInstance("", True)
+        dbDir = Path.Combine(Path.GetTempPath(), "ed2_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dbDir)
+        File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), Path.Combine(dbDir, "Project.mdb"))
+        options.InputDbPath = dbDir
+        options.InputDbFileName = "Project.mdb"
+        savedArchive = options.ArchiveIndexDbFileName
+        archiveCopy = Path.Combine(dbDir, "Archive.mdb")
+        File.Copy(Path.Combine(options.ArchiveIndexDbPath, savedArchive), archiveCopy)
+        options.ArchiveIndexDbPath = dbDir
+        options.ArchiveIndexDbFileName = "Archive.mdb"
+        RefreshAll()
+    End Sub
+
+    <TearDown>
+    Public Sub DropCopy()
+        RefreshAll()
+        Dim options As [Global].Options = [Global].Options.getInstance("", True)
+        options.ArchiveIndexDbPath = options.InputDbTemplatePath
+        options.ArchiveIndexDbFileName = savedArchive
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        Try
+            Directory.Delete(dbDir, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Sub RefreshAll()
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+    End Sub
+
+    ''' <summary>Clicks a control of an editor as a user does: its Click event runs the handlers the editor joined.</summary>
+    Protected Shared Sub Click(ByVal owner As Object, ByVal controlName As String)
+        Dim ctrl As Object = Field(owner, controlName)
+        If TypeOf ctrl Is MenuItem Then
+            CType(ctrl, MenuItem).PerformClick()
+        Else
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, New Object() {EventArgs.Empty})
+        End If
+    End Sub
+
+    Protected Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Dim t As Type = owner.GetType()
+        Do
+            Dim f As FieldInfo = t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
+            If f IsNot Nothing Then Return f.GetValue(owner)
+            Dim p As PropertyInfo = t.GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
+            If p IsNot Nothing Then Return p.GetValue(owner, Nothing)
+            t = t.BaseType
+        Loop
+    End Function
+
+    ''' <summary>Reads the saved rows back from a database file with a connection of its own.</summary>
+    Protected Shared Function Query(ByVal dbFile As String, ByVal sql As String) As DataTable
+        Dim table As New DataTable
+        Using connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
+            Dim adapter As New OleDbDataAdapter(sql, connection)
+            adapter.Fill(table)
+        End Using
+        Return table
+    End Function
+
+    Protected ReadOnly Property ProjectDb() As String
+        Get
+            Return Path.Combine(dbDir, "Project.mdb")
+        End Get
+    End Property
+
+    Protected ReadOnly Property ArchiveDb() As String
+        Get
+            Return Path.Combine(dbDir, "Archive.mdb")
+        End Get
+    End Property
+
+End Class
