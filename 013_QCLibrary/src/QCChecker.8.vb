@@ -9,32 +9,9 @@ Imports Logger
 Imports StringUtilities
 
 Partial Public Class QCChecker
-    ''' <summary>
-    ''' Raised once per finding. The shown checks pass "WARNING" or "ERROR" as type, and
-    ''' toolName names the editor where the user can correct the data.
-    ''' </summary>
-    Public Event QCCheckerMessage As QCCheckerMessageEventHandler
-
     Public Delegate Sub QCCheckerMessageEventHandler(ByVal type As String, ByVal msg As String, ByVal toolName As QCConstHelper.CBMTools)
 
 #Region " Module Variables "
-
-    ''' <summary>
-    ''' Holds query results as named tables. Each check looks a table up by the name it gave
-    ''' getTable and removes it when done.
-    ''' </summary>
-    Dim _ds As DataSet ' dataset object - holds data from database queries, etc.
-    ''' <summary>
-    ''' Row fields are shared by every check rather than declared locally, and each loop that
-    ''' uses them overwrites them.
-    ''' </summary>
-    Private row As DataRow
-    Private row2 As DataRow
-    ''' <summary>
-    ''' Shared message buffer. Each check sets Length to 0 before and after raising, so text
-    ''' from one message never leads the next.
-    ''' </summary>
-    Private sbTemp As System.Text.StringBuilder
 #End Region
 
     '*******************************************************************************
