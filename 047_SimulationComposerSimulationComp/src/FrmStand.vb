@@ -251,10 +251,8 @@ Public Class FrmStand
                                                       biomassconversionscenarioid, biomassturnoverscenarioid, climatescenarioid, dmscenarioid, domscenarioid, growthscenarioid, 1, growthmultscenarioid, _
                                                       initdistscenarioid, inithistgcscenarioid, initnonforestscenarioid, True, True)
 
-        ' The project ID is looked up as a SimulationID. The lookup throws if the simulation
-        ' controller has no such row.
         simulationID = Options.getInstance("", True).ProjectID
-        Dim inputID As Integer = ArchiveIndexDataset.SimulationController.Table.Select("SimulationID = " & simulationID)(0)("InputDBID")
+        Dim inputID As Integer = simulationID
         Dim cid As Integer = 0
         ArchiveIndexDataset.StandInitController.AddRow(cid, StringUtilities.GetStringResource("NewStandInitializationAssumptionName"), _
                                                       StringUtilities.GetStringResource("NewStandInitializationAssumptionName"), _
@@ -280,7 +278,7 @@ Public Class FrmStand
             MessageBox.Show("StandInitID " & name & " appears in simulation " & rows(0)("Name").ToString & " and may not be deleted. Remove it from this simulation assumption first if you want to delete it.")
         Else
             Dim simulationID As Integer = Options.getInstance("", True).ProjectID
-            Dim inputID As Integer = ArchiveIndexDataset.SimulationController.Table.Select("SimulationID = " & simulationID)(0)("InputDBID")
+            Dim inputID As Integer = simulationID
             ' The archive index row is removed only on an exact single match. The assumption row
             ' itself is deleted in every case.
             Dim rows2() As DataRow = ArchiveIndexDataset.StandInitController.Table.Select("InputDBID = " + inputID.ToString + " AND InputStandInitializationID = " & StandInitID)
@@ -328,6 +326,13 @@ Public Class FrmStand
     ''' value rather than saving a blank.
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
+        Dim aiRows() As DataRow = ArchiveIndexDataset.StandInitController.Table.Select("InputDBID = " & Options.getInstance("", True).ProjectID & " AND InputStandInitializationID = " & StandInitID)
+        If aiRows.Length = 1 AndAlso Not ProjectStatus.ProjectStatus.isStandInitializationEditable(CInt(aiRows(0)("StandInitializationID"))) Then
+            If MessageBox.Show(String.Format(StringUtilities.GetStringResource("NonEditableRecord"), StringUtilities.GetStringResource("StandInitializationAssumption")), _
+                    String.Format(StringUtilities.GetStringResource("AddUpdateMsgBoxTitle"), StringUtilities.GetStringResource("StandInitializationAssumption")), _
+                    MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then Exit Sub
+            RaiseEvent EventResetSimulation()
+        End If
         Added = False
         Dim row As DataRow = GeneratedDataset.StandInitializationForm.Table.Select("StandInitID = " & StandInitID)(0)
         Dim bioconvID As Short = If(cbBioConv.SelectedValue Is Nothing, row("RunBiomassConversionScenarioID"), cbBioConv.SelectedValue)
@@ -346,7 +351,7 @@ Public Class FrmStand
                                                       des, bioconvID, bioturnid, climid, dmid, domid, groid, _
                                                      1, grmultID, distID, histID, nonfID, True, True)
         Dim simulationID As Integer = Options.getInstance("", True).ProjectID
-        Dim inputID As Integer = ArchiveIndexDataset.SimulationController.Table.Select("SimulationID = " & simulationID)(0)("InputDBID")
+        Dim inputID As Integer = simulationID
         Dim rows2() As DataRow = ArchiveIndexDataset.StandInitController.Table.Select("InputDBID = " + inputID.ToString + " AND InputStandInitializationID = " & StandInitID)
         ' The archive index row is matched by input database and assumption ID. Only its name and
         ' description are kept in step. With zero or several matches the index is left as it is.
