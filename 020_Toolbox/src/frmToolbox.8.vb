@@ -18,6 +18,7 @@ Imports System.Threading.Thread
 Imports Toolbox.TimeSeriesVariable
 Imports System.Windows.Forms.DialogResult
 Imports Logger
+Imports Log = Logger.Log
 Imports TD.SandDock
 Imports [Global]
 #End Region

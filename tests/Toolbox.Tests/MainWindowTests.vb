@@ -1,0 +1,261 @@
+' The main window's jobs (J1-J8, J10, J11, J17-J19), run through its menus as the user does.
+Imports System.IO
+Imports NUnit.Framework
+Imports Toolbox
+Imports [Global]
+
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class MainWindowTests
+
+    Private Shared Function Start(Optional ByVal projectFile As String = "") As frmToolbox
+        Dim tb As New frmToolbox(projectFile)
+        tb.Show()
+        Application.DoEvents()
+        Return tb
+    End Function
+
+    Private Shared Function OpenNewProject(ByVal name As String) As frmToolbox
+        Return Start(TestBed.NewInputDb(name))
+    End Function
+
+    Private Shared Sub Quit(ByVal tb As frmToolbox)
+        If CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled Then TestBed.Click(tb, "mnuClose")
+        tb.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub J1_StartGoesThroughDisclaimerAndLanguageToAnEmptyMainWindow()
+        Options.getInstance("", True).ShowDisclaimerAtStartup = True
+        Options.getInstance("", True).ShowLanguageSelectionAtStartup = True
+        Options.getInstance("", True).save()
+        Dim tb As frmToolbox = Nothing
+        Try
+            Using driver As New TestBed.DialogDriver(Sub(f As Form)
+                                                         If TypeOf f Is frmDisclaimer Then
+                                                             TestBed.Find(Of CheckBox)(f, "chkAccept").Checked = True
+                                                             TestBed.Find(Of Button)(f, "btnContinue").PerformClick()
+                                                         ElseIf TypeOf f Is frmLanguageSelector Then
+                                                             TestBed.Find(Of Button)(f, "btnSelectLangauge").PerformClick()
+                                                         End If
+                                                     End Sub)
+                tb = Start()
+                CollectionAssert.IsSubsetOf({"frmDisclaimer", "frmLanguageSelector"}, driver.Opened)
+                Assert.That(driver.Opened.IndexOf("frmDisclaimer"), [Is].LessThan(driver.Opened.IndexOf("frmLanguageSelector")))
+            End Using
+            Assert.That(tb.Text, [Is].EqualTo(StringUtilities.GetStringResource("TB_Title")))
+            Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].False)
+            Assert.That(CType(TestBed.Member(tb, "mmnuProject"), TD.SandBar.MenuBarItem).Enabled, [Is].False)
+            Assert.That(tb.Controls.OfType(Of TD.SandBar.StatusBar)().Count, [Is].EqualTo(1))
+        Finally
+            Options.getInstance("", True).ShowDisclaimerAtStartup = False
+            Options.getInstance("", True).ShowLanguageSelectionAtStartup = False
+            Options.getInstance("", True).save()
+            If tb IsNot Nothing Then tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J2_ProjectOnTheCommandLineGetsAnArchiveRecordAndOpens()
+        Dim db As String = TestBed.NewInputDb("J2")
+        Dim tb As frmToolbox = Start(db)
+        Try
+            Dim projectFile As String = Path.ChangeExtension(db, ".cbmproj")
+            Assert.That(File.Exists(projectFile), [Is].True)
+            Assert.That(Options.getInstance("", True).ProjectFile.Replace("\", "/"), [Is].EqualTo(projectFile))
+            ArchiveIndexDataset.Utilities.DoRefreshAll()
+            Assert.That(ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J2.mdb'").Length, [Is].EqualTo(1))
+            Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J3_DisplayLanguageIsSavedForTheNextStart()
+        Dim tb As frmToolbox = Start()
+        Try
+            Using New TestBed.DialogDriver(Sub(f As Form)
+                                               If TypeOf f Is frmLanguageSelectorFromMenu Then
+                                                   TestBed.Find(Of ComboBox)(f, "ComboBoxAvailableLanguages").SelectedIndex = 0
+                                                   TestBed.Find(Of Button)(f, "btnSelectLanguage").PerformClick()
+                                               End If
+                                           End Sub, tb)
+                TestBed.Click(tb, "mnuDisplayLanguage")
+            End Using
+            Assert.That(Options.getInstance("", True).StartupLanguage, [Is].EqualTo("french"))
+        Finally
+            Options.getInstance("", True).StartupLanguage = "english"
+            Options.getInstance("", True).save()
+            tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J4_ToolbarToggles_AndTheProjectLayoutComesBack()
+        Dim db As String = TestBed.NewInputDb("J4")
+        Dim tb As frmToolbox = Start(db)
+        Dim toolbar As TD.SandBar.ToolBar = CType(TestBed.Member(tb, "ToolBar"), TD.SandBar.ToolBar)
+        TestBed.Click(tb, "mnuToolbar")
+        Assert.That(toolbar.Visible, [Is].False)
+        TestBed.Click(tb, "mnuToolbar")
+        Assert.That(toolbar.Visible, [Is].True)
+        CType(TestBed.Member(tb, "bottomSandDock"), Control).Height = 222
+        Quit(tb)
+        Dim layoutFile As String = Path.ChangeExtension(db, ".cbmproj") & ".layout"
+        Assert.That(File.ReadAllText(layoutFile), Does.Contain("<layout"))
+
+        tb = Start(db)
+        Try
+            Assert.That(CType(TestBed.Member(tb, "bottomSandDock"), Control).Height, [Is].EqualTo(222))
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J6_LogLinesReachTheMessageWindow_AndCloseClearsIt()
+        Dim tb As frmToolbox = OpenNewProject("J6")
+        Try
+            Dim output As TextBox = CType(TestBed.Member(tb, "txtOutput"), TextBox)
+            Logger.Log.WriteLine("J6 message window line")
+            Application.DoEvents()
+            Assert.That(output.Text, Does.Contain("J6 message window line"))
+            Assert.That(CType(TestBed.Member(tb, "dcOutput"), TD.SandDock.DockControl).IsOpen, [Is].True)
+            TestBed.Click(tb, "mnuClose")
+            Assert.That(output.Text, [Is].Empty)
+        Finally
+            tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J7_HelpKnownIssuesAndTutorialsOpenTheirDocuments()
+        Dim record As String = Path.Combine(TestBed.Work, "viewer.txt")
+        Dim viewer As String = Path.Combine(TestBed.Work, "viewer.sh")
+        File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & record & "'" & vbLf)
+        Process.Start("chmod", "+x '" & viewer & "'").WaitForExit()
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+        Dim tb As frmToolbox = Start()
+        Try
+            TestBed.Click(tb, "mnuHelp")
+            TestBed.Click(tb, "mnuKnownIssues")
+            Dim deadline As Date = Now.AddSeconds(10)
+            While (Not File.Exists(record) OrElse File.ReadAllLines(record).Length < 2) AndAlso Now < deadline
+                Threading.Thread.Sleep(100)
+            End While
+            Dim opened As String = File.ReadAllText(record)
+            Assert.That(opened, Does.Contain("hs100.htm"))
+            Assert.That(opened, Does.Contain("KnownIssues.htm"))
+            Assert.That(File.Exists(Path.Combine(Application.StartupPath, "html/hs100.htm")) OrElse File.Exists(Path.Combine(Options.StartupPath, "html/hs100.htm")), [Is].True)
+
+            TestBed.Click(tb, "mnuTutorials")
+            Dim tutorials As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcTutorials"), TD.SandDock.DockControl)
+            Assert.That(tutorials.IsOpen, [Is].True)
+            Assert.That(tutorials.Controls.OfType(Of WebBrowser)().Count, [Is].EqualTo(1))
+        Finally
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Nothing)
+            tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J8_AboutShowsTheVersion()
+        Dim tb As frmToolbox = Start()
+        Dim shown As String = Nothing
+        Try
+            Using New TestBed.DialogDriver(Sub(f As Form)
+                                               If TypeOf f Is frmAbout Then
+                                                   shown = TestBed.Find(Of Label)(f, "LabelBuild").Text
+                                                   TestBed.Find(Of Button)(f, "btnOK").PerformClick()
+                                               End If
+                                           End Sub, tb)
+                TestBed.Click(tb, "mnuAbout")
+            End Using
+            Assert.That(shown, [Is].EqualTo(GetType(frmToolbox).Assembly.GetName().Version.ToString()))
+        Finally
+            tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J10_RecentProjectReopensWithExplorersAndTaskList()
+        Dim db As String = TestBed.NewInputDb("J10")
+        Quit(Start(db))
+        Dim tb As frmToolbox = Start()
+        Try
+            Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+            Dim item As TD.SandBar.MenuButtonItem = CType(recent.Items(0), TD.SandBar.MenuButtonItem)
+            Assert.That(item.Text.Replace("\", "/"), [Is].EqualTo(Path.ChangeExtension(db, ".cbmproj")))
+            CType(TestBed.Member(item, "Strip"), ToolStripItem).PerformClick()
+            Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+            Assert.That(CType(TestBed.Member(tb, "dcProjExp"), TD.SandDock.DockControl).IsOpen, [Is].True)
+            Assert.That(CType(TestBed.Member(tb, "dcTaskList"), TD.SandDock.DockControl).IsOpen, [Is].True)
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J11_CloseSavesLayoutResetsOptions_ExitAsksFirst()
+        Dim db As String = TestBed.NewInputDb("J11")
+        Dim tb As frmToolbox = Start(db)
+        TestBed.Click(tb, "mnuClose")
+        Assert.That(File.Exists(Path.ChangeExtension(db, ".cbmproj") & ".layout"), [Is].True)
+        Assert.That(Options.getInstance("", True).ProjectFile, [Is].Empty)
+        Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].False)
+
+        Dim answer As String = "No"
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           For Each b As Button In f.Controls.OfType(Of Button)()
+                                               If b.Text.Replace("&", "") = answer Then b.PerformClick()
+                                           Next
+                                       End Sub, tb)
+            TestBed.Click(tb, "mnuExit")
+            Assert.That(tb.IsDisposed, [Is].False)
+            answer = "Yes"
+            TestBed.Click(tb, "mnuExit")
+        End Using
+        Assert.That(tb.IsDisposed, [Is].True)
+    End Sub
+
+    <Test>
+    Public Sub J17_ProjectSummaryReportsTheOpenProject()
+        Dim tb As frmToolbox = OpenNewProject("J17")
+        Try
+            TestBed.Click(tb, "mnuProjectSummary")
+            Dim summary As Form = Application.OpenForms.OfType(Of frmProjectSummary)().Single()
+            Assert.That(TestBed.Find(Of RichTextBox)(summary, "txtProjectSummary").Text, [Is].Not.Empty)
+            TestBed.Click(tb, "mnuProjectSummary")
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J18_PropertiesShowTheProjectOptions()
+        Dim tb As frmToolbox = OpenNewProject("J18")
+        Try
+            TestBed.Click(tb, "mnuProp")
+            Dim dock As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcProp"), TD.SandDock.DockControl)
+            Assert.That(dock.IsOpen, [Is].True)
+            Dim grid As PropertyGrid = dock.Controls(0).Controls.OfType(Of PropertyGrid)().Single()
+            Assert.That(grid.SelectedObject, [Is].InstanceOf(Of ToolboxProperties.ProjSelectedToolboxProperties)())
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub J19_ExplorersShowTheOpenProject()
+        Dim tb As frmToolbox = OpenNewProject("J19")
+        Try
+            Dim projectTree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcProjExp"), Control), "trvPro")
+            Dim simulationTree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcSimExp"), Control), "trvSim")
+            Assert.That(projectTree.Nodes(0).Text, Does.Contain("J19"))
+            Assert.That(simulationTree.Nodes.Count, [Is].GreaterThan(0))
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,132 @@
+' Project jobs (J9, J12-J14, J16): the new-project wizard and the Project Manager panel, driven through their buttons.
+Imports System.IO
+Imports System.Data.OleDb
+Imports NUnit.Framework
+Imports Toolbox
+Imports ProjectManager2
+Imports [Global]
+
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ProjectManagerTests
+
+    Private _tb As frmToolbox
+
+    <TearDown>
+    Public Sub CloseWindow()
+        If _tb Is Nothing OrElse _tb.IsDisposed Then Return
+        If CType(TestBed.Member(_tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled Then TestBed.Click(_tb, "mnuClose")
+        _tb.Dispose()
+    End Sub
+
+    ''' <summary>Opens the window on db, optionally closes the project again, then shows the Project Manager.</summary>
+    Private Function StartWith(ByVal db As String, Optional ByVal closeProject As Boolean = False) As frmProjectManager
+        _tb = New frmToolbox(db)
+        _tb.Show()
+        If closeProject Then TestBed.Click(_tb, "mnuClose")
+        TestBed.Click(_tb, "mnuProjManager")
+        Application.DoEvents()
+        Return CType(TestBed.Member(_tb, "_frmProjManager"), frmProjectManager)
+    End Function
+
+    Private Shared Function Listed(ByVal list As ListBox, ByVal name As String) As Project
+        Return list.Items.Cast(Of Project)().FirstOrDefault(Function(p) p.ToString() = name)
+    End Function
+
+    Private Shared Function InArchive(ByVal mdbName As String) As Integer
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        Return ArchiveIndexDataset.InputDBForm.Table.Select("Name = '" & mdbName & "'").Length
+    End Function
+
+    <Test>
+    Public Sub J9_NewProjectWizardCreatesAndOpensTheProject()
+        _tb = New frmToolbox("")
+        _tb.Show()
+        Dim location As String = Path.Combine(TestBed.Work, "J9new")
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmNewProject Then
+                                               TestBed.Find(Of TextBox)(f, "txtName").Text = "J9"
+                                               TestBed.Find(Of TextBox)(f, "txtLocation").Text = location
+                                               TestBed.Find(Of Button)(f, "btnOK").PerformClick()
+                                           End If
+                                       End Sub, _tb)
+            TestBed.Click(_tb, "mnuNewProj")
+        End Using
+        Assert.That(File.Exists(Path.Combine(location, "J9/J9.mdb")), [Is].True)
+        Assert.That(File.Exists(Path.Combine(location, "J9/J9.cbmproj")), [Is].True)
+        Assert.That(InArchive("J9.mdb"), [Is].EqualTo(1))
+        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("J9.cbmproj"))
+    End Sub
+
+    <Test>
+    Public Sub J12_ProjectManagerListsConnectedProjectsAndFindsOthersOnDisk()
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J12"))
+        Assert.That(CType(TestBed.Member(_tb, "dcProjectManager"), TD.SandDock.DockControl).IsOpen, [Is].True)
+        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstConnecteds"), "J12"), [Is].Not.Null)
+
+        Dim other As String = TestBed.NewInputDb("J12other")
+        Dim folders As ComboBox = TestBed.Find(Of ComboBox)(pm, "cmbProjPath")
+        folders.Items.Add(Path.GetDirectoryName(other))
+        folders.SelectedItem = Path.GetDirectoryName(other)
+        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstDisconnecteds"), "J12other"), [Is].Not.Null)
+    End Sub
+
+    <Test>
+    Public Sub J13_CopyRenameAndDeleteKeepFilesAndArchiveInStep()
+        Dim db As String = TestBed.NewInputDb("J13")
+        Dim pm As frmProjectManager = StartWith(db, True)
+        Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
+        Dim copyTo As String = Path.Combine(TestBed.Work, "J13copy")
+        Directory.CreateDirectory(copyTo)
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmCopy Then
+                                               TestBed.Find(Of TextBox)(f, "txtTo").Text = copyTo
+                                               TestBed.Find(Of Button)(f, "btnOK").PerformClick()
+                                           ElseIf TypeOf f Is frmRename Then
+                                               TestBed.Find(Of TextBox)(f, "txtNewName").Text = "J13renamed"
+                                               TestBed.Find(Of Button)(f, "btnRename").PerformClick()
+                                           Else
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   If b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
+                                               Next
+                                           End If
+                                       End Sub, _tb, pm.FindForm())
+            connected.SelectedItem = Listed(connected, "J13")
+            TestBed.Find(Of Button)(pm, "btnCopy").PerformClick()
+            Dim copies() As String = Directory.GetFiles(copyTo, "*J13.mdb")
+            Assert.That(copies.Length, [Is].EqualTo(1))
+            Assert.That(File.Exists(Path.ChangeExtension(copies(0), ".cbmproj")), [Is].True)
+            Assert.That(InArchive(Path.GetFileName(copies(0))), [Is].EqualTo(1))
+
+            connected.ClearSelected()
+            connected.SelectedItem = Listed(connected, "J13")
+            TestBed.Find(Of Button)(pm, "btnRename").PerformClick()
+            Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "J13renamed.mdb")), [Is].True)
+            Assert.That(File.Exists(db), [Is].False)
+            Assert.That(InArchive("J13renamed.mdb"), [Is].EqualTo(1))
+
+            connected.ClearSelected()
+            connected.SelectedItem = Listed(connected, "J13renamed")
+            connected.Focus()
+            TestBed.Find(Of Button)(pm, "btnDelete").PerformClick()
+        End Using
+        Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "J13renamed.mdb")), [Is].False)
+        Assert.That(InArchive("J13renamed.mdb"), [Is].EqualTo(0))
+    End Sub
+
+    <Test>
+    Public Sub J14_DisconnectAndConnectMoveTheProjectBetweenLists()
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J14"), True)
+        Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
+        Dim disconnected As ListBox = TestBed.Find(Of ListBox)(pm, "lstDisconnecteds")
+        connected.SelectedItem = Listed(connected, "J14")
+        TestBed.Find(Of Button)(pm, "btnDisconnect").PerformClick()
+        Assert.That(Listed(disconnected, "J14"), [Is].Not.Null)
+        Assert.That(InArchive("J14.mdb"), [Is].EqualTo(0))
+
+        disconnected.SelectedItem = Listed(disconnected, "J14")
+        TestBed.Find(Of Button)(pm, "btnConnect").PerformClick()
+        Assert.That(Listed(connected, "J14"), [Is].Not.Null)
+        Assert.That(InArchive("J14.mdb"), [Is].EqualTo(1))
+    End Sub
+
+End Class
