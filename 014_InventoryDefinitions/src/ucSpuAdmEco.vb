@@ -11,7 +11,6 @@ Imports InventoryDefinitionDataset
 Imports GeneratedDatasetUtilities
 Imports GeneratedDatasetUtilityClasses
 Imports GeneratedDataset
-Imports ArchiveIndexDataset
 Imports Logger
 Imports Logger.Log
 
