@@ -53,7 +53,7 @@ Public Class ctrInventoyEditor
 
 #End Region
 #Region " Toolbar Buttons Interface"
-    Public Event UpdateToolbarButtonsEnability(ByVal enable As Boolean) Implements Interfaces.IToolBarButtons.UpdateToolbarButtonsEnability
+    Public Event UpdateToolbarButtonsEnability() Implements Interfaces.IToolBarButtons.UpdateToolbarButtonsEnability
     Public ReadOnly Property Open() As Boolean Implements Interfaces.IToolBarButtons.Open
         Get
 

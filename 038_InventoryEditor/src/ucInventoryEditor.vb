@@ -13,7 +13,7 @@ Imports System.Windows.Forms
 
 Partial Public Class ucInventoryEditor
     Inherits System.Windows.Forms.UserControl
-    Public Event DatesetIsUpdated()
+    Public Event DatesetIsUpdated As DatesetIsUpdatedEventHandler
 
     ''' <summary>
     ''' Public, so the owning form can read or change the inventory data directly.
