@@ -129,4 +129,68 @@ Public Class ProjectManagerTests
         Assert.That(InArchive("J14.mdb"), [Is].EqualTo(1))
     End Sub
 
+    <Test>
+    Public Sub J16_ProjectInfoShowsPathsSimulationStandInitAndRun()
+        Dim db As String = TestBed.NewInputDb("J16")
+        Insert(db, "tblRunTable", {"RunID", "Name"}, 1, "J16 run")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name"}, 1, "J16 stand init")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "J16 simulation", 1, 1, 1, 1, "", "")
+        Dim shown As New Dictionary(Of String, String)
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmProjInfo Then
+                                               shown("path") = TestBed.Find(Of TextBox)(f, "txtInputDBPathnName").Text
+                                               shown("simulation") = TestBed.Find(Of ComboBox)(f, "cmbSimNames").Text
+                                               shown("stand") = TestBed.Find(Of TextBox)(f, "txtStandInit").Text
+                                               shown("run") = TestBed.Find(Of TextBox)(f, "txtCBMRun").Text
+                                               TestBed.Find(Of Button)(f, "btnDone").PerformClick()
+                                           Else
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   If b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
+                                               Next
+                                           End If
+                                       End Sub)
+            Dim pm As frmProjectManager = StartWith(db, True)
+            Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
+            connected.SelectedItem = Listed(connected, "J16")
+            connected.Focus()
+            Application.DoEvents()
+            CType(TestBed.Member(TestBed.Member(pm, "cmuProjectInfo"), "Strip"), ToolStripItem).PerformClick()
+        End Using
+        Assert.That(shown("path").Replace("\", "/"), [Is].EqualTo(db))
+        Assert.That(shown("simulation"), [Is].EqualTo("J16 simulation"))
+        Assert.That(shown("stand"), [Is].EqualTo("J16 stand init"))
+        Assert.That(shown("run"), [Is].EqualTo("J16 run"))
+    End Sub
+
+    <Test>
+    Public Sub ProjectStatus_RecordsUsedByACompletedRunBecomeNonEditable()
+        Dim db As String = TestBed.NewInputDb("J43")
+        Insert(db, "tblRunTable", {"RunID", "Name", "RunGrowthScenarioID", "RunClimateScenarioID", "RunBiomassConversionScenarioID", "RunBiomassTurnoverScenarioID", "RunDOMTurnoverScenarioID", "RunDMScenarioID", "RunDisturbanceScenarioID"}, 1, "run", 3, 1, 1, 1, 1, 2, 1)
+        Insert(db, "tblRunGrowthScenarioLookup", {"RunGrowthScenarioID", "SPUGroupGrowthScenarioID", "SPUID"}, 3, 5, 1)
+        Insert(db, "tblRunDMScenarioLookup", {"RunDMScenarioID", "SPUGroupDMScenarioID", "SPUID", "DistTypeID"}, 2, 6, 1, 1)
+        Insert(db, "tblDMAssociation", {"SPUGroupDMScenarioID", "DistTypeID", "DMID", "AnnualOrder", "Name"}, 6, 1, 7, 1, "association")
+        Dim op As Options = Options.getInstance("", True)
+        op.InputDbPath = Path.GetDirectoryName(db)
+        op.InputDbFileName = Path.GetFileName(db)
+        Dim archiveRunId As Integer
+        Try
+            ArchiveIndexDataset.CbmRunController.AddRow(archiveRunId, "run", "", "test", 1, 4343, CInt(ArchiveIndexDataset.Utilities.ScheduleStatus.Done), 1, 1, Now, Now)
+            GeneratedDataset.RefreshAll.DoRefreshAll()
+            ProjectStatus.ProjectStatus.updateProjectStatus(4343)
+
+            Assert.That(ProjectStatus.ProjectStatus.isRunEditable(archiveRunId), [Is].False)
+            Assert.That(ProjectStatus.ProjectStatus.isRunGrowthAssumptionEditable(3), [Is].False)
+            Assert.That(ProjectStatus.ProjectStatus.isSPUGroupGrowthAssumptionEditable(5), [Is].False)
+            Assert.That(ProjectStatus.ProjectStatus.isSPUGroupDMAssumptionEditable(6), [Is].False)
+            Assert.That(ProjectStatus.ProjectStatus.isDisturbanceMatrixEditable(7), [Is].False)
+            Assert.That(ProjectStatus.ProjectStatus.isRunGrowthAssumptionEditable(4), [Is].True)
+            Assert.That(ProjectStatus.ProjectStatus.isDisturbanceMatrixEditable(8), [Is].True)
+        Finally
+            ArchiveIndexDataset.CbmRunController.DeleteRow(archiveRunId)
+            op.InputDbPath = op.InputDbTemplatePath
+            op.InputDbFileName = op.InputDbTemplateFileName
+            GeneratedDataset.RefreshAll.DoRefreshAll()
+        End Try
+    End Sub
+
 End Class

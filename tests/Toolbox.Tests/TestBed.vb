@@ -97,3 +97,19 @@ Public Class TestBed
         End Sub
     End Class
 End Class
+
+Public Module InputRows
+    ''' <summary>Inserts one row into a table of an input DB; the values go in as parameters.</summary>
+    Public Sub Insert(ByVal db As String, ByVal table As String, ByVal columns() As String, ParamArray ByVal values() As Object)
+        Using cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db)
+            cn.Open()
+            Dim sql As String = "INSERT INTO " & table & " (" & String.Join(", ", columns) & ") VALUES (" & String.Join(", ", columns.Select(Function(c) "?")) & ")"
+            Using cmd As New System.Data.OleDb.OleDbCommand(sql, cn)
+                For Each v As Object In values
+                    cmd.Parameters.AddWithValue("p" & cmd.Parameters.Count, v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+End Module
