@@ -431,7 +431,7 @@ Public Class ucTREditor
             DeleteForestType()
         End If
     End Sub
-    Private Sub lstTROptionLookups_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub lstTROptionLookups_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstTROptionLookups.KeyDown
         If e.KeyCode = Keys.Delete Then
             If lstTROptionLookups.Items.Count = 0 Or lstTROptionLookups.SelectedIndex = -1 Then
                 Exit Sub
@@ -580,7 +580,7 @@ Public Class ucTREditor
     Private Sub btnDelForestType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelForestType.Click
         DeleteForestType()
     End Sub
-    Private Sub txtRegDelay_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtRegDelay_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRegDelay.Validating
         If Not IsNumeric(txtRegDelay.Text) Then
             Dim strerror As String = GetStringResource("NumericOnly")
             Me.ErrorProvider1.SetError(txtRegDelay, strerror)
@@ -589,7 +589,7 @@ Public Class ucTREditor
 
         End If
     End Sub
-    Private Sub txtProp_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtProp_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtProp.Validating
         ' OrElse means Single.Parse runs only on text that IsNumeric accepted.
         If Not IsNumeric(txtProp.Text) OrElse Single.Parse(txtProp.Text) > 1 Then
             Dim strerror As String = GetStringResource("TREProportionValue")

@@ -1,0 +1,120 @@
+' J38-J40: disturbance events (search, summary chart and list, delete; rules generation; single-event editor) on the input DB.
+Imports NUnit.Framework
+Imports ucDEE
+
+<TestFixture()> Public Class DisturbanceEventsTests
+    Inherits ProjectDbFixture
+
+    Private Function OpenSummary(ByVal ParamArray groupNames() As String) As ctrGraphSummary
+        Dim search As New frmDistInfoSearch
+        Dim summary As ctrGraphSummary = Nothing
+        AddHandler search.ViewEventsSummaryClicked, Sub(s) summary = s
+        search.Show()
+        Click(search, "btnSearch")
+        Dim lst = Find(Of ListBox)(search, "lstDistGrp")
+        lst.ClearSelected()
+        For i As Integer = 0 To lst.Items.Count - 1
+            If Array.IndexOf(groupNames, lst.GetItemText(lst.Items(i))) >= 0 Then lst.SetSelected(i, True)
+        Next
+        Click(search, "btnViewEvents")
+        Host(summary)
+        Return summary
+    End Function
+
+    <Test()> Public Sub J38_SummaryChartsAreaPerTimeStepListsEventsAndDeletes()
+        Dim summary = OpenSummary("Fire events")
+        Dim chart = Find(Of SoftwareFX.ChartFX.Chart)(summary, "chartAreaToDisturb")
+        Dim area = DirectCast(chart.DataSource, DataTable)
+        Assert.AreEqual(50.0F, area.Rows(1)("Fire events"))
+        Assert.AreEqual(0.0F, area.Rows(2)("Fire events"))
+        Assert.AreEqual(70.0F, area.Rows(3)("Fire events"))
+
+        Dim grid = Find(Of DataGrid)(summary, "dgDisturbanceEventsSummary")
+        Dim events = DirectCast(grid.DataSource, DataView)
+        Assert.AreEqual(2, events.Count)
+        Assert.AreEqual(CShort(1), events(0)("Time Step"))
+        Assert.AreEqual("Spruce,Forest", events(0)("Forest Type"))
+
+        grid.CurrentRowIndex = 0
+        grid.Select(0)
+        AnswerMessageBox(DialogResult.Yes)
+        Click(summary, "btnDelete")
+        Assert.AreEqual(1, Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 1").Rows.Count)
+        Assert.AreEqual(1, DirectCast(grid.DataSource, DataView).Count)
+        Assert.AreEqual(0.0F, DirectCast(chart.DataSource, DataTable).Rows(1)("Fire events"))
+    End Sub
+
+    <Test()> Public Sub J39_GenerateRepeatsEventsWithOverridingTransitionOptions()
+        Dim rules As New frmDisturbanceRules(1)
+        rules.Show()
+        Find(Of TextBox)(rules, "txtDisturbanceAmount").Text = "100"
+        Find(Of TextBox)(rules, "txtEfficiency").Text = "0.9"
+        Find(Of TextBox)(rules, "txtTimeStepStart").Text = "2"
+        Find(Of TextBox)(rules, "txtInterval").Text = "5"
+        Find(Of TextBox)(rules, "txtIterations").Text = "3"
+        Picker(rules, "pnlTargetForestTypeClassifiers").selFT = "Spruce,Forest"
+        Find(Of NumericUpDown)(rules, "numMaxSWAge").Value = 80
+        Find(Of NumericUpDown)(rules, "numMaxHWAge").Value = 80
+        Find(Of CheckBox)(rules, "chkOverrideStaticTR").Checked = True
+        Picker(rules, "pnlTransitionalForestTypeClassifiers").selFT = "Pine,Forest"
+        Find(Of TextBox)(rules, "txtProportion").Text = "60"
+        Click(rules, "btnAddTROption")
+        Picker(rules, "pnlTransitionalForestTypeClassifiers").selFT = "Spruce,Forest"
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.4"
+        Find(Of TextBox)(rules, "txtRegenDelay").Text = "2"
+        Click(rules, "btnAddTROption")
+        Assert.AreEqual(2, Find(Of ListBox)(rules, "lstTROptions").Items.Count)
+
+        AnswerMessageBox(DialogResult.OK)
+        Click(rules, "btnGenerate")
+        StringAssert.Contains("3 disturbance events are created", Messages(Messages.Count - 1))
+
+        Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 1 AND DisturbanceEventID > 3 ORDER BY TimeStepStart")
+        Assert.AreEqual(3, added.Rows.Count)
+        Assert.AreEqual(New Short() {2, 7, 12}, added.Rows.Cast(Of DataRow).Select(Function(r) CShort(r("TimeStepStart"))).ToArray())
+        Dim e1 = added.Rows(0)
+        Assert.AreEqual(100.0, e1("DistArea"))
+        Assert.AreEqual(0.9F, e1("Efficiency"))
+        Assert.AreEqual(1S, e1("DistFormat"))
+        Assert.AreEqual(3S, e1("SortingCondition"))
+        Assert.AreEqual(1, e1("ClassifierSetID"))
+        Assert.IsTrue(CBool(e1("OverrideStaticTR")))
+
+        Dim options = Query("SELECT * FROM tblTransitionRuleOptionsLookup WHERE OptionID = " & CInt(e1("OptionID")) & " ORDER BY OptionNumber")
+        Assert.AreEqual(2, options.Rows.Count)
+        Assert.AreEqual(2, options.Rows(0)("ClassifierSetID"))
+        Assert.AreEqual(0.6, CDbl(options.Rows(0)("Proportion")), 0.000001)
+        Assert.AreEqual(1, options.Rows(1)("ClassifierSetID"))
+        Assert.AreEqual(2, options.Rows(1)("RegenDelay"))
+        Dim ages = Query("SELECT * FROM tblDisturbanceEventCriteriaLookup WHERE CriteriaID = " & CInt(e1("CriteriaID")) & " AND CriteriaTypeID IN (18, 30)")
+        Assert.AreEqual(New Double() {80, 80}, ages.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("CRValue"))).ToArray())
+    End Sub
+
+    <Test()> Public Sub J40_EditOneEventAndAddOne()
+        Dim editor As New frmIndividualDistEventEditor(2)
+        editor.Show()
+        Assert.AreEqual("70", Find(Of TextBox)(editor, "txtDisturbanceAmount").Text)
+        Find(Of TextBox)(editor, "txtDisturbanceAmount").Text = "75.5"
+        Find(Of TextBox)(editor, "txtTimeStepStart").Text = "4"
+        Find(Of ComboBox)(editor, "cbSortingCondition").SelectedIndex = 4
+        Click(editor, "btnSave")
+        Dim row = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceEventID = 2").Rows(0)
+        Assert.AreEqual(75.5, row("DistArea"))
+        Assert.AreEqual(4S, row("TimeStepStart"))
+        Assert.AreEqual(6S, row("SortingCondition"))
+
+        Dim adder As New frmIndividualDistEventEditor(CShort(2))
+        adder.Show()
+        Find(Of TextBox)(adder, "txtDisturbanceAmount").Text = "12"
+        Find(Of TextBox)(adder, "txtTimeStepStart").Text = "9"
+        Find(Of ComboBox)(adder, "cbDistTarget").SelectedIndex = 2
+        Picker(adder, "pnlTargetForestTypeClassifiers").selFT = "Pine,Forest"
+        Click(adder, "btnSave")
+        Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 2 AND TimeStepStart = 9")
+        Assert.AreEqual(1, added.Rows.Count)
+        Assert.AreEqual(12.0, added.Rows(0)("DistArea"))
+        Assert.AreEqual(3S, added.Rows(0)("DistFormat"))
+        Assert.AreEqual(1S, added.Rows(0)("SortingCondition"))
+        Assert.AreEqual(2, added.Rows(0)("ClassifierSetID"))
+    End Sub
+End Class
