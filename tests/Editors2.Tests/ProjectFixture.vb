@@ -54,6 +54,27 @@ Public MustInherit Class ProjectFixture
         End If
     End Sub
 
+    ''' <summary>Runs answer on the first open form of type T once it shows (a modal dialog the editor opens), then lets the test go on.</summary>
+    Protected Shared Sub WhenOpen(Of T As Form)(ByVal answer As Action(Of T))
+        Dim timer As New Timer()
+        timer.Interval = 50
+        AddHandler timer.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms
+                                       If TypeOf frm Is T AndAlso frm.Visible Then
+                                           timer.Stop()
+                                           Try
+                                               answer(CType(frm, T))
+                                           Catch ex As Exception
+                                               Console.WriteLine(ex)
+                                               frm.Close()
+                                           End Try
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
     Protected Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
         Dim t As Type = owner.GetType()
         Do

@@ -1,0 +1,27 @@
+' J45: the archive DB's default input data edited in the defaults editor.
+Imports NUnit.Framework
+
+<TestFixture>
+Public Class DefaultDataTests
+    Inherits ProjectFixture
+
+    <Test>
+    Public Sub J45_EditADefaultTableOfTheArchiveAndSaveIt()
+        Dim editor As New DefaultInputEditor.FrmDefaultInputEditor()
+        Dim closed As Boolean
+        AddHandler editor.FrmColsedEvent, Sub() closed = True
+        editor.Show()
+        Dim tables As ListBox = CType(Field(editor, "lstTables"), ListBox)
+        tables.SelectedIndex = tables.FindStringExact("DisturbanceTypeDefault")
+        Dim shown As DataTable = CType(CType(Field(editor, "dgDefaults"), DataGrid).DataSource, DataTable)
+        Assert.AreEqual("tblDisturbanceTypeDefault", shown.TableName)
+        shown.Select("DistTypeID = 3")(0)("Description") = "Spruce budworm defoliation"
+        Click(editor, "btnSave")
+        Click(editor, "btnClose")
+
+        Assert.IsTrue(closed)
+        Dim saved As DataTable = Query(ArchiveDb, "SELECT Description FROM tblDisturbanceTypeDefault WHERE DistTypeID = 3")
+        Assert.AreEqual("Spruce budworm defoliation", saved.Rows(0)(0))
+    End Sub
+
+End Class

@@ -1,0 +1,169 @@
+' J42-J44, J46: disturbance matrices found, edited (grid and list), copied and associated, in the project and in the archive defaults.
+Imports NUnit.Framework
+Imports GeneratedDataset
+
+<TestFixture>
+Public Class MatrixTests
+    Inherits ProjectFixture
+
+    Private fire As Short
+    Private matrix As Short
+
+    <SetUp>
+    Public Sub AddMatrix()
+        If DMStructureForm.Table.FindByDMStructureID(2) Is Nothing Then
+            DMStructureForm.Table.AddtblDMStructureRow(2, 29, 25)
+            DMStructureForm.GetInstance.UpdateDataSet()
+        End If
+        Dim harvest As Short, group As Short, scenario As Integer, other As Short
+        DisturbanceTypeForm.AddRow(fire, "Fire", True, "fire", 1, True, False, 0, False, True, True)
+        DisturbanceTypeForm.AddRow(harvest, "Harvest", True, "harvest", 2, True, False, 0, False, True, True)
+        SPUGroupForm.AddRow(group, "Boreal", True, True)
+        SPUGroupDMScenarioForm.AddRow(scenario, "Boreal fire", "", fire, group, True, True)
+        DMForm.AddRow(other, "Clearcut", "", 2, True, True)
+        DMForm.AddRow(matrix, "Stand-replacing fire", "", 2, True, True)
+        For r As Byte = 1 To 25
+            DMValuesLookupForm.AddRow(matrix, r, r, 1, False, False)
+        Next
+        DMValuesLookupForm.GetInstance.UpdateDataSet()
+        DMAssociationForm.AddRow(matrix, fire, scenario, 1, "Fire", "", True, True)
+    End Sub
+
+    Private Function OpenFromSearch(ByVal search As DMEditor.frmDMSearch) As DMEditor.ctrDMListGrid
+        Dim opened As DMEditor.ctrDMListGrid = Nothing
+        AddHandler search.EventEditDistMatrixClicked, Sub(editor As DMEditor.ctrDMListGrid) opened = editor
+        Click(search, "btnEdit")
+        search.Close()
+        Dim host As New Form
+        host.Controls.Add(opened)
+        host.Show()
+        Return opened
+    End Function
+
+    <Test>
+    Public Sub J42_FindAProjectMatrixAndEditItsProportionsAsGridAndAsList()
+        Dim search As New DMEditor.frmDMSearch()
+        search.Show()
+        CType(Field(search, "chkDistType"), CheckBox).Checked = True
+        CType(Field(search, "cbDistType"), ComboBox).SelectedValue = fire
+        Click(search, "btnSearch")
+        Dim found As ListBox = CType(Field(search, "lstDMs"), ListBox)
+        Assert.AreEqual(1, found.Items.Count)
+        found.SelectedIndex = 0
+        Dim editor As DMEditor.ctrDMListGrid = OpenFromSearch(search)
+        Assert.AreEqual(matrix, editor.DistMatrixID)
+
+        Dim grid As DMEditor.ucGridView = CType(Field(editor, "dmGridView"), DMEditor.ucGridView)
+        Click(grid, "btnEdit")
+        grid.distMatrixLookupTable.Rows(0)(0) = "0.25"
+        grid.distMatrixLookupTable.Rows(0)(1) = "0.75"
+        Click(grid, "btnSave")
+        Dim saved As DataTable = Query(ProjectDb, "SELECT DMColumn, Proportion FROM tblDMValuesLookup WHERE DMID = " & matrix & " AND DMRow = 1 ORDER BY DMColumn")
+        Assert.AreEqual(2, saved.Rows.Count)
+        Assert.AreEqual(0.75F, saved.Rows(1)("Proportion"))
+
+        Dim list As DMEditor.ucListView = CType(Field(editor, "dmListView"), DMEditor.ucListView)
+        Dim sources As ListBox = CType(Field(list, "lstSources"), ListBox)
+        sources.SelectedIndex = 1
+        sources.SelectedIndex = 0
+        Dim values As ListView = CType(Field(list, "lvValues"), ListView)
+        Assert.AreEqual(2, values.Items.Count, "the list shows the first source's sinks saved from the grid")
+        values.Items(1).Selected = True
+        GetType(ListView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(values, New Object() {New LabelEditEventArgs(1, "0.5")})
+        saved = Query(ProjectDb, "SELECT Proportion FROM tblDMValuesLookup WHERE DMID = " & matrix & " AND DMRow = 1 AND DMColumn = 2")
+        Assert.AreEqual(0.5F, saved.Rows(0)(0))
+        Assert.AreEqual("0.5", grid.distMatrixLookupTable.Rows(0)(1), "the grid follows the list")
+    End Sub
+
+    Private Function SearchAll(ByVal search As DMEditor.frmDMSearch, ByVal name As String) As ListBox
+        search.Show()
+        Click(search, "btnSearch")
+        Dim found As ListBox = CType(Field(search, "lstDMs"), ListBox)
+        found.SelectedIndex = found.FindStringExact(name)
+        Return found
+    End Function
+
+    <Test>
+    Public Sub J43_CopyAMatrixUnderANewName()
+        Dim search As New DMEditor.frmDMSearch()
+        Dim found As ListBox = SearchAll(search, "Stand-replacing fire")
+        WhenOpen(Of DMEditor.CopyDistMatrixForm)(Sub(copy)
+                                                     CType(Field(copy, "txtName"), TextBox).Text = "Fire copy"
+                                                     Click(copy, "btnCopy")
+                                                 End Sub)
+        Click(search, "btnCopy")
+        Assert.AreEqual("Fire copy", found.Text)
+        search.Close()
+
+        Dim copied As DataTable = Query(ProjectDb, "SELECT DMID, DMStructureID, Description FROM tblDM WHERE Name = 'Fire copy'")
+        Assert.AreEqual(1, copied.Rows.Count)
+        Assert.AreEqual(2S, copied.Rows(0)("DMStructureID"))
+        Assert.AreEqual("Copy of", copied.Rows(0)("Description"))
+        Dim values As DataTable = Query(ProjectDb, "SELECT DMRow, DMColumn, Proportion FROM tblDMValuesLookup WHERE DMID = " & CStr(copied.Rows(0)("DMID")) & " ORDER BY DMRow")
+        Assert.AreEqual(25, values.Rows.Count)
+        Assert.AreEqual(values.Rows(24)("DMRow"), values.Rows(24)("DMColumn"))
+    End Sub
+
+    <Test>
+    Public Sub J44_MapAnEmptyMatrixToATypeLocationAndOrderFillingItFromTheDefaults()
+        Dim harvest As Short = DisturbanceTypeForm.GetIDFromName("Harvest")
+        Dim eco As Short, spu As Integer, group As Short = SPUGroupForm.Table(0).SPUGroupID
+        EcoBoundaryForm.AddRow(eco, "Boreal Shield", 1)
+        SPUForm.AddRow(spu, 1, 1, eco, 0, True, True, True)
+        SPUGroupLookupForm.AddRow(group, spu, True, True)
+        Dim location As Integer = SPUGroupDMScenarioForm.Table(0).SPUGroupDMScenarioID
+        DMAssociationForm.AddRow(matrix, harvest, location, 1, "Harvest", "", True, True)
+        Dim empty As Short = DMForm.Table.Select("Name = 'Clearcut'")(0)("DMID")
+
+        Dim search As New DMEditor.frmDMSearch()
+        SearchAll(search, "Clearcut")
+        CType(Field(search, "cbDistType"), ComboBox).SelectedValue = harvest
+        WhenOpen(Of DMEditor.frmDMAssociation)(Sub(association)
+                                                   Dim locations As ListBox = CType(Field(association, "lstLocations"), ListBox)
+                                                   locations.SelectedIndex = -1
+                                                   locations.SelectedIndex = 0
+                                                   CType(Field(association, "lstOrder"), ListBox).SelectedIndex = 0
+                                                   Dim dms As ListBox = CType(Field(association, "lstDms"), ListBox)
+                                                   dms.SelectedIndex = dms.FindStringExact("Clearcut")
+                                                   Click(association, "btnMap")
+                                                   Click(association, "btnCancel")
+                                               End Sub)
+        Click(search, "btnAssociate")
+        search.Close()
+
+        Dim mapped As DataTable = Query(ProjectDb, "SELECT DMID, AnnualOrder FROM tblDMAssociation WHERE DistTypeID = " & harvest)
+        Assert.AreEqual(1, mapped.Rows.Count)
+        Assert.AreEqual(empty, mapped.Rows(0)("DMID"))
+        Dim filled As DataTable = Query(ProjectDb, "SELECT DMRow, DMColumn, Proportion FROM tblDMValuesLookup WHERE DMID = " & empty & " ORDER BY DMRow, DMColumn")
+        Dim defaults As DataTable = Query(ArchiveDb, "SELECT DMRow, DMColumn, Proportion FROM tblDMValuesLookup WHERE DMID = 2 ORDER BY DMRow, DMColumn")
+        Assert.AreEqual(defaults.Rows.Count, filled.Rows.Count)
+        Assert.AreEqual(defaults.Rows(3).ItemArray, filled.Rows(3).ItemArray)
+    End Sub
+
+    <Test>
+    Public Sub J46_FindAndEditADefaultMatrixFromTheDefaultsEditor()
+        Dim defaults As New DefaultInputEditor.FrmDefaultInputEditor()
+        Dim search As DMEditor.frmDMSearch = Nothing
+        AddHandler defaults.EditDmEvent, Sub() search = New DMEditor.frmDMDefaultSearch()
+        defaults.Show()
+        Click(defaults, "btnEditDM")
+        Dim found As ListBox = SearchAll(search, "Insect defoliation")
+        Assert.AreEqual(3, found.Items.Count)
+        Dim editor As DMEditor.ctrDMListGrid = OpenFromSearch(search)
+        Assert.IsFalse(editor.targetProject)
+        Dim grid As DMEditor.ucGridView = CType(Field(editor, "dmGridView"), DMEditor.ucGridView)
+        Dim firstRow As DataRow = grid.distMatrixLookupTable.Rows(0)
+        Dim column As Integer = Array.FindIndex(firstRow.ItemArray, Function(v) CStr(v) <> "")
+        Click(grid, "btnEdit")
+        firstRow(column) = "0.4"
+        firstRow((column + 1) Mod 29) = "0.6"
+        Click(grid, "btnSave")
+        defaults.Close()
+
+        Dim saved As DataTable = Query(ArchiveDb, "SELECT DMColumn, Proportion FROM tblDMValuesLookup WHERE DMID = 3 AND DMRow = 1 ORDER BY Proportion")
+        Assert.AreEqual(2, saved.Rows.Count)
+        Assert.AreEqual(column + 1, CInt(saved.Rows(0)("DMColumn")))
+        Assert.AreEqual(0.6F, saved.Rows(1)("Proportion"))
+    End Sub
+
+End Class
