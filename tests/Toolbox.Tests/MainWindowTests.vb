@@ -258,4 +258,31 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub J5_ToolbarServesTheEditorInFront()
+        Dim tb As frmToolbox = Start()
+        Try
+            TestBed.Click(tb, "mnuDEDefault")
+            Dim defaults As Form = Application.OpenForms.OfType(Of DefaultInputEditor.FrmDefaultInputEditor)().Single()
+            TestBed.Find(Of Button)(defaults, "btnEditDM").PerformClick()
+            Dim search As Form = Application.OpenForms.OfType(Of DMEditor.frmDMDefaultSearch)().Single()
+            TestBed.Find(Of Button)(search, "btnSearch").PerformClick()
+            TestBed.Find(Of ListBox)(search, "lstDMs").SelectedIndex = 0
+            TestBed.Find(Of Button)(search, "btnEdit").PerformClick()
+
+            Dim matrices As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcDME2ndPartMain"), TD.SandDock.DockControl)
+            Assert.That(matrices.IsOpen, [Is].True)
+            Dim editor As DMEditor.ctrDMListGrid = CType(matrices.Controls.Find("ctrDMListGrid", True).FirstOrDefault(), DMEditor.ctrDMListGrid)
+            Dim button As Func(Of String, TD.SandBar.ButtonItem) = Function(n) CType(TestBed.Member(tb, n), TD.SandBar.ButtonItem)
+            Assert.That(button("mbtnEdit").Enabled, [Is].True)
+            Assert.That(button("mbtnOpen").Enabled, [Is].False)
+            Assert.That(button("mbtnSave").Enabled, [Is].EqualTo(editor.Save))
+            TestBed.Click(tb, "mbtnEdit")
+            Assert.That(button("mbtnSave").Enabled, [Is].True)
+            defaults.Close()
+        Finally
+            tb.Dispose()
+        End Try
+    End Sub
+
 End Class
