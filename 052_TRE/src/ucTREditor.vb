@@ -238,6 +238,8 @@ Public Class ucTREditor
             dRow("HardwoodAges") = String.Format(GetStringResource("TRE_TO"), dRowView.Row("BeginHWAge"), dRowView.Row("EndHWAge"))
             dtTrOptions.Rows.Add(dRow)
         Next
+        dgTrOptions.DataSource = Nothing
+        BindTroptionGrid()
     End Sub
     Private Sub ListDetailedTransitionOptionInformation()
         lstTROptionLookups.Items.Clear()
