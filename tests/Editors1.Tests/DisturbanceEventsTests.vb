@@ -52,14 +52,14 @@ Imports ucDEE
         Find(Of TextBox)(rules, "txtTimeStepStart").Text = "2"
         Find(Of TextBox)(rules, "txtInterval").Text = "5"
         Find(Of TextBox)(rules, "txtIterations").Text = "3"
-        Picker(rules, "pnlTargetForestTypeClassifiers").selFT = "Spruce,Forest"
+        PickForestType(Picker(rules, "pnlTargetForestTypeClassifiers"), "Spruce", "Forest")
         Find(Of NumericUpDown)(rules, "numMaxSWAge").Value = 80
         Find(Of NumericUpDown)(rules, "numMaxHWAge").Value = 80
         Find(Of CheckBox)(rules, "chkOverrideStaticTR").Checked = True
-        Picker(rules, "pnlTransitionalForestTypeClassifiers").selFT = "Pine,Forest"
+        PickForestType(Picker(rules, "pnlTransitionalForestTypeClassifiers"), "Pine", "Forest")
         Find(Of TextBox)(rules, "txtProportion").Text = "60"
         Click(rules, "btnAddTROption")
-        Picker(rules, "pnlTransitionalForestTypeClassifiers").selFT = "Spruce,Forest"
+        PickForestType(Picker(rules, "pnlTransitionalForestTypeClassifiers"), "Spruce", "Forest")
         Find(Of TextBox)(rules, "txtProportion").Text = "0.4"
         Find(Of TextBox)(rules, "txtRegenDelay").Text = "2"
         Click(rules, "btnAddTROption")
@@ -116,5 +116,49 @@ Imports ucDEE
         Assert.AreEqual(3S, added.Rows(0)("DistFormat"))
         Assert.AreEqual(1S, added.Rows(0)("SortingCondition"))
         Assert.AreEqual(2, added.Rows(0)("ClassifierSetID"))
+    End Sub
+
+    <Test()> Public Sub OptionsOverOneInTotalAreRefused()
+        Dim rules As New frmDisturbanceRules(1)
+        rules.Show()
+        Find(Of CheckBox)(rules, "chkOverrideStaticTR").Checked = True
+        PickForestType(Picker(rules, "pnlTransitionalForestTypeClassifiers"), "Pine", "Forest")
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.7"
+        Click(rules, "btnAddTROption")
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.5"
+        AnswerMessageBox(DialogResult.OK)
+        Click(rules, "btnAddTROption")
+        Assert.AreEqual(GetStringResource("DEEproportionEnteredExceeds100percent"), Messages(Messages.Count - 1))
+        Assert.AreEqual(1, Find(Of ListBox)(rules, "lstTROptions").Items.Count)
+    End Sub
+
+    <Test()> Public Sub ZeroIterationsGenerateNoEvent()
+        Dim rules As New frmDisturbanceRules(2)
+        rules.Show()
+        Find(Of TextBox)(rules, "txtDisturbanceAmount").Text = "10"
+        Find(Of TextBox)(rules, "txtIterations").Text = "0"
+        AnswerMessageBox(DialogResult.OK)
+        Click(rules, "btnGenerate")
+        StringAssert.DoesNotContain("created", Messages(Messages.Count - 1))
+        Assert.AreEqual(1, Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 2").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub ProportionTargetTakesNoSortAndAmountsUpToOne()
+        Dim editor As New frmIndividualDistEventEditor(3)
+        editor.Show()
+        Find(Of ComboBox)(editor, "cbSortingCondition").SelectedIndex = 2
+        Find(Of ComboBox)(editor, "cbDistTarget").SelectedIndex = 2
+        Assert.AreEqual(0, Find(Of ComboBox)(editor, "cbSortingCondition").SelectedIndex)
+        Dim amount = Find(Of TextBox)(editor, "txtDisturbanceAmount")
+        Dim errors = DirectCast(GetType(frmIndividualDistEventEditor).GetProperty("errProvider", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(editor), ErrorProvider)
+        amount.Text = "1.5"
+        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(amount, New Object() {New ComponentModel.CancelEventArgs()})
+        Assert.AreEqual(GetStringResource("ucGVenteredProportionValueNotValid"), errors.GetError(amount))
+        amount.Text = "0.25"
+        Click(editor, "btnSave")
+        Dim row = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceEventID = 3").Rows(0)
+        Assert.AreEqual(3S, row("DistFormat"))
+        Assert.AreEqual(1S, row("SortingCondition"))
+        Assert.AreEqual(0.25, row("DistArea"))
     End Sub
 End Class

@@ -83,6 +83,17 @@ Public MustInherit Class ProjectDbFixture
         Return DirectCast(Find(Of Control)(parent, panel).Controls(0), ucFTC.clucFTC)
     End Function
 
+    ''' <summary>Picks one value per classifier in the forest-type tree, as a user clicks them.</summary>
+    Protected Shared Sub PickForestType(ByVal picker As ucFTC.clucFTC, ByVal ParamArray values() As String)
+        Dim tree = Find(Of TreeView)(picker, "tvFT")
+        For i As Integer = 0 To values.Length - 1
+            For Each node As TreeNode In tree.Nodes(i).Nodes
+                If node.Text = values(i) Then tree.SelectedNode = node
+            Next
+        Next
+        Application.DoEvents()
+    End Sub
+
     Protected Shared Function Host(ByVal ctrl As Control) As Form
         Dim f As New Form
         f.Size = New Size(920, 620)
