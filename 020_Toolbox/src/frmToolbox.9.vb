@@ -266,14 +266,16 @@ Partial Public Class frmToolbox
     End Sub
 
     ''' <summary>
-    ''' A composer is about to edit an assumption of a processed simulation: the project's simulations
-    ''' are requeued and the project status is read again.
+    ''' A composer is about to edit an assumption of a processed simulation: the project's processed
+    ''' simulations are requeued and the project status is read again.
     ''' </summary>
     Private Sub _ucAC_EventResetSimulation() Handles _ucAC.EventResetSimulation
         Dim projectId As Integer = Options.getInstance("", True).ProjectID
+        Dim processed As New ArrayList
         Dim simulations As New ArrayList
-        For Each row As DataRow In ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & CStr(projectId))
-            simulations.Add(row("SimulationID"))
+        ArchiveIndexDataset.SimulationController.getNonEditableSimulations(projectId, processed)
+        For Each sim As ArchiveIndexDataset.CompStatus In processed
+            simulations.Add(sim.KeyId)
         Next
         If simulations.Count > 0 Then ArchiveIndexDataset.Utilities.ResetSimulationStatus(simulations)
         ProjectStatus.ProjectStatus.updateProjectStatus(projectId)
