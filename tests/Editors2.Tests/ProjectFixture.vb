@@ -28,6 +28,11 @@ Public MustInherit Class ProjectFixture
 
     <TearDown>
     Public Sub DropCopy()
+        If messageBoxes IsNot Nothing Then messageBoxes.Stop()
+        messageBoxes = Nothing
+        For Each frm As Form In New ArrayList(Application.OpenForms)
+            frm.Close()
+        Next
         RefreshAll()
         Dim options As [Global].Options = [Global].Options.getInstance("", True)
         options.ArchiveIndexDbPath = options.InputDbTemplatePath
@@ -73,6 +78,20 @@ Public MustInherit Class ProjectFixture
                                    Next
                                End Sub
         timer.Start()
+    End Sub
+
+    Private Shared messageBoxes As Timer
+
+    ''' <summary>Answers Yes (or OK) to every message box the editors show until the test ends.</summary>
+    Protected Shared Sub AnswerMessageBoxes()
+        messageBoxes = New Timer()
+        messageBoxes.Interval = 50
+        AddHandler messageBoxes.Tick, Sub()
+                                          For Each frm As Form In New ArrayList(Application.OpenForms)
+                                              If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then frm.DialogResult = DialogResult.Yes
+                                          Next
+                                      End Sub
+        messageBoxes.Start()
     End Sub
 
     Protected Shared Function Field(ByVal owner As Object, ByVal name As String) As Object

@@ -1,0 +1,168 @@
+' J35-J37: growth curves found, added, edited and deleted; their volume and carbon previews; their assignment to classifier sets.
+Imports NUnit.Framework
+Imports GeneratedDataset
+
+<TestFixture>
+Public Class GrowthCurveTests
+    Inherits ProjectFixture
+
+    Private group As Short
+    Private assumption As Short
+    Private conversion As Short
+    Private pineSet As Integer
+    Private spruceSet As Integer
+    Private curve As Integer
+    Private curveSpecies As Integer
+    Private spu As Integer
+    Private Shared ReadOnly Volumes() As Single = {0, 0, 10, 40, 80, 120, 150, 170, 180, 185, 188}
+
+    <SetUp>
+    Public Sub AddGrowthData()
+        Dim species As Short, eco As Short, temperate As Short
+        SPUGroupForm.AddRow(temperate, "Temperate", True, True)
+        ClassifiersForm.AddRow(species, "Species", 1, 1, 1)
+        ClassifierValuesForm.AddRow(species, 1, "Pine", "pine")
+        ClassifierValuesForm.AddRow(species, 2, "Spruce", "spruce")
+        pineSet = ClassifierSetsForm.AddClassifierSet("Pine", True)
+        spruceSet = ClassifierSetsForm.AddClassifierSet("Spruce", True)
+        AgeClassForm.AddRowDirect(0, 0, 0, "0", 0, 0)
+        For k As Short = 1 To 10
+            AgeClassForm.AddRowDirect(k, k, 10, CStr(k), 10 * k - 9, 10 * k)
+        Next
+        AgeClassForm.GetInstance.UpdateDataSet()
+        SPUGroupForm.AddRow(group, "Boreal", True, True)
+        SPUGroupGrowthScenarioForm.AddRow(assumption, "Boreal growth", "", group)
+        RunBiomassConversionScenarioForm.AddRow(conversion, "Default conversion", "")
+        EcoBoundaryForm.AddRow(eco, "Boreal Shield", 1)
+        SPUForm.AddRow(spu, 1, 1, eco, 0, True, True, True)
+        GCForm.AddRow(curve, "Pine curve", pineSet, group, False, 100)
+        GCSpeciesForm.AddRow(curveSpecies, curve, 1, 1, -9, -1)
+        For i As Short = 0 To 10
+            YieldLookupForm.AddRow(curveSpecies, 10 * i, Volumes(i))
+        Next
+    End Sub
+
+    <Test>
+    Public Sub J35_FindAddEditAndDeleteGrowthCurves()
+        AnswerMessageBoxes()
+        Dim search As New ucGCE.frmGCSearch()
+        Dim launched As New List(Of Integer)
+        AddHandler search.GCDetail_Launch, Sub(id As Integer) launched.Add(id)
+        search.Show()
+        CType(Field(search, "chkSPUGroup"), CheckBox).Checked = True
+        CType(Field(search, "cbSPUGroup"), ComboBox).SelectedValue = group
+        Click(search, "btnSearchForGCs")
+        Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
+        Assert.AreEqual(New String() {"Pine curve"}, (From item In found.Items Select found.GetItemText(item)).ToArray())
+
+        CType(Field(search, "chkSPUGroupGrowthAssumption"), CheckBox).Checked = True
+        CType(Field(search, "userCtrolForestType"), ucFTC.clucFTC).selFT = "Spruce"
+        Dim add As LinkLabel = CType(Field(search, "lnkAddGC"), LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(add, New Object() {New LinkLabelLinkClickedEventArgs(add.Links(0))})
+        Assert.AreEqual(1, launched.Count)
+        Dim added As DataTable = Query(ProjectDb, "SELECT Name, ClassifierSetID, DefaultSPUGroup FROM tblGC WHERE GCID = " & launched(0))
+        Assert.AreEqual(New Object() {"Spruce", spruceSet, group}, added.Rows(0).ItemArray)
+
+        Dim detail As New ucGCE.ucGCDetail(launched(0))
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        CType(Field(detail, "cbSpecies"), ComboBox).SelectedValue = 2S
+        Click(detail, "btnAddGCSpecies")
+        Dim ageVolume As DataTable = CType(Field(detail, "dtAgeVolumeForOneGCSpecies"), DataTable)
+        Assert.AreEqual(11, ageVolume.Rows.Count)
+        ageVolume.Select("Age = 50")(0)("Volume") = 95
+        Click(detail, "btnSaveGC")
+        Dim saved As DataTable = Query(ProjectDb, "SELECT y.Age, y.Volume FROM tblYieldLookup y INNER JOIN tblGCSpecies s ON y.GCSpeciesID = s.GCSpeciesID WHERE s.GCID = " & launched(0) & " AND s.SpeciesTypeID = 2 ORDER BY y.Age")
+        Assert.AreEqual(11, saved.Rows.Count)
+        Assert.AreEqual(95.0F, saved.Rows(5)("Volume"))
+
+        found.SelectedIndex = found.FindStringExact("Spruce")
+        Click(search, "btnDeleteGC")
+        Assert.AreEqual(0, Query(ProjectDb, "SELECT GCID FROM tblGC WHERE GCID = " & launched(0)).Rows.Count)
+    End Sub
+
+    Private Sub AddConversionParameters()
+        SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)
+        BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
+        RunGrowthTopStumpProportionForm.AddRow(1, assumption, spu, 5, 10, 5, 10, True, True)
+        For biomass As Short = 0 To 2
+            BiomassToCarbonForm.AddRow(biomass, 0.5, conversion, True, True)
+        Next
+    End Sub
+
+    Private Shared Function PreviewChart(ByVal preview As Control) As SoftwareFX.ChartFX.Chart
+        Return CType(Field(preview, "chPreview"), SoftwareFX.ChartFX.Chart)
+    End Function
+
+    <Test>
+    Public Sub J36_GraphPreviewsTheVolumeCurveAndTheCarbonCurvesConvertedFromIt()
+        AddConversionParameters()
+        Dim detail As New ucGCE.ucGCDetail(curve)
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        Dim toolbar As Interfaces.IToolBarButtons = detail
+        Assert.IsTrue(toolbar.Graph)
+        Dim before As Integer = Application.OpenForms.Count
+        toolbar.GraphHandler(Nothing, EventArgs.Empty)
+        Assert.AreEqual(before + 1, Application.OpenForms.Count)
+        Dim split As SplitContainer = CType(Application.OpenForms(before).Controls(0), SplitContainer)
+        Dim volume As DataTable = CType(PreviewChart(split.Panel1.Controls(0)).DataSource, DataTable)
+        Dim carbon As DataTable = CType(PreviewChart(split.Panel2.Controls(0)).DataSource, DataTable)
+        Assert.AreEqual(11, volume.Rows.Count)
+        Assert.AreEqual(120.0, volume.Select("Age = '50'")(0)("Total Volume"))
+
+        Dim expected As VolumeToBioLib.BiomassConverter.CBMCurveSet = New VolumeToBioLib.BiomassConverter().VolumeToBiomass(ProjectDb, curve, conversion, True)
+        Assert.AreEqual(101, carbon.Rows.Count)
+        Assert.AreEqual(CSng(expected.SWMerch(50)), carbon.Rows(50)("Merchantable C"))
+        Assert.AreEqual(CSng(expected.SWFoliage(50)), carbon.Rows(50)("Foliage C"))
+        Assert.AreEqual(51.0F, carbon.Rows(50)("Merchantable C"), 0.001)
+    End Sub
+
+    <Test>
+    Public Sub SavingNewVolumesRedrawsTheOpenPreviews()
+        AddConversionParameters()
+        Dim detail As New ucGCE.ucGCDetail(curve)
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        Dim before As Integer = Application.OpenForms.Count
+        detail.GraphHandler(Nothing, EventArgs.Empty)
+        Dim carbonChart As SoftwareFX.ChartFX.Chart = PreviewChart(CType(Application.OpenForms(before).Controls(0), SplitContainer).Panel2.Controls(0))
+        Dim merchAt50 As Single = CSng(CType(carbonChart.DataSource, DataTable).Rows(50)("Merchantable C"))
+
+        CType(Field(detail, "lstGCSpecies"), ListBox).SelectedIndex = 0
+        Dim ageVolume As DataTable = CType(Field(detail, "dtAgeVolumeForOneGCSpecies"), DataTable)
+        ageVolume.Select("Age = 50")(0)("Volume") = 60
+        Click(detail, "btnSaveGC")
+
+        Dim redrawn As Single = CSng(CType(carbonChart.DataSource, DataTable).Rows(50)("Merchantable C"))
+        Assert.Less(redrawn, merchAt50)
+        Assert.AreEqual(CSng(New VolumeToBioLib.BiomassConverter().VolumeToBiomass(ProjectDb, curve, conversion, True).SWMerch(50)), redrawn)
+    End Sub
+
+    <Test>
+    Public Sub J37_AssignGrowthCurvesToClassifierSetsOfAGrowthAssumption()
+        AnswerMessageBoxes()
+        WhenOpen(Of ucGCE.frmGCAssignment)(Sub(dialog)
+                                              Dim assignment As ucGCE.ucGcAss = CType(dialog.Controls(0), ucGCE.ucGcAss)
+                                              CType(Field(assignment, "chkGCFilteredBySPUGrpAssumption"), CheckBox).Checked = False
+                                              Dim curves As ListBox = CType(Field(assignment, "lstGCs"), ListBox)
+                                              curves.SelectedIndex = curves.FindStringExact("Pine curve")
+                                              CType(Field(assignment, "chkStandsFilterBySPUGrpAssumption"), CheckBox).Checked = False
+                                              Dim sets As ListBox = CType(Field(assignment, "lstCSets"), ListBox)
+                                              sets.SetSelected(sets.FindStringExact("Pine"), True)
+                                              sets.SetSelected(sets.FindStringExact("Spruce"), True)
+                                              Click(assignment, "btnUpdateSelected")
+                                              dialog.Close()
+                                          End Sub)
+        Dim assign As New ucGCE.frmGCAssignment(assumption)
+        assign.ShowDialog()
+
+        Assert.IsTrue(ucGCE.ucGcAss.commited)
+        Dim rows As DataTable = Query(ProjectDb, "SELECT ClassifierSetID FROM tblGCAssociation WHERE GCID = " & curve & " AND SPUGroupGrowthScenarioID = " & assumption & " ORDER BY ClassifierSetID")
+        Assert.AreEqual(New Object() {pineSet, spruceSet}, (From r As DataRow In rows.Rows Select r(0)).ToArray())
+    End Sub
+
+End Class
