@@ -22,6 +22,8 @@ Public Enum QueryOperationTypes
     Division
     Multiplication
     Selection
+    Save = Selection
+    TotalAndSubtraction = Addition
 End Enum
 
 Public Enum SortEnum

@@ -36,7 +36,7 @@ Public Class Localizer
                 Continue For
             End If
 
-            Dim cat As PostProcessorVisualization.IviewMaker.ViewType = v.ViewCategory
+            Dim cat As PostProcessorVisualization.ViewType = v.ViewCategory
             Dim title As String = v.Title
 
             'this one is in the chart but not a query... It comes before the query, but now appears with the titlebar of the view

@@ -374,7 +374,7 @@ Public Class RulesDB
     Private _ruleTables As DataSet
     Private _rulesAgent As GrandpaTester.SchemaFetcher
     Public Sub New()
-        _rulesAgent = New GrandpaTester.SchemaFetcher(Options.getInstance("", True).BVERulesPath, GrandpaTester.DBConnector.DatabaseType.MicrosoftAccess)
+        _rulesAgent = New GrandpaTester.SchemaFetcher(Options.getInstance("", True).BVERulesPath, GrandpaTester.DBConnector.DatabaseType.MSAccessDatabase)
         ' Every table is read through one connection here. Later lookups use this in-memory copy.
         _ruleTables = _rulesAgent.GetAllTables(Options.getInstance("", True).ConnectionStringWithoutPath & Options.getInstance("", True).BVERulesPath)
     End Sub

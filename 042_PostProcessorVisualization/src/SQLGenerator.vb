@@ -559,7 +559,7 @@ Public Class SQLGenerator
     ' This function must query based on the qryID, table, and field
     Public Function createSQL(ByVal dt As DataTable) As String
       Try
-        Dim sqlObj As New Welvevik.VB.Comments.SqlObject()
+        Dim sqlObj As New SqlObject()
         With sqlObj
           .sSelect = Me.createSQLSelect(dt)
           .sFrom = Me.createSQLFrom(dt)

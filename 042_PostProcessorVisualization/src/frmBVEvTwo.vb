@@ -324,7 +324,7 @@ Public Class frmBVEvTwo
 
         'This call is for code generated in user interface in order to generate the SmeTable Hash tables for
         'that version of the project.
-        Dim ghash As Boolean = modGUIRelatedHashTables.createGUIHashTables(_version, False)
+        modGUIRelatedHashTables.createGUIHashTables(_version, False)
 
         Call initialize()
         Call enableEnableables()
@@ -346,7 +346,7 @@ Public Class frmBVEvTwo
 
         'This call is for code generated in user interface in order to generate the SmeTable Hash tables for
         'that version of the project.
-        Dim ghash As Boolean = modGUIRelatedHashTables.createGUIHashTables(_version, False)
+        modGUIRelatedHashTables.createGUIHashTables(_version, False)
         Call enableEnableables()
 
         ' Opens the restored category's tabs the same way a user click would.

@@ -514,6 +514,39 @@ Partial Public Class frmChartFX
 
 #Region "Util functions"
 
+    ''' <summary>
+    ''' One row per x value (column colIndex), then the other columns of each table in key order.
+    ''' </summary>
+    Private Function joinOnXAxisColumn(ByVal colIndex As Integer, ByVal tables As RunTableCollection) As DataTable
+        Dim joined As New DataTable
+        Dim rowOfX As New Hashtable
+        For Each key As String In tables.GetRunsInAsc()
+            Dim dt As DataTable = tables(key).DataTable
+            If joined.Columns.Count = 0 Then joined.Columns.Add(dt.Columns(colIndex).ColumnName, dt.Columns(colIndex).DataType)
+            Dim firstCol As Integer = joined.Columns.Count
+            For c As Integer = 0 To dt.Columns.Count - 1
+                If c <> colIndex Then joined.Columns.Add(dt.Columns(c).ColumnName, dt.Columns(c).DataType)
+            Next
+            For Each row As DataRow In dt.Rows
+                Dim target As DataRow = CType(rowOfX(row(colIndex)), DataRow)
+                If target Is Nothing Then
+                    target = joined.NewRow()
+                    target(0) = row(colIndex)
+                    joined.Rows.Add(target)
+                    rowOfX(row(colIndex)) = target
+                End If
+                Dim k As Integer = firstCol
+                For c As Integer = 0 To dt.Columns.Count - 1
+                    If c <> colIndex Then
+                        target(k) = row(c)
+                        k += 1
+                    End If
+                Next
+            Next
+        Next
+        Return joined
+    End Function
+
 
 
     ''' <summary>

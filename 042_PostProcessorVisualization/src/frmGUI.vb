@@ -112,6 +112,35 @@ Public Class frmGUI
 
 #Region " Button Hits "
 
+    ''' <summary>
+    ''' Writes the table to the chosen file on a worker thread: Excel through the Excel driver,
+    ''' else delimited text. The form closes when the writer is done.
+    ''' </summary>
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lblFileName.Text Is Nothing OrElse lblFileName.Text.Trim = "" Then btnBrowse_Click(sender, e)
+        If lblFileName.Text Is Nothing OrElse lblFileName.Text.Trim = "" Then Exit Sub
+        _dealer = New Exporter(_delimiter, _dt, lblFileName.Text, _colHeaders)
+        AddHandler _dealer.RowWrittenEvent, AddressOf Me.RowProgressedEventHandler
+        InitPBar()
+        Toggle(False)
+        _threadAborted = False
+        _thread = New Thread(AddressOf RunExport)
+        _thread.Start()
+    End Sub
+
+    Private Sub RunExport()
+        If _fileType = rdiExcelFile.Text Then
+            _dealer.WriteToExcel()
+        Else
+            _dealer.WriteToFile()
+        End If
+        If Not _threadAborted Then Me.Invoke(New MethodInvoker(AddressOf Me.Close))
+    End Sub
+
+    Private Sub RowProgressedEventHandler()
+        Me.Invoke(New MethodInvoker(AddressOf pbar.PerformStep))
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If Not _thread Is Nothing AndAlso _thread.IsAlive Then
             ' The progress handler is detached before Abort so that no row events reach the form
