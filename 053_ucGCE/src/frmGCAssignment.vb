@@ -8,9 +8,9 @@ Public Class frmGCAssignment
         Threading.Thread.CurrentThread.CurrentUICulture = StringUtilities.ci
         ucGcAss.commited = False
         gcAssControl = New ucGcAss(spuGaId)
+        Me.ClientSize = gcAssControl.Size
         gcAssControl.Dock = DockStyle.Fill
         Me.Controls.Add(gcAssControl)
-        Me.ClientSize = New Size(gcAssControl.Width, gcAssControl.Height)
         Me.StartPosition = FormStartPosition.CenterParent
         Me.Text = gcAssControl.Text
     End Sub

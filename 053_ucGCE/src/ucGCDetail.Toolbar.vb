@@ -13,17 +13,17 @@ Partial Class ucGCDetail
     Public Sub GraphHandler(ByVal o As Object, ByVal e As EventArgs) Implements Interfaces.IToolBarButtons.GraphHandler
         Dim volume As New ucVolumePreview()
         Dim carbon As New ucCarbonPreview()
+        Dim preview As New Form()
+        preview.Text = gbGrowthAndYield.Text
         Dim split As New SplitContainer()
+        preview.ClientSize = New Size(volume.Width + carbon.Width + split.SplitterWidth, volume.Height)
         split.Dock = DockStyle.Fill
+        preview.Controls.Add(split)
+        split.SplitterDistance = volume.Width
         volume.Dock = DockStyle.Fill
         carbon.Dock = DockStyle.Fill
         split.Panel1.Controls.Add(volume)
         split.Panel2.Controls.Add(carbon)
-        Dim preview As New Form()
-        preview.Text = gbGrowthAndYield.Text
-        preview.ClientSize = New Size(volume.Width + carbon.Width + split.SplitterWidth, volume.Height)
-        preview.Controls.Add(split)
-        split.SplitterDistance = volume.Width
         Dim refresh As GCAgeVolumeModifiedEventHandler = Sub(modified As Boolean)
                                                              volume.PopulateGraph()
                                                              carbon.PopulateGraph()
