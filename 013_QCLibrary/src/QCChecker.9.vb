@@ -87,6 +87,7 @@ Public Class QC
 
 
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCPerformingQCForCurrentProject") + sourceProjectPath, Logger.EnumModule.LogIcons.Info)
+            qcChecks.CheckRemainingTasks()
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCFinishedPerformingQCForCurrentProject") + sourceProjectPath, Logger.EnumModule.LogIcons.Info)
         Catch Exception As Exception
             Return

@@ -28,6 +28,7 @@ Public Class FrmGCGroup
 
         dvGCGroupLookup = New DataView(GeneratedDataset.GCGroupLookupForm.Table)
         dvGCGroupLookup.Sort = "GCGroupID ASC"
+        dvGCGroupLookup.AllowNew = False
 
         Me.dgGCGroupLookup.DataSource = dvGCGroupLookup
         Dim calcGridLayout As New DataGridTableStyle
@@ -78,6 +79,7 @@ Public Class FrmGCGroup
             Me.lbGCGroup.ValueMember = "GCGroupID"
             dvGCGroupLookup = New DataView(GeneratedDataset.GCGroupLookupForm.Table)
             dvGCGroupLookup.Sort = "GCGroupID ASC"
+            dvGCGroupLookup.AllowNew = False
             dgGCGroupLookup.DataSource = dvGCGroupLookup
             ' Selecting the last item raises SelectedIndexChanged, which refilters the grid to
             ' that group. With an empty list this sets -1, which only clears the selection.

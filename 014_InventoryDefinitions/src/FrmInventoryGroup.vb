@@ -29,6 +29,7 @@ Partial Public Class FrmInventoryGroup
 
         dvInventoryGroupLookup = New DataView(GeneratedDataset.InventoryGroupLookupForm.Table)
         dvInventoryGroupLookup.Sort = "InventoryGroupID ASC"
+        dvInventoryGroupLookup.AllowNew = False
         dgInventoryGroupLookup.DataSource = dvInventoryGroupLookup
         SetGridStyle()
     End Sub
@@ -52,6 +53,7 @@ Partial Public Class FrmInventoryGroup
             ' changes.
             dvInventoryGroupLookup = New DataView(GeneratedDataset.InventoryGroupLookupForm.Table)
             dvInventoryGroupLookup.Sort = "InventoryGroupID ASC"
+            dvInventoryGroupLookup.AllowNew = False
             dgInventoryGroupLookup.DataSource = dvInventoryGroupLookup
             SetGridStyle()
         Catch ex As Exception

@@ -34,6 +34,7 @@ Public Class frmAgeClass
 
         ''set up data for a datagrid to view ageclass info
         dvAgeClass = New DataView(GeneratedDataset.AgeClassLookupForm.Table)
+        dvAgeClass.AllowNew = False
         dvAgeClass.RowFilter = "AgeClassID > 0"
         dvAgeClass.Sort = "Age ASC"
 

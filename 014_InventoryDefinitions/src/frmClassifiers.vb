@@ -108,6 +108,7 @@ Public Class frmClassifiers
             ' filter by selected classifier ID
             Dim classID As Short = lstClassifier.SelectedValue
             dvClassifierValues.RowFilter = "ClassifierID = " & classID & " AND ClassifierValueID > 99"
+            dvClassifierValues.AllowNew = False
             ' show the recordset
             dgClassifierValues.DataSource = dvClassifierValues
 

@@ -36,6 +36,7 @@ Public Class frmDType
 
         ' Set a dataview to table for grid presentation.
         dvDistType = New DataView(GeneratedDataset.DisturbanceTypeForm.Table)
+        dvDistType.AllowNew = False
         ' Rows whose DistTypeID is zero or below are kept out of the grid; only positive IDs are
         ' listed and can be edited or deleted here.
         dvDistType.RowFilter = "[DistTypeID] > 0"

@@ -39,6 +39,7 @@ Public Class frmSpeciesType
             .Columns("GenusID").ColumnMapping = System.Data.MappingType.Hidden
         End With
         dvFordgSpecies = New DataView(GeneratedDataset.SpeciesTypeForm.Table)
+        dvFordgSpecies.AllowNew = False
         ' Rows with SpeciesTypeID 1 or 2 never appear in the grid.
         dvFordgSpecies.RowFilter = "SpeciesTypeID > 2"
         dgSpecies.DataSource = dvFordgSpecies
@@ -59,12 +60,12 @@ Public Class frmSpeciesType
             .HeaderFont = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
             .SelectionBackColor = Color.Teal
             .SelectionForeColor = Color.PaleGreen
+            .PreferredColumnWidth = 100
+            .PreferredRowHeight = 15
 
             ' This is a key property. This forst sytle in this collection will  
             ' get applied to the table with the same name. The rest will get ignored 
             .MappingName = dvFordgSpecies.Table.TableName
-            .PreferredColumnWidth = 100
-            .PreferredRowHeight = 15
             ' Item by name needs the column style generated once MappingName matched the bound
             ' table, so these lines must stay after it.
             .GridColumnStyles.Item("SpeciesTypeName").HeaderText = GetStringResource("InvDefSpeciesTypeTabName")
