@@ -55,4 +55,26 @@ Public Class ClimateTests
         Assert.AreEqual(420.0F, saved.Rows(2)("MeanAnnualPrecip"))
     End Sub
 
+    <Test>
+    Public Sub DeleteRemovesTheCurrentRowAndSavesAtOnceWhileCancelledEditsAreNotSaved()
+        AddClimateAssumption()
+        Dim editor As New ucClimate.ucClimate(scenario)
+        Dim host As New Form
+        host.Controls.Add(editor)
+        host.Show()
+        Dim grid As DataGrid = CType(Field(editor, "dgClimate"), DataGrid)
+        Dim table As DataTable = CType(grid.DataSource, DataTable)
+        Click(editor, "btnEdit")
+        Assert.IsFalse(CType(Field(editor, "btnDel"), Button).Enabled, "no delete while editing")
+        table.Rows(0)("MeanAnnualPrecip") = 999
+        Click(editor, "btnCancel")
+        Assert.AreEqual(400.0F, Query(ProjectDb, "SELECT MeanAnnualPrecip FROM tblClimate WHERE SPUGroupClimateScenarioID = " & scenario & " AND TimeStep = 1").Rows(0)(0))
+
+        grid.CurrentRowIndex = 1
+        Click(editor, "btnDel")
+        Dim saved As DataTable = Query(ProjectDb, "SELECT TimeStep, MeanAnnualPrecip FROM tblClimate WHERE SPUGroupClimateScenarioID = " & scenario)
+        Assert.AreEqual(1, saved.Rows.Count)
+        Assert.AreEqual(New Object() {1S, 999.0F}, saved.Rows(0).ItemArray, "the delete saves the whole table, cancelled edits included")
+    End Sub
+
 End Class

@@ -165,4 +165,17 @@ Public Class GrowthCurveTests
         Assert.AreEqual(New Object() {pineSet, spruceSet}, (From r As DataRow In rows.Rows Select r(0)).ToArray())
     End Sub
 
+    <Test>
+    Public Sub ASpeciesAlreadyOnTheCurveIsNotAddedTwice()
+        AnswerMessageBoxes()
+        Dim detail As New ucGCE.ucGCDetail(curve)
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        CType(Field(detail, "cbSpecies"), ComboBox).SelectedValue = 1S
+        Click(detail, "btnAddGCSpecies")
+        Assert.AreEqual(1, Query(ProjectDb, "SELECT GCSpeciesID FROM tblGCSpecies WHERE GCID = " & curve).Rows.Count)
+        Assert.AreEqual(11, Query(ProjectDb, "SELECT Age FROM tblYieldLookup WHERE GCSpeciesID = " & curveSpecies).Rows.Count)
+    End Sub
+
 End Class

@@ -166,4 +166,43 @@ Public Class MatrixTests
         Assert.AreEqual(0.6F, saved.Rows(1)("Proportion"))
     End Sub
 
+    Private Function OpenMatrix() As DMEditor.ctrDMListGrid
+        Dim editor As New DMEditor.ctrDMListGrid(matrix, "Stand-replacing fire", 2, True)
+        Dim host As New Form
+        host.Controls.Add(editor)
+        host.Show()
+        Return editor
+    End Function
+
+    <Test>
+    Public Sub ARowNotSummingToOneIsNotSavedWhenTheUserGoesBackToEditing()
+        AnswerMessageBoxes()
+        Dim grid As DMEditor.ucGridView = CType(Field(OpenMatrix(), "dmGridView"), DMEditor.ucGridView)
+        Click(grid, "btnEdit")
+        Dim first As DataRow = grid.distMatrixLookupTable.Rows(0)
+        first(0) = "0.5"
+        Assert.IsTrue(grid.CheckSumOfEachRowFailed())
+        Click(grid, "btnSave")
+        Assert.AreEqual(1.0F, Query(ProjectDb, "SELECT Proportion FROM tblDMValuesLookup WHERE DMID = " & matrix & " AND DMRow = 1 AND DMColumn = 1").Rows(0)(0))
+        Assert.IsTrue(CType(Field(grid, "btnSave"), Button).Enabled, "still editing")
+
+        first(0) = "0.333"
+        first(1) = "0.333"
+        first(2) = "0.334"
+        Assert.IsFalse(grid.CheckSumOfEachRowFailed(), "sums are compared rounded to two decimals")
+        first(2) = "0.32"
+        Assert.IsTrue(grid.CheckSumOfEachRowFailed())
+    End Sub
+
+    <Test>
+    Public Sub AProportionOutsideZeroToOneTypedInTheListIsRefused()
+        AnswerMessageBoxes()
+        Dim list As DMEditor.ucListView = CType(Field(OpenMatrix(), "dmListView"), DMEditor.ucListView)
+        Dim values As ListView = CType(Field(list, "lvValues"), ListView)
+        values.Items(0).Selected = True
+        GetType(ListView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(values, New Object() {New LabelEditEventArgs(0, "1.5")})
+        Assert.AreEqual(1.0F, DMValuesLookupForm.Table.FindByDMColumnDMIDDMRow(1, matrix, 1).Proportion)
+        Assert.AreEqual(1.0F, Query(ProjectDb, "SELECT Proportion FROM tblDMValuesLookup WHERE DMID = " & matrix & " AND DMRow = 1 AND DMColumn = 1").Rows(0)(0))
+    End Sub
+
 End Class
