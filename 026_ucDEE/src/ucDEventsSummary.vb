@@ -168,7 +168,7 @@ Public Class ucDEventsSummary
 
 			' With no current row, the rules form opens for the first chosen scenario, so at least
 			' one scenario must be chosen.
-			If dgDisturbanceEventsSummary.CurrentRowIndex = -1 Then
+			If dgDisturbanceEventsSummary.CurrentRowIndex = -1 OrElse dgDisturbanceEventsSummary.CurrentRowIndex >= dvDistEventSummaryByDistGrpAssumptionID.Count Then
 
 				shtDistGrpSID = CShort(ctrGraphSummary.DisturbanceGroupScenarioIDs(0))
 				Dim frmDistRules As New frmDisturbanceRules(shtDistGrpSID)
@@ -192,7 +192,7 @@ Public Class ucDEventsSummary
 		Try
 			Dim shtDistGrpSID As Short
 
-			If dgDisturbanceEventsSummary.CurrentRowIndex = -1 Then
+			If dgDisturbanceEventsSummary.CurrentRowIndex = -1 OrElse dgDisturbanceEventsSummary.CurrentRowIndex >= dvDistEventSummaryByDistGrpAssumptionID.Count Then
 
                 shtDistGrpSID = CShort(ctrGraphSummary.DisturbanceGroupScenarioIDs(0))
 				Dim frmDistRules As New frmDisturbanceRules(shtDistGrpSID)

@@ -45,8 +45,10 @@ Imports ucDEE
     End Sub
 
     <Test()> Public Sub J39_GenerateRepeatsEventsWithOverridingTransitionOptions()
-        Dim rules As New frmDisturbanceRules(1)
-        rules.Show()
+        Dim summary = OpenSummary("Empty group")
+        Dim grid = Find(Of DataGrid)(summary, "dgDisturbanceEventsSummary")
+        Click(summary, "btnAddNew")
+        Dim rules = Application.OpenForms.OfType(Of frmDisturbanceRules)().Single()
         Find(Of TextBox)(rules, "txtDisturbanceAmount").Text = "100"
         Find(Of TextBox)(rules, "txtEfficiency").Text = "0.9"
         Find(Of TextBox)(rules, "txtTimeStepStart").Text = "2"
@@ -68,8 +70,11 @@ Imports ucDEE
         AnswerMessageBox(DialogResult.OK)
         Click(rules, "btnGenerate")
         StringAssert.Contains("3 disturbance events are created", Messages(Messages.Count - 1))
+        Assert.AreEqual(3, DirectCast(grid.DataSource, DataView).Count)
+        Dim area = DirectCast(Find(Of SoftwareFX.ChartFX.Chart)(summary, "chartAreaToDisturb").DataSource, DataTable)
+        Assert.AreEqual(100.0F, area.Rows(12)("Empty group"))
 
-        Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 1 AND DisturbanceEventID > 3 ORDER BY TimeStepStart")
+        Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 3 ORDER BY TimeStepStart")
         Assert.AreEqual(3, added.Rows.Count)
         Assert.AreEqual(New Short() {2, 7, 12}, added.Rows.Cast(Of DataRow).Select(Function(r) CShort(r("TimeStepStart"))).ToArray())
         Dim e1 = added.Rows(0)
@@ -116,6 +121,18 @@ Imports ucDEE
         Assert.AreEqual(3S, added.Rows(0)("DistFormat"))
         Assert.AreEqual(1S, added.Rows(0)("SortingCondition"))
         Assert.AreEqual(2, added.Rows(0)("ClassifierSetID"))
+    End Sub
+
+    <Test()> Public Sub J5_ToolbarNewAndEditOpenTheEventEditors()
+        Dim summary As Interfaces.IToolBarButtons = OpenSummary("Harvest events")
+        Assert.IsTrue(summary.New AndAlso summary.Edit AndAlso Not summary.Save)
+        summary.EditHandler(Nothing, EventArgs.Empty)
+        Dim editor = Application.OpenForms.OfType(Of frmIndividualDistEventEditor)().Single()
+        Assert.AreEqual("30", Find(Of TextBox)(editor, "txtDisturbanceAmount").Text)
+        editor.Close()
+        summary = OpenSummary("Empty group")
+        summary.NewHandler(Nothing, EventArgs.Empty)
+        StringAssert.EndsWith("Empty group", Application.OpenForms.OfType(Of frmDisturbanceRules)().Single().Text)
     End Sub
 
     <Test()> Public Sub OptionsOverOneInTotalAreRefused()
