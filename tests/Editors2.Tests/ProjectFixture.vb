@@ -9,6 +9,8 @@ Public MustInherit Class ProjectFixture
     Protected dbDir As String
     Private archiveCopy As String
     Private savedArchive As String
+    Private savedArchivePath As String
+    Private savedInputDb() As String
 
     <SetUp>
     Public Sub CopyTemplate()
@@ -16,9 +18,11 @@ Public MustInherit Class ProjectFixture
         dbDir = Path.Combine(Path.GetTempPath(), "ed2_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dbDir)
         File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), Path.Combine(dbDir, "Project.mdb"))
+        savedInputDb = New String() {options.InputDbPath, options.InputDbFileName}
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         savedArchive = options.ArchiveIndexDbFileName
+        savedArchivePath = options.ArchiveIndexDbPath
         archiveCopy = Path.Combine(dbDir, "Archive.mdb")
         File.Copy(Path.Combine(options.ArchiveIndexDbPath, savedArchive), archiveCopy)
         options.ArchiveIndexDbPath = dbDir
@@ -35,7 +39,9 @@ Public MustInherit Class ProjectFixture
         Next
         RefreshAll()
         Dim options As [Global].Options = [Global].Options.getInstance("", True)
-        options.ArchiveIndexDbPath = options.InputDbTemplatePath
+        options.ArchiveIndexDbPath = savedArchivePath
+        options.InputDbPath = savedInputDb(0)
+        options.InputDbFileName = savedInputDb(1)
         options.ArchiveIndexDbFileName = savedArchive
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
         Try
