@@ -873,6 +873,7 @@ Public Class frmIndividualDistEventEditor
             SaveListOftransitions()
 
             UpdateUtils.UpdateDistEventView()
+            RaiseEvent DistEventChanged()
 
         End If
         Me.Cursor = Cursors.Default

@@ -209,7 +209,7 @@ Public Class ucDEventsSummary
 
 	End Sub
 
-	Private Sub UpdateDistEventViewForAddingOrEditing()
+	Private Sub UpdateDistEventViewForAddingOrEditing() Handles frmDistEditor.DistEventChanged
 		UpdateDistEventView()
 		RaiseEvent DistEventChangedDone(True)
 
