@@ -71,6 +71,17 @@ Imports TRE
         Assert.AreEqual(1, Query("SELECT * FROM tblTransitionRuleOptions WHERE OptionID = " & newOption & " AND BeginHWAge = 101 AND EndHWAge = 150").Rows.Count)
         Assert.AreEqual(1.0, CDbl(Rules(newOption).Rows(0)("Proportion")))
         Assert.AreEqual(2, DirectCast(Find(Of DataGrid)(editor, "dgTrOptions").DataSource, DataTable).Rows.Count)
+
+        WhenModalOpens(Sub(dlg)
+                           PickForestType(Picker(dlg, "pnlTransitionalForestTypeClassifiers"), "Pine", "Forest")
+                           Find(Of NumericUpDown)(dlg, "numSwMax").Value = 60
+                           Find(Of NumericUpDown)(dlg, "numHwMax").Value = 60
+                           Click(dlg, "btnAdd")
+                       End Sub)
+        Click(editor, "btnAddForestType")
+        Assert.AreEqual(2, forestTypes.Items.Count)
+        Assert.AreEqual("Pine,Forest", forestTypes.GetItemText(forestTypes.SelectedItem))
+        Assert.AreEqual(1, Query("SELECT * FROM tblSPUGroupTRScenarioLookup WHERE SPUGroupTRScenarioID = 1 AND ClassifierSetID = 2 AND EndSWAge = 60").Rows.Count)
     End Sub
 
     <Test()> Public Sub OverlappingAgeRangeIsRefused()
