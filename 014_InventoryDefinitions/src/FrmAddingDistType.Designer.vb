@@ -17,21 +17,27 @@ Partial Class FrmAddingDistType
         Me.btnAdd = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        Me.lblName.Name = "lblName"
         Me.lblName.Location = New System.Drawing.Point(12, 15)
         Me.lblName.Size = New System.Drawing.Size(90, 20)
         Me.lblName.Text = GetStringResource("Name")
+        Me.txtName.Name = "txtName"
         Me.txtName.Location = New System.Drawing.Point(108, 12)
         Me.txtName.Size = New System.Drawing.Size(260, 20)
+        Me.lblDescription.Name = "lblDescription"
         Me.lblDescription.Location = New System.Drawing.Point(12, 45)
         Me.lblDescription.Size = New System.Drawing.Size(90, 20)
         Me.lblDescription.Text = GetStringResource("Description")
+        Me.txtDescription.Name = "txtDescription"
         Me.txtDescription.Location = New System.Drawing.Point(108, 42)
         Me.txtDescription.Multiline = True
         Me.txtDescription.Size = New System.Drawing.Size(260, 60)
+        Me.btnAdd.Name = "btnAdd"
         Me.btnAdd.Location = New System.Drawing.Point(212, 115)
         Me.btnAdd.Size = New System.Drawing.Size(75, 25)
         Me.btnAdd.Text = GetStringResource("Add")
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Location = New System.Drawing.Point(293, 115)
         Me.btnCancel.Size = New System.Drawing.Size(75, 25)
         Me.btnCancel.Text = GetStringResource("Cancel")
@@ -41,6 +47,7 @@ Partial Class FrmAddingDistType
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblName, Me.txtName, Me.lblDescription, Me.txtDescription, Me.btnAdd, Me.btnCancel})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
+        Me.Name = "FrmAddingDistType"
         Me.MinimizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = GetStringResource("AddDistType")

@@ -48,6 +48,7 @@ Public Class frmAddingAdminEco
             ' name box and filters the other list. The name is therefore filled in after this
             ' line.
             cbAdminDef.SelectedValue = DefaultBoundaryId
+            cbAdminDef.SelectedValue = DefaultBoundaryId
             If _IsAddNew Then
                 txtAdmName.Text = AdminBoundaryDefaultForm.Table.FindByAdminBoundaryID(DefaultBoundaryId).AdminBoundaryName
             Else
@@ -55,6 +56,7 @@ Public Class frmAddingAdminEco
             End If
         Else 'Eco
             btnAddEco.Enabled = True
+            cbEcoDef.SelectedValue = DefaultBoundaryId
             cbEcoDef.SelectedValue = DefaultBoundaryId
             ' Switching to this tab fires the tab handler, which copies the combo text into
             ' txtEcoName. The lines below must come after it so they win.
@@ -161,7 +163,8 @@ Public Class frmAddingAdminEco
 
             ' Narrowing the eco list can change cbEcoDef's selection and fire its handler. That
             ' handler narrows the admin list in turn, so the two lists filter each other.
-            dvDefaultEcos.RowFilter = GeneratedDataset.Utilities.SetDataviewRowFilterStr("EcoBoundaryID", lstDefEcosByDefAdmin)
+            filterStr = GeneratedDataset.Utilities.SetDataviewRowFilterStr("EcoBoundaryID", lstDefEcosByDefAdmin)
+            If dvDefaultEcos.RowFilter <> filterStr Then dvDefaultEcos.RowFilter = filterStr
 
         Catch ex As Exception
         End Try
@@ -186,7 +189,8 @@ Public Class frmAddingAdminEco
                 Next
             End If
 
-            dvDefaultAdms.RowFilter = GeneratedDataset.Utilities.SetDataviewRowFilterStr("AdminBoundaryID", lstDefAdmByDefEco)
+            filterStr = GeneratedDataset.Utilities.SetDataviewRowFilterStr("AdminBoundaryID", lstDefAdmByDefEco)
+            If dvDefaultAdms.RowFilter <> filterStr Then dvDefaultAdms.RowFilter = filterStr
 
         Catch ex As Exception
         End Try

@@ -1,0 +1,132 @@
+' J25-J32: the inventory-definition editors on a project input DB, as the toolbox opens them.
+Imports NUnit.Framework
+Imports InventoryDefinitions
+
+<TestFixture()> Public Class InventoryDefinitionsTests
+    Inherits InventoryFixture
+
+    <Test()> Public Sub J25_AddClassifierWithValuesThenEditAValue()
+        Dim editor As New frmClassifiers
+        Host(editor)
+        WhenModalOpens(Sub(f)
+                           Find(Of TextBox)(f, "txtNewClassifier").Text = "Region"
+                           Dim newValues = DirectCast(Find(Of DataGrid)(f, "dgClassifierValues").DataSource, DataTable)
+                           newValues.Rows.Add("North", "Northern region")
+                           newValues.Rows.Add("South", "Southern region")
+                           AnswerMessageBox(DialogResult.OK)
+                           Click(f, "btnSave")
+                           Click(f, "btnClose")
+                       End Sub)
+        Click(editor, "btnAdd")
+        Assert.AreEqual("Region", Query("SELECT Name FROM tblClassifiers WHERE ClassifierID = 3").Rows(0)(0))
+        Dim values = Query("SELECT ClassifierValueID, Name FROM tblClassifierValues WHERE ClassifierID = 3 ORDER BY ClassifierValueID")
+        Assert.AreEqual(2, values.Rows.Count)
+        Assert.AreEqual(101, CInt(values.Rows(0)(0)))
+        Assert.AreEqual("South", values.Rows(1)(1))
+
+        Find(Of ListBox)(editor, "lstClassifier").SelectedValue = CShort(3)
+        Click(editor, "btnEdit")
+        Dim grid = Find(Of DataGrid)(editor, "dgClassifierValues")
+        Dim north As DataRowView = DirectCast(grid.DataSource, DataView)(0)
+        north("Name") = "Northeast"
+        north.EndEdit()
+        Click(editor, "btnSave")
+        Assert.AreEqual("Northeast", Query("SELECT Name FROM tblClassifierValues WHERE ClassifierID = 3 AND ClassifierValueID = 101").Rows(0)(0))
+    End Sub
+
+    <Test()> Public Sub J26_AddSpeciesTypesFromArchiveDefaultsThenDeleteOne()
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Dim defaults = Find(Of ListBox)(editor, "lstDefSpecies")
+        For i As Integer = 0 To defaults.Items.Count - 1
+            Dim name As String = defaults.GetItemText(defaults.Items(i))
+            defaults.SetSelected(i, name = "Spruce" OrElse name = "Aspen")
+        Next
+        WhenModalOpens(Sub(f) Click(f, "btnDone"))
+        Click(editor, "btnAdd")
+        Dim added = Query("SELECT SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID FROM tblSpeciesType WHERE SpeciesTypeID > 2 ORDER BY SpeciesTypeName")
+        Assert.AreEqual(2, added.Rows.Count)
+        Assert.AreEqual("Aspen", added.Rows(0)("SpeciesTypeName"))
+        Assert.IsFalse(CBool(added.Rows(0)("Softwood")))
+        Assert.AreEqual("Spruce", added.Rows(1)("SpeciesTypeName"))
+        Assert.IsTrue(CBool(added.Rows(1)("Softwood")))
+        Dim grid = Find(Of DataGrid)(editor, "dgSpecies")
+        Assert.AreEqual(2, DirectCast(grid.DataSource, DataView).Count)
+
+        Click(editor, "btnEdit")
+        DirectCast(grid.DataSource, DataView).Delete(0)
+        Click(editor, "btnSave")
+        Assert.AreEqual(1, Query("SELECT * FROM tblSpeciesType WHERE SpeciesTypeID > 2").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub J27_AddDisturbanceTypeFromArchiveDefaultThenDeleteIt()
+        Dim editor As New frmDType
+        Host(editor)
+        Find(Of ListBox)(editor, "lbDTDef").SelectedValue = CShort(2)
+        WhenModalOpens(Sub(f)
+                           Assert.AreEqual("Clearcut harvesting", Find(Of TextBox)(f, "txtName").Text)
+                           Find(Of TextBox)(f, "txtName").Text = "Clearcut"
+                           Click(f, "btnAdd")
+                       End Sub)
+        Click(editor, "btnSaveDT")
+        Click(editor, "btnSave")
+        Dim saved = Query("SELECT DistTypeID, DistTypeName, Description, DefaultDistTypeID, IsStandReplacing FROM tblDisturbanceType")
+        Assert.AreEqual(1, saved.Rows.Count)
+        Assert.AreEqual("Clearcut", saved.Rows(0)("DistTypeName"))
+        Assert.AreEqual("Clearcut harvesting with products removed", saved.Rows(0)("Description"))
+        Assert.AreEqual(2, CInt(saved.Rows(0)("DefaultDistTypeID")))
+        Assert.IsTrue(CBool(saved.Rows(0)("IsStandReplacing")))
+
+        Find(Of DataGrid)(editor, "dgDistType").CurrentRowIndex = 0
+        AnswerMessageBox(DialogResult.Yes)
+        Click(editor, "btnDelete")
+        Click(editor, "btnSave")
+        Assert.AreEqual(0, Query("SELECT * FROM tblDisturbanceType").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub J28_AddBoundariesSpuAndGroupWithArchiveDefaults()
+        Dim editor As New ucSpuAdmEco
+        Host(editor)
+        Dim tabs = Find(Of TabControl)(editor, "tbCtrDetails")
+        tabs.SelectedIndex = 2
+        Find(Of ListBox)(editor, "lstDefaultAdmins").SelectedValue = CShort(2)
+        WhenModalOpens(Sub(f)
+                           Click(f, "btnAddAdm")
+                           Click(f, "btnCancelAdm")
+                       End Sub)
+        Click(editor, "btnAdd")
+        tabs.SelectedIndex = 3
+        Find(Of ListBox)(editor, "lstDefaultEcos").SelectedValue = CShort(2)
+        WhenModalOpens(Sub(f)
+                           Click(f, "btnAddEco")
+                           Click(f, "btnCloseEco")
+                       End Sub)
+        Click(editor, "btnAdd")
+        Assert.AreEqual("Admin Boundary 2", Query("SELECT AdminBoundaryName FROM tblAdminBoundary WHERE DefaultAdminBoundaryID = 2").Rows(0)(0))
+        Assert.AreEqual("Eco Boundary 2", Query("SELECT EcoBoundaryName FROM tblEcoBoundary WHERE DefaultEcoBoundaryID = 2").Rows(0)(0))
+
+        tabs.SelectedIndex = 1
+        Click(editor, "btnAdd")
+        Find(Of ComboBox)(editor, "cbAdmin").SelectedValue = CShort(2)
+        Find(Of ComboBox)(editor, "cbEco").SelectedValue = CShort(2)
+        Click(editor, "btnSave")
+        Dim spu = Query("SELECT SPUID, DefaultSPUID FROM tblSPU WHERE AdminBoundaryID = 2 AND EcoBoundaryID = 2")
+        Assert.AreEqual(1, spu.Rows.Count)
+        Assert.AreEqual(3, CInt(spu.Rows(0)("DefaultSPUID")))
+
+        tabs.SelectedIndex = 0
+        Click(editor, "btnAdd")
+        Find(Of TextBox)(editor, "txtSpuGrpDesc").Text = "SPU group 2"
+        Click(editor, "btnSave")
+        Assert.AreEqual("SPU group 2", Query("SELECT Description FROM tblSPUGroup WHERE SPUGroupID = 2").Rows(0)(0))
+
+        Dim tree = Find(Of TreeView)(editor, "trvSPUGrp")
+        tree.SelectedNode = tree.Nodes(1)
+        Dim available = Find(Of ListBox)(editor, "lstAvaSPUs")
+        available.ClearSelected()
+        available.SelectedValue = spu.Rows(0)("SPUID")
+        Click(editor, "btnAddDgs")
+        Assert.AreEqual(spu.Rows(0)("SPUID"), Query("SELECT SPUID FROM tblSPUGroupLookup WHERE SPUGroupID = 2").Rows(0)(0))
+        Assert.AreEqual(1, tree.Nodes(1).Nodes.Count)
+    End Sub
+End Class

@@ -1,0 +1,151 @@
+' Copies of the shipped archive DB and input DB template, the latter holding a small project (classifiers, forest type, one SPU in one group, inventory), and helpers to drive the editors' screens.
+Imports System.Data.OleDb
+Imports System.IO
+Imports NUnit.Framework
+
+Public MustInherit Class InventoryFixture
+    Protected dbDir As String
+    Protected dbFile As String
+    Private savedArchive(1) As String
+
+    <SetUp()> Public Sub CopyTemplate()
+        Dim options As Global.Options = Global.Options.getInstance("", True)
+        dbDir = Path.Combine(Path.GetTempPath(), "invtest" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dbDir)
+        dbFile = Path.Combine(dbDir, "Project.mdb")
+        File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), dbFile)
+        Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (1, 'Species', 1, 1, 1)",
+                "INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (2, 'Status', 2, 2, 2)",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (1, -1, 'any', '?')",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (1, 101, 'Spruce', 'Spruce')",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (1, 102, 'Pine', 'Pine')",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (2, -1, 'any', '?')",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (2, 101, 'Forest', 'Forest')",
+                "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (1, 1, 'Spruce,Forest')",
+                "INSERT INTO tblClassifierSetValues (ClassifierID, ClassifierSetID, ClassifierValueID) VALUES (1, 1, 101)",
+                "INSERT INTO tblClassifierSetValues (ClassifierID, ClassifierSetID, ClassifierValueID) VALUES (2, 1, 101)",
+                "INSERT INTO tblAdminBoundary (AdminBoundaryID, AdminBoundaryName, DefaultAdminBoundaryID) VALUES (1, 'Admin Boundary 1', 1)",
+                "INSERT INTO tblEcoBoundary (EcoBoundaryID, EcoBoundaryName, DefaultEcoBoundaryID) VALUES (1, 'Eco Boundary 1', 1)",
+                "INSERT INTO tblSPU (SPUID, AdminBoundaryID, EcoBoundaryID, DefaultSPUID, MapsheetID) VALUES (1, 1, 1, 1, -1)",
+                "INSERT INTO tblSPUGroup (SPUGroupID, Description) VALUES (1, 'SPU group 1')",
+                "INSERT INTO tblSPUGroupLookup (SPUGroupID, SPUID) VALUES (1, 1)",
+                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (1, 1, 1, 30, 100, 0)",
+                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (2, 1, 1, 60, 50, 0)")
+        options.InputDbPath = dbDir
+        options.InputDbFileName = "Project.mdb"
+        savedArchive = New String() {options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
+        File.Copy(Path.Combine(options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName), Path.Combine(dbDir, "Archive.mdb"))
+        options.ArchiveIndexDbPath = dbDir
+        options.ArchiveIndexDbFileName = "Archive.mdb"
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        Messages.Clear()
+    End Sub
+
+    <TearDown()> Public Sub DropCopy()
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            f.Dispose()
+        Next
+        GeneratedDataset.Utilities.RollbackTransaction()
+        Dim options As Global.Options = Global.Options.getInstance("", True)
+        options.ArchiveIndexDbPath = savedArchive(0)
+        options.ArchiveIndexDbFileName = savedArchive(1)
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        Try
+            Directory.Delete(dbDir, True)
+        Catch
+        End Try
+    End Sub
+
+    Protected Sub Execute(ByVal ParamArray sql() As String)
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
+            cn.Open()
+            For Each s As String In sql
+                Using cmd As New OleDbCommand(s, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Rows of the project DB file as saved (read on a connection of its own).</summary>
+    Protected Function Query(ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
+            Using da As New OleDbDataAdapter(sql, cn)
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    Protected Shared Function Host(ByVal ctrl As Control) As Form
+        Dim f As New Form
+        f.Size = New Size(820, 560)
+        ctrl.Dock = DockStyle.Fill
+        f.Controls.Add(ctrl)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Protected Shared Sub Click(ByVal parent As Control, ByVal name As String)
+        Find(Of Button)(parent, name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Texts of the message boxes answered by AnswerMessageBox.</summary>
+    Protected Shared Messages As New List(Of String)
+
+    ''' <summary>Runs answer on the next modal window (message box or dialog) as soon as it opens.</summary>
+    Protected Shared Sub WhenModalOpens(ByVal answer As Action(Of Form))
+        Dim known As New ArrayList(Application.OpenForms)
+        Dim t As New Timer
+        t.Interval = 50
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
+                                       t.Stop()
+                                       t.Dispose()
+                                       Try
+                                           answer(f)
+                                       Catch ex As Exception
+                                           Console.WriteLine(ex)
+                                           f.Close()
+                                       End Try
+                                       Exit Sub
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
+        WhenModalOpens(Sub(f)
+                           Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
+                           For Each b As Button In AllControls(f).OfType(Of Button)()
+                               If b.DialogResult = result Then
+                                   b.PerformClick()
+                                   Exit Sub
+                               End If
+                           Next
+                           f.DialogResult = result
+                       End Sub)
+    End Sub
+
+    Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child)
+            all.AddRange(AllControls(child))
+        Next
+        Return all
+    End Function
+End Class
