@@ -129,4 +129,123 @@ Imports InventoryDefinitions
         Assert.AreEqual(spu.Rows(0)("SPUID"), Query("SELECT SPUID FROM tblSPUGroupLookup WHERE SPUGroupID = 2").Rows(0)(0))
         Assert.AreEqual(1, tree.Nodes(1).Nodes.Count)
     End Sub
+
+    <Test()> Public Sub J29_AddForestTypeWithThePicker()
+        Dim editor As New FrmForestType
+        Host(editor)
+        Dim picker = DirectCast(Find(Of Panel)(editor, "Panel3").Controls(0), ucFTC.clucFTC)
+        picker.selFT = "Pine,Forest"
+        Click(editor, "btnAdd")
+        Dim saved = Query("SELECT ClassifierSetID FROM tblClassifierSets WHERE Name = 'Pine,Forest'")
+        Assert.AreEqual(1, saved.Rows.Count)
+        Dim values = Query("SELECT ClassifierID, ClassifierValueID FROM tblClassifierSetValues WHERE ClassifierSetID = " & CInt(saved.Rows(0)(0)) & " ORDER BY ClassifierID")
+        Assert.AreEqual(102, CInt(values.Rows(0)(1)))
+        Assert.AreEqual(101, CInt(values.Rows(1)(1)))
+        Assert.AreEqual(2, DirectCast(Find(Of DataGrid)(editor, "dgClassifierSets").DataSource, DataView).Count)
+
+        AnswerMessageBox(DialogResult.OK)
+        Click(editor, "btnAdd")
+        Assert.AreEqual(1, Messages.Count)
+        Assert.AreEqual(1, Query("SELECT * FROM tblClassifierSets WHERE Name = 'Pine,Forest'").Rows.Count)
+    End Sub
+
+    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Test()> Public Sub J30_CreateInventoryGroupByAgeThenDeleteIt()
+        Dim editor As New FrmInventoryGroup
+        Host(editor)
+        WhenModalOpens(Sub(f)
+                           Find(Of RadioButton)(f, "RadioButtonAgeRange").Checked = True
+                           Find(Of TextBox)(f, "TextBoxAgeGreaterThan").Text = "20"
+                           Find(Of TextBox)(f, "TextBoxAgeLessThan").Text = "50"
+                           Find(Of CheckBox)(f, "CheckBoxSelectLandClasses").Checked = True
+                           Find(Of ListBox)(f, "ListBoxLandClass").SelectedValue = 0
+                           Click(f, "ButtonUpdateMatches")
+                           Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
+                           WaitFor(Function() matches.Items.Count > 0)
+                           Assert.AreEqual(1, matches.Items.Count)
+                           Find(Of TextBox)(f, "TextBoxGroupName").Text = "Young forest"
+                           Click(f, "ButtonWriteGroup")
+                       End Sub)
+        Click(editor, "btnSaveDT")
+        Dim group = Query("SELECT InventoryGroupID, Name FROM tblInventoryGroup")
+        Assert.AreEqual(1, group.Rows.Count)
+        Assert.AreEqual("Young forest", group.Rows(0)("Name"))
+        Dim members = Query("SELECT InventoryID FROM tblInventoryGroupLookup WHERE InventoryGroupID = " & CInt(group.Rows(0)(0)))
+        Assert.AreEqual(1, members.Rows.Count)
+        Assert.AreEqual(1, CInt(members.Rows(0)(0)))
+
+        AnswerMessageBox(DialogResult.Yes)
+        Find(Of ListBox)(editor, "lbInventoryGroup").SelectedIndex = 0
+        Assert.AreEqual(1, DirectCast(Find(Of DataGrid)(editor, "dgInventoryGroupLookup").DataSource, DataView).Count)
+        Click(editor, "ButtonDeleteGroup")
+        Assert.AreEqual(0, Query("SELECT * FROM tblInventoryGroup").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub J31_GroupGrowthCurvesFoundByForestTypeThenDeleteTheGroup()
+        Execute("INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (2, 1, 'Pine,Forest')",
+                "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (1, 1, 'Spruce curve')",
+                "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (2, 2, 'Pine curve')")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim editor As New FrmGCGroup
+        Host(editor)
+        WhenModalOpens(Sub(f)
+                           Application.DoEvents()
+                           DirectCast(Find(Of Panel)(f, "PanelClassifierSelector").Controls(0), ucFTC.clucFTC).selFT = "Spruce,?"
+                           Click(f, "ButtonFindMatches")
+                           Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
+                           WaitFor(Function() matches.Items.Count > 0)
+                           Assert.AreEqual("ID: 1, 'Spruce,Forest'", matches.Items(0))
+                           Assert.AreEqual(1, matches.Items.Count)
+                           Find(Of TextBox)(f, "TextBoxGroupName").Text = "Spruce curves"
+                           Application.DoEvents()
+                           Click(f, "ButtonWriteGroup")
+                       End Sub)
+        Click(editor, "btnAddNewGCGroup")
+        Dim group = Query("SELECT GCGroupID, GCGroupName FROM tblGCGroup")
+        Assert.AreEqual("Spruce curves", group.Rows(0)("GCGroupName"))
+        Assert.AreEqual(1, CInt(Query("SELECT GCID FROM tblGCGroupLookup WHERE GCGroupID = " & CInt(group.Rows(0)(0))).Rows(0)(0)))
+
+        Find(Of ListBox)(editor, "lbGCGroup").SelectedIndex = 0
+        AnswerMessageBox(DialogResult.Yes)
+        Click(editor, "ButtonDeleteGroup")
+        Assert.AreEqual(0, Query("SELECT * FROM tblGCGroup").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub J32_ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
+        Dim editors As Control() = {New frmAgeClass, New frmClassifiers, New frmSpeciesType, New frmDType, New ucSpuAdmEco, New FrmForestType, New FrmInventoryGroup, New FrmGCGroup}
+        For Each editor As Control In editors
+            Host(editor)
+        Next
+        Dim ages = DirectCast(editors(0), frmAgeClass)
+        Find(Of TextBox)(ages, "txtStartAge").Text = "0"
+        Find(Of TextBox)(ages, "txtFinishAge").Text = "12"
+        Find(Of TextBox)(ages, "txtAgeClassSize").Text = "5"
+        Click(ages, "btnAddAgeClassSeries")
+        Dim classes = Query("SELECT AgeClassID, AgeClassNo, Description, StartingAge, EndingAge FROM tblAgeClass WHERE AgeClassID > 0 ORDER BY AgeClassID")
+        Assert.AreEqual(4, classes.Rows.Count)
+        Assert.AreEqual("Age 0", classes.Rows(0)("Description"))
+        Assert.AreEqual("Age 11 - 15", classes.Rows(3)("Description"))
+        Assert.AreEqual(15, CInt(classes.Rows(3)("EndingAge")))
+        Assert.AreEqual(16, Query("SELECT * FROM tblAgeClassLookup WHERE AgeClassID > 0").Rows.Count)
+        Assert.AreEqual(4, CInt(Query("SELECT AgeClassID FROM tblAgeClassLookup WHERE Age = 11").Rows(0)(0)))
+        Assert.IsFalse(Find(Of GroupBox)(ages, "GroupBox1").Visible)
+
+        Dim list = Find(Of ListBox)(ages, "lstExistingAgeClasses")
+        list.SelectedValue = CShort(2)
+        Find(Of TextBox)(ages, "txtACDescription").Text = "Young"
+        Click(ages, "btnSave")
+        Assert.AreEqual("Young", Query("SELECT Description FROM tblAgeClass WHERE AgeClassID = 2").Rows(0)(0))
+
+        AnswerMessageBox(DialogResult.Yes)
+        Click(ages, "btnDeleteAgeClass")
+        Assert.AreEqual(0, Query("SELECT * FROM tblAgeClass WHERE AgeClassID > 0").Rows.Count)
+        Assert.AreEqual(0, list.Items.Count)
+    End Sub
 End Class
