@@ -230,9 +230,6 @@ Partial Class FrmBioConvComposer
         Me.TabPage3.Controls.Add(Me.Label3)
         Me.TabPage3.Controls.Add(Me.Label2)
         Me.TabPage3.Controls.Add(Me.grpBtns)
-        Me.err.SetError(Me.TabPage3, resources.GetString("TabPage3.Error"))
-        Me.err.SetIconAlignment(Me.TabPage3, CType(resources.GetObject("TabPage3.IconAlignment"),System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage3, CType(resources.GetObject("TabPage3.IconPadding"),Integer))
         Me.TabPage3.Name = "TabPage3"
         Me.tips.SetToolTip(Me.TabPage3, resources.GetString("TabPage3.ToolTip"))
         '
@@ -307,9 +304,6 @@ Partial Class FrmBioConvComposer
         Me.TabPage2.Controls.Add(Me.btnEditBioPar)
         Me.TabPage2.Controls.Add(Me.dgBioToCarbon)
         Me.TabPage2.Controls.Add(Me.btnUpdateBc)
-        Me.err.SetError(Me.TabPage2, resources.GetString("TabPage2.Error"))
-        Me.err.SetIconAlignment(Me.TabPage2, CType(resources.GetObject("TabPage2.IconAlignment"),System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage2, CType(resources.GetObject("TabPage2.IconPadding"),Integer))
         Me.TabPage2.Name = "TabPage2"
         Me.tips.SetToolTip(Me.TabPage2, resources.GetString("TabPage2.ToolTip"))
         '
@@ -342,9 +336,6 @@ Partial Class FrmBioConvComposer
         Me.TabPage1.Controls.Add(Me.GroupBox9)
         Me.TabPage1.Controls.Add(Me.btnUpdateVb)
         Me.TabPage1.Controls.Add(Me.GroupBox3)
-        Me.err.SetError(Me.TabPage1, resources.GetString("TabPage1.Error"))
-        Me.err.SetIconAlignment(Me.TabPage1, CType(resources.GetObject("TabPage1.IconAlignment"),System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage1, CType(resources.GetObject("TabPage1.IconPadding"),Integer))
         Me.TabPage1.Name = "TabPage1"
         Me.tips.SetToolTip(Me.TabPage1, resources.GetString("TabPage1.ToolTip"))
         '

@@ -156,12 +156,9 @@ Partial Class FrmBioTurnoverComposer
         Me.TabPage1.Controls.Add(Me.txtName)
         Me.TabPage1.Controls.Add(Me.Label3)
         Me.TabPage1.Controls.Add(Me.GroupBox2)
-        Me.err.SetError(Me.TabPage1, resources.GetString("TabPage1.Error"))
         Me.HelpProvider1.SetHelpKeyword(Me.TabPage1, resources.GetString("TabPage1.HelpKeyword"))
         Me.HelpProvider1.SetHelpNavigator(Me.TabPage1, CType(resources.GetObject("TabPage1.HelpNavigator"), System.Windows.Forms.HelpNavigator))
         Me.HelpProvider1.SetHelpString(Me.TabPage1, resources.GetString("TabPage1.HelpString"))
-        Me.err.SetIconAlignment(Me.TabPage1, CType(resources.GetObject("TabPage1.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage1, CType(resources.GetObject("TabPage1.IconPadding"), Integer))
         Me.TabPage1.Name = "TabPage1"
         Me.HelpProvider1.SetShowHelp(Me.TabPage1, CType(resources.GetObject("TabPage1.ShowHelp"), Boolean))
         Me.tips.SetToolTip(Me.TabPage1, resources.GetString("TabPage1.ToolTip"))

@@ -661,7 +661,7 @@ Public Class FrmBioTurnoverComposer
 
 #Region "Validating"
 
-    Private Sub txtName_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtName_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtName.Validating
         Try
             If Len(txtName.Text.Trim()) = 0 Then
                 err.SetError(txtName, [Global].StringUtilities.GetStringResource("EnterRecordName"))
@@ -674,7 +674,7 @@ Public Class FrmBioTurnoverComposer
     End Sub
 
 
-    Private Sub CoarseRootTurnProp_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub CoarseRootTurnProp_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CoarseRootTurnProp.Validating
         Try
             If Not IsNumeric(CoarseRootTurnProp.Text.Trim()) Then
                 err.SetError(CoarseRootTurnProp, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -687,7 +687,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub FineRootTurnPropSlope_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub FineRootTurnPropSlope_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FineRootTurnPropSlope.Validating
         Try
             If Not IsNumeric(FineRootTurnPropSlope.Text.Trim()) Then
                 err.SetError(FineRootTurnPropSlope, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -700,7 +700,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub FineRootTurnPropIntercept_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub FineRootTurnPropIntercept_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FineRootTurnPropIntercept.Validating
         Try
             If Not IsNumeric(FineRootTurnPropIntercept.Text.Trim()) Then
                 err.SetError(FineRootTurnPropIntercept, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -713,7 +713,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub InterceptRootToTotal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub InterceptRootToTotal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles InterceptRootToTotal.Validating
         Try
             If Not IsNumeric(InterceptRootToTotal.Text.Trim()) Then
                 err.SetError(InterceptRootToTotal, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -726,7 +726,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub SlopeRootToTotal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub SlopeRootToTotal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles SlopeRootToTotal.Validating
         Try
             If Not IsNumeric(SlopeRootToTotal.Text.Trim()) Then
                 err.SetError(SlopeRootToTotal, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -739,7 +739,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub BranchesToBranchSnag_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub BranchesToBranchSnag_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles BranchesToBranchSnag.Validating
         Try
             If Not IsNumeric(BranchesToBranchSnag.Text.Trim()) Then
                 err.SetError(BranchesToBranchSnag, [Global].StringUtilities.GetStringResource("NumericOnly"))
@@ -752,7 +752,7 @@ Public Class FrmBioTurnoverComposer
         End Try
     End Sub
 
-    Private Sub HwoodDecayMultiplier_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub HwoodDecayMultiplier_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles HwoodDecayMultiplier.Validating
         Try
             If Not IsNumeric(HwoodDecayMultiplier.Text.Trim()) Then
                 err.SetError(HwoodDecayMultiplier, [Global].StringUtilities.GetStringResource("NumericOnly"))

@@ -132,12 +132,9 @@ Partial Public Class FrmDMComposer
         resources.ApplyResources(Me.TabPage1, "TabPage1")
         Me.TabPage1.Controls.Add(Me.Panel2)
         Me.TabPage1.Controls.Add(Me.Panel1)
-        Me.err.SetError(Me.TabPage1, resources.GetString("TabPage1.Error"))
         Me.HelpProvider1.SetHelpKeyword(Me.TabPage1, resources.GetString("TabPage1.HelpKeyword"))
         Me.HelpProvider1.SetHelpNavigator(Me.TabPage1, CType(resources.GetObject("TabPage1.HelpNavigator"), System.Windows.Forms.HelpNavigator))
         Me.HelpProvider1.SetHelpString(Me.TabPage1, resources.GetString("TabPage1.HelpString"))
-        Me.err.SetIconAlignment(Me.TabPage1, CType(resources.GetObject("TabPage1.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage1, CType(resources.GetObject("TabPage1.IconPadding"), Integer))
         Me.TabPage1.Name = "TabPage1"
         Me.HelpProvider1.SetShowHelp(Me.TabPage1, CType(resources.GetObject("TabPage1.ShowHelp"), Boolean))
         Me.tips.SetToolTip(Me.TabPage1, resources.GetString("TabPage1.ToolTip"))
@@ -506,12 +503,9 @@ Partial Public Class FrmDMComposer
         '
         resources.ApplyResources(Me.TabPage2, "TabPage2")
         Me.TabPage2.Controls.Add(Me.Panel5)
-        Me.err.SetError(Me.TabPage2, resources.GetString("TabPage2.Error"))
         Me.HelpProvider1.SetHelpKeyword(Me.TabPage2, resources.GetString("TabPage2.HelpKeyword"))
         Me.HelpProvider1.SetHelpNavigator(Me.TabPage2, CType(resources.GetObject("TabPage2.HelpNavigator"), System.Windows.Forms.HelpNavigator))
         Me.HelpProvider1.SetHelpString(Me.TabPage2, resources.GetString("TabPage2.HelpString"))
-        Me.err.SetIconAlignment(Me.TabPage2, CType(resources.GetObject("TabPage2.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.TabPage2, CType(resources.GetObject("TabPage2.IconPadding"), Integer))
         Me.TabPage2.Name = "TabPage2"
         Me.HelpProvider1.SetShowHelp(Me.TabPage2, CType(resources.GetObject("TabPage2.ShowHelp"), Boolean))
         Me.tips.SetToolTip(Me.TabPage2, resources.GetString("TabPage2.ToolTip"))

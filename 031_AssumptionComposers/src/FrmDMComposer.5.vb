@@ -163,7 +163,7 @@ Partial Public Class FrmDMComposer
 
             input = MessageBox.Show(msg, title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If input = DialogResult.No Then Return
-            RaiseEvent ResetSimulation()
+            RaiseEvent EventResetSimulation()
         End If
         doingEdit = True
         lastEditRdmId = selRunDmId
@@ -399,7 +399,7 @@ Partial Public Class FrmDMComposer
             Dim title As String = GetStringResource("AddUpdateMsgBoxTitleACspuGroupDisturbanceMatrix")
             input = MessageBox.Show(msg, title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If input = DialogResult.No Then Return
-            RaiseEvent ResetSimulation()
+            RaiseEvent EventResetSimulation()
         End If
 
         doingEdit = True

@@ -17,6 +17,7 @@ Partial Public Class FrmDistAssumptionComposer
 
 
     Private distShowCategory As String 'which item in category sections of tabs to show
+    Private Const All As String = "All"
     Private distCategory As String 'which item in category section of a tab to show
     Private distPro As DisturbanceProcessor
     ''' <summary>

@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports InventoryGroupTools.InventoryGroupDialog
 Imports [Global]
 
 

@@ -242,9 +242,6 @@ Partial Class FrmNonForestComposer
         '
         resources.ApplyResources(Me.TabPageDOM, "TabPageDOM")
         Me.TabPageDOM.Controls.Add(Me.GroupBox4)
-        Me.errStd.SetError(Me.TabPageDOM, resources.GetString("TabPageDOM.Error"))
-        Me.errStd.SetIconAlignment(Me.TabPageDOM, CType(resources.GetObject("TabPageDOM.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.errStd.SetIconPadding(Me.TabPageDOM, CType(resources.GetObject("TabPageDOM.IconPadding"), Integer))
         Me.TabPageDOM.Name = "TabPageDOM"
         Me.tipStd.SetToolTip(Me.TabPageDOM, resources.GetString("TabPageDOM.ToolTip"))
         Me.TabPageDOM.UseVisualStyleBackColor = True
@@ -548,9 +545,6 @@ Partial Class FrmNonForestComposer
         '
         resources.ApplyResources(Me.TabPageBiomass, "TabPageBiomass")
         Me.TabPageBiomass.Controls.Add(Me.GroupBox1)
-        Me.errStd.SetError(Me.TabPageBiomass, resources.GetString("TabPageBiomass.Error"))
-        Me.errStd.SetIconAlignment(Me.TabPageBiomass, CType(resources.GetObject("TabPageBiomass.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.errStd.SetIconPadding(Me.TabPageBiomass, CType(resources.GetObject("TabPageBiomass.IconPadding"), Integer))
         Me.TabPageBiomass.Name = "TabPageBiomass"
         Me.tipStd.SetToolTip(Me.TabPageBiomass, resources.GetString("TabPageBiomass.ToolTip"))
         Me.TabPageBiomass.UseVisualStyleBackColor = True
@@ -848,9 +842,6 @@ Partial Class FrmNonForestComposer
         Me.TabPageAccounting.Controls.Add(Me.UNFCCProjectType)
         Me.TabPageAccounting.Controls.Add(Me.UNFCCForestType)
         Me.TabPageAccounting.Controls.Add(Me.Label16)
-        Me.errStd.SetError(Me.TabPageAccounting, resources.GetString("TabPageAccounting.Error"))
-        Me.errStd.SetIconAlignment(Me.TabPageAccounting, CType(resources.GetObject("TabPageAccounting.IconAlignment"), System.Windows.Forms.ErrorIconAlignment))
-        Me.errStd.SetIconPadding(Me.TabPageAccounting, CType(resources.GetObject("TabPageAccounting.IconPadding"), Integer))
         Me.TabPageAccounting.Name = "TabPageAccounting"
         Me.tipStd.SetToolTip(Me.TabPageAccounting, resources.GetString("TabPageAccounting.ToolTip"))
         Me.TabPageAccounting.UseVisualStyleBackColor = True

@@ -1,0 +1,151 @@
+' Each test opens a project of its own: a copy of the shipped input DB template with a small project in it (Project.sql), a copy of the archive DB, and a project file.
+Imports System.Data.OleDb
+Imports System.IO
+Imports NUnit.Framework
+
+Public MustInherit Class ProjectFixture
+    Protected dbDir As String
+    Protected dbFile As String
+    Protected archiveFile As String
+    Protected Const ProjectID As Integer = 1
+    Protected Shared Messages As New List(Of String)
+    Private Shared saved() As String
+
+    <SetUp()> Public Sub OpenProject()
+        Dim options As [Global].Options = [Global].Options.getInstance("", True)
+        If saved Is Nothing Then saved = New String() {options.InputDbPath, options.InputDbFileName, options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
+        dbDir = Path.Combine(Path.GetTempPath(), "comptest" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dbDir)
+        dbFile = Path.Combine(dbDir, "Project.mdb")
+        archiveFile = Path.Combine(dbDir, "Archive.mdb")
+        File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), dbFile)
+        File.Copy(Path.Combine(saved(2), saved(3)), archiveFile)
+        Using sql As New StreamReader(GetType(ProjectFixture).Assembly.GetManifestResourceStream("Project.sql"))
+            Execute(dbFile, sql.ReadToEnd().Split(New String() {vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) Not l.StartsWith("--")).ToArray())
+        End Using
+        Execute(archiveFile, "INSERT INTO tblInputDB (InputDBID, Name, Path, Description, InputPermArchID) VALUES (1, 'Project.mdb', '" & dbDir & "', 'Composer tests', 1)")
+        options = [Global].Options.getInstance(Path.Combine(dbDir, "Project.cbmproj"), True)
+        options.InputDbPath = dbDir
+        options.InputDbFileName = "Project.mdb"
+        options.ArchiveIndexDbPath = dbDir
+        options.ArchiveIndexDbFileName = "Archive.mdb"
+        options.ProjectID = ProjectID
+        options.save()
+        Messages.Clear()
+        RefreshAll()
+    End Sub
+
+    <TearDown()> Public Sub CloseProject()
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            f.Dispose()
+        Next
+        GeneratedDataset.Utilities.RollbackTransaction()
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        ArchiveIndexDataset.Utilities.EnsureConnectionIsClosed()
+        RefreshAll()
+        Try
+            Directory.Delete(dbDir, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Sub RefreshAll()
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+    End Sub
+
+    Protected Shared Sub Execute(ByVal file As String, ByVal ParamArray sql() As String)
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+            cn.Open()
+            For Each s As String In sql
+                Using cmd As New OleDbCommand(s, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Rows of a DB file as saved, read on a connection of its own.</summary>
+    Protected Shared Function Query(ByVal file As String, ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+            Using da As New OleDbDataAdapter(sql, cn)
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>Shows a composer in a window the size of the toolbox's composer panel.</summary>
+    Protected Shared Function Host(ByVal ctrl As Control) As Form
+        Dim f As New Form
+        f.Size = New Size(920, 620)
+        f.Controls.Add(ctrl)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Clicks a button as a user does, first opening the tabs it sits on.</summary>
+    Protected Shared Sub Click(ByVal parent As Control, ByVal name As String)
+        Dim b As Button = Find(Of Button)(parent, name)
+        ShowTabOf(b)
+        b.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Protected Shared Sub ShowTabOf(ByVal c As Control)
+        Dim p As Control = c
+        While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+            p = p.Parent
+        End While
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs answer on the next modal window (message box or dialog) as soon as it opens.</summary>
+    Protected Shared Sub WhenModalOpens(ByVal answer As Action(Of Form))
+        Dim known As New ArrayList(Application.OpenForms)
+        Dim t As New Timer
+        t.Interval = 50
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
+                                       t.Stop()
+                                       t.Dispose()
+                                       answer(f)
+                                       Exit Sub
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>Answers the next message box with the button of that result and keeps its text in Messages.</summary>
+    Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
+        WhenModalOpens(Sub(f)
+                           Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
+                           For Each b As Button In AllControls(f).OfType(Of Button)()
+                               If b.DialogResult = result Then
+                                   b.PerformClick()
+                                   Exit Sub
+                               End If
+                           Next
+                           f.DialogResult = result
+                       End Sub)
+    End Sub
+
+    Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child)
+            all.AddRange(AllControls(child))
+        Next
+        Return all
+    End Function
+End Class

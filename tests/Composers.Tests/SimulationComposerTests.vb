@@ -1,0 +1,60 @@
+' J48-J50: the simulation, stand initialization and run composers of 047, as the toolbox's composer panel shows them.
+Imports NUnit.Framework
+Imports SimulationComposer.SimulationComposer
+
+<TestFixture()> Public Class SimulationComposerTests
+    Inherits ProjectFixture
+
+    <Test()> Public Sub J49_StandInitializationIsComposedAndIndexed()
+        Dim stand As FrmStand = FrmStand.getInstance()
+        Host(stand)
+        Click(stand, "ButtonAddNew")
+        Dim rows As DataTable = Query(dbFile, "SELECT * FROM tblStandInitialization")
+        Assert.AreEqual(1, rows.Rows.Count)
+        Dim id As Integer = CInt(rows.Rows(0)("StandInitID"))
+        Assert.AreEqual(1, CInt(rows.Rows(0)("RunGrowthScenarioID")))
+        Assert.AreEqual(1, Query(archiveFile, "SELECT * FROM tblStandInitialization WHERE InputDBID = 1 AND InputStandInitializationID = " & id).Rows.Count)
+
+        Find(Of TextBox)(stand, "txtName").Text = "Spruce stands"
+        Click(stand, "ButtonSave")
+        Assert.AreEqual("Spruce stands", Query(dbFile, "SELECT Name FROM tblStandInitialization").Rows(0)(0))
+        Assert.AreEqual("Spruce stands", Query(archiveFile, "SELECT Name FROM tblStandInitialization WHERE InputStandInitializationID = " & id).Rows(0)(0))
+    End Sub
+
+    <Test()> Public Sub J50_RunIsComposedWithItsLength()
+        Dim run As FrmRun = FrmRun.getInstance()
+        Host(run)
+        Click(run, "ButtonAddNew")
+        Dim rows As DataTable = Query(dbFile, "SELECT * FROM tblRunTable")
+        Assert.AreEqual(1, rows.Rows.Count)
+        Dim id As Integer = CInt(rows.Rows(0)("RunID"))
+        Assert.AreEqual(1, CInt(rows.Rows(0)("RunDisturbanceScenarioID")))
+
+        Find(Of TextBox)(run, "txtName").Text = "Base run"
+        Find(Of NumericUpDown)(run, "nudRunLength").Value = 120
+        Click(run, "ButtonSave")
+        Assert.AreEqual("Base run", Query(dbFile, "SELECT Name FROM tblRunTable").Rows(0)(0))
+        Assert.AreEqual(120, CInt(Query(dbFile, "SELECT RunLength FROM tblRunTableDetails WHERE RunID = " & id).Rows(0)(0)))
+        Dim archived As DataTable = Query(archiveFile, "SELECT Name, Status FROM tblCBMRun WHERE InputDBID = 1 AND InputCBMRunID = " & id)
+        Assert.AreEqual("Base run", archived.Rows(0)("Name"))
+    End Sub
+
+    <Test()> Public Sub J48_SimulationJoinsAStandInitializationAndARun()
+        Host(FrmStand.getInstance())
+        Click(FrmStand.getInstance(), "ButtonAddNew")
+        Host(FrmRun.getInstance())
+        Click(FrmRun.getInstance(), "ButtonAddNew")
+        Dim sim As FrmSim = FrmSim.getInstance()
+        Host(sim)
+        Click(sim, "ButtonAddNew")
+        Dim rows As DataTable = Query(dbFile, "SELECT * FROM tblSimulation")
+        Assert.AreEqual(1, rows.Rows.Count)
+        Dim id As Integer = CInt(rows.Rows(0)("SimulationID"))
+        Dim archived As DataTable = Query(archiveFile, "SELECT s.Status, r.InputCBMRunID, t.InputStandInitializationID FROM (tblSimulation s INNER JOIN tblCBMRun r ON s.CBMRunID = r.CBMRunID) INNER JOIN tblStandInitialization t ON s.StandInitializationID = t.StandInitializationID WHERE s.InputDBID = 1 AND s.InputSimulationID = " & id)
+        Assert.AreEqual(1, archived.Rows.Count)
+        Assert.AreEqual(rows.Rows(0)("RunID"), archived.Rows(0)("InputCBMRunID"))
+        Assert.AreEqual(rows.Rows(0)("StandInitID"), archived.Rows(0)("InputStandInitializationID"))
+        Assert.AreEqual(ArchiveIndexDataset.Utilities.ScheduleStatus.QueuedForProcessing, CType(CInt(archived.Rows(0)("Status")), ArchiveIndexDataset.Utilities.ScheduleStatus))
+    End Sub
+
+End Class
