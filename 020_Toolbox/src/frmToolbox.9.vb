@@ -246,7 +246,9 @@ Partial Public Class frmToolbox
     End Sub
 
     Private Sub TRE_2ndPart(ByVal spuGrpTrID As Short)
-        LaunchDocument(dcTRE2ndPartMain, dcrTRE, New TRE.ucTREditor(spuGrpTrID), spuGrpTrID)
+        Dim editor As New TRE.ucTREditor(spuGrpTrID)
+        AddHandler editor.EventLaunchSerarchFormAgain, AddressOf mnuDETRE_Activate
+        LaunchDocument(dcTRE2ndPartMain, dcrTRE, editor, spuGrpTrID)
     End Sub
 
     Private Sub ResultsExplorer_2ndPart(ByVal graph As Control)
