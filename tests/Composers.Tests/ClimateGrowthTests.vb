@@ -1,0 +1,82 @@
+' J37, J54, J55: the climate and growth composers of 031 (run and SPU-group assumptions, the climate editor and the growth-curve assignment they open).
+Imports NUnit.Framework
+Imports AssumptionComposers
+
+<TestFixture()> Public Class ClimateGrowthTests
+    Inherits ProjectFixture
+
+    <Test()> Public Sub J55_RunAndSpuGroupClimateAssumptions()
+        Dim clm As FrmClimateAssumptionComposer = FrmClimateAssumptionComposer.getInstance()
+        Host(clm)
+        Click(clm, "btnAddSpuRc")
+        Find(Of TextBox)(clm, "txtSpuRcName").Text = "Warm SPUs"
+        Find(Of ComboBox)(clm, "cbSpuGrp").SelectedValue = CShort(1)
+        Click(clm, "btnSaveSpuRc")
+        Dim spuClm As DataTable = Query(dbFile, "SELECT SPUGroupClimateScenarioID, SPUGroupID FROM tblSPUGroupClimateScenario WHERE Name = 'Warm SPUs'")
+        Assert.AreEqual(1, CInt(spuClm.Rows(0)("SPUGroupID")))
+        Dim spuClmID As Integer = CInt(spuClm.Rows(0)(0))
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblClimateEffects WHERE SPUGroupClimateScenarioID = " & spuClmID).Rows.Count)
+
+        Click(clm, "btnAddRc")
+        Find(Of TextBox)(clm, "txtRcName").Text = "Warming"
+        Click(clm, "btnSaveRc")
+        Dim runClmID As Integer = CInt(Query(dbFile, "SELECT RunClimateScenarioID FROM tblRunClimateScenario WHERE Name = 'Warming'").Rows(0)(0))
+        Dim available As ListBox = Find(Of ListBox)(clm, "lstAvaSpuGrpClms")
+        ShowTabOf(available)
+        available.SelectedValue = spuClmID
+        Click(clm, "btnAddAva")
+        Dim lookup As DataTable = Query(dbFile, "SELECT SPUGroupClimateScenarioID, SPUID FROM tblRunClimateScenarioLookup WHERE RunClimateScenarioID = " & runClmID)
+        Assert.AreEqual(spuClmID, CInt(lookup.Rows(0)(0)))
+        Assert.AreEqual(1, CInt(lookup.Rows(0)(1)))
+
+        Dim opened As CeEvent = Nothing
+        AddHandler clm.launchCeEvent, Sub(sender As Object, e As CeEvent) opened = e
+        Dim groups As ListBox = Find(Of ListBox)(clm, "lstSpuGrpClms")
+        ShowTabOf(groups)
+        groups.SelectedValue = spuClmID
+        Click(clm, "btnEdtClm")
+        Assert.AreEqual(spuClmID, CInt(opened.sgsClimId))
+    End Sub
+
+    <Test()> Public Sub J54_RunAndSpuGroupGrowthAssumptions()
+        Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
+        Host(gc)
+        Click(gc, "btnAddSgs")
+        Find(Of TextBox)(gc, "txtSpuGcNameGcTab_2").Text = "Spruce SPUs"
+        Find(Of ComboBox)(gc, "cbSpuGrpGcTab_2").SelectedValue = CShort(1)
+        Click(gc, "btnSaveSgs")
+        Dim sgs As DataTable = Query(dbFile, "SELECT SPUGroupGrowthScenarioID, SPUGroupID FROM tblSPUGroupGrowthScenario WHERE Name = 'Spruce SPUs'")
+        Assert.AreEqual(1, CInt(sgs.Rows(0)("SPUGroupID")))
+        Dim sgsID As Integer = CInt(sgs.Rows(0)(0))
+
+        Click(gc, "btnAddRgc")
+        Find(Of TextBox)(gc, "txtRgsNameGcTab_1").Text = "Managed growth"
+        Click(gc, "btnSaveRgc")
+        Dim rgsID As Integer = CInt(Query(dbFile, "SELECT RunGrowthScenarioID FROM tblRunGrowthScenario WHERE Name = 'Managed growth'").Rows(0)(0))
+        Dim available As ListBox = Find(Of ListBox)(gc, "lstAvaSgs")
+        ShowTabOf(available)
+        available.SelectedValue = CShort(sgsID)
+        Click(gc, "btnAddAva")
+        Dim lookup As DataTable = Query(dbFile, "SELECT SPUGroupGrowthScenarioID, SPUID FROM tblRunGrowthScenarioLookup WHERE RunGrowthScenarioID = " & rgsID)
+        Assert.AreEqual(sgsID, CInt(lookup.Rows(0)(0)))
+        Assert.AreEqual(1, CInt(lookup.Rows(0)(1)))
+    End Sub
+
+    <Test()> Public Sub J37_AssignGrowthCurvesToClassifierSets()
+        Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
+        Host(gc)
+        Dim groups As ListBox = Find(Of ListBox)(gc, "lstSpuGa")
+        ShowTabOf(groups)
+        groups.SelectedValue = CShort(1)
+        WhenModalOpens(Sub(dialog)
+                           AnswerMessageBox(DialogResult.Yes)
+                           Find(Of Button)(dialog, "btnUseDefault").PerformClick()
+                           dialog.Close()
+                       End Sub)
+        Click(gc, "btnAssignGc")
+        Dim assoc As DataTable = Query(dbFile, "SELECT ClassifierSetID, GCID FROM tblGCAssociation WHERE SPUGroupGrowthScenarioID = 1 AND GCID > 0 ORDER BY GCID")
+        Assert.AreEqual(2, assoc.Rows.Count)
+        Assert.AreEqual(2, CInt(assoc.Rows(1)("ClassifierSetID")))
+        Assert.IsTrue(ucGCE.ucGcAss.commited)
+    End Sub
+End Class
