@@ -17,14 +17,15 @@ Public MustInherit Class ProjectFixture
         Dim options As [Global].Options = [Global].Options.getInstance("", True)
         dbDir = Path.Combine(Path.GetTempPath(), "ed2_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dbDir)
-        File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), Path.Combine(dbDir, "Project.mdb"))
+        Dim shipped As String = Path.Combine([Global].Options.StartupPath, Path.Combine("Admin", "DBs"))
+        File.Copy(Path.Combine(shipped, "InputDB_Template.mdb"), Path.Combine(dbDir, "Project.mdb"))
         savedInputDb = New String() {options.InputDbPath, options.InputDbFileName}
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         savedArchive = options.ArchiveIndexDbFileName
         savedArchivePath = options.ArchiveIndexDbPath
         archiveCopy = Path.Combine(dbDir, "Archive.mdb")
-        File.Copy(Path.Combine(options.ArchiveIndexDbPath, savedArchive), archiveCopy)
+        File.Copy(Path.Combine(shipped, "ArchiveIndex_Beta_Install.mdb"), archiveCopy)
         options.ArchiveIndexDbPath = dbDir
         options.ArchiveIndexDbFileName = "Archive.mdb"
         RefreshAll()
