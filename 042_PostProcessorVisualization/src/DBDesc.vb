@@ -7,13 +7,13 @@ Public Class DBDesc
     Public simName As String = ""
     Public Author As String = ""
     Public Description As String = ""
-    Public [Date] As Date
     Public ProjectName As String = ""
     Public ProjectPath As String = ""
     Public ProjectID As Integer
     Public ProjectDescription As String = ""
     Private _dbFilePath As String = ""
     Private _dbFileName As String = ""
+    Private _dateTicks As Long
 
     Public Sub New()
     End Sub
@@ -33,6 +33,16 @@ Public Class DBDesc
         _dbFilePath = resultsDBPath
         _dbFileName = resultsDBName
     End Sub
+
+    ' Kept as ticks: Mono's SoapFormatter cannot read a DateTime field back (Current_ResultsList_UnderAnalysis.xml).
+    Public Property [Date]() As Date
+        Get
+            Return New Date(_dateTicks)
+        End Get
+        Set(ByVal value As Date)
+            _dateTicks = value.Ticks
+        End Set
+    End Property
 
     Public Property DBFile() As FileInfo
         Get

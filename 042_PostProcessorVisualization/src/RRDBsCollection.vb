@@ -141,6 +141,8 @@ Imports System.Runtime.Serialization.Formatters.Soap
             Return htnew
         Catch ex As SerializationException
             Return Nothing
+        Catch ex As Xml.XmlException
+            Return Nothing
         Finally
             stream.Close()
         End Try

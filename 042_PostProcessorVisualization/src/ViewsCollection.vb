@@ -472,6 +472,12 @@ Public Class ViewsCollection
     ''' <remarks></remarks>
     <VBXC_Summary("Save ViewsCollection into the registry.")> _
     Friend Sub Save()
+        Dim stream As New MemoryStream
+        Dim formatter As New Formatters.Binary.BinaryFormatter
+        formatter.Serialize(stream, Me)
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey([Global].Options.getInstance("", True).GetViewsRegistryPath)
+        key.SetValue("Views", stream.ToArray())
+        key.Close()
     End Sub
 
     ''' <summary>

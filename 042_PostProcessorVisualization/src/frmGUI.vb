@@ -60,7 +60,7 @@ Public Class frmGUI
         ' SelectedIndexChanged and so runs SetDelim.
         cboDelimiter.Text = "Space"
         rdiExcelFile.Checked = True
-        _fileType = rdiTextFile.Text
+        _fileType = rdiExcelFile.Text
         chkColHeaders.Checked = True
         _colHeaders = True
     End Sub

@@ -18,9 +18,6 @@ Public Class frmViewManager
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentUICulture = StringUtilities.ci
         InitializeComponent()
-        Dim rrdbManager As ucRRDBofOptionsManager = ucRRDBofOptionsManager.GetInstance()
-        rrdbManager.Dock = DockStyle.Fill
-        pnlRRDB.Controls.Add(rrdbManager)
         LoadViews()
         refreshquerylist()
     End Sub
@@ -46,6 +43,12 @@ Public Class frmViewManager
     End Sub
 
     Public Sub refreshquerylist()
+        ' The current results DB link is one control that the view editor borrows too.
+        Dim rrdbManager As ucRRDBofOptionsManager = ucRRDBofOptionsManager.GetInstance()
+        If rrdbManager.Parent IsNot pnlRRDB Then
+            rrdbManager.Dock = DockStyle.Fill
+            pnlRRDB.Controls.Add(rrdbManager)
+        End If
         trvViews.BeginUpdate()
         trvViews.Nodes.Clear()
         TreeViewOperations.DrawTree(trvViews, ViewsCollection.GetInstance.Paths, 0, SEP)
