@@ -57,4 +57,35 @@ Imports SimulationComposer.SimulationComposer
         Assert.AreEqual(ArchiveIndexDataset.Utilities.ScheduleStatus.QueuedForProcessing, CType(CInt(archived.Rows(0)("Status")), ArchiveIndexDataset.Utilities.ScheduleStatus))
     End Sub
 
+
+    Private Shared Sub Choose(ByVal combo As ComboBox, ByVal text As String)
+        For Each item As Object In combo.Items
+            If item.ToString() = text Then combo.SelectedItem = item
+        Next
+        Application.DoEvents()
+    End Sub
+
+    <Test()> Public Sub J51_RunMergingOptionsAndCriteria()
+        Dim run As FrmRun = FrmRun.getInstance()
+        Host(run)
+        Click(run, "ButtonAddNew")
+        Dim id As Integer = CInt(Query(dbFile, "SELECT RunID FROM tblRunTable").Rows(0)(0))
+        WhenModalOpens(Sub(dialog)
+                           Click(dialog, "buttonNewAttributeAssumption")
+                           Choose(Find(Of ComboBox)(dialog, "comboBoxAttributeCategory"), "classifier")
+                           Choose(Find(Of ComboBox)(dialog, "comboBoxAttributeField"), "Species")
+                           Find(Of CheckBox)(dialog, "checkBoxBiasedMerging").Checked = False
+                           Find(Of TextBox)(dialog, "textBoxMaxMergeCandidates").Text = "50"
+                           Click(dialog, "buttonSave")
+                           dialog.Close()
+                       End Sub)
+        Click(run, "ButtonMerging")
+        Dim details As DataTable = Query(dbFile, "SELECT * FROM tblRunTableDetails WHERE RunID = " & id)
+        Assert.IsFalse(CBool(details.Rows(0)("BiasedSVOMerging")))
+        Assert.AreEqual(50, CInt(details.Rows(0)("MaxNumMergeCandidates")))
+        Dim attributes As DataTable = Query(dbFile, "SELECT CategoryID, FieldID FROM tblSVOMergingAttributeLookup WHERE MergingAttributeAssumptionID = " & CInt(details.Rows(0)("SVOMergingAttributeAssumptionID")))
+        Assert.AreEqual(1, attributes.Rows.Count)
+        Assert.AreEqual(3, CInt(attributes.Rows(0)("CategoryID")))
+        Assert.AreEqual(101, CInt(attributes.Rows(0)("FieldID")))
+    End Sub
 End Class
