@@ -10,10 +10,15 @@ Public MustInherit Class ProjectFixture
     Protected Const ProjectID As Integer = 1
     Protected Shared Messages As New List(Of String)
     Private Shared saved() As String
+    Private Shared toolboxOptions As [Global].Options
+    Private Shared ReadOnly currentOptions As Reflection.FieldInfo = GetType([Global].Options).GetField("_instance", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
 
     <SetUp()> Public Sub OpenProject()
         Dim options As [Global].Options = [Global].Options.getInstance("", True)
-        If saved Is Nothing Then saved = New String() {options.InputDbPath, options.InputDbFileName, options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
+        If saved Is Nothing Then
+            saved = New String() {options.InputDbPath, options.InputDbFileName, options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
+            toolboxOptions = options
+        End If
         dbDir = Path.Combine(Path.GetTempPath(), "comptest" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dbDir)
         dbFile = Path.Combine(dbDir, "Project.mdb")
@@ -42,6 +47,7 @@ Public MustInherit Class ProjectFixture
         GeneratedDataset.Utilities.RollbackTransaction()
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
         ArchiveIndexDataset.Utilities.EnsureConnectionIsClosed()
+        currentOptions.SetValue(Nothing, toolboxOptions)
         RefreshAll()
         Try
             Directory.Delete(dbDir, True)
