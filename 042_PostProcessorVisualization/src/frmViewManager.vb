@@ -235,6 +235,10 @@ Public Class frmViewManager
         SaveHandler(sender, e)
     End Sub
 
+    Private Sub mnuRRDBs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRRDBs.Click
+        ucRRDBofOptionsManager.GetInstance.ChangeCurrentRRDB()
+    End Sub
+
     Private Sub mnuClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuClose.Click
         RaiseEvent CloseRequest()
     End Sub
