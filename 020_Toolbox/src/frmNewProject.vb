@@ -37,9 +37,6 @@ Public Class frmNewProject
         If folderDialog.ShowDialog(Me) = DialogResult.OK Then txtLocation.Text = folderDialog.SelectedPath
     End Sub
 
-    ''' <summary>
-    ''' The project gets a folder of its own under the location: &lt;location&gt;\&lt;name&gt;\&lt;name&gt;.mdb.
-    ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim projectName As String = txtName.Text.Trim
         If projectName = "" OrElse txtLocation.Text.Trim = "" Then Exit Sub

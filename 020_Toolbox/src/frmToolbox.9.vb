@@ -94,9 +94,6 @@ Partial Public Class frmToolbox
         Return Nothing
     End Function
 
-    ''' <summary>
-    ''' The toolbar serves the editor hosted in dc (the visible one first); Nothing disables every button.
-    ''' </summary>
     Private Sub SetToolbarUser(ByVal dc As Control)
         If _toolbarUser IsNot Nothing Then RemoveHandler _toolbarUser.UpdateToolbarButtonsEnability, AddressOf UpdateToolbarButtons
         _toolbarUser = FindToolbarUser(dc, True)
@@ -123,9 +120,6 @@ Partial Public Class frmToolbox
         Next
     End Sub
 
-    ''' <summary>
-    ''' Focus or a click in a panel makes the editor it hosts the toolbar user.
-    ''' </summary>
     Private Sub CallSetToolbarUserFromSystemEventHandler(ByVal sender As Object, ByVal e As EventArgs) Handles _
             _frmClimateSearch.GotFocus, _frmDEESearch.GotFocus, _frmDMESearch.GotFocus, _frmDefaultDataEditor.GotFocus, _
             _frmGCESearch.GotFocus, _frmInventoryEditor.GotFocus, _frmTRESearch.GotFocus, dcTutorials.GotFocus, _
@@ -267,10 +261,6 @@ Partial Public Class frmToolbox
         dcAssumptionComposers.Close()
     End Sub
 
-    ''' <summary>
-    ''' A composer is about to edit an assumption of a processed simulation: the project's processed
-    ''' simulations are requeued and the project status is read again.
-    ''' </summary>
     Private Sub _ucAC_EventResetSimulation() Handles _ucAC.EventResetSimulation
         Dim projectId As Integer = Options.getInstance("", True).ProjectID
         Dim processed As New ArrayList
@@ -380,9 +370,6 @@ Partial Public Class frmToolbox
         lvTaskList.Items.Add(New ListViewItem(New String() {type, msg, toolName.ToString(), CStr(CInt(toolName))}))
     End Sub
 
-    ''' <summary>
-    ''' Opens the editor or composer that fixes the chosen task.
-    ''' </summary>
     Private Sub lvTaskList_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lvTaskList.DoubleClick
         If lvTaskList.SelectedItems.Count = 0 Then Exit Sub
         Dim tool As QCLibrary.QCConstHelper.CBMTools = CType(CInt(lvTaskList.SelectedItems(0).SubItems(colLaunchToolID.Index).Text), QCLibrary.QCConstHelper.CBMTools)

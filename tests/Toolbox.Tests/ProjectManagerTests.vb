@@ -18,7 +18,6 @@ Public Class ProjectManagerTests
         _tb.Dispose()
     End Sub
 
-    ''' <summary>Opens the window on db, optionally closes the project again, then shows the Project Manager.</summary>
     Private Function StartWith(ByVal db As String, Optional ByVal closeProject As Boolean = False) As frmProjectManager
         _tb = New frmToolbox(db)
         _tb.Show()

@@ -35,7 +35,6 @@ Public Class TestBed
         End Try
     End Sub
 
-    ''' <summary>A new input DB (copy of the template) in a folder of its own; returns its path.</summary>
     Public Shared Function NewInputDb(ByVal name As String) As String
         Dim folder As String = Path.Combine(Work, name & "_" & Guid.NewGuid().ToString("N").Substring(0, 6))
         Directory.CreateDirectory(folder)
@@ -57,7 +56,6 @@ Public Class TestBed
         Throw New MissingMemberException(owner.GetType().Name, name)
     End Function
 
-    ''' <summary>Clicks a menu item or toolbar button of the window, as the user does.</summary>
     Public Shared Sub Click(ByVal owner As Object, ByVal itemName As String)
         Dim item As Object = Member(owner, itemName)
         CType(Member(item, "Strip"), ToolStripItem).PerformClick()
@@ -67,7 +65,6 @@ Public Class TestBed
         Return CType(parent.Controls.Find(name, True)(0), T)
     End Function
 
-    ''' <summary>While alive, hands each form that opens (modal dialogs included) to the answer, once.</summary>
     Public Class DialogDriver
         Implements IDisposable
         Private ReadOnly _timer As New Timer With {.Interval = 200}
@@ -99,7 +96,6 @@ Public Class TestBed
 End Class
 
 Public Module InputRows
-    ''' <summary>Inserts one row into a table of an input DB; the values go in as parameters.</summary>
     Public Sub Insert(ByVal db As String, ByVal table As String, ByVal columns() As String, ParamArray ByVal values() As Object)
         Using cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db)
             cn.Open()
