@@ -45,7 +45,7 @@ Namespace [Global]
                     nd.RemoveChild(nd.LastChild)
                 End While
                 For Each row As DataRow In ReadInputTable(AssumptionTables(i, 1)).Rows
-                    addAsummptionValue(AssumptionTables(i, 0), CInt(row(0)), RowName(row))
+                    addAsummptionValue(AssumptionTables(i, 0), RowID(row), RowName(row))
                 Next
             Next
             Dim inv As XmlNode = Section("InventoryDefinitions")
@@ -64,12 +64,12 @@ Namespace [Global]
             stands.RemoveAll()
             runs.RemoveAll()
             For Each row As DataRow In ReadInputTable(DBName.TBL_STAND_INPUT).Rows
-                AddEntries(stands, "Stand", CInt(row(0)), RowName(row), StandEntries)
+                AddEntries(stands, "Stand", RowID(row), RowName(row), StandEntries)
             Next
             Dim runEntries As New List(Of String)(StandEntries)
             runEntries.Insert(0, XmlUtil.DISTURBANCE)
             For Each row As DataRow In ReadInputTable(DBName.TBL_RUN_INPUT).Rows
-                AddEntries(runs, "Run", CInt(row(0)), RowName(row), runEntries.ToArray)
+                AddEntries(runs, "Run", RowID(row), RowName(row), runEntries.ToArray)
             Next
             For Each row As DataRow In ReadInputTable(DBName.TBL_SIMULATION_INPUT).Rows
                 Dim sim As XmlNode = sims.AppendChild(_doc.CreateElement("Simulation_Assumption"))
@@ -119,6 +119,11 @@ Namespace [Global]
             Return nd
         End Function
 
+        Private Shared Function RowID(ByVal row As DataRow) As Integer
+            If row.Table.PrimaryKey.Length > 0 Then Return CInt(row(row.Table.PrimaryKey(0)))
+            Return CInt(row(0))
+        End Function
+
         Private Shared Function RowName(ByVal row As DataRow) As String
             If row.Table.Columns.Contains("Name") Then Return Convert.ToString(row("Name"))
             Return Convert.ToString(row(1))
@@ -132,6 +137,7 @@ Namespace [Global]
             Try
                 Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db)
                     Dim da As New OleDbDataAdapter("SELECT * FROM " & table, cn)
+                    da.MissingSchemaAction = MissingSchemaAction.AddWithKey
                     da.Fill(dt)
                 End Using
             Catch ex As Exception

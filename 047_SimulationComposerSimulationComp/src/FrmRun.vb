@@ -135,15 +135,20 @@ Public Class FrmRun
             RaiseEvent EventResetSimulation()
         End If
         Dim row As DataRow = GeneratedDataset.RunTableForm.Table.FindByRunID(RunID)
-        If txtName.Text <> "" Then row("Name") = txtName.Text
-        row("Description") = txtDes.Text
+        Dim values As New Dictionary(Of String, Object)
+        If txtName.Text <> "" Then values("Name") = txtName.Text
+        values("Description") = txtDes.Text
         For Each cb As ComboBox In scenarioCombos
-            If cb.SelectedValue IsNot Nothing Then row(cb.ValueMember) = cb.SelectedValue
+            If cb.SelectedValue IsNot Nothing Then values(cb.ValueMember) = cb.SelectedValue
+        Next
+        Dim runLength As Integer = CInt(nudRunLength.Value)
+        For Each value As KeyValuePair(Of String, Object) In values
+            row(value.Key) = value.Value
         Next
         GeneratedDataset.RunTableForm.GetInstance.UpdateDataSet()
         Dim details As DataRow = GeneratedDataset.RunTableDetailsForm.Table.FindByRunID(RunID)
         If details IsNot Nothing Then
-            details("RunLength") = CInt(nudRunLength.Value)
+            details("RunLength") = runLength
             GeneratedDataset.RunTableDetailsForm.GetInstance.UpdateDataSet()
         End If
         If aiRow IsNot Nothing Then

@@ -122,10 +122,11 @@ Public Class FrmSim
         Dim runID As Integer = If(cbRun.SelectedValue Is Nothing, row("RunID"), cbRun.SelectedValue)
         Dim years As Integer = CInt(nudYearsInTimestep.Value)
         Dim nam As String = If(txtName.Text = "", row("Name").ToString, txtName.Text)
-        If GeneratedDataset.SimulationAssumptionForm.UpdateRow(SimulationID, nam, txtDes.Text, standInitID, runID, row("ResultsDBName").ToString, _
+        Dim des As String = txtDes.Text
+        If GeneratedDataset.SimulationAssumptionForm.UpdateRow(SimulationID, nam, des, standInitID, runID, row("ResultsDBName").ToString, _
                 row("ResultsDBPath").ToString, CInt(row("RulesVersionID")), years, True, True) AndAlso aiRow IsNot Nothing Then
             aiRow("Name") = nam
-            aiRow("Description") = txtDes.Text
+            aiRow("Description") = des
             aiRow("StandInitializationID") = archiveID(archiveRow(ArchiveIndexDataset.StandInitController.Table, "InputStandInitializationID", standInitID), "StandInitializationID")
             aiRow("CBMRunID") = archiveID(archiveRow(ArchiveIndexDataset.CbmRunController.Table, "InputCBMRunID", runID), "CBMRunID")
             aiRow("YearsInTimestep") = years
