@@ -275,6 +275,49 @@ CREATE TABLE tblSVLBySpeciesType (
   [TotalBiomassCarbon] SINGLE,
   PRIMARY KEY ([SVOID], [StandInitID], [SpeciesTypeID])
 );
+CREATE TABLE tblSVOMergingAttributeAssumption (
+  [SVOMergingAttributeAssumptionID] INTEGER NOT NULL,
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([SVOMergingAttributeAssumptionID])
+);
+CREATE TABLE tblSVOMergingAttributeLookup (
+  [MergingAttributeAssumptionID] INTEGER NOT NULL,
+  [MergingAttributeLookupID] INTEGER NOT NULL,
+  [CategoryID] INTEGER,
+  [SubCategoryID] INTEGER,
+  [FieldID] INTEGER,
+  PRIMARY KEY ([MergingAttributeAssumptionID], [MergingAttributeLookupID])
+);
+CREATE TABLE tblSVOMergingCategories (
+  [CategoryID] INTEGER NOT NULL,
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([CategoryID])
+);
+CREATE TABLE tblSVOMergingFields (
+  [FieldID] INTEGER NOT NULL,
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([FieldID])
+);
+CREATE TABLE tblSVOMergingSubCategories (
+  [SubCategoryID] INTEGER NOT NULL,
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([SubCategoryID])
+);
+CREATE TABLE tblSVOMergingToleranceAssumption (
+  [SVOMergingToleranceAssumptionID] INTEGER NOT NULL,
+  [Name] VARCHAR(255) COLLATE NOCASE,
+  PRIMARY KEY ([SVOMergingToleranceAssumptionID])
+);
+CREATE TABLE tblSVOMergingToleranceLookup (
+  [MergingToleranceAssumptionID] INTEGER NOT NULL,
+  [MergingToleranceLookupID] INTEGER NOT NULL,
+  [CategoryID] INTEGER,
+  [SubCategoryID] INTEGER,
+  [FieldID] INTEGER,
+  [MinimumTolerance] SINGLE,
+  [MaximumTolerance] SINGLE,
+  PRIMARY KEY ([MergingToleranceAssumptionID], [MergingToleranceLookupID])
+);
 CREATE TABLE tblSimulation (
   [Description] VARCHAR(255) COLLATE NOCASE,
   [Name] VARCHAR(255) COLLATE NOCASE,
@@ -481,3 +524,18 @@ CREATE VIEW qryGCForRetrievers AS SELECT tblGCSpecies.GCID AS GCID, tblGCSpecies
 INSERT INTO MSysJetQueries (Name, SQL) VALUES ('qryCSet_CrossTab', 'TRANSFORM First(tblClassifierValues.Name) AS FirstOfName SELECT tblClassifierSetValues.ClassifierSetID AS ClassifierSetIDCroseTab FROM tblClassifierSetValues INNER JOIN tblClassifierValues ON (tblClassifierSetValues.ClassifierID = tblClassifierValues.ClassifierID) AND (tblClassifierSetValues.ClassifierValueID = tblClassifierValues.ClassifierValueID) GROUP BY tblClassifierSetValues.ClassifierSetID PIVOT tblClassifierSetValues.ClassifierID');
 INSERT INTO tblSpeciesType (CanFI_Code, DefaultSpeciesTypeID, ForestTypeID, GenusID, Softwood, SpeciesTypeID, SpeciesTypeName) VALUES (0, 0, 1, 0, 1, 1, 'Softwood');
 INSERT INTO tblSpeciesType (CanFI_Code, DefaultSpeciesTypeID, ForestTypeID, GenusID, Softwood, SpeciesTypeID, SpeciesTypeName) VALUES (0, 0, 2, 0, 0, 2, 'Hardwood');
+INSERT INTO tblSVOMergingCategories (CategoryID, Name) VALUES (0, 'unknown');
+INSERT INTO tblSVOMergingCategories (CategoryID, Name) VALUES (1, 'species');
+INSERT INTO tblSVOMergingCategories (CategoryID, Name) VALUES (2, 'pool');
+INSERT INTO tblSVOMergingCategories (CategoryID, Name) VALUES (3, 'classifier');
+INSERT INTO tblSVOMergingSubCategories (SubCategoryID, Name) VALUES (0, 'unknown');
+INSERT INTO tblSVOMergingSubCategories (SubCategoryID, Name) VALUES (1, 'softwood');
+INSERT INTO tblSVOMergingSubCategories (SubCategoryID, Name) VALUES (2, 'hardwood');
+INSERT INTO tblSVOMergingSubCategories (SubCategoryID, Name) VALUES (3, 'all');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (0, 'unknown');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (1, 'growthCurve');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (2, 'speciesType');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (20, 'totalBiomass');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (40, 'age');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (41, 'area');
+INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (42, 'lastDisturbanceType');
