@@ -6,6 +6,7 @@ Imports NUnit.Framework
 Public MustInherit Class ProjectDbFixture
     Protected dbDir As String
     Protected dbFile As String
+    Private savedDbPath, savedDbFileName As String
 
     <SetUp()> Public Sub CopyTemplate()
         Dim options As Global.Options = Global.Options.getInstance("", True)
@@ -40,6 +41,8 @@ Public MustInherit Class ProjectDbFixture
                 "INSERT INTO tblDisturbanceEvents (DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepFinish, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR) VALUES (1, 1, 50, 1, 1, -1, 1, 3, 1, 0, 0, 1, -1, -1, 0)",
                 "INSERT INTO tblDisturbanceEvents (DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepFinish, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR) VALUES (2, 1, 70, 3, 3, -1, 1, 3, 1, 0, 0, 1, -1, -1, 0)",
                 "INSERT INTO tblDisturbanceEvents (DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepFinish, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR) VALUES (3, 2, 30, 2, 2, -1, 1, 1, 1, 0, 0, 2, -1, -1, 0)")
+        savedDbPath = options.InputDbPath
+        savedDbFileName = options.InputDbFileName
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         GeneratedDataset.RefreshAll.DoRefreshAll()
@@ -50,6 +53,9 @@ Public MustInherit Class ProjectDbFixture
             f.Dispose()
         Next
         GeneratedDataset.Utilities.RollbackTransaction()
+        Dim options As Global.Options = Global.Options.getInstance("", True)
+        options.InputDbPath = savedDbPath
+        options.InputDbFileName = savedDbFileName
         GeneratedDataset.RefreshAll.DoRefreshAll()
         Directory.Delete(dbDir, True)
     End Sub
