@@ -407,3 +407,4 @@ CREATE TABLE tblRunBiomassTurnoverScenarioLookup (
 CREATE VIEW qryGCClassifierName AS SELECT tblClassifierSetValues.ClassifierID, tblGCAssociation.GCID, tblClassifierValues.Name, tblGCAssociation.SPUGroupGrowthScenarioID FROM (tblGCAssociation INNER JOIN tblClassifierSetValues ON tblGCAssociation.ClassifierSetID = tblClassifierSetValues.ClassifierSetID) INNER JOIN tblClassifierValues ON (tblClassifierSetValues.ClassifierID = tblClassifierValues.ClassifierID) AND (tblClassifierSetValues.ClassifierValueID = tblClassifierValues.ClassifierValueID) ORDER BY tblGCAssociation.GCID, tblClassifierSetValues.ClassifierID;
 INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (-1, 1, '?');
 INSERT INTO tblGC (ClassifierSetID, DefaultSPUGroup, GCID, Managed, MaxAge, Name) VALUES (-1, 1, -1, 0, 0, 'Empty growth curve');
+INSERT INTO tblDMStructure (DMStructureID, NoOfCols, NoOfRows) VALUES (2, 29, 25);

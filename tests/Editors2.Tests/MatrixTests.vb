@@ -11,10 +11,6 @@ Public Class MatrixTests
 
     <SetUp>
     Public Sub AddMatrix()
-        If DMStructureForm.Table.FindByDMStructureID(2) Is Nothing Then
-            DMStructureForm.Table.AddtblDMStructureRow(2, 29, 25)
-            DMStructureForm.GetInstance.UpdateDataSet()
-        End If
         Dim harvest As Short, group As Short, scenario As Integer, other As Short
         DisturbanceTypeForm.AddRow(fire, "Fire", True, "fire", 1, True, False, 0, False, True, True)
         DisturbanceTypeForm.AddRow(harvest, "Harvest", True, "harvest", 2, True, False, 0, False, True, True)
