@@ -1,0 +1,11 @@
+INSERT INTO tblRunID VALUES (1);
+INSERT INTO tblUserDefdClasses VALUES (1, 'Leading Species'), (2, 'Site');
+INSERT INTO tblUserDefdSubclasses VALUES (1, 1, 'Softwood'), (1, 2, 'Hardwood'), (2, 1, 'Good'), (2, 2, 'Poor');
+INSERT INTO tblUserDefdClassSets VALUES (1, 'Softwood,Good'), (2, 'Hardwood,Poor');
+INSERT INTO tblUserDefdClassSetValues VALUES (1,1,1),(1,2,1),(2,1,2),(2,2,2);
+INSERT INTO tblDisturbanceType VALUES (0, 'Annual processes'), (1, 'Wildfire'), (2, 'Clearcut harvesting');
+INSERT INTO tblAgeIndicators VALUES (1,0,1,3,0,100,0,0),(2,0,1,5,0,50,0,0),(1,1,1,3,0,100,0,0),(2,1,1,5,0,50,0,0),(1,2,1,4,0,100,0,0),(2,2,1,6,0,50,0,0);
+INSERT INTO tblPoolIndicators VALUES (1,0,1,0, 10,1,2,3,1, 0,0,0,0,0, 1,1,1,1,5,20,30,1,1,0,0),(2,0,1,0, 0,0,0,0,0, 5,1,1,2,1, 1,1,1,1,3,10,15,0,0,1,1),(1,1,1,0, 12,1,2,3,1, 0,0,0,0,0, 1,1,1,1,5,20,30,1,1,0,0),(2,1,1,0, 0,0,0,0,0, 6,1,1,2,1, 1,1,1,1,3,10,15,0,0,1,1),(1,2,1,0, 14,1,2,3,1, 0,0,0,0,0, 1,1,1,1,5,20,31,1,1,0,0),(2,2,1,0, 0,0,0,0,0, 7,1,1,2,1, 1,1,1,1,3,10,16,0,0,1,1);
+INSERT INTO tblFluxIndicators VALUES (1,0,1,1,0, 1,0.1,0.01, 0,0,0, 2,1,0.5, 0.3, 4,2),(1,1,1,2,0, 5,0.5,0.1, 0,0,0, -3,-1,2, 1, 0,0),(2,0,1,1,0, 1,0.1,0.01, 0,0,0, 2,1,0.5, 0.3, 4,2),(2,2,1,2,0, 0.5,0,0, 3,1,0.5, -4,-1,1, 0.8, 0,0);
+INSERT INTO tblDistIndicators VALUES (1,1,1,2,0,10,0),(1,2,2,2,0,20,5);
+INSERT INTO tblDistNotRealized VALUES (2,1,1,1,3);
