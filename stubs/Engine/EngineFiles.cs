@@ -96,6 +96,14 @@ namespace EngineStandIn
 
 		public bool Has(int gcid) { return curves.ContainsKey(gcid); }
 
+		/// <summary>Adds a point to a curve row (0 softwood, 1 hardwood), in age order.</summary>
+		public void Add(int gcid, int row, double age, double volume)
+		{
+			if (!curves.ContainsKey(gcid)) curves[gcid] = new List<List<double[]>>();
+			while (curves[gcid].Count <= row) curves[gcid].Add(new List<double[]>());
+			curves[gcid][row].Add(new double[] { age, volume });
+		}
+
 		/// <summary>Volume (m3/ha) of the row's curve at an age, linear between points, flat after the last.</summary>
 		public double Volume(int gcid, int row, double age)
 		{
@@ -153,6 +161,26 @@ namespace EngineStandIn
 		public double[] Pools = new double[14];
 		public string[] Classifiers = new string[0];
 		public string[] Kyoto = { "0", "0", "0", "0", "0", "0" };
+
+		/// <summary>A stand as stand initialization makes it from an inventory record: both species rows grown on the curve to the record's age.</summary>
+		public static Stand FromInventory(int spu, double area, int age, int gcid, int lastDisturbance, string[] classifiers, GrowthCurves curves)
+		{
+			Stand s = new Stand();
+			s.SPUID = spu;
+			s.Area = area;
+			s.Age = age;
+			s.YearsSinceLastDist = age;
+			s.CreationDisturbance = lastDisturbance;
+			s.Classifiers = classifiers;
+			for (int r = 0; r < 2; r++)
+			{
+				s.GCID[r] = gcid;
+				s.YearsInState[r] = age;
+				s.Bio[r] = Biomass.FromVolume(curves.Volume(gcid, r, age));
+			}
+			s.InitializeDeadOrganicMatter();
+			return s;
+		}
 
 		/// <summary>Dead organic matter of a stand grown to its age: a share of its biomass, more with age.</summary>
 		public void InitializeDeadOrganicMatter()

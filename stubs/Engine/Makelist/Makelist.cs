@@ -53,23 +53,10 @@ namespace EngineStandIn
 		{
 			int lead = spatial ? 6 : 5;
 			int n = f.Length;
-			Stand s = new Stand();
+			string[] classifiers = new string[n - lead - 8];
+			Array.Copy(f, lead, classifiers, 0, classifiers.Length);
+			Stand s = Stand.FromInventory(Num.I(f[lead - 5]), Num.D(f[n - 6]), Num.I(f[n - 5]), Num.I(f[lead - 2]), Num.I(f[n - 7]), classifiers, curves);
 			s.Polygon = spatial ? f[0] : "0";
-			s.SPUID = Num.I(f[lead - 5]);
-			int gcid = Num.I(f[lead - 2]);
-			s.Classifiers = new string[n - lead - 8];
-			Array.Copy(f, lead, s.Classifiers, 0, s.Classifiers.Length);
-			s.CreationDisturbance = Num.I(f[n - 7]);
-			s.Area = Num.D(f[n - 6]);
-			s.Age = Num.I(f[n - 5]);
-			s.YearsSinceLastDist = s.Age;
-			for (int r = 0; r < 2; r++)
-			{
-				s.GCID[r] = gcid;
-				s.YearsInState[r] = s.Age;
-				s.Bio[r] = Biomass.FromVolume(curves.Volume(gcid, r, s.Age));
-			}
-			s.InitializeDeadOrganicMatter();
 			return s;
 		}
 	}
