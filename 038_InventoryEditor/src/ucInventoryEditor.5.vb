@@ -277,7 +277,7 @@ Partial Public Class ucInventoryEditor
 
     End Function
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.AssignDOMPoolValues(Me.htDefaultPreTypeLookUp)
     End Sub
 

@@ -100,6 +100,7 @@ Partial Public Class ucInventoryEditor
     Friend WithEvents btnCancelAll As System.Windows.Forms.Button
     Friend WithEvents btnCancelCurrentRow As System.Windows.Forms.Button
     Friend WithEvents DataGridInventory As System.Windows.Forms.DataGrid
+    Friend WithEvents Button1 As System.Windows.Forms.Button
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -116,6 +117,7 @@ Partial Public Class ucInventoryEditor
         Me.btnLoad = New System.Windows.Forms.Button
         Me.btnCancelAll = New System.Windows.Forms.Button
         Me.btnCancelCurrentRow = New System.Windows.Forms.Button
+        Me.Button1 = New System.Windows.Forms.Button
         CType(Me.DataGridInventory, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
@@ -181,6 +183,7 @@ Partial Public Class ucInventoryEditor
         Me.GroupBox2.Controls.Add(Me.btnLoad)
         Me.GroupBox2.Controls.Add(Me.btnCancelAll)
         Me.GroupBox2.Controls.Add(Me.btnCancelCurrentRow)
+        Me.GroupBox2.Controls.Add(Me.Button1)
         Me.GroupBox2.Font = Nothing
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.TabStop = False
@@ -215,6 +218,8 @@ Partial Public Class ucInventoryEditor
         resources.ApplyResources(Me.btnCancelCurrentRow, "btnCancelCurrentRow")
         Me.btnCancelCurrentRow.BackgroundImage = Nothing
         Me.btnCancelCurrentRow.Name = "btnCancelCurrentRow"
+        resources.ApplyResources(Me.Button1, "Button1")
+        Me.Button1.Name = "Button1"
         '
         'ucInventoryEditor
         '

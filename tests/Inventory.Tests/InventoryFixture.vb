@@ -29,8 +29,8 @@ Public MustInherit Class InventoryFixture
                 "INSERT INTO tblSPU (SPUID, AdminBoundaryID, EcoBoundaryID, DefaultSPUID, MapsheetID) VALUES (1, 1, 1, 1, -1)",
                 "INSERT INTO tblSPUGroup (SPUGroupID, Description) VALUES (1, 'SPU group 1')",
                 "INSERT INTO tblSPUGroupLookup (SPUGroupID, SPUID) VALUES (1, 1)",
-                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (1, 1, 1, 30, 100, 0)",
-                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (2, 1, 1, 60, 50, 0)")
+                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass, PolygonID) VALUES (1, 1, 1, 30, 100, 0, 1)",
+                "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass, PolygonID) VALUES (2, 1, 1, 60, 50, 0, 1)")
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         savedArchive = New String() {options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
@@ -127,17 +127,20 @@ Public MustInherit Class InventoryFixture
     End Sub
 
     Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
-        WhenModalOpens(Sub(f)
-                           Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                           Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
-                           For Each b As Button In AllControls(f).OfType(Of Button)()
-                               If b.DialogResult = result Then
-                                   b.PerformClick()
-                                   Exit Sub
-                               End If
-                           Next
-                           f.DialogResult = result
-                       End Sub)
+        WhenModalOpens(Sub(f) Answer(f, result))
+    End Sub
+
+    ''' <summary>Answers an open message box as the user does, noting its text in Messages.</summary>
+    Protected Shared Sub Answer(ByVal f As Form, ByVal result As DialogResult)
+        Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
+        For Each b As Button In AllControls(f).OfType(Of Button)()
+            If b.DialogResult = result OrElse b.Text.Replace("&", "") = result.ToString() Then
+                b.PerformClick()
+                Exit Sub
+            End If
+        Next
+        f.DialogResult = result
     End Sub
 
     Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
