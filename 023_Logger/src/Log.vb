@@ -339,6 +339,8 @@ Public Module EnumModule
         WarningGreen = Warning
     End Enum
 
+    Public Const DEETool As LogIcons = LogIcons.Error
+
 End Module
 
 Public Class LogItem

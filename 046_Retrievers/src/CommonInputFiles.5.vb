@@ -276,7 +276,7 @@ Partial Public Class CommonInputFiles
         Col = Mat.GetUpperBound(1)
     End Sub
 
-    Private Sub CreateReclass(ByVal runDisturbanceScenarioID As Integer)
+    Private Overloads Sub CreateReclass(ByVal runDisturbanceScenarioID As Integer)
         Dim AvailableSPUs As New ArrayList
         Dim ReclassLst As String
         Dim TitleLine As String

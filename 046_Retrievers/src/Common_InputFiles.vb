@@ -151,7 +151,7 @@ Partial Public Class CommonInputFiles
         dumper.Dump()
     End Sub
 
-    Private Sub CreateDisturbList(ByVal runDisturbanceScenarioID As Integer)
+    Private Overloads Sub CreateDisturbList(ByVal runDisturbanceScenarioID As Integer)
         Dim distListLoader As DisturbListLoader
         Try
             distListLoader = New DisturbListLoader(SPUs, runDisturbanceScenarioID, _db, _workingDirectory)

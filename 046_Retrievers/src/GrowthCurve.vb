@@ -34,7 +34,7 @@ Public Class GrowthCurve
                 ' The tables are loaded before any attribute, classifier-set or species lookup
                 ' below runs.
                 Me.InitializeGCTables()
-                Me.row = Me._GCR.get_GCAttributes(Me._gcid)
+                Me.row = Me._GCR.GCAttributes(Me._gcid)
                 ' Attribute columns are read by position: 1 name, 2 max age, 3 managed flag, 4
                 ' classifier set id, 5 default SPU group. Reordering the query's columns would
                 ' remap these fields without an error.
@@ -45,7 +45,7 @@ Public Class GrowthCurve
                 Me._classifierSetID = CInt(row.Item(4))
                 ' The classifier set name is fetched by curve id rather than read from the
                 ' attribute row.
-                Me._classifierSetName = Me._GCR.get_GCClassifierSetNames(Me._gcid)
+                Me._classifierSetName = Me._GCR.GCClassifierSetNames(Me._gcid)
                 Me.AddGCSpecies()
                 Me.AddGCStaticTRs()
             End If
@@ -89,7 +89,7 @@ Public Class GrowthCurve
                 ReDim Preserve Me._gcSpecies(cnt)
                 ' Array position follows the enumeration order of GCSpeciesIDLookup, and that
                 ' position is the index GCSpecies(i) expects.
-                Me._gcSpecies(cnt) = New GrowthCurveSpecies(Me._GCR.get_GCSpeciesAttributes(CInt(spid)))
+                Me._gcSpecies(cnt) = New GrowthCurveSpecies(Me._GCR.GCSpeciesAttributes(CInt(spid)))
                 cnt = cnt + 1
             Next
             If cnt > 0 Then
@@ -242,7 +242,7 @@ Public Class GrowthCurve
     Public ReadOnly Property SpeciesName(ByVal SpeciesTypeID As Integer) As String
         Get
             Try
-                Return Me._GCR.get_SpeciesTypeNames(SpeciesTypeID)
+                Return Me._GCR.SpeciesTypeNames(SpeciesTypeID)
 
             Catch ex As Exception
                 Trace.WriteLine("Error in the Property SpeciesName of the growth curve object! ")
@@ -257,7 +257,7 @@ Public Class GrowthCurve
     Public ReadOnly Property MerchantabilityName(ByVal MerchantabilityID As Integer) As String
         Get
             Try
-                Return Me._GCR.get_MerchNames(MerchantabilityID)
+                Return Me._GCR.MerchNames(MerchantabilityID)
             Catch ex As Exception
                 Trace.WriteLine("Error in the Property MerchantabilityName of the growth curve object! ")
                 Throw ex

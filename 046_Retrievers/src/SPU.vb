@@ -44,7 +44,7 @@ Public Class SPU
     ''' <summary>
     ''' For a type with no entry the lookup returns Nothing, which reads as 0 here.
     ''' </summary>
-    Default Public ReadOnly Property GetDisturbanceGroup(ByVal DisturbanceType As Integer) As Integer
+    Default Public ReadOnly Property Item(ByVal DisturbanceType As Integer) As Integer
         Get
             Return _DistGroups(DisturbanceType)
         End Get
