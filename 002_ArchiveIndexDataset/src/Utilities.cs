@@ -310,7 +310,7 @@ namespace ArchiveIndexDataset
 
             // Compared with the full path built from the options, so a change to the options file
             // switches databases on the next check.
-            if(connection.DataSource != GlobalArchiveIndexDbDataSource)
+            if(connection.DataSource != Path.Combine(Path.GetDirectoryName(GlobalArchiveIndexDbDataSource), Path.GetFileName(GlobalArchiveIndexDbDataSource)))
             {
                 connectionChanged = true;
                 ConnectToGlobalArchiveIndexDb(connection);

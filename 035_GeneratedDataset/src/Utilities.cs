@@ -241,7 +241,7 @@ namespace GeneratedDataset
 			bool requiresReload = false;
 
 			// connection points to a new database and the globalInputDbConnection is used for global input data
-			if (connection.DataSource != GlobalInputDbDataSource)
+			if (connection.DataSource != Path.Combine(Path.GetDirectoryName(GlobalInputDbDataSource), Path.GetFileName(GlobalInputDbDataSource)))
 			{
 				requiresReload = true;
 				CommitTransaction();
