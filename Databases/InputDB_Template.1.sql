@@ -408,3 +408,7 @@ CREATE VIEW qryGCClassifierName AS SELECT tblClassifierSetValues.ClassifierID, t
 INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (-1, 1, '?');
 INSERT INTO tblGC (ClassifierSetID, DefaultSPUGroup, GCID, Managed, MaxAge, Name) VALUES (-1, 1, -1, 0, 0, 'Empty growth curve');
 INSERT INTO tblDMStructure (DMStructureID, NoOfCols, NoOfRows) VALUES (2, 29, 25);
+CREATE TRIGGER trgAgeClassDelete AFTER DELETE ON tblAgeClass BEGIN DELETE FROM tblAgeClassLookup WHERE AgeClassID = OLD.AgeClassID; END;
+CREATE TRIGGER trgClassifiersDelete AFTER DELETE ON tblClassifiers BEGIN DELETE FROM tblClassifierValues WHERE ClassifierID = OLD.ClassifierID; END;
+CREATE TRIGGER trgInventoryGroupDelete AFTER DELETE ON tblInventoryGroup BEGIN DELETE FROM tblInventoryGroupLookup WHERE InventoryGroupID = OLD.InventoryGroupID; END;
+CREATE TRIGGER trgGCGroupDelete AFTER DELETE ON tblGCGroup BEGIN DELETE FROM tblGCGroupLookup WHERE GCGroupID = OLD.GCGroupID; END;

@@ -32,6 +32,12 @@ Imports InventoryDefinitions
         north.EndEdit()
         Click(editor, "btnSave")
         Assert.AreEqual("Northeast", Query("SELECT Name FROM tblClassifierValues WHERE ClassifierID = 3 AND ClassifierValueID = 101").Rows(0)(0))
+
+        Find(Of ListBox)(editor, "lstClassifier").SelectedValue = CShort(3)
+        AnswerMessageBox(DialogResult.Yes)
+        Click(editor, "btnDelete")
+        Assert.AreEqual(0, Query("SELECT * FROM tblClassifiers WHERE ClassifierID = 3").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblClassifierValues WHERE ClassifierID = 3").Rows.Count)
     End Sub
 
     <Test()> Public Sub J26_AddSpeciesTypesFromArchiveDefaultsThenDeleteOne()
@@ -186,6 +192,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, DirectCast(Find(Of DataGrid)(editor, "dgInventoryGroupLookup").DataSource, DataView).Count)
         Click(editor, "ButtonDeleteGroup")
         Assert.AreEqual(0, Query("SELECT * FROM tblInventoryGroup").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblInventoryGroupLookup").Rows.Count)
     End Sub
 
     <Test()> Public Sub J31_GroupGrowthCurvesFoundByForestTypeThenDeleteTheGroup()
@@ -216,6 +223,7 @@ Imports InventoryDefinitions
         AnswerMessageBox(DialogResult.Yes)
         Click(editor, "ButtonDeleteGroup")
         Assert.AreEqual(0, Query("SELECT * FROM tblGCGroup").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblGCGroupLookup").Rows.Count)
     End Sub
 
     <Test()> Public Sub J32_ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
@@ -246,6 +254,14 @@ Imports InventoryDefinitions
         AnswerMessageBox(DialogResult.Yes)
         Click(ages, "btnDeleteAgeClass")
         Assert.AreEqual(0, Query("SELECT * FROM tblAgeClass WHERE AgeClassID > 0").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblAgeClassLookup WHERE AgeClassID > 0").Rows.Count)
         Assert.AreEqual(0, list.Items.Count)
+
+        Find(Of TextBox)(ages, "txtStartAge").Text = "0"
+        Find(Of TextBox)(ages, "txtFinishAge").Text = "20"
+        Find(Of TextBox)(ages, "txtAgeClassSize").Text = "10"
+        Click(ages, "btnAddAgeClassSeries")
+        Assert.AreEqual(3, Query("SELECT * FROM tblAgeClass WHERE AgeClassID > 0").Rows.Count)
+        Assert.AreEqual(3, CInt(Query("SELECT AgeClassID FROM tblAgeClassLookup WHERE Age = 20").Rows(0)(0)))
     End Sub
 End Class
