@@ -32,10 +32,10 @@ CREATE TABLE tblBiomassComponent (
   PRIMARY KEY ([BiomassID])
 );
 CREATE TABLE tblBiomassToCarbon (
-  [BiomassID] SMALLINT NOT NULL,
-  [Multiplier] SINGLE,
   [RunBiomassConversionScenarioID] SMALLINT NOT NULL,
+  [BiomassID] SMALLINT NOT NULL,
   [Softwood] BIT DEFAULT 0 NOT NULL,
+  [Multiplier] SINGLE,
   PRIMARY KEY ([BiomassID], [RunBiomassConversionScenarioID], [Softwood])
 );
 CREATE TABLE tblBioTotalStemwood (

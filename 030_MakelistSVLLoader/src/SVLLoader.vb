@@ -60,6 +60,7 @@ Public Module SVLLoader
         End If
         ' If the output directory is missing, the source database is left untouched.
         If Directory.Exists(MakelistOutputDir) Then
+            Options.getInstance("", True).InputDbPath = Path.GetDirectoryName(tempDB)
             Dim l As MakelistResultsLoader = New MakelistResultsLoader(standInitRow.InputStandInitializationID, MakelistOutputDir, False, TempDir)
             l.Load()
             ' Overwrites the source with the loaded temporary copy.

@@ -14,7 +14,7 @@ Public Class BaseRetriever
     Protected _ds As New DataSet
 
     Public Sub New(ByVal path As String)
-        _db = [Global].Options.getInstance("", True).InputDbPath & [Global].Options.getInstance("", True).InputDbFileName
+        _db = IO.Path.Combine([Global].Options.getInstance("", True).InputDbPath, [Global].Options.getInstance("", True).InputDbFileName)
         If IO.File.Exists(path) Then _db = path
         _cn = New OleDbConnection(_cs & _db)
     End Sub
