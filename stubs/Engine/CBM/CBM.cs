@@ -5,6 +5,7 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Linq;
 using System.Text;
 
 namespace EngineStandIn
@@ -71,33 +72,37 @@ namespace EngineStandIn
 			throw new InvalidDataException("model.inf holds no run length");
 		}
 
-		/// <summary>disturb.lst: three heading lines, then a time step line followed by its event lines.</summary>
+		/// <summary>disturb.lst: three heading lines, then per time step a count line and its event lines: DistTypeID, SPU's
+		/// type value, first and last time step, efficiency, sorting, format (1 = area), area, merchantable carbon, proportion, ...</summary>
 		static List<DisturbanceEvent> ReadDisturbances(string disturbLst)
 		{
 			List<DisturbanceEvent> events = new List<DisturbanceEvent>();
 			if (disturbLst == null) return events;
 			string[] lines = File.ReadAllLines(disturbLst);
-			int step = 0;
 			for (int i = 3; i < lines.Length; i++)
 			{
 				string[] f = Num.Fields(lines[i]);
-				if (f.Length == 1) { step = Num.I(f[0]); continue; }
 				if (f.Length < 10) continue;
-				DisturbanceEvent e = new DisturbanceEvent();
-				e.TimeStep = step;
-				e.SPUID = Num.I(f[0]);
-				e.DistTypeID = Num.I(f[1]);
-				e.Area = Num.D(f[2]);
-				events.Add(e);
+				for (int step = Num.I(f[2]); step <= Math.Max(Num.I(f[2]), Num.I(f[3])); step++)
+				{
+					DisturbanceEvent e = new DisturbanceEvent();
+					e.TimeStep = step;
+					e.SPUID = -1;
+					e.DistTypeID = Num.I(f[0]);
+					e.Area = Num.I(f[6]) == 1 ? Num.D(f[7]) : -Num.D(f[9]);
+					events.Add(e);
+				}
 			}
 			return events;
 		}
 
-		/// <summary>Disturbs the oldest stands of the SPU (all SPUs for -1) up to the event's area; what can't be met is not realized.</summary>
+		/// <summary>Disturbs the oldest stands of the SPU (all SPUs for -1) up to the event's area (a negative area is a
+		/// proportion of the stands' area); what can't be met is not realized.</summary>
 		static void Disturb(int t, DisturbanceEvent e, List<Stand> stands, Output output)
 		{
-			double remaining = e.Area;
 			List<Stand> eligible = stands.FindAll(delegate(Stand s) { return (e.SPUID < 0 || s.SPUID == e.SPUID) && s.Age > 0; });
+			double remaining = e.Area;
+			if (remaining < 0) remaining = -remaining * eligible.ConvertAll(delegate(Stand s) { return s.Area; }).Sum();
 			eligible.Sort(delegate(Stand a, Stand b) { return b.Age.CompareTo(a.Age); });
 			foreach (Stand s in eligible)
 			{
