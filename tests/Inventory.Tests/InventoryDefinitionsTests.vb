@@ -155,6 +155,22 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, Query("SELECT * FROM tblClassifierSets WHERE Name = 'Pine,Forest'").Rows.Count)
     End Sub
 
+    <Test()> Public Sub AgeClassSeriesFromANonZeroStartHasNoAgeZeroClassAndNumbersFromTheStart()
+        Dim ages As New frmAgeClass
+        Host(ages)
+        Find(Of TextBox)(ages, "txtStartAge").Text = "20"
+        Find(Of TextBox)(ages, "txtFinishAge").Text = "40"
+        Find(Of TextBox)(ages, "txtAgeClassSize").Text = "10"
+        Click(ages, "btnAddAgeClassSeries")
+        Dim classes = Query("SELECT AgeClassID, AgeClassNo, Description FROM tblAgeClass WHERE AgeClassID > 0 ORDER BY AgeClassID")
+        Assert.AreEqual(2, classes.Rows.Count)
+        Assert.AreEqual(4, CInt(classes.Rows(0)("AgeClassID")))
+        Assert.AreEqual(3, CInt(classes.Rows(0)("AgeClassNo")))
+        Assert.AreEqual("Age 21 - 30", classes.Rows(0)("Description"))
+        Assert.AreEqual(20, Query("SELECT * FROM tblAgeClassLookup WHERE AgeClassID > 0").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblAgeClassLookup WHERE Age < 21").Rows.Count)
+    End Sub
+
     Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim until As Date = Now.AddSeconds(20)
         Do Until done() OrElse Now > until
