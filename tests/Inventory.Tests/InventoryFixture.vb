@@ -6,7 +6,7 @@ Imports NUnit.Framework
 Public MustInherit Class InventoryFixture
     Protected dbDir As String
     Protected dbFile As String
-    Private savedArchive(1) As String
+    Private savedArchive(1), savedInput(1) As String
 
     <SetUp()> Public Sub CopyTemplate()
         Dim options As Global.Options = Global.Options.getInstance("", True)
@@ -31,6 +31,7 @@ Public MustInherit Class InventoryFixture
                 "INSERT INTO tblSPUGroupLookup (SPUGroupID, SPUID) VALUES (1, 1)",
                 "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass, PolygonID) VALUES (1, 1, 1, 30, 100, 0, 1)",
                 "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass, PolygonID) VALUES (2, 1, 1, 60, 50, 0, 1)")
+        savedInput = New String() {options.InputDbPath, options.InputDbFileName}
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         savedArchive = New String() {options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
@@ -50,6 +51,8 @@ Public MustInherit Class InventoryFixture
         Dim options As Global.Options = Global.Options.getInstance("", True)
         options.ArchiveIndexDbPath = savedArchive(0)
         options.ArchiveIndexDbFileName = savedArchive(1)
+        options.InputDbPath = savedInput(0)
+        options.InputDbFileName = savedInput(1)
         GeneratedDataset.RefreshAll.DoRefreshAll()
         ArchiveIndexDataset.Utilities.DoRefreshAll()
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
