@@ -1,0 +1,66 @@
+' The rules the input-file writers and loaders rest on: inventory coverage, spatial layouts, growth curves by classifier set, loads that are not repeated.
+Imports System.IO
+Imports NUnit.Framework
+
+<TestFixture()> Public Class RuleTests
+    Inherits RetrieversFixture
+
+    <Test()> Public Sub InventoryInNoGroup_StopsTheMakelistFiles()
+        Execute(dbFile, "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, Delay, LandClass, PolygonID, IsNonForest) VALUES (4, 1, 1, 10, 5, 0, 0, -1, 0)")
+        Assert.That(Sub() createMakelistFiles.MakelistFileCreator.Main(New String() {"1"}), _
+                    Throws.Exception.With.Message.EqualTo("Inventory IDs found in tblInventory but not in queries"))
+    End Sub
+
+    <Test()> Public Sub InventoryInForestAndNonForestGroups_StopsTheMakelistFiles()
+        Execute(dbFile, "INSERT INTO tblInventoryGroupLookup (InventoryGroupID, InventoryID) VALUES (2, 1)")
+        Assert.That(Sub() createMakelistFiles.MakelistFileCreator.Main(New String() {"1"}), _
+                    Throws.Exception.With.Message.StartsWith("Inventory ID 1 found in both"))
+    End Sub
+
+    <Test()> Public Sub SpatialInventory_WritesPolygonsAndStandIDs()
+        Execute(dbFile, "UPDATE tblInventory SET PolygonID = InventoryID + 10")
+        Assert.AreEqual(0, createMakelistFiles.MakelistFileCreator.Main(New String() {"1"}))
+        Dim input As String = Path.Combine(workDir, "Makelist", "input")
+        Assert.AreEqual("3", Lines(input, "makelist.ini")(1)(0))
+        Assert.AreEqual(New String() {"11", "1", "1", "1", "1", "1"}, Lines(input, "TSA001.out")(0).Take(6).ToArray())
+        Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
+        Dim disturb()() As String = Lines(workDir, "CBMRun", "input", "disturb.lst")
+        Assert.AreEqual("3", disturb(2)(0))
+        Assert.AreEqual(New String() {"2", "1", "0", "2", "2"}, disturb(4).Take(5).ToArray())
+    End Sub
+
+    <Test()> Public Sub RunGrowthCurvesDiffer_StandFilesTakeTheMostSpecificClassifierSetsCurve()
+        WriteMakelistOutput()
+        Assert.AreEqual(0, MakelistSVLLoader.SVLLoader.Main(New String() {"1"}))
+        Execute(dbFile, _
+            "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (3, 1, '?,Good')", _
+            "INSERT INTO tblClassifierSetValues (ClassifierSetID, ClassifierID, ClassifierValueID) VALUES (3, 1, 1)", _
+            "INSERT INTO tblClassifierSetValues (ClassifierSetID, ClassifierID, ClassifierValueID) VALUES (3, 2, 2)", _
+            "INSERT INTO tblGCAssociation (SPUGroupGrowthScenarioID, ClassifierSetID, GCID) VALUES (1, 3, 3)", _
+            "UPDATE tblGCAssociation SET GCID = 2 WHERE ClassifierSetID = 1")
+        Assert.AreEqual(0, DumpMakelistSVL.MakelistSVLDumper.Main(New String() {"1"}))
+        Dim svl()() As String = Lines(workDir, "CBMRun", "input", "svl001.ini")
+        Assert.AreEqual("2", svl(2)(1), "Spruce,Good matches its own curve before ?,Good")
+        Assert.AreEqual("3", svl(8)(1), "Aspen,Good takes the curve of ?,Good")
+    End Sub
+
+    <Test()> Public Sub MakelistOutputLoadedAgain_SkipsItsSPU()
+        WriteMakelistOutput()
+        Assert.AreEqual(0, MakelistSVLLoader.SVLLoader.Main(New String() {"1"}))
+        Assert.AreEqual(0, MakelistSVLLoader.SVLLoader.Main(New String() {"1"}))
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblSVLAttributes WHERE SVOArea = 100").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub MissingGrowthCurveIDs_GetFlatCurves()
+        Execute(dbFile, "INSERT INTO tblGCAssociation (SPUGroupGrowthScenarioID, ClassifierSetID, GCID) VALUES (1, 2, 3)")
+        Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
+        Dim gc As String = File.ReadAllText(Path.Combine(workDir, "CBMRun", "input", "gc.inf"))
+        For Each id As String In New String() {"2", "3"}
+            StringAssert.Contains(id & " 10 10 1 1 0" & vbCrLf & "0 0" & vbCrLf & "10 0" & vbCrLf & id & " 10 10 2 1 0" & vbCrLf & "0 0" & vbCrLf & "10 0", gc)
+        Next
+    End Sub
+
+    <Test()> Public Sub UnknownSimulation_IsRefused()
+        Assert.Throws(Of ApplicationException)(Sub() Call New Retrievers.CommonInputFiles(99, dbFile).Dispose())
+    End Sub
+End Class
