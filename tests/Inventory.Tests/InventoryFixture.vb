@@ -13,7 +13,7 @@ Public MustInherit Class InventoryFixture
         dbDir = Path.Combine(Path.GetTempPath(), "invtest" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dbDir)
         dbFile = Path.Combine(dbDir, "Project.mdb")
-        File.Copy(Path.Combine(options.InputDbTemplatePath, options.InputDbTemplateFileName), dbFile)
+        File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/InputDB_Template.mdb"), dbFile)
         Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (1, 'Species', 1, 1, 1)",
                 "INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (2, 'Status', 2, 2, 2)",
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (1, -1, 'any', '?')",
@@ -35,7 +35,7 @@ Public MustInherit Class InventoryFixture
         options.InputDbPath = dbDir
         options.InputDbFileName = "Project.mdb"
         savedArchive = New String() {options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName}
-        File.Copy(Path.Combine(options.ArchiveIndexDbPath, options.ArchiveIndexDbFileName), Path.Combine(dbDir, "Archive.mdb"))
+        File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/ArchiveIndex_Beta_Install.mdb"), Path.Combine(dbDir, "Archive.mdb"))
         options.ArchiveIndexDbPath = dbDir
         options.ArchiveIndexDbFileName = "Archive.mdb"
         GeneratedDataset.RefreshAll.DoRefreshAll()
