@@ -539,3 +539,4 @@ INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (20, 'totalBiomass');
 INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (40, 'age');
 INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (41, 'area');
 INSERT INTO tblSVOMergingFields (FieldID, Name) VALUES (42, 'lastDisturbanceType');
+CREATE TRIGGER trgSVLAttributesDelete AFTER DELETE ON tblSVLAttributes BEGIN DELETE FROM tblSVLBySpeciesType WHERE SVOID = OLD.SVOID AND StandInitID = OLD.StandInitID; END;
