@@ -60,6 +60,12 @@ Imports NUnit.Framework
         Next
     End Sub
 
+    <Test()> Public Sub RemovingTheForestStands_TakesTheirSpeciesRows()
+        AddStand()
+        Assert.AreEqual(0, New Retrievers.SVLDumper("", "", 1, "").RemoveAllForestSVLs(dbFile))
+        Assert.AreEqual(0, Query(dbFile, "SELECT * FROM tblSVLAttributes").Rows.Count)
+    End Sub
+
     <Test()> Public Sub UnknownSimulation_IsRefused()
         Assert.Throws(Of ApplicationException)(Sub() Call New Retrievers.CommonInputFiles(99, dbFile).Dispose())
     End Sub
