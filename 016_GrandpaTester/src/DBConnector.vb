@@ -12,6 +12,7 @@ Public Class DBConnector
 
     Public Enum DatabaseType
         MSAccessDatabase 'Standart MSAccess database
+        Jet = MSAccessDatabase
         Excel 'Excel file
         ''' <summary>
         ''' Oracle, MySQL and MSSQLServer get no prefix from getSelfGeneratedConnectionString, so

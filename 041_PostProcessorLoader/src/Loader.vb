@@ -246,6 +246,78 @@ Public Class Loader
         doLoad()
     End Sub
 
+    Private Sub doLoad()
+        Try
+            _state = LoaderState.PreparingToTranslate
+            _newRunResultsDB = Not IO.File.Exists(_runResultsNameAndPath)
+            If _newRunResultsDB Then
+                IO.File.Copy(PostOptions.TemplateDBNameAndPath, _runResultsNameAndPath)
+                _rollbackState = _rollbackState Or RollbackStateValue.NewRrdbCreated
+            Else
+                _tempBackup = GetTempBackupName(_runResultsNameAndPath)
+                IO.File.Copy(_runResultsNameAndPath, _tempBackup)
+                _rollbackState = _rollbackState Or RollbackStateValue.TempBackupCreated
+            End If
+            _archInd("RunResultsNameAndPath") = _runResultsNameAndPath
+            _rollbackState = _rollbackState Or RollbackStateValue.RunResultsDBNamePathSet Or RollbackStateValue.HasWrittenTextFileDataToDataSource
+            _poDB = New DestDB(PostOptions.ConnectionStringWithoutPath & _runResultsNameAndPath)
+            _inpDB = New PreProcessorDB(PostOptions.ConnectionStringWithoutPath & _inputDBNameAndPath)
+            If _newRunResultsDB Then
+                _inpDB.CopyTables(_runResultsNameAndPath, _poDB.TablesToGetFromInputDB(_runID))
+                _inpDB.CopyTable(_poDB.ConnectionString, New DataView(_archInd.GetColMappingRules))
+                _archInd.CopyDefaultTables(_runResultsNameAndPath, _poDB.TablesToGetFromAIDB(_runID))
+                _poDB.SetRunID(CInt(_runID))
+                _poDB.SetYearsInTimeStep(_archInd.GetYearsInTimeStep(CInt(_runID)))
+                LoadDistGroup(CInt(_runID))
+            End If
+            _poDB.SetSPUsProcessedThisTime(_spusProcessedThisTime, True)
+            _rollbackState = _rollbackState Or RollbackStateValue.SetSPUsProcessedThisTimePostProc
+            If _isPartialRun Then
+                _archInd.UpdateSpuProcessedSwitches(_spusProcessedThisTime, True)
+                _rollbackState = _rollbackState Or RollbackStateValue.SetSPUsProcessedThisTimeArchInd
+            End If
+            _poDB.CreateEmptyDataSet(RulesProvider.GetDestTableList())
+            Dim classifierObject As New classifiers(_inpDB, _poDB)
+            _transMan = New TranslatorManager(_poDB, _fileNamesFilePatterns, _cbmOutputDirectory, _loaderGui)
+            AddHandler _transMan.RecordRead, AddressOf OnRecordRead
+            AddHandler _transMan.FileOpening, AddressOf OnFileOpening
+            AddHandler _poDB.DataSetTableUpdating, AddressOf OnDataSetTableUpdating
+            AddHandler _poDB.DataSetRowUpdated, AddressOf OnDataSetRowUpdated
+            AddHandler _loaderGui.CancelThreadRequested, AddressOf OnCancelThreadRequested
+            _rollbackState = _rollbackState Or RollbackStateValue.CancelThreadRequestedEventHandlerAdded
+
+            _state = LoaderState.Translating
+            _delTrans = New TranslationDelegate(AddressOf _transMan.doTranslation)
+            _ar = _delTrans.BeginInvoke(_archInd, classifierObject, _runResultsNameAndPath, Nothing, Nothing)
+            Do Until _ar.IsCompleted
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            _delTrans.EndInvoke(_ar)
+
+            If _state = LoaderState.CancelRequested Then
+                If Not RollBack() Then Throw New LoaderException([Global].StringUtilities.GetStringResource("ExceptionOccuredWhileRollingBack"))
+            Else
+                If _archInd.HandledAllSPUsProcessedCase() Then _rollbackState = _rollbackState Or RollbackStateValue.AllSPUsProcessedHandled
+                _archInd.SaveDataSet()
+                _rollbackState = _rollbackState Or RollbackStateValue.ArchIndDataSaved
+                RemoveHandler _loaderGui.CancelThreadRequested, AddressOf OnCancelThreadRequested
+                _rollbackState = RollbackStateValue.ReadyForNewRun
+            End If
+            ReInitialize()
+        Catch ex As Exception
+            If Not TypeOf ex Is PostProcessorException Then ExceptionState.State = ExceptionState.ExceptionStateValues.NeedsAnIssue
+            If Not RollBack() Then ExceptionState.State = ExceptionState.ExceptionStateValues.NeedsAnIssue
+            _state = LoaderState.ReadyForNewRun
+            If _loaderGui IsNot Nothing AndAlso _loaderGui.Visible Then
+                Log.getInstance.showMessage(ex.Message, [Global].StringUtilities.GetStringResource("LoaderError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                _loaderGui.PrepareForNewRun()
+            Else
+                Throw New LoaderException(ex.Message, ex)
+            End If
+        End Try
+    End Sub
+
     Public Sub Load(ByVal cbmOutputDir As String, ByVal rrdbPathAndName As String, ByVal simID As Integer, ByVal projFilePathAndName As String)
         Dim currentProFile As String = [Global].Options.getInstance("", True).ProjectFile
         Try

@@ -9,7 +9,6 @@ Imports [Global].StringUtilities
 "Encapsulates a DataRow containing information on converting a single " & _
 "text file (or other data source) column to a field in a DataRecord object.", "")> _
 Public Class RuleRecord
-    Inherits Record
 
     '-----------------------------------------------------------------------
     '   MEMBER VARIABLES AND OBJECTS
@@ -30,7 +29,7 @@ Public Class RuleRecord
     End Sub 'New
 
     ' Gets or sets a column value of the rule by column position.
-    Public Overloads Property Item(ByVal intIndex As Integer) As Object
+    Default Public Overloads Property Item(ByVal intIndex As Integer) As Object
         Get
             ' Setting a value writes straight into the DataRow held by the owning Rules
             ' DataSet. No copy is taken.
@@ -42,7 +41,7 @@ Public Class RuleRecord
     End Property
 
     ' Gets or sets a column value of the rule by column name.
-    Public Overloads Property Item(ByVal strIndex As String) As Object
+    Default Public Overloads Property Item(ByVal strIndex As String) As Object
         Get
             Return _row(strIndex)
         End Get

@@ -106,6 +106,9 @@ Public Class Translator
         GC.SuppressFinalize(Me)
     End Sub
 
+    Public Sub New()
+    End Sub
+
     <VBXmlComment("Constructor that sets the destination database and the translation rules of the translator.", _
         "Calling this constructor is equivalent to calling the default constructor, then setting the destination " & _
         "database through the setDestinationDB method, followed by the translation rules through the " & _

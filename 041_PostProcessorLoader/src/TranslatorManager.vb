@@ -153,7 +153,7 @@ Public Class TranslatorManager
         Dim sourceIndColNumsCSV() As Integer = {1, 2, 3, 4, 39, 40, 41, 42, 43, 44}
         Dim destIndColNumsCSV() As Integer = {0}
         Dim fluxesAgg As New AggregateFluxes()
-        cleanTable = fluxesAgg.Load(fluxIndPathnName, _destDB.getConnection, sourceTable, sourceIndColNumsCSV, classifierObject, True)
+        cleanTable = fluxesAgg.Load(fluxIndPathnName, _destDB.getConnection, sourceTable, sourceIndColNumsCSV, classifierObject, True, 0, 1)
     End Sub
 
 #End Region
@@ -268,7 +268,7 @@ Public Class TranslatorManager
         Dim sourceIndColNumsCSV() As Integer = {1, 2, 3, 4, 5, 6, 7, 8, 9, 10}
         Dim destIndColNumsCSV() As Integer = {0}
         Dim distIndsAgg As New AggregateDistIndicators()
-        cleanTable = distIndsAgg.Load(distIndPathnName, _destDB.getConnection, sourceTable, sourceIndColNumsCSV, classifierObject, True)
+        cleanTable = distIndsAgg.Load(distIndPathnName, _destDB.getConnection, sourceTable, sourceIndColNumsCSV, classifierObject, True, 0, 1)
 
     End Sub
 
