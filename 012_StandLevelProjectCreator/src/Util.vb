@@ -22,6 +22,10 @@ Public Class Util
         NONFOREST = 6
     End Enum
 
+    Public Enum LandClassesEnum
+        ForestLand = 0
+    End Enum
+
     Public Enum GCType
         AGE_VOLUME = 1
         BIOMASS_EQUATION = 2
@@ -40,6 +44,8 @@ Public Class Util
     Public Shared ReadOnly NON_FOREST As Object = StringUtilities.GetStringResource("SLPCNonForestClassifierValue")
     'ECL Notation: *** end ecl 102 ***
     Public Shared ReadOnly UN_DEFINED As Object = -9
+    Public Shared ReadOnly IN_PROGRESS As Object = -9
+    Public Const UNDISTURBED_ID As Short = 1
     Public Shared ReadOnly RULERS_VERSION_ID As Object = 4 ' to allow parent - child update
 
     Public Shared ReadOnly NUMBER_OF_YEARS_IN_TIMESTEP As Object = 1

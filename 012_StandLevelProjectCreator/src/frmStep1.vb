@@ -128,7 +128,7 @@ Friend Class frmStep1
             .DisplayMember = "SpeciesTypeName"
             .ValueMember = "SpeciesTypeID"
 
-            dvSelectedSpecies.RowFilter = "[SpeciesTypeID] = " & UN_DEFINED
+            dvSelectedSpecies.RowFilter = "[SpeciesTypeID] = " & Util.UN_DEFINED
             dvSelectedSpecies.Sort = "SpeciesTypeName ASC"
         End With
 
@@ -142,7 +142,7 @@ Friend Class frmStep1
             .DisplayMember = "Name"
             .ValueMember = "PreTypeID"
 
-            dvSelectedAffPreType.RowFilter = "[PreTypeID] = " & UN_DEFINED
+            dvSelectedAffPreType.RowFilter = "[PreTypeID] = " & Util.UN_DEFINED
             dvSelectedAffPreType.Sort = "Name ASC"
         End With
     End Sub

@@ -2,7 +2,6 @@ Imports ucFTC
 Imports InventoryDefinitionDataset
 Imports System.Text
 Imports System.Data.SqlClient
-Imports GeneratedDataset
 Imports ArchiveIndexDataset
 Imports System.Threading
 Imports GeneratedDatasetUtilities

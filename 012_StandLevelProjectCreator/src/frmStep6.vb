@@ -316,8 +316,8 @@ Public Class frmStep6
         Dim success As Boolean
 
         speciesTypeID = CType(cbSpecies.SelectedValue, Short)
-        GCSpeciesId = UN_DEFINED
-        success = GeneratedDataSetWrapper.GCSpeciesForm.AddRow(GCSpeciesId, SelectedGCID, speciesTypeID, UN_DEFINED, IN_PROGRESS, UN_DEFINED)
+        GCSpeciesId = Util.UN_DEFINED
+        success = GeneratedDataSetWrapper.GCSpeciesForm.AddRow(GCSpeciesId, SelectedGCID, speciesTypeID, Util.GCType.AGE_VOLUME, IN_PROGRESS, Util.UN_DEFINED)
         success = GeneratedDataSetWrapper.YieldLookupForm.AddDefaultAgeVolume(GCSpeciesId, ProjectRecords.maxAge, ProjectRecords.yieldAgeInterval)
 
         aryLstSpecies = GeneratedDataset.GCSpeciesForm.GetSpeciesIDsForOneGCID(SelectedGCID)
