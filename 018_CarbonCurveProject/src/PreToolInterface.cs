@@ -83,7 +83,7 @@ namespace CarbonCurveProject
                         ProjectManager2.InputDB idb = new ProjectManager2.InputDB(inputDBasCCPath, true);
                         ProjectManager2.Project proj = new ProjectManager2.Project(aidb, idb);
 
-                        ProjectManager2.ProjectOperators.PerformOperation(proj, ProjectManager2.ProjectOperators.ProjectOperationType.DeleteProject, "", aidb);
+                        ProjectManager2.ProjectOperators.PerformOperation(proj, ProjectManager2.ProjectOperators.ProjectOperationType.delete, "", aidb);
                         ArchiveIndexDataset.Utilities.DoRefreshAll();
                     }
                     else
