@@ -77,9 +77,11 @@ Public Class GrowthCurveTests
         Assert.AreEqual(11, saved.Rows.Count)
         Assert.AreEqual(95.0F, saved.Rows(5)("Volume"))
 
+        found.ClearSelected()
         found.SelectedIndex = found.FindStringExact("Spruce")
         Click(search, "btnDeleteGC")
         Assert.AreEqual(0, Query(ProjectDb, "SELECT GCID FROM tblGC WHERE GCID = " & launched(0)).Rows.Count)
+        Assert.AreEqual(2, Query(ProjectDb, "SELECT GCID FROM tblGC").Rows.Count, "only the selected curve is deleted")
     End Sub
 
     Private Sub AddConversionParameters()
