@@ -64,6 +64,16 @@ Public Class DrawTests
         Click(FindControl(graphs(0), "llblRefreshCache").Parent.Parent.FindForm(), "llblRefreshCache")
         Assert.That(CDbl(Grid(Draw(manager)(0), "dgrNormal").Rows(1)(merch.ColumnName)), [Is].EqualTo(0))
     End Sub
+    ' A view of the shipped views file draws on the current results DB as it opens.
+    <Test>
+    Public Sub DrawsAShippedView()
+        AnswerMessageBoxes()
+        Dim manager As frmViewManager = OpenExplorer()
+        CType(Field(manager, "trvViews"), TreeView).SelectedNode = Node(manager, "Views\Total Ecosystem Stocks")
+        Dim table As DataTable = Grid(Draw(manager)(0), "dgrNormal")
+        Assert.That(table.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Total Ecosystem"))).ToArray, [Is].EqualTo(New Double() {122, 125, 130}))
+    End Sub
+
     ' J82: the chart window's Export writes the shown table as delimited text, and to Excel through the Excel driver.
     <Test>
     Public Sub ExportsTheTable()

@@ -29,7 +29,7 @@ Public Class ResultsDbTests
                                        End Sub)
         Click(ucRRDBofOptionsManager.GetInstance, "picDBSelector")
 
-        Assert.That(archived, [Is].EquivalentTo(New String() {"Run 1 (1)", "Run 2 (2)"}))
+        Assert.That(archived, [Is].EquivalentTo(New String() {"Run 1 (901)", "Run 2 (902)"}))
         Assert.That([Global].Options.getInstance("", True).RunResultsDbFileName, [Is].EqualTo("Results2.mdb"))
         Assert.That(CType(Field(ucRRDBofOptionsManager.GetInstance, "llblRRDBPathnName"), LinkLabel).Text, [Is].EqualTo(SecondResultsDb))
         Assert.That(IO.File.Exists(ResultsList), [Is].True)

@@ -27,10 +27,10 @@ Public MustInherit Class ResultsFixture
         If File.Exists(OptionsFile) Then savedOptionsFile = File.ReadAllBytes(OptionsFile)
         MakeResultsDb(ResultsDb, 1)
         MakeResultsDb(SecondResultsDb, 2)
-        File.Copy(Path.Combine(options.AiDbPath, options.AiDbFileName), ArchiveDb)
-        Execute(ArchiveDb, "INSERT INTO tblInputDB (InputDBID, Name, Path, Description) VALUES (1, 'Project One', '" & dbDir & "', 'test project')")
+        File.Copy(Path.Combine([Global].Options.StartupPath, "Admin", "DBs", "ArchiveIndex_Beta_Install.mdb"), ArchiveDb)
+        Execute(ArchiveDb, "INSERT INTO tblInputDB (InputDBID, Name, Path, Description) VALUES (901, 'Project One', '" & dbDir & "', 'test project')")
         For Each sim As Integer In New Integer() {1, 2}
-            Execute(ArchiveDb, "INSERT INTO tblSimulation (SimulationID, InputDBID, Name, Author, Description, ResultsDBPath, ResultsDBName, RulesVersionID) VALUES (" & sim & ", 1, 'Run " & sim & "', 'tester', 'simulation " & sim & "', '" & dbDir & "', '" & Path.GetFileName(If(sim = 1, ResultsDb, SecondResultsDb)) & "', 4)")
+            Execute(ArchiveDb, "INSERT INTO tblSimulation (SimulationID, InputDBID, Name, Author, Description, ResultsDBPath, ResultsDBName, RulesVersionID) VALUES (" & (900 + sim) & ", 901, 'Run " & sim & "', 'tester', 'simulation " & sim & "', '" & dbDir & "', '" & Path.GetFileName(If(sim = 1, ResultsDb, SecondResultsDb)) & "', 4)")
         Next
         options.AiDbPath = dbDir
         options.AiDbFileName = "Archive.mdb"
@@ -62,8 +62,8 @@ Public MustInherit Class ResultsFixture
             If File.Exists(ResultsList) Then File.Delete(ResultsList)
             If savedResultsList IsNot Nothing Then File.WriteAllBytes(ResultsList, savedResultsList)
             ResetSingletons()
-            ArchiveIndexDataset.Utilities.DoRefreshAll()
             Try
+                ArchiveIndexDataset.Utilities.DoRefreshAll()
                 Directory.Delete(dbDir, True)
             Catch
             End Try
@@ -90,7 +90,7 @@ Public MustInherit Class ResultsFixture
                 If statement.Trim <> "" Then Execute(file, statement)
             Next
         End Using
-        Execute(file, "UPDATE tblRunID SET SimulationID = " & simulationID)
+        Execute(file, "UPDATE tblRunID SET SimulationID = " & (900 + simulationID))
         If simulationID = 2 Then Execute(file, "UPDATE tblPoolIndicators SET SW_Merch = SW_Merch * 2")
     End Sub
 
