@@ -38,14 +38,14 @@ namespace CBMRunClient
         }
 
         /// <summary>
-        /// Keeps only the last segment of OriginalPath and places it under the fixed server project
-        /// root. For example, "D:\Data\ProjA" becomes "C:\Program Files\Operational-Scale
-        /// CBM-CFS3\Projects\ProjA". A trailing separator yields an empty segment, which maps to
-        /// the root itself.
+        /// Keeps only the last segment of OriginalPath and places it under the server project root,
+        /// the Projects folder of the installation (servers share the client's layout). For example,
+        /// "D:\Data\ProjA" becomes "<install folder>\Projects\ProjA". A trailing separator yields
+        /// an empty segment, which maps to the root itself.
         /// </summary>
         public static string ConvertToRemotePath(string OriginalPath)
         {
-            const string RemoteHomeDirectory = @"C:\Program Files\Operational-Scale CBM-CFS3\Projects";
+            string RemoteHomeDirectory = Global.Options.ProjectsPath;
 
             string[] fragments = OriginalPath.Split(Path.DirectorySeparatorChar);
             string ProjectName = fragments[fragments.Length-1];

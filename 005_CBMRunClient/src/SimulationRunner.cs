@@ -333,13 +333,13 @@ namespace CBMRunClient
 
         /// <summary>
         /// Deletes the whole working directory, including both the makelist and CBM run folders.
-        /// The current directory is moved to c:\ first, because Windows cannot delete a directory
-        /// that is the current one.
+        /// The current directory is moved to the root of the working directory's drive first,
+        /// because Windows cannot delete a directory that is the current one.
         /// </summary>
         private void ClearTempDirectory()
         {
-            Directory.SetCurrentDirectory("c:\\");
             string tempDir = Global.Options.getInstance("", true).SimulationSchedulerWorkingDirectory;
+            Directory.SetCurrentDirectory(Path.GetPathRoot(Path.GetFullPath(tempDir)));
             if (Directory.Exists(tempDir))
             {
                 Directory.Delete(tempDir, true);

@@ -164,7 +164,7 @@ namespace CBMRunService
             if (!SimulationRunning())
             {
                 description = manager.GetSimulationDescription(Key);
-                description.options = options;
+                description.options = (CBMRunClient.ServiceReference1.SimulationOptions)options;
                 simThread = new Thread(Run);
                 Console.WriteLine("Running " + description);
                 simThread.Start();
