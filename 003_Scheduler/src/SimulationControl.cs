@@ -7,7 +7,6 @@ using System.Windows.Forms;
 using Global;
 using ArchiveIndexDataset;
 using DbXmlUtilities;
-using SimulationStages;
 
 namespace Scheduler
 {

@@ -128,6 +128,24 @@ namespace Scheduler
 
         #endregion
 
+        protected override void RejectChanges()
+        {
+            StandInitJoinController.DataSet.RejectChanges();
+        }
+
+        protected override void UpdateTransactional()
+        {
+            StandInitController.UpdateDataSet();
+            StandInitJoinController.LoadDataSet();
+            StandInitController.LoadDataSet();
+        }
+
+        public override int ClientId
+        {
+            get { return CurrentRow.ClientID; }
+            set { }
+        }
+
         public StandInitJoinData.qryStandInitializationJoinRow CurrentRow
         {
             get

@@ -36,7 +36,7 @@ namespace Scheduler
 		public enum ScheduleStatus  { InvalidStatus = -1,
 									  Done = 0, InProgress = 1, QueuedForProcessing = 2,
 			                          InvalidScheduleItem = 3, CompletedWithWarnings = 4, AllSpusProcessed = 5,
-                                      IsArchived = 6, IsInCombinedArchive = 7 }                        // schedule and simulation status codes
+                                      IsArchived = 6, IsInCombinedArchive = 7, Queued = QueuedForProcessing }                        // schedule and simulation status codes
 		#endregion
 		#region Operations
 
@@ -271,6 +271,11 @@ namespace Scheduler
 
 		#region Alert and exit handling
 
+		public static void ThrowException(Exception exception, string scheduleItemName)
+		{
+			ThrowException(exception, scheduleItemName, null);
+		}
+
 		public static void ThrowException(Exception exception, string scheduleItemName, object valueToFormat)
 		{
 			string exceptionMessage = Alert(exception.Message, scheduleItemName, valueToFormat);
@@ -287,6 +292,11 @@ namespace Scheduler
 		{
 			string exceptionMessage = Alert(exception.Message, simulationId, scheduleItemName, valueToFormat);
 			Log.WriteLine(exceptionMessage, LogIcons.Warning);
+		}
+
+		public static void ReportStatus(Exception exception)
+		{
+			ReportStatus(exception, "", null);
 		}
 
 		public static void ReportStatus(Exception exception, string scheduleItemName, object valueToFormat)
