@@ -444,6 +444,41 @@ CREATE TABLE tblInput2OutputColMapping (
   [DestinationColName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([MappingID], [SourceColName])
 );
+CREATE TABLE tblRecSourceRule (
+  [RecSourceRuleID] INTEGER NOT NULL,
+  [RuleVersionID] INTEGER,
+  [FileNamePattern] VARCHAR(255) COLLATE NOCASE,
+  [AltFileNamePattern] VARCHAR(255) COLLATE NOCASE,
+  [PostfixSQL] VARCHAR(255),
+  [ParentTableName] VARCHAR(255) COLLATE NOCASE,
+  [LinesPerTextFileRec] INTEGER,
+  [NumCRLFsBetweenRecs] INTEGER,
+  [FirstIndexOfClassifierValueID] INTEGER,
+  PRIMARY KEY ([RecSourceRuleID])
+);
+CREATE TABLE tblRepFieldsRule (
+  [RepFieldsRuleID] INTEGER NOT NULL,
+  [RecSourceRuleID] INTEGER,
+  [WritesToMultTables] BIT DEFAULT 0,
+  [NumParentPrimKeyFields] INTEGER,
+  [ChildTableName] VARCHAR(255) COLLATE NOCASE,
+  [ForeignKeyFieldIDs] VARCHAR(255),
+  [FirstRepeatedArrayItem] INTEGER,
+  [ColumnsPerRepeat] INTEGER,
+  [NumReps] INTEGER,
+  [RepKeyDataImplied] BIT DEFAULT 0,
+  [RepKeyValuesSQL] VARCHAR(255),
+  [RepKeyFieldIDs] VARCHAR(255),
+  PRIMARY KEY ([RepFieldsRuleID])
+);
+CREATE TABLE tblColumnMapping (
+  [ColumnMappingID] INTEGER NOT NULL,
+  [RecSourceRuleID] INTEGER,
+  [ArrayElementID] INTEGER,
+  [DestinationFieldID] INTEGER,
+  [IsChildTableField] BIT DEFAULT 0,
+  PRIMARY KEY ([ColumnMappingID])
+);
 CREATE VIEW qrySimulationJoin AS
 SELECT tblSimulation.AllSPUsProcessed, tblSimulation.Author, tblSimulation.CBMInputFilesPath, tblSimulation.CBMOutputFilesPath,
   tblSimulation.CBMRunID, tblCBMRun.Name AS CBMRunName, tblSimulation.CompletedAt, tblSimulation.Description,
@@ -732,3 +767,104 @@ INSERT INTO tblBioTotalStemwoodForestTypeDefault (DefaultSPUID, DefaultForestTyp
 INSERT INTO tblBioTotalStemwoodForestTypeDefault (DefaultSPUID, DefaultForestTypeID, A, B, a_nonmerch, b_nonmerch, k_nonmerch, cap_nonmerch, a_sap, b_sap, k_sap, cap_sap, a1, a2, a3, b1, b2, b3, c1, c2, c3, min_volume, max_volume, low_stemwood_prop, high_stemwood_prop, low_stembark_prop, high_stembark_prop, low_branches_prop, high_branches_prop, low_foliage_prop, high_foliage_prop) VALUES (2, 2, 0.5, 0.9, 1.0, 0.9, 1.0, 1.5, 1.0, 0.9, 1.0, 1.5, -1.0, 0.5, -0.5, -1.0, 0.5, -0.5, -1.5, 0.5, -0.5, 0.0, 500.0, 0.7, 0.8, 0.1, 0.1, 0.1, 0.08, 0.1, 0.02);
 INSERT INTO tblBioTotalStemwoodForestTypeDefault (DefaultSPUID, DefaultForestTypeID, A, B, a_nonmerch, b_nonmerch, k_nonmerch, cap_nonmerch, a_sap, b_sap, k_sap, cap_sap, a1, a2, a3, b1, b2, b3, c1, c2, c3, min_volume, max_volume, low_stemwood_prop, high_stemwood_prop, low_stembark_prop, high_stembark_prop, low_branches_prop, high_branches_prop, low_foliage_prop, high_foliage_prop) VALUES (3, 1, 0.5, 0.9, 1.0, 0.9, 1.0, 1.5, 1.0, 0.9, 1.0, 1.5, -1.0, 0.5, -0.5, -1.0, 0.5, -0.5, -1.5, 0.5, -0.5, 0.0, 500.0, 0.7, 0.8, 0.1, 0.1, 0.1, 0.08, 0.1, 0.02);
 INSERT INTO tblBioTotalStemwoodForestTypeDefault (DefaultSPUID, DefaultForestTypeID, A, B, a_nonmerch, b_nonmerch, k_nonmerch, cap_nonmerch, a_sap, b_sap, k_sap, cap_sap, a1, a2, a3, b1, b2, b3, c1, c2, c3, min_volume, max_volume, low_stemwood_prop, high_stemwood_prop, low_stembark_prop, high_stembark_prop, low_branches_prop, high_branches_prop, low_foliage_prop, high_foliage_prop) VALUES (3, 2, 0.5, 0.9, 1.0, 0.9, 1.0, 1.5, 1.0, 0.9, 1.0, 1.5, -1.0, 0.5, -0.5, -1.0, 0.5, -0.5, -1.5, 0.5, -0.5, 0.0, 500.0, 0.7, 0.8, 0.1, 0.1, 0.1, 0.08, 0.1, 0.02);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (1, 4, 'ageind.out', 'tblAgeIndicators', 1, 0, 4);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (2, 4, 'poolind.out', 'tblPoolIndicators', 1, 0, 3);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (3, 4, 'fluxind.out', 'tblFluxIndicators_temp', 1, 0, 4);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (4, 4, 'distinds.out', 'tblDistIndicators_temp', 1, 0, 4);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (5, 4, 'nodist.fil', 'tblDistNotRealized', 1, 0, NULL);
+INSERT INTO tblRecSourceRule (RecSourceRuleID, RuleVersionID, FileNamePattern, ParentTableName, LinesPerTextFileRec, NumCRLFsBetweenRecs, FirstIndexOfClassifierValueID) VALUES (6, 4, 'NIROutput.txt', 'tblNIRSpecialOutput', 1, 0, NULL);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (1, 1, 1, 1, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (2, 1, 2, 2, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (3, 1, 3, 3, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (4, 1, 14, 5, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (5, 1, 15, 6, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (6, 1, 16, 7, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (7, 1, 17, 8, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (8, 1, 18, 9, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (9, 1, 19, 10, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (10, 1, 20, 11, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (11, 1, 21, 12, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (12, 1, 22, 13, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (13, 1, 23, 14, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (14, 2, 1, 1, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (15, 2, 2, 2, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (16, 2, 13, 17, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (17, 2, 14, 18, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (18, 2, 15, 19, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (19, 2, 16, 20, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (20, 2, 17, 21, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (21, 2, 18, 22, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (22, 2, 19, 23, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (23, 2, 20, 24, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (24, 2, 21, 25, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (25, 2, 22, 26, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (26, 2, 23, 27, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (27, 2, 24, 28, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (28, 2, 25, 29, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (29, 2, 26, 30, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (30, 2, 27, 31, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (31, 2, 28, 32, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (32, 2, 29, 33, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (33, 2, 30, 34, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (34, 2, 31, 4, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (35, 2, 32, 5, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (36, 2, 33, 6, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (37, 2, 34, 7, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (38, 2, 35, 8, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (39, 2, 36, 9, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (40, 2, 37, 10, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (41, 2, 38, 11, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (42, 2, 39, 12, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (43, 2, 40, 13, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (44, 2, 41, 14, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (45, 2, 42, 15, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (46, 2, 43, 16, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (47, 6, 0, 1, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (48, 6, 1, 2, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (49, 6, 2, 3, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (50, 6, 3, 4, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (51, 6, 4, 5, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (52, 6, 5, 6, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (53, 6, 6, 7, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (54, 6, 7, 8, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (55, 6, 8, 9, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (56, 6, 9, 10, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (57, 6, 10, 11, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (58, 6, 11, 12, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (59, 6, 12, 13, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (60, 6, 13, 14, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (61, 6, 14, 15, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (62, 6, 15, 16, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (63, 6, 16, 17, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (64, 6, 17, 18, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (65, 6, 18, 19, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (66, 6, 19, 20, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (67, 6, 20, 21, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (68, 6, 21, 22, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (69, 6, 22, 23, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (70, 6, 23, 24, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (71, 6, 24, 25, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (72, 6, 25, 26, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (73, 6, 26, 27, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (74, 6, 27, 28, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (75, 6, 28, 29, 0);
+INSERT INTO tblColumnMapping (ColumnMappingID, RecSourceRuleID, ArrayElementID, DestinationFieldID, IsChildTableField) VALUES (76, 6, 29, 30, 0);
+INSERT INTO tblInputTable4RRDBTable (MappingID, RulesVersionID, TableNameInPreDB, TableNameInPostDB) VALUES (1, 4, 'tblClassifiers', 'tblUserDefdClasses');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (1, 'ClassifierID', 'UserDefdClassID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (1, 'Name', 'ClassDesc');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (1, 'RepdOrderDist', 'RepdOrderDist');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (1, 'RepdOrderInd', 'RepdOrderInd');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (1, 'RepdOrderSVOs', 'RepdOrderSVOs');
+INSERT INTO tblInputTable4RRDBTable (MappingID, RulesVersionID, TableNameInPreDB, TableNameInPostDB) VALUES (2, 4, 'tblClassifierValues', 'tblUserDefdSubclasses');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (2, 'ClassifierID', 'UserDefdClassID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (2, 'ClassifierValueID', 'UserDefdSubclassID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (2, 'Name', 'UserDefdSubClassName');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (2, 'Description', 'Description');
+INSERT INTO tblInputTable4RRDBTable (MappingID, RulesVersionID, TableNameInPreDB, TableNameInPostDB) VALUES (3, 4, 'tblClassifierSets', 'tblUserDefdClassSets');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (3, 'ClassifierSetID', 'UserDefdClassSetID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (3, 'Name', 'Name');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (3, 'HasGrowthCurve', 'HasGrowthCurve');
+INSERT INTO tblInputTable4RRDBTable (MappingID, RulesVersionID, TableNameInPreDB, TableNameInPostDB) VALUES (4, 4, 'tblClassifierSetValues', 'tblUserDefdClassSetValues');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (4, 'ClassifierSetID', 'UserDefdClassSetID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (4, 'ClassifierID', 'UserDefdClassID');
+INSERT INTO tblInput2OutputColMapping (MappingID, SourceColName, DestinationColName) VALUES (4, 'ClassifierValueID', 'UserDefdSubclassID');

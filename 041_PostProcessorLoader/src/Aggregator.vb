@@ -141,6 +141,7 @@ Public MustInherit Class Aggregator
 
         'accepting a connection assumes that it is open
         classifierObj.commitClassifiersToPostDB()
+        If cn.State <> ConnectionState.Open Then cn.Open()
         ' The SELECT only gives the adapter the schema for its generated commands; dt.TableName
         ' must name a database table with matching columns.
         Dim sSQL As String = "Select * From " & dt.TableName

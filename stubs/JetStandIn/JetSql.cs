@@ -387,6 +387,22 @@ namespace JetStandIn
                 before.Add(new JetStatement("ATTACH DATABASE " + Quote(JetConnectionString.Resolve(path)) + " AS " + alias, 0));
                 after.Insert(0, new JetStatement("DETACH DATABASE " + alias, 0));
                 t.RemoveRange(i, remove);
+                if (t[i - 2].IsOp("."))
+                {
+                    // FROM (a INNER JOIN b ON ...) INNER JOIN c ON ... IN 'file.mdb': every table of that FROM clause is in the file.
+                    int from = i - 1, depth = 0;
+                    for (; from > 0 && !(depth == 0 && t[from].Is("FROM")); from--)
+                        depth += t[from].IsOp(")") ? 1 : t[from].IsOp("(") ? -1 : 0;
+                    for (int k = i - 1; k > from; k--)
+                        if (t[k].IsName && (t[k - 1].Is("FROM") || t[k - 1].Is("JOIN") || t[k - 1].IsOp("(") || t[k - 1].IsOp(","))
+                            && !(k + 1 < t.Count && (t[k + 1].IsOp(".") || t[k + 1].IsOp("("))) && !t[k].Is("SELECT"))
+                        {
+                            t.Insert(k, new Token(TokenKind.Op, ".", false));
+                            t.Insert(k, new Token(TokenKind.Word, alias, t[k].Space));
+                            t[k + 2].Space = false;
+                        }
+                    continue;
+                }
                 t.Insert(i - 1, new Token(TokenKind.Word, alias, t[i - 1].Space));
                 t.Insert(i, new Token(TokenKind.Op, ".", false));
                 t[i + 1].Space = false;

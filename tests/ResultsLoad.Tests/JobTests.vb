@@ -1,0 +1,30 @@
+' One test per job that loads engine output by the archive's rules: the load step the scheduler runs after the engine (J65), and the
+' stand-alone loader window (J78).
+Imports System.IO
+Imports NUnit.Framework
+Imports PostProcessorLoader
+
+<TestFixture()> Public Class JobTests
+    Inherits LoadFixture
+
+    <Test()> Public Sub J65_SchedulerLoadsTheEngineOutputIntoANewResultsDB()
+        AnswerMessageBoxes(DialogResult.OK)
+        Dim loader As New Loader()
+        Try
+            loader.Load(outputDir, resultsFile, 1)
+        Finally
+            loader.CloseLastFile()
+            loader.ArchiveIndexDB.Dispose(True)
+        End Try
+        Assert.IsEmpty(messages, "the scheduler's load asks nothing")
+        Assert.AreEqual(1, Scalar(resultsFile, "SELECT SimulationID FROM tblRunID"))
+        Assert.AreEqual(200.0, CDbl(Scalar(resultsFile, "SELECT Sum(Area) FROM tblAgeIndicators WHERE TimeStep = 0")), 0.001, "both stands' area")
+        Assert.AreEqual(3, Query(resultsFile, "SELECT DISTINCT TimeStep FROM tblPoolIndicators").Rows.Count)
+        Assert.AreEqual(6, Query(resultsFile, "SELECT * FROM tblFluxIndicators").Rows.Count)
+        Assert.AreEqual(3, Query(resultsFile, "SELECT * FROM tblDistIndicators WHERE DistTypeID = 2").Rows.Count, "time steps 1, 2 and the copy of 1 as 0")
+        Assert.AreEqual(2, Query(resultsFile, "SELECT * FROM tblDistNotRealized").Rows.Count)
+        Assert.AreEqual(3, Query(resultsFile, "SELECT * FROM tblNIRSpecialOutput").Rows.Count)
+        Dim sim As DataRow = Query(archiveFile, "SELECT ResultsDBPath, ResultsDBName FROM tblSimulation WHERE SimulationID = 1").Rows(0)
+        Assert.AreEqual(resultsFile, Path.Combine(CStr(sim(0)), CStr(sim(1))))
+    End Sub
+End Class
