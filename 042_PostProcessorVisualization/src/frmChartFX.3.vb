@@ -222,7 +222,7 @@ Partial Public Class frmChartFX
                 ' change the command name to "Data Grid"
                 .Item(29455).Text = "Data Grid"
 
-                str = System.IO.Path.Combine([Global].Options.DefaultProjectFilePath, "images\chartFXMainMenuIcon.bmp")
+                str = System.IO.Path.Combine([Global].Options.DefaultProjectFilePath, "images", "chartFXMainMenuIcon.bmp")
                 ' Add chartFX main menu icon
                 picturekey = .AddPicture(New Drawing.Bitmap(str))
                 ' Add the main command
