@@ -27,4 +27,19 @@ Imports PostProcessorLoader
         Dim sim As DataRow = Query(archiveFile, "SELECT ResultsDBPath, ResultsDBName FROM tblSimulation WHERE SimulationID = 1").Rows(0)
         Assert.AreEqual(resultsFile, Path.Combine(CStr(sim(0)), CStr(sim(1))))
     End Sub
+
+    <Test()> Public Sub J78_StandAloneLoaderWindowLoadsTheOutputFolderItIsGiven()
+        AnswerMessageBoxes(DialogResult.OK)
+        Using window As New frmLoaderAlone()
+            window.Show()
+            For Each box As String() In New String()() {New String() {"txtOutPutFilesPath", outputDir}, New String() {"txtDBPathAndName", resultsFile}, New String() {"txtRRDBTemplate", templateFile}, _
+                                                        New String() {"txtInputDBPathAndName", inputFile}, New String() {"txtAiDBPathandName", archiveFile}, New String() {"txtSimID", "1"}}
+                window.Controls(box(0)).Text = box(1)
+            Next
+            CType(window.Controls("btnLoad"), Button).PerformClick()
+        End Using
+        CollectionAssert.AreEqual(New String() {"Finished loading"}, messages)
+        Assert.AreEqual(6, Query(resultsFile, "SELECT * FROM tblAgeIndicators").Rows.Count)
+        Assert.AreEqual("Results.mdb", Scalar(archiveFile, "SELECT ResultsDBName FROM tblSimulation WHERE SimulationID = 1"))
+    End Sub
 End Class

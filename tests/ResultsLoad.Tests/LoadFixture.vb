@@ -48,6 +48,8 @@ Public MustInherit Class LoadFixture
 
     <TearDown()> Public Sub CloseProject()
         If messageBoxes IsNot Nothing Then messageBoxes.Stop()
+        messageBoxes = Nothing
+        messages.Clear()
         For Each frm As Form In New ArrayList(Application.OpenForms)
             frm.Close()
         Next
