@@ -38,6 +38,8 @@ namespace CBMRunClient
             this.buttonRun = new Button();
             this.openFileDialogProject = new OpenFileDialog();
             this.timerLocks = new Timer();
+            this.SuspendLayout();
+            this.ClientSize = new System.Drawing.Size(884, 459);
             this.dataGridViewSimulations.Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right;
             this.dataGridViewSimulations.Location = new System.Drawing.Point(12, 12);
             this.dataGridViewSimulations.Name = "dataGridViewSimulations";
@@ -73,11 +75,11 @@ namespace CBMRunClient
             this.timerLocks.Interval = 2000;
             this.timerLocks.Tick += new EventHandler(this.timerLocks_Tick);
             this.timerLocks.Enabled = true;
-            this.ClientSize = new System.Drawing.Size(884, 459);
             this.Controls.Add(this.dataGridViewSimulations);
             this.Name = "FormRunClient";
             this.Text = "CBM Run Client";
             this.FormClosed += new FormClosedEventHandler(this.FormRunClient_FormClosed);
+            this.ResumeLayout(false);
         }
 
         private void buttonAddProject_Click(object sender, EventArgs e)
@@ -134,7 +136,8 @@ namespace CBMRunClient
 
         private void timerLocks_Tick(object sender, EventArgs e)
         {
-            ConnectionPool.MaintainLocks();
+            MethodInvoker maintainLocks = ConnectionPool.MaintainLocks;
+            maintainLocks.BeginInvoke(null, null);
         }
 
         private void FormRunClient_FormClosed(object sender, FormClosedEventArgs e)

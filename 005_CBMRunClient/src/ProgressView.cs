@@ -14,6 +14,7 @@ namespace CBMRunClient
         private List<ProgressBar> subProgressBars = new List<ProgressBar>();
         private List<ListBox> reportLists = new List<ListBox>();
         private Timer timerRefresh = new Timer();
+        private bool reading;
 
         public ProgressView(List<SimulationSetThreadPair> Pairs)
         {
@@ -61,25 +62,59 @@ namespace CBMRunClient
 
         private void timerRefresh_Tick(object sender, EventArgs e)
         {
-            for (int i = 0; i < pairs.Count; i++)
+            if (reading) return;
+            reading = true;
+            MethodInvoker read = ReadProgress;
+            read.BeginInvoke(null, null);
+        }
+
+        /// <summary>
+        /// Reads the sets on a pool thread (a remote set asks its server) and shows the values on the window's thread.
+        /// </summary>
+        private void ReadProgress()
+        {
+            int n = pairs.Count;
+            string[] status = new string[n], subStatus = new string[n];
+            int[] progress = new int[n], subProgress = new int[n];
+            List<string>[] lines = new List<string>[n];
+            bool read = false;
+            try
             {
-                SimulationSet set = pairs[i].simulationSet;
-                bool running = pairs[i].thread.IsAlive;
-                statusLabels[i].Text = running ? set.Status : "Finished";
-                progressBars[i].Value = running ? set.Progress : 100;
-                subStatusLabels[i].Text = running ? set.SubStatus : "";
-                subProgressBars[i].Value = running ? set.SubProgress : 0;
-                List<string> lines = new List<string>();
-                foreach (SimulationDescription description in set.ListOfDescriptions)
+                for (int i = 0; i < n; i++)
                 {
-                    SimulationReport report = set.GetSimulationReport(description.ToString());
-                    lines.Add(description + ": " + report.Status + (report.Error != null ? " - " + report.Error.Message : ""));
+                    SimulationSet set = pairs[i].simulationSet;
+                    bool running = pairs[i].thread.IsAlive;
+                    status[i] = running ? set.Status : "Finished";
+                    progress[i] = running ? set.Progress : 100;
+                    subStatus[i] = running ? set.SubStatus : "";
+                    subProgress[i] = running ? set.SubProgress : 0;
+                    lines[i] = new List<string>();
+                    foreach (SimulationDescription description in set.ListOfDescriptions)
+                    {
+                        SimulationReport report = set.GetSimulationReport(description.ToString());
+                        lines[i].Add(description + ": " + report.Status + (report.Error != null ? " - " + report.Error.Message : ""));
+                    }
                 }
-                if (string.Join("\n", lines) != string.Join("\n", GetItems(reportLists[i])))
+                read = true;
+            }
+            finally
+            {
+                if (!IsDisposed) BeginInvoke(new MethodInvoker(delegate
                 {
-                    reportLists[i].Items.Clear();
-                    reportLists[i].Items.AddRange(lines.ToArray());
-                }
+                    for (int i = 0; read && i < n; i++)
+                    {
+                        statusLabels[i].Text = status[i];
+                        progressBars[i].Value = progress[i];
+                        subStatusLabels[i].Text = subStatus[i];
+                        subProgressBars[i].Value = subProgress[i];
+                        if (string.Join("\n", lines[i]) != string.Join("\n", GetItems(reportLists[i])))
+                        {
+                            reportLists[i].Items.Clear();
+                            reportLists[i].Items.AddRange(lines[i].ToArray());
+                        }
+                    }
+                    reading = false;
+                }));
             }
         }
 

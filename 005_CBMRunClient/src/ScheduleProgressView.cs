@@ -10,6 +10,7 @@ namespace CBMRunClient
         private TextBox textBoxStatus = new TextBox();
         private ProgressBar progressBarSchedule = new ProgressBar();
         private Timer timerRefresh = new Timer();
+        private bool reading;
 
         public ScheduleProgressView(AutoScheduler Scheduler)
         {
@@ -37,9 +38,33 @@ namespace CBMRunClient
 
         private void timerRefresh_Tick(object sender, EventArgs e)
         {
-            string status = scheduler.Status;
-            if (textBoxStatus.Text != status) textBoxStatus.Text = status;
-            progressBarSchedule.Value = scheduler.Progress;
+            if (reading) return;
+            reading = true;
+            MethodInvoker read = ReadProgress;
+            read.BeginInvoke(null, null);
+        }
+
+        /// <summary>
+        /// Reads the scheduler on a pool thread (it asks each server) and shows it on the window's thread.
+        /// </summary>
+        private void ReadProgress()
+        {
+            string status = null;
+            int progress = 0;
+            try
+            {
+                status = scheduler.Status;
+                progress = scheduler.Progress;
+            }
+            finally
+            {
+                if (!IsDisposed) BeginInvoke(new MethodInvoker(delegate
+                {
+                    if (status != null && textBoxStatus.Text != status) textBoxStatus.Text = status;
+                    if (status != null) progressBarSchedule.Value = progress;
+                    reading = false;
+                }));
+            }
         }
 
         protected override void Dispose(bool disposing)
