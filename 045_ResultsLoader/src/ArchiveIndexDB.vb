@@ -590,7 +590,7 @@ Public Class ArchiveIndexDB
         'begin by creating a specific temporary data object.
         Dim childCount As Integer
         Dim tblProcessedSpuRows As DataRowCollection
-        Dim deletion As Object()
+        Dim deletion As Object
         Dim drParentSimulationTable As DataRow
 
         drParentSimulationTable = Me.ds.Tables("tblSimulation").Select("SimulationID = " & _simID)(0)

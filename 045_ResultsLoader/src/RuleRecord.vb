@@ -2,7 +2,6 @@
 ''' Wraps a DataRow so indexed reads and writes go straight to that row and its table.
 ''' </summary>
 Public Class RuleRecord
-	Inherits Record
 
 	Protected _row As DataRow
 
@@ -11,7 +10,7 @@ Public Class RuleRecord
 		Me._row = dr
 	End Sub
 
-	Public Property Item(ByVal intIndex As Integer) As Object
+	Default Public Property Item(ByVal intIndex As Integer) As Object
 		Get
 			Return Me._row(intIndex)
 		End Get
@@ -20,7 +19,7 @@ Public Class RuleRecord
 		End Set
 	End Property
 
-	Public Property Item(ByVal strIndex As String) As Object
+	Default Public Property Item(ByVal strIndex As String) As Object
 		Get
 			Return Me._row(strIndex)
 		End Get
