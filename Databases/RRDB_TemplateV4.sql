@@ -380,6 +380,7 @@ CREATE TABLE tblTableIndex (
   [TablesEffectedByClassSetID] BIT,
   PRIMARY KEY ([BaseTableName])
 );
+CREATE VIEW qryLastTimestep AS SELECT Max(tblAgeIndicators.TimeStep) AS LastTimeStep FROM tblAgeIndicators;
 INSERT INTO tblTableIndex (BaseTableName, IsFromInputDB, versionID, LoadingStage, IsPrimKeyAutoIncrement, NumPrimKeyFields, TablesEffectedByClassSetID) VALUES ('tblAdminBoundary', 1, 4, 1, 0, 1, 0);
 INSERT INTO tblTableIndex (BaseTableName, IsFromInputDB, versionID, LoadingStage, IsPrimKeyAutoIncrement, NumPrimKeyFields, TablesEffectedByClassSetID) VALUES ('tblEcoBoundary', 1, 4, 1, 0, 1, 0);
 INSERT INTO tblTableIndex (BaseTableName, IsFromInputDB, versionID, LoadingStage, IsPrimKeyAutoIncrement, NumPrimKeyFields, TablesEffectedByClassSetID) VALUES ('tblSPU', 1, 4, 2, 0, 1, 0);
