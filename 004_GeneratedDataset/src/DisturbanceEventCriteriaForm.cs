@@ -11,9 +11,11 @@ namespace GeneratedDataset
 			get { return GetInstance.DataSet.tblDisturbanceEventCriteria; }
 		}
 
-		public static bool AddRow(int CriteriaID, string Description)
+		public static bool AddRow(ref int CriteriaID, string Description)
 		{
-			return Save(delegate { Table.AddtblDisturbanceEventCriteriaRow(CriteriaID, Description); });
+			CriteriaID = Utilities.GetNextIndex(Table);
+			int id = CriteriaID;
+			return Save(delegate { Table.AddtblDisturbanceEventCriteriaRow(id, Description); });
 		}
 	}
 }

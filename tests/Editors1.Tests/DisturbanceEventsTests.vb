@@ -102,6 +102,7 @@ Imports ucDEE
         Find(Of TextBox)(editor, "txtDisturbanceAmount").Text = "75.5"
         Find(Of TextBox)(editor, "txtTimeStepStart").Text = "4"
         Find(Of ComboBox)(editor, "cbSortingCondition").SelectedIndex = 4
+        Find(Of NumericUpDown)(editor, "numMaxSWAge").Value = 80
         Click(editor, "btnSave")
         Dim row = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceEventID = 2").Rows(0)
         Assert.AreEqual(75.5, row("DistArea"))
@@ -114,6 +115,7 @@ Imports ucDEE
         Find(Of TextBox)(adder, "txtTimeStepStart").Text = "9"
         Find(Of ComboBox)(adder, "cbDistTarget").SelectedIndex = 2
         Picker(adder, "pnlTargetForestTypeClassifiers").selFT = "Pine,Forest"
+        Find(Of NumericUpDown)(adder, "numMaxSWAge").Value = 90
         Click(adder, "btnSave")
         Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 2 AND TimeStepStart = 9")
         Assert.AreEqual(1, added.Rows.Count)
@@ -121,6 +123,9 @@ Imports ucDEE
         Assert.AreEqual(3S, added.Rows(0)("DistFormat"))
         Assert.AreEqual(1S, added.Rows(0)("SortingCondition"))
         Assert.AreEqual(2, added.Rows(0)("ClassifierSetID"))
+        ' Each new criteria set gets its own ID.
+        Assert.AreNotEqual(row("CriteriaID"), added.Rows(0)("CriteriaID"))
+        Assert.AreEqual(2, Query("SELECT * FROM tblDisturbanceEventCriteria WHERE CriteriaID IN (" & CStr(row("CriteriaID")) & "," & CStr(added.Rows(0)("CriteriaID")) & ")").Rows.Count)
     End Sub
 
     <Test()> Public Sub J5_ToolbarNewAndEditOpenTheEventEditors()
