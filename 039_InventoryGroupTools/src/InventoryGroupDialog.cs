@@ -248,9 +248,10 @@ namespace InventoryGroupTools
             InventoryGroupTools.DBConnector.DBConnectorTool DBConnector = new InventoryGroupTools.DBConnector.DBConnectorTool();
             DBConnector.OpenConnection(GeneratedDataset.Utilities.GlobalInputDbDataSource);
 
-            // New IDs start one above the highest InventoryGroupID in the loaded table. They then
-            // increase by one per group in dictionary order.
-            int GroupId = Convert.ToInt32(GeneratedDataset.InventoryGroupForm.Table.Compute("MAX(InventoryGroupID)", "")) + 1;
+            // New IDs start one above the highest InventoryGroupID in the loaded table (at 1 when it
+            // is empty). They then increase by one per group in dictionary order.
+            object MaxGroupId = GeneratedDataset.InventoryGroupForm.Table.Compute("MAX(InventoryGroupID)", "");
+            int GroupId = (MaxGroupId == DBNull.Value ? 0 : Convert.ToInt32(MaxGroupId)) + 1;
 
             foreach (KeyValuePair<string, List<DataRow>> GroupRecordsPair in GroupedInventoryRecords)
             {

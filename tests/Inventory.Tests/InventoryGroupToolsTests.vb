@@ -39,8 +39,8 @@ Imports InventoryGroupTools
     End Sub
 
     <Test()> Public Sub ExcludedLandClassesStayOutOfTheSingleAllInventoryGroup()
-        Execute("INSERT INTO tblInventoryGroup (InventoryGroupID, Name) VALUES (1, 'Existing')",
-                "UPDATE tblInventory SET LandClass = 1 WHERE InventoryID = 2")
+        ' A project with no inventory groups yet: the first group gets ID 1.
+        Execute("UPDATE tblInventory SET LandClass = 1 WHERE InventoryID = 2")
         GeneratedDataset.RefreshAll.DoRefreshAll()
         Dim dialog As New InventoryGroupDialog(True, "Non-forest", "Non-forest land", New List(Of Integer)(New Integer() {0}))
         WhenModalOpens(Sub(f)
@@ -49,8 +49,8 @@ Imports InventoryGroupTools
                            Find(Of Button)(f, "buttonOK").PerformClick()
                        End Sub)
         Assert.AreEqual(DialogResult.OK, dialog.ShowDialog())
-        Assert.AreEqual("All Inventory", Query("SELECT Name FROM tblInventoryGroup WHERE InventoryGroupID = 2").Rows(0)(0))
-        Dim members = Query("SELECT InventoryID FROM tblInventoryGroupLookup WHERE InventoryGroupID = 2")
+        Assert.AreEqual("All Inventory", Query("SELECT Name FROM tblInventoryGroup WHERE InventoryGroupID = 1").Rows(0)(0))
+        Dim members = Query("SELECT InventoryID FROM tblInventoryGroupLookup WHERE InventoryGroupID = 1")
         Assert.AreEqual(1, members.Rows.Count)
         Assert.AreEqual(2, CInt(members.Rows(0)(0)))
     End Sub
