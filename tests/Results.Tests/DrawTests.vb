@@ -74,19 +74,27 @@ Public Class DrawTests
         Assert.That(table.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Total Ecosystem"))).ToArray, [Is].EqualTo(New Double() {122, 125, 130}))
     End Sub
 
-    ' J82: the chart window's Export writes the shown table as delimited text, and to Excel through the Excel driver.
-    <Test>
-    Public Sub ExportsTheTable()
-        AnswerMessageBoxes()
+    Private Function ChartOfAView() As Form
         Dim manager As frmViewManager = ExplorerWithViews({"Merchantable", "Softwood Merchantable"})
         SelectView(manager)
-        Dim graph As Control = Draw(manager)(0)
-        Dim chart As Form = FindControl(graph, "llblExport").FindForm()
+        Return FindControl(Draw(manager)(0), "llblExport").FindForm()
+    End Function
+
+    ' J82: the chart window's Export writes the shown table as delimited text (space, column headers).
+    <Test>
+    Public Sub ExportsTheTableAsText()
+        AnswerMessageBoxes()
         Dim textFile As String = IO.Path.Combine(dbDir, "table.txt")
-        Dim excelFile As String = IO.Path.Combine(dbDir, "table.xls")
-        ExportAs(chart, "rdiTextFile", textFile)
+        ExportAs(ChartOfAView(), "rdiTextFile", textFile)
         Assert.That(IO.File.ReadAllLines(textFile), [Is].EqualTo(New String() {"""TimeStep"" ""Softwood Merchantable"" ", "0 10 ", "1 12 ", "2 14 "}))
-        ExportAs(chart, "rdiExcelFile", excelFile)
+    End Sub
+
+    ' J82: Export to Excel goes through the Excel driver (a sheet table in the workbook file).
+    <Test>
+    Public Sub ExportsTheTableToExcel()
+        AnswerMessageBoxes()
+        Dim excelFile As String = IO.Path.Combine(dbDir, "table.xls")
+        ExportAs(ChartOfAView(), "rdiExcelFile", excelFile)
         Dim sheet As DataTable = Query(excelFile, "SELECT * FROM [sheet1]")
         Assert.That(sheet.Rows.Count, [Is].EqualTo(3))
         Assert.That(CDbl(sheet.Rows(2)(1)), [Is].EqualTo(14))
