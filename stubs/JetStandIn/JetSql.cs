@@ -61,6 +61,10 @@ namespace JetStandIn
         {
             var tokens = Tokenize(sql);
             while (tokens.Count > 0 && tokens[tokens.Count - 1].IsOp(";")) tokens.RemoveAt(tokens.Count - 1);
+            // The Excel driver names a sheet's table "name$".
+            if (JetConnectionString.IsExcel(c.ConnectionString))
+                foreach (var t in tokens)
+                    if (t.Kind == TokenKind.Quoted && t.Name.EndsWith("$")) t.Text = "[" + t.Name.TrimEnd('$') + "]";
             var result = new List<JetStatement>();
             foreach (var cross in SavedQueries(c))
                 if (cross.Value.TrimStart().StartsWith("TRANSFORM", StringComparison.OrdinalIgnoreCase)
