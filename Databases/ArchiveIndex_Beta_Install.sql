@@ -141,6 +141,7 @@ CREATE TABLE tblSPUDefault (
   [EcoBoundaryID] SMALLINT,
   [SPUDefaultID] INTEGER,
   [SPUID] INTEGER NOT NULL,
+  [MapsheetID] INTEGER,
   PRIMARY KEY ([SPUID])
 );
 CREATE TABLE tblSpeciesTypeDefault (

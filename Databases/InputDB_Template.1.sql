@@ -96,13 +96,13 @@ CREATE TABLE tblClassifiers (
 );
 CREATE TABLE tblClassifierSets (
   [ClassifierSetID] INTEGER NOT NULL,
-  [HasGrowthCurve] BIT DEFAULT 0,
   [Name] VARCHAR(255) COLLATE NOCASE,
+  [HasGrowthCurve] BIT DEFAULT 0,
   PRIMARY KEY ([ClassifierSetID])
 );
 CREATE TABLE tblClassifierSetValues (
-  [ClassifierID] SMALLINT NOT NULL,
   [ClassifierSetID] INTEGER NOT NULL,
+  [ClassifierID] SMALLINT NOT NULL,
   [ClassifierValueID] SMALLINT,
   PRIMARY KEY ([ClassifierID], [ClassifierSetID])
 );
@@ -114,8 +114,8 @@ CREATE TABLE tblClassifiersOnOff (
 CREATE TABLE tblClassifierValues (
   [ClassifierID] SMALLINT NOT NULL,
   [ClassifierValueID] SMALLINT NOT NULL,
-  [Description] VARCHAR(255) COLLATE NOCASE,
   [Name] VARCHAR(255) COLLATE NOCASE,
+  [Description] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([ClassifierID], [ClassifierValueID])
 );
 CREATE TABLE tblClimate (

@@ -168,11 +168,11 @@ CREATE TABLE tblRunTableDetails (
   PRIMARY KEY ([RunID])
 );
 CREATE TABLE tblSPU (
-  [AdminBoundaryID] SMALLINT,
-  [DefaultSPUID] INTEGER,
-  [EcoBoundaryID] SMALLINT,
-  [MapsheetID] INTEGER,
   [SPUID] INTEGER NOT NULL,
+  [AdminBoundaryID] SMALLINT,
+  [EcoBoundaryID] SMALLINT,
+  [DefaultSPUID] INTEGER,
+  [MapsheetID] INTEGER,
   [SPUOnOffSwitch] BIT,
   PRIMARY KEY ([SPUID])
 );

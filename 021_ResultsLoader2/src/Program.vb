@@ -487,18 +487,18 @@ Public Class Loader
             ' Every SPU is paired with every disturbance type, so 3 SPUs and 4 types give 12 rows.
             For Each toInputDataRow In dtToInputDist.Rows
                 outputDataRow = dtOutputTable.NewRow()
-                If Not hashOutputTable.Contains(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item(0))) Then
+                If Not hashOutputTable.Contains(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item("DistTypeID"))) Then
                     outputDataRow(0) = inputDataRow.Item(0)
-                    outputDataRow(1) = toInputDataRow.Item(0)
+                    outputDataRow(1) = toInputDataRow.Item("DistTypeID")
 
                     outputDataRow(2) = inputDataRow.Item(0)
                     ' Recording the new key keeps the -3 to 0 loop below from adding a second row
                     ' for a type ID already covered here.
-                    hashOutputTable.Add(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item(0)), inputDataRow.Item(0))
+                    hashOutputTable.Add(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item("DistTypeID")), inputDataRow.Item(0))
                 Else
                     outputDataRow(0) = inputDataRow.Item(0)
-                    outputDataRow(1) = toInputDataRow.Item(0)
-                    outputDataRow(2) = hashOutputTable(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item(0)))
+                    outputDataRow(1) = toInputDataRow.Item("DistTypeID")
+                    outputDataRow(2) = hashOutputTable(String.Format("{0}-{1}", inputDataRow.Item(0), toInputDataRow.Item("DistTypeID")))
                 End If
                 dtOutputTable.Rows.Add(outputDataRow)
 
@@ -745,16 +745,16 @@ Public Class Loader
         If addDistTypes = True Then
             'Special hack for DisturbanceType: adding the distTypeID=0
             dr2 = outputTable.NewRow
-            dr2(0) = 0
-            dr2(1) = "Annual Processes"
-            dr2(2) = True
-            dr2(3) = "Annual Processes"
-            dr2(4) = 0
+            dr2("DistTypeID") = 0
+            dr2("DistTypeName") = "Annual Processes"
+            dr2("OnOffSwitch") = True
+            dr2("Description") = "Annual Processes"
+            dr2("DefaultDistTypeID") = 0
 
-            dr2(5) = False
-            dr2(6) = False
-            dr2(7) = 0
-            dr2(8) = False
+            dr2("IsMultiYear") = False
+            dr2("IsStandReplacing") = False
+            dr2("MultiYearCount") = 0
+            dr2("IsMonteCarlo") = False
 
             outputTable.Rows.Add(dr2)
         End If
