@@ -1,7 +1,7 @@
 // STAND-IN for the outside program CBM.exe (the model engine), which is not rebuilt: reads the run input the toolbox
 // wrote (input/model.inf, input/svlNNN.ini, input/gc.inf, input/disturb.lst), grows and disturbs the stands year by year
-// with plain rules, and writes the indicator files the results loaders read (output/ageind.out, poolind.out,
-// fluxind.out, distinds.out, nodist.fil, NIROutput.txt; seed.txt copied from the input).
+// with plain rules, and writes the files the results loaders read (output/report.fil, and ageind.out, poolind.out,
+// fluxind.out, distinds.out, nodist.fil, each line led by the run number; NIROutput.txt; seed.txt copied from the input).
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -27,7 +27,8 @@ namespace EngineStandIn
 			RunFolders run = new RunFolders(Environment.CurrentDirectory);
 			try
 			{
-				int steps = ReadRunLength(run.FindInput("model.inf"));
+				string[] model = ReadModel(run.FindInput("model.inf"));
+				int steps = Num.I(model[2]);
 				GrowthCurves curves = new GrowthCurves(run.FindInput("gc.inf"));
 				List<Stand> stands = new List<Stand>();
 				foreach (string svl in Directory.GetFiles(run.Input, "svl*.ini"))
@@ -35,7 +36,7 @@ namespace EngineStandIn
 					stands.AddRange(StandFile.ReadRunInput(svl));
 				}
 				List<DisturbanceEvent> events = ReadDisturbances(run.FindInput("disturb.lst"));
-				Output output = new Output(run.Output);
+				Output output = new Output(run.Output, model[0]);
 				output.State(0, stands);
 				for (int t = 1; t <= steps; t++)
 				{
@@ -47,6 +48,7 @@ namespace EngineStandIn
 					output.State(t, stands);
 				}
 				output.Close();
+				File.WriteAllText(Path.Combine(run.Output, "report.fil"), "Run " + model[0] + " completed\n");
 				string seed = run.FindInput("seed.txt");
 				if (seed != null) File.Copy(seed, Path.Combine(run.Output, "seed.txt"), true);
 				Console.WriteLine("CBM stand-in: {0} stands, {1} time steps, results in {2}", stands.Count, steps, run.Output);
@@ -59,17 +61,17 @@ namespace EngineStandIn
 			}
 		}
 
-		/// <summary>model.inf: the third value line is the number of simulation time steps.</summary>
-		static int ReadRunLength(string modelInf)
+		/// <summary>model.inf's value lines: run number, time step size, number of time steps, ...</summary>
+		static string[] ReadModel(string modelInf)
 		{
-			int found = 0;
+			List<string> values = new List<string>();
 			foreach (string line in File.ReadAllLines(modelInf))
 			{
 				string l = line.Trim();
-				if (l.Length == 0 || l.StartsWith("#")) continue;
-				if (++found == 3) return Num.I(Num.Fields(l)[0]);
+				if (l.Length > 0 && !l.StartsWith("#")) values.Add(Num.Fields(l)[0]);
 			}
-			throw new InvalidDataException("model.inf holds no run length");
+			if (values.Count < 3) throw new InvalidDataException("model.inf holds no run length");
+			return values.ToArray();
 		}
 
 		/// <summary>disturb.lst: three heading lines, then per time step a count line and its event lines: DistTypeID, SPU's
@@ -189,10 +191,11 @@ namespace EngineStandIn
 		class Output
 		{
 			readonly StreamWriter age, pool, flux, dist, nodist, nir;
-			int recAge, recPool, recFlux, recDist, recNodist;
+			readonly string runId;
 
-			public Output(string dir)
+			public Output(string dir, string runId)
 			{
+				this.runId = runId;
 				age = Open(dir, "ageind.out"); pool = Open(dir, "poolind.out"); flux = Open(dir, "fluxind.out");
 				dist = Open(dir, "distinds.out"); nodist = Open(dir, "nodist.fil"); nir = Open(dir, "NIROutput.txt");
 			}
@@ -246,8 +249,8 @@ namespace EngineStandIn
 					if (!nirs.ContainsKey(s.SPUID)) nirs[s.SPUID] = new double[28];
 					for (int i = 0; i < 28; i++) nirs[s.SPUID][i] += n[i];
 				}
-				foreach (KeyValuePair<string, double[]> a in ages) age.WriteLine("{0} {1} {2}{3}", ++recAge, t, a.Key, Values(a.Value));
-				foreach (KeyValuePair<string, double[]> p in pools) pool.WriteLine("{0} {1} {2}{3}", ++recPool, t, p.Key, Values(p.Value));
+				foreach (KeyValuePair<string, double[]> a in ages) age.WriteLine("{0} {1} {2}{3}", runId, t, a.Key, Values(a.Value));
+				foreach (KeyValuePair<string, double[]> p in pools) pool.WriteLine("{0} {1} {2}{3}", runId, t, p.Key, Values(p.Value));
 				foreach (KeyValuePair<int, double[]> n in nirs) nir.WriteLine("{0} {1}{2}", t, n.Key, Values(n.Value));
 			}
 
@@ -260,17 +263,17 @@ namespace EngineStandIn
 
 			public void Flux(int t, int distType, Stand s, double[] values35, double[] toAir6)
 			{
-				flux.WriteLine("{0} {1} {2} {3} {4}{5}{6}{7}", ++recFlux, t, distType, s.SPUID, Slots(s), Attributes, Values(values35), Values(toAir6));
+				flux.WriteLine("{0} {1} {2} {3} {4}{5}{6}{7}", runId, t, distType, s.SPUID, Slots(s), Attributes, Values(values35), Values(toAir6));
 			}
 
 			public void Disturbance(int t, int distType, Stand s, double area, double product)
 			{
-				dist.WriteLine("{0} {1} {2} {3} {4}{5} {6} {7}", ++recDist, t, distType, s.SPUID, Slots(s), Attributes, Num.F(area), Num.F(product));
+				dist.WriteLine("{0} {1} {2} {3} {4}{5} {6} {7}", runId, t, distType, s.SPUID, Slots(s), Attributes, Num.F(area), Num.F(product));
 			}
 
 			public void NotRealized(int t, int distType, int spu, double area)
 			{
-				nodist.WriteLine("{0} {1} {2} {3} {4}", ++recNodist, t, distType, spu, Num.F(area));
+				nodist.WriteLine("{0} {1} {2} {3} {4}", runId, t, distType, spu, Num.F(area));
 			}
 
 			public void Close()
