@@ -75,37 +75,39 @@ namespace ProjectStatus
         /// <summary>
         /// The status values passed along are not stored: tblProjectStatus only lists the records.
         /// </summary>
+        static private int? idOf(System.Data.DataRow row, string column)
+        {
+            return row.IsNull(column) ? (int?)null : System.Convert.ToInt32(row[column]);
+        }
+
+        static private void addComponentsStatus(System.Data.DataRow row, int status)
+        {
+            int? id;
+            if ((id = idOf(row, "RunGrowthScenarioID")) != null) { addStatus(DBName.TBL_RUN_GROWTH_SCENARIO, id.Value); addSPUGroupGrowthScenarioStatus(id.Value, status); }
+            if ((id = idOf(row, "RunClimateScenarioID")) != null) { addStatus(DBName.TBL_RUN_CLIMATE_SCENARIO, id.Value); addSPUGroupClimateScenarioStatus(id.Value, status); }
+            if ((id = idOf(row, "RunBiomassConversionScenarioID")) != null) addStatus(DBName.TBL_RUN_BIO_CONV_SCENARIO, id.Value);
+            if ((id = idOf(row, "RunBiomassTurnoverScenarioID")) != null) addStatus(DBName.TBL_RUN_BIO_TURN_SCENARIO, id.Value);
+            if ((id = idOf(row, "RunDOMTurnoverScenarioID")) != null) addStatus(DBName.TBL_RUN_DOM_TURN_SCENARIO, id.Value);
+            if ((id = idOf(row, "RunDMScenarioID")) != null) { addStatus(DBName.TBL_RUN_DM_SCENARIO, id.Value); addSPUGroupDMScenarioStatus(id.Value, status); }
+        }
+
         static private void addRunComponentsStatus(GeneratedDataset.RunTableData.tblRunTableRow row, int status)
         {
-            addStatus(DBName.TBL_RUN_GROWTH_SCENARIO, row.RunGrowthScenarioID);
-            addSPUGroupGrowthScenarioStatus(row.RunGrowthScenarioID, status);
-            addStatus(DBName.TBL_RUN_CLIMATE_SCENARIO, row.RunClimateScenarioID);
-            addSPUGroupClimateScenarioStatus(row.RunClimateScenarioID, status);
-            addStatus(DBName.TBL_RUN_BIO_CONV_SCENARIO, row.RunBiomassConversionScenarioID);
-            addStatus(DBName.TBL_RUN_BIO_TURN_SCENARIO, row.RunBiomassTurnoverScenarioID);
-            addStatus(DBName.TBL_RUN_DOM_TURN_SCENARIO, row.RunDOMTurnoverScenarioID);
-            addStatus(DBName.TBL_RUN_DM_SCENARIO, row.RunDMScenarioID);
-            addSPUGroupDMScenarioStatus(row.RunDMScenarioID, status);
-            addStatus(DBName.TBL_RUN_DIST_MAN_SCENARIO, row.RunDisturbanceScenarioID);
-            addDisturbanceGroupScenarioStatus(row.RunDisturbanceScenarioID, status);
+            addComponentsStatus(row, status);
+            int? id = idOf(row, "RunDisturbanceScenarioID");
+            if (id == null) return;
+            addStatus(DBName.TBL_RUN_DIST_MAN_SCENARIO, id.Value);
+            addDisturbanceGroupScenarioStatus(id.Value, status);
         } // end addRunComponentsStatus
 
         static private void addStandComponentsStatus(GeneratedDataset.StandInitializationData.tblStandInitializationRow row, int status)
         {
-            addStatus(DBName.TBL_RUN_GROWTH_SCENARIO, row.RunGrowthScenarioID);
-            addSPUGroupGrowthScenarioStatus(row.RunGrowthScenarioID, status);
-            addStatus(DBName.TBL_RUN_CLIMATE_SCENARIO, row.RunClimateScenarioID);
-            addSPUGroupClimateScenarioStatus(row.RunClimateScenarioID, status);
-            addStatus(DBName.TBL_RUN_BIO_CONV_SCENARIO, row.RunBiomassConversionScenarioID);
-            addStatus(DBName.TBL_RUN_BIO_TURN_SCENARIO, row.RunBiomassTurnoverScenarioID);
-            addStatus(DBName.TBL_RUN_DOM_TURN_SCENARIO, row.RunDOMTurnoverScenarioID);
-            addStatus(DBName.TBL_RUN_DM_SCENARIO, row.RunDMScenarioID);
-            addSPUGroupDMScenarioStatus(row.RunDMScenarioID, status);
+            addComponentsStatus(row, status);
         } // end addStandComponentsStatus
 
         static private void addDisturbanceGroupScenarioStatus(int runDistScenarioID, int status)
         {
-            foreach (RunDisturbanceScenarioLookupData.tblRunDisturbanceScenarioLookupRow lookup in RunDisturbanceScenarioLookupForm.Table.Select("RunDisturbanceScenarioID = " + runDistScenarioID))
+            foreach (RunDisturbanceScenarioLookupData.tblRunDisturbanceScenarioLookupRow lookup in RunDisturbanceScenarioLookupForm.Table.Select("RunDisturbanceScenarioID = " + runDistScenarioID + " AND DisturbanceGroupScenarioID IS NOT NULL"))
             {
                 addStatus(DBName.TBL_DIST_GROUP_SCENARIO, lookup.DisturbanceGroupScenarioID);
                 addSpuGroupTansitionStatus(lookup.DisturbanceGroupScenarioID, status);
@@ -122,19 +124,19 @@ namespace ProjectStatus
 
         static private void addSPUGroupGrowthScenarioStatus(int runGrowthId, int status)
         {
-            foreach (RunGrowthScenarioLookupData.tblRunGrowthScenarioLookupRow lookup in RunGrowthScenarioLookupForm.Table.Select("RunGrowthScenarioID = " + runGrowthId))
+            foreach (RunGrowthScenarioLookupData.tblRunGrowthScenarioLookupRow lookup in RunGrowthScenarioLookupForm.Table.Select("RunGrowthScenarioID = " + runGrowthId + " AND SPUGroupGrowthScenarioID IS NOT NULL"))
                 addStatus(DBName.TBL_RUN_SPU_GROUP_GROWTH_SCENARIO, lookup.SPUGroupGrowthScenarioID);
         } // end addSPUGroupGrowthScenarioStatus
 
         static private void addSPUGroupClimateScenarioStatus(int runClimateId, int status)
         {
-            foreach (RunClimateScenarioLookupData.tblRunClimateScenarioLookupRow lookup in RunClimateScenarioLookupForm.Table.Select("RunClimateScenarioID = " + runClimateId))
+            foreach (RunClimateScenarioLookupData.tblRunClimateScenarioLookupRow lookup in RunClimateScenarioLookupForm.Table.Select("RunClimateScenarioID = " + runClimateId + " AND SPUGroupClimateScenarioID IS NOT NULL"))
                 addStatus(DBName.TBL_SPU_GRP_CLIMATE_SCENARIO, lookup.SPUGroupClimateScenarioID);
         } // end addSPUGroupClimateScenarioStatus
 
         static private void addSPUGroupDMScenarioStatus(int runDMScenarioId, int status)
         {
-            foreach (RunDMScenarioLookupData.tblRunDMScenarioLookupRow lookup in RunDMScenarioLookupForm.Table.Select("RunDMScenarioID = " + runDMScenarioId))
+            foreach (RunDMScenarioLookupData.tblRunDMScenarioLookupRow lookup in RunDMScenarioLookupForm.Table.Select("RunDMScenarioID = " + runDMScenarioId + " AND SPUGroupDMScenarioID IS NOT NULL"))
             {
                 addStatus(DBName.TBL_SPU_GRP_DM_SCENARIO, lookup.SPUGroupDMScenarioID);
                 addDMStatus(lookup.SPUGroupDMScenarioID, status);

@@ -85,7 +85,7 @@ Public Class ProjectManagerTests
                                                TestBed.Find(Of Button)(f, "btnRename").PerformClick()
                                            Else
                                                For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
+                                                   If b.Text.Replace("&", "") = "Yes" OrElse b.Text = "OK" Then b.PerformClick()
                                                Next
                                            End If
                                        End Sub, _tb, pm.FindForm())
@@ -131,9 +131,9 @@ Public Class ProjectManagerTests
     <Test>
     Public Sub J16_ProjectInfoShowsPathsSimulationStandInitAndRun()
         Dim db As String = TestBed.NewInputDb("J16")
-        Insert(db, "tblRunTable", {"RunID", "Name"}, 1, "J16 run")
-        Insert(db, "tblStandInitialization", {"StandInitID", "Name"}, 1, "J16 stand init")
-        Insert(db, "tblSimulation", {"SimulationID", "Name", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "J16 simulation", 1, 1, 1, 1, "", "")
+        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "J16 run", "")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "J16 stand init", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "J16 simulation", "", 1, 1, 1, 1, "", "")
         Dim shown As New Dictionary(Of String, String)
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmProjInfo Then
@@ -144,7 +144,7 @@ Public Class ProjectManagerTests
                                                TestBed.Find(Of Button)(f, "btnDone").PerformClick()
                                            Else
                                                For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
+                                                   If b.Text.Replace("&", "") = "Yes" OrElse b.Text = "OK" Then b.PerformClick()
                                                Next
                                            End If
                                        End Sub)
@@ -190,6 +190,37 @@ Public Class ProjectManagerTests
             op.InputDbFileName = op.InputDbTemplateFileName
             GeneratedDataset.RefreshAll.DoRefreshAll()
         End Try
+    End Sub
+
+    <Test>
+    Public Sub NewProjectWizardRefusesANameThatIsTaken()
+        Dim location As String = Path.Combine(TestBed.Work, "TakenLocation")
+        Directory.CreateDirectory(Path.Combine(location, "Taken"))
+        File.Copy(Path.Combine(Options.StartupPath, "Admin/DBs/InputDB_Template.mdb"), Path.Combine(location, "Taken/Taken.mdb"))
+        _tb = New frmToolbox("")
+        _tb.Show()
+        Dim stillOpen As Boolean
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmNewProject Then
+                                               TestBed.Find(Of TextBox)(f, "txtName").Text = "Taken"
+                                               TestBed.Find(Of TextBox)(f, "txtLocation").Text = location
+                                               f.BeginInvoke(New Action(Sub()
+                                                                            TestBed.Find(Of Button)(f, "btnOK").PerformClick()
+                                                                            stillOpen = f.Visible
+                                                                            TestBed.Find(Of Button)(f, "btnCancel").PerformClick()
+                                                                        End Sub))
+                                           Else
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   b.PerformClick()
+                                               Next
+                                           End If
+                                       End Sub, _tb)
+            TestBed.Click(_tb, "mnuNewProj")
+        End Using
+        Assert.That(stillOpen, [Is].True)
+        Assert.That(File.Exists(Path.Combine(location, "Taken/Taken.cbmproj")), [Is].False)
+        Assert.That(InArchive("Taken.mdb"), [Is].EqualTo(0))
+        Assert.That(Options.getInstance("", True).ProjectFile, [Is].Empty)
     End Sub
 
 End Class
