@@ -299,21 +299,20 @@ CREATE TABLE tblSPU (
   PRIMARY KEY ([SPUID])
 );
 CREATE TABLE tblSpeciesType (
-  [SpeciesTypeID] SMALLINT,
-  [SpeciesTypeName] VARCHAR(255) COLLATE NOCASE,
+  [CanFI_Code] SMALLINT,
   [ForestTypeID] SMALLINT,
-  PRIMARY KEY ([SpeciesTypeID])
+  [DefaultSpeciesTypeID] SMALLINT
 );
 CREATE TABLE tblDisturbanceType (
-  [DistTypeID] SMALLINT,
-  [DistTypeName] VARCHAR(255) COLLATE NOCASE,
-  [OnOffSwitch] BIT DEFAULT 0,
-  [Description] VARCHAR(255) COLLATE NOCASE,
   [DefaultDistTypeID] SMALLINT,
+  [Description] VARCHAR(255) COLLATE NOCASE,
+  [DistTypeID] SMALLINT NOT NULL,
+  [DistTypeName] VARCHAR(255) COLLATE NOCASE,
+  [IsMonteCarlo] BIT DEFAULT 0,
   [IsMultiYear] BIT DEFAULT 0,
   [IsStandReplacing] BIT DEFAULT 0,
   [MultiYearCount] INTEGER,
-  [IsMonteCarlo] BIT DEFAULT 0,
+  [OnOffSwitch] BIT DEFAULT 0,
   PRIMARY KEY ([DistTypeID])
 );
 CREATE TABLE tblSPUGroup (
