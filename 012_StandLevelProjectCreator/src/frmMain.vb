@@ -463,7 +463,6 @@ Public Class frmMain
             'we can discard the changes.  If we need to save the changes
             'for the project created, global, or current, then that should
             'be done as soon as we click on the next button.
-            step0.Dispose()
             step1.Dispose()
             step2.Dispose()
             step3.Dispose()
@@ -471,7 +470,6 @@ Public Class frmMain
             step5.Dispose()
             step6.Dispose()
             step7.Dispose()
-            stepSummary.Dispose()
         Catch ex As Exception
         Finally
             ' Runs on every close, whether from Cancel or from Done.

@@ -102,9 +102,6 @@ Partial Class frmStep5
         Me.tpSchedule.Controls.Add(Me.cbStand)
         Me.tpSchedule.Controls.Add(Me.Label2)
         Me.tpSchedule.Controls.Add(Me.GroupBox1)
-        Me.err.SetError(Me.tpSchedule, resources.GetString("tpSchedule.Error"))
-        Me.err.SetIconAlignment(Me.tpSchedule, CType(resources.GetObject("tpSchedule.IconAlignment"),System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.tpSchedule, CType(resources.GetObject("tpSchedule.IconPadding"),Integer))
         Me.tpSchedule.Name = "tpSchedule"
         Me.tips.SetToolTip(Me.tpSchedule, resources.GetString("tpSchedule.ToolTip"))
         '
@@ -288,9 +285,6 @@ Partial Class frmStep5
         '
         resources.ApplyResources(Me.tpView, "tpView")
         Me.tpView.Controls.Add(Me.pnlReview)
-        Me.err.SetError(Me.tpView, resources.GetString("tpView.Error"))
-        Me.err.SetIconAlignment(Me.tpView, CType(resources.GetObject("tpView.IconAlignment"),System.Windows.Forms.ErrorIconAlignment))
-        Me.err.SetIconPadding(Me.tpView, CType(resources.GetObject("tpView.IconPadding"),Integer))
         Me.tpView.Name = "tpView"
         Me.tips.SetToolTip(Me.tpView, resources.GetString("tpView.ToolTip"))
         '

@@ -51,6 +51,7 @@ Public Class frmStep5
 		System.Threading.Thread.CurrentThread.CurrentUICulture = StringUtilities.ci
 
 		InitializeComponent()
+		Dim gridHandle As IntPtr = dgStandFrom.Handle
 		''Retrieves the localized string for all stand from .resx file
 		allStandStr = GetStringResource("AllStands") ' "All Stands"
 

@@ -1,0 +1,130 @@
+' A new project as the toolbox's New Project window makes it (template copy, project file, archive record) on copies of the shipped DBs, and helpers that work the wizard's screens.
+Imports System.Data.OleDb
+Imports System.IO
+Imports NUnit.Framework
+
+Public MustInherit Class StandLevelFixture
+    Protected dbDir As String
+    Protected dbFile As String
+
+    <SetUp()> Public Sub NewProject()
+        Dim op As Global.Options = Global.Options.getInstance("", True)
+        dbDir = Path.Combine(Path.GetTempPath(), "slpc" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(dbDir, "Stands"))
+        File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/ArchiveIndex_Beta_Install.mdb"), Path.Combine(dbDir, "Archive.mdb"))
+        op.ArchiveIndexDbPath = dbDir
+        op.ArchiveIndexDbFileName = "Archive.mdb"
+        dbFile = Path.Combine(Path.Combine(dbDir, "Stands"), "Stands.mdb")
+        File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/InputDB_Template.mdb"), dbFile)
+        Dim aiDb As New ProjectManager2.ArchiveIndexDB(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName)
+        Dim newProject As New ProjectManager2.Project(aiDb, New ProjectManager2.InputDB(dbFile, False))
+        ProjectManager2.ProjectOperators.PerformOperation(newProject, ProjectManager2.ProjectOperators.ProjectOperationType.CreateArchiveIndexRecord, dbFile, aiDb)
+    End Sub
+
+    <TearDown()> Public Sub DropProject()
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            f.Dispose()
+        Next
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        Global.Options.getInstance(Path.Combine(Global.Options.StartupPath, Global.Options.ToolboxOptionsFileName), True)
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        Try
+            Directory.Delete(dbDir, True)
+        Catch
+        End Try
+    End Sub
+
+    ''' <summary>The Stand Level Project Creator template as the New Project window finds and runs it.</summary>
+    Protected Function RunTemplate() As Boolean
+        Dim op As Global.Options = Global.Options.getInstance("", True)
+        For Each p As Interfaces.PluginServices.AvailablePlugin In Interfaces.PluginServices.FindPlugins(Global.Options.StartupPath, "Interfaces.IDBCreate")
+            If p.Name = "Stand Level Project Creator" Then
+                Dim template As Interfaces.IDBCreate = CType(Interfaces.PluginServices.CreateInstance(p), Interfaces.IDBCreate)
+                Using pump As New Timer
+                    pump.Interval = 100
+                    pump.Start()
+                    Return template.Run(dbFile, Path.Combine(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName), Nothing)
+                End Using
+            End If
+        Next
+        Assert.Fail("template not found")
+        Return False
+    End Function
+
+    Protected Function Query(ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
+            Using da As New OleDbDataAdapter(sql, cn)
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Protected Shared Function WizardStep(ByVal name As String) As Form
+        For Each f As Form In Application.OpenForms
+            If f.Name = name AndAlso f.Visible Then Return f
+        Next
+        Return Nothing
+    End Function
+
+    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    Protected Shared Sub Click(ByVal parent As Control, ByVal name As String)
+        Find(Of Button)(parent, name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Protected Shared Sub Pick(ByVal list As ListControl, ByVal text As String)
+        Dim lb As ListBox = TryCast(list, ListBox)
+        If lb IsNot Nothing Then lb.ClearSelected()
+        For i As Integer = 0 To If(lb IsNot Nothing, lb.Items.Count, CType(list, ComboBox).Items.Count) - 1
+            If list.GetItemText(If(lb IsNot Nothing, lb.Items(i), CType(list, ComboBox).Items(i))) = text Then
+                list.SelectedIndex = i
+                Exit Sub
+            End If
+        Next
+        Assert.Fail(text & " not listed")
+    End Sub
+
+    Private Shared waker As Control
+
+    ''' <summary>Posts an empty message, so a modal loop whose window closed from a timer sees it (Mono checks after each message).</summary>
+    Protected Shared Sub Wake()
+        If waker Is Nothing Then
+            waker = New Control
+            waker.CreateControl()
+        End If
+        Dim h As IntPtr = waker.Handle
+        waker.BeginInvoke(New MethodInvoker(Sub()
+                                            End Sub))
+    End Sub
+
+    ''' <summary>Runs act on the next modal window (the wizard, a message box or a dialog) as soon as it opens.</summary>
+    Protected Shared Sub WhenModalOpens(ByVal act As Action(Of Form))
+        Dim known As New ArrayList(Application.OpenForms)
+        Dim t As New Timer
+        t.Interval = 50
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible AndAlso f.Created Then
+                                       t.Stop()
+                                       t.Dispose()
+                                       Try
+                                           act(f)
+                                           Wake()
+                                       Catch ex As Exception
+                                           Console.WriteLine(ex)
+                                           f.Close()
+                                       End Try
+                                       Exit Sub
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+End Class

@@ -1,0 +1,86 @@
+' J22: a stand-level project built in the 7-step wizard, then the rules the steps rest on (undo per step, the step 7 totals, refused stands).
+Imports NUnit.Framework
+
+<TestFixture()> Public Class StandLevelProjectTests
+    Inherits StandLevelFixture
+
+    Private Shared ReadOnly ForestOnly As String = StringUtilities.GetStringResource("SLPCForestOnlyClassifierValue")
+    Private Shared ReadOnly NonForest As String = StringUtilities.GetStringResource("SLPCNonForestClassifierValue")
+
+    ''' <summary>Steps 1 to 3: a location, Spruce, the Grassland pre-type, a forest stand (age 20, 100 ha) and a non-forest stand (50 ha).</summary>
+    Private Shared Sub Steps1To3(ByVal main As Form)
+        Click(main, "btnNext")
+        Dim s1 As Form = WizardStep("frmStep1")
+        Pick(Find(Of ListBox)(s1, "lbDefaultSpecies"), "Spruce")
+        Click(s1, "btnSelectSpecies")
+        Pick(Find(Of ListBox)(s1, "lbDefaultPreTypes"), "Grassland")
+        Click(s1, "btnSelectPreType")
+        Click(s1, "btnNextStep1")
+        Dim s2 As Form = WizardStep("frmStep2")
+        Find(Of NumericUpDown)(s2, "udNumberOfStands").Value = 2
+        Click(s2, "btnNextStep2")
+        Dim s3 As Form = WizardStep("frmStep3")
+        SetStand(s3, 0, "?,Spruce," & ForestOnly, 20, 100)
+        SetStand(s3, 1, "?," & NonForest & ",Grassland", 0, 50)
+        Click(s3, "btnNextStep3")
+    End Sub
+
+    Private Shared Sub SetStand(ByVal s3 As Form, ByVal index As Integer, ByVal forestType As String, ByVal age As Integer, ByVal area As Integer)
+        Dim stands As ListBox = Find(Of ListBox)(s3, "lstStands")
+        stands.SetSelected(index, True)
+        For i As Integer = 0 To stands.Items.Count - 1
+            If i <> index Then stands.SetSelected(i, False)
+        Next
+        Find(Of ucFTC.clucFTC)(s3, "clucFTC").selFT = forestType
+        Find(Of TextBox)(s3, "txtStandAge").Text = CStr(age)
+        Find(Of TextBox)(s3, "txtStandArea").Text = CStr(area)
+        Click(s3, "btnSetStand")
+    End Sub
+
+    ''' <summary>Step 4: wildfire (always there) and clearcut, wildfire as historic and last-pass type.</summary>
+    Private Shared Sub Step4(ByVal s4 As Form)
+        Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
+        Click(s4, "btnSelect")
+        Pick(Find(Of ComboBox)(s4, "cbHistoricDistType"), "Wildfire")
+        Pick(Find(Of ComboBox)(s4, "cbLastPassDistType"), "Wildfire")
+        Click(s4, "btnNextStep4")
+    End Sub
+
+    <Test()> Public Sub J22_BuildsAStandLevelProjectInSevenSteps()
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           Dim s5 As Form = WizardStep("frmStep5")
+                           Pick(Find(Of ComboBox)(s5, "cbStand"), StringUtilities.GetStringResource("SLPCStandClassifierValue") & " 1")
+                           Pick(Find(Of ComboBox)(s5, "cbDistTYpe"), "Clearcut harvesting")
+                           Find(Of TextBox)(s5, "txtStartTiemStep").Text = "5"
+                           Find(Of TextBox)(s5, "txtInterval").Text = "10"
+                           Find(Of TextBox)(s5, "txtIterations").Text = "2"
+                           Find(Of ucFTC.clucFTC)(s5, "clucFTC").selFT = "?,Spruce," & ForestOnly
+                           Click(s5, "btnAdd")
+                           Click(s5, "btnNextStep5")
+                           Dim s6 As Form = WizardStep("frmStep6")
+                           Dim volumes As DataTable = CType(Find(Of DataGrid)(s6, "dgAgeVolume").DataSource, DataTable)
+                           For Each r As DataRow In volumes.Rows
+                               r("Volume") = CShort(r("Age")) * 1.5
+                           Next
+                           Click(s6, "btnSaveGC")
+                           Click(s6, "btnNextStep6")
+                           Dim s7 As Form = WizardStep("frmStep7")
+                           WhenModalOpens(Sub(summary) Click(summary, "btnDone"))
+                           Click(s7, "btnNextStep7")
+                       End Sub)
+
+        Assert.IsTrue(RunTemplate())
+
+        Dim inventory As DataTable = Query("SELECT i.Age, i.Area, s.Name FROM tblInventory i INNER JOIN tblClassifierSets s ON i.ClassifierSetID = s.ClassifierSetID ORDER BY i.InventoryID")
+        Assert.AreEqual(2, inventory.Rows.Count)
+        Assert.AreEqual("Stand 1,Spruce," & ForestOnly, inventory.Rows(0)("Name"))
+        Assert.AreEqual(100, CInt(inventory.Rows(0)("Area")))
+        Assert.AreEqual(1, Query("SELECT * FROM tblDisturbanceEvents WHERE TimeStepStart = 5").Rows.Count)
+        Assert.AreEqual(300.0, CDbl(Query("SELECT Volume FROM tblYieldLookup WHERE Age = 200").Rows(0)(0)))
+        Assert.AreEqual(1, Query("SELECT * FROM tblStandInitNonForestLookup").Rows.Count)
+        Assert.AreEqual(1, Query("SELECT * FROM tblRunDOMTurnoverScenarioLookup").Rows.Count)
+        Assert.AreEqual(1, Query("SELECT * FROM tblStandInitDistScenarioLookup WHERE HistoricDistTypeID = 1 AND LastPassDistTypeID = 1").Rows.Count)
+    End Sub
+End Class
