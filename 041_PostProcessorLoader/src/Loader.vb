@@ -296,7 +296,7 @@ Public Class Loader
             _delTrans.EndInvoke(_ar)
 
             If _state = LoaderState.CancelRequested Then
-                If Not RollBack() Then Throw New LoaderException([Global].StringUtilities.GetStringResource("ExceptionOccuredWhileRollingBack"))
+                RollBack()
             Else
                 If _archInd.HandledAllSPUsProcessedCase() Then _rollbackState = _rollbackState Or RollbackStateValue.AllSPUsProcessedHandled
                 _archInd.SaveDataSet()
