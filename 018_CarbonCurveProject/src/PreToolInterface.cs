@@ -25,8 +25,8 @@ namespace CarbonCurveProject
             Options op = Options.getInstance("", true);
             string projPath = op.ProjectFile;
             int fileExtensionStart = projPath.LastIndexOf(".cbmproj");
-            int contPrj = projPath.LastIndexOf("\\");
-            // Takes the text between the last backslash and ".cbmproj". Example:
+            int contPrj = projPath.LastIndexOf(Path.DirectorySeparatorChar);
+            // Takes the text between the last directory separator and ".cbmproj". Example:
             // "C:\\P\\Forest.cbmproj" gives "Forest". If either marker is missing, LastIndexOf
             // returns -1 and Substring throws.
             string projOnlyName = projPath.Substring(contPrj + 1, fileExtensionStart - contPrj - 1);
@@ -109,7 +109,7 @@ namespace CarbonCurveProject
             if (!Directory.Exists(newPath))
                 Directory.CreateDirectory(newPath);
 
-            string projPathAndNameAsCC = newPath + "\\" + newName;
+            string projPathAndNameAsCC = newPath + "\\" + newName + ".cbmproj";
             // Existing copies are kept as they are. The project and database files are only copied
             // when absent, so a rerun reuses whatever is already in the "_cc" folder.
             if (!File.Exists(projFileAsCC))

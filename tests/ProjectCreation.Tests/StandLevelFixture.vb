@@ -6,19 +6,23 @@ Imports NUnit.Framework
 Public MustInherit Class StandLevelFixture
     Protected dbDir As String
     Protected dbFile As String
+    Private toolboxOptions As Byte()
 
     <SetUp()> Public Sub NewProject()
+        toolboxOptions = File.ReadAllBytes(ToolboxOptionsFile)
         Dim op As Global.Options = Global.Options.getInstance("", True)
         dbDir = Path.Combine(Path.GetTempPath(), "slpc" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(dbDir, "Stands"))
         File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/ArchiveIndex_Beta_Install.mdb"), Path.Combine(dbDir, "Archive.mdb"))
         op.ArchiveIndexDbPath = dbDir
         op.ArchiveIndexDbFileName = "Archive.mdb"
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
         dbFile = Path.Combine(Path.Combine(dbDir, "Stands"), "Stands.mdb")
         File.Copy(Path.Combine(Global.Options.StartupPath, "Admin/DBs/InputDB_Template.mdb"), dbFile)
         Dim aiDb As New ProjectManager2.ArchiveIndexDB(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName)
         Dim newProject As New ProjectManager2.Project(aiDb, New ProjectManager2.InputDB(dbFile, False))
         ProjectManager2.ProjectOperators.PerformOperation(newProject, ProjectManager2.ProjectOperators.ProjectOperationType.CreateArchiveIndexRecord, dbFile, aiDb)
+        Messages.Clear()
     End Sub
 
     <TearDown()> Public Sub DropProject()
@@ -26,15 +30,61 @@ Public MustInherit Class StandLevelFixture
             f.Dispose()
         Next
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
-        Global.Options.getInstance(Path.Combine(Global.Options.StartupPath, Global.Options.ToolboxOptionsFileName), True)
+        File.WriteAllBytes(ToolboxOptionsFile, toolboxOptions)
+        Global.Options.getInstance(ToolboxOptionsFile, True)
         GeneratedDataset.RefreshAll.DoRefreshAll()
         ArchiveIndexDataset.Utilities.DoRefreshAll()
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        ArchiveIndexDataset.Utilities.EnsureConnectionIsClosed()
         Try
             Directory.Delete(dbDir, True)
         Catch
         End Try
     End Sub
+
+    Protected Shared ReadOnly ForestOnly As String = StringUtilities.GetStringResource("SLPCForestOnlyClassifierValue")
+    Protected Shared ReadOnly NonForest As String = StringUtilities.GetStringResource("SLPCNonForestClassifierValue")
+
+    ''' <summary>Steps 1 to 3: a location, Spruce, the Grassland pre-type, a forest stand (age 20, 100 ha) and a non-forest stand (50 ha).</summary>
+    Protected Shared Sub Steps1To3(ByVal main As Form)
+        Click(main, "btnNext")
+        Dim s1 As Form = WizardStep("frmStep1")
+        Pick(Find(Of ListBox)(s1, "lbDefaultSpecies"), "Spruce")
+        Click(s1, "btnSelectSpecies")
+        Pick(Find(Of ListBox)(s1, "lbDefaultPreTypes"), "Grassland")
+        Click(s1, "btnSelectPreType")
+        Click(s1, "btnNextStep1")
+        Dim s2 As Form = WizardStep("frmStep2")
+        Find(Of NumericUpDown)(s2, "udNumberOfStands").Value = 2
+        Click(s2, "btnNextStep2")
+        Dim s3 As Form = WizardStep("frmStep3")
+        SetStand(s3, 0, "?,Spruce," & ForestOnly, 20, 100)
+        SetStand(s3, 1, "?," & NonForest & ",Grassland", 0, 50)
+        Click(s3, "btnNextStep3")
+    End Sub
+
+    Protected Shared Sub SetStand(ByVal s3 As Form, ByVal index As Integer, ByVal forestType As String, ByVal age As Integer, ByVal area As Integer)
+        Dim stands As ListBox = Find(Of ListBox)(s3, "lstStands")
+        stands.SetSelected(index, True)
+        For i As Integer = 0 To stands.Items.Count - 1
+            If i <> index Then stands.SetSelected(i, False)
+        Next
+        Find(Of ucFTC.clucFTC)(s3, "clucFTC").selFT = forestType
+        Find(Of TextBox)(s3, "txtStandAge").Text = CStr(age)
+        Find(Of TextBox)(s3, "txtStandArea").Text = CStr(area)
+        Click(s3, "btnSetStand")
+    End Sub
+
+    ''' <summary>Step 4: wildfire (always there) and clearcut, wildfire as historic and last-pass type.</summary>
+    Protected Shared Sub Step4(ByVal s4 As Form)
+        Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
+        Click(s4, "btnSelect")
+        Pick(Find(Of ComboBox)(s4, "cbHistoricDistType"), "Wildfire")
+        Pick(Find(Of ComboBox)(s4, "cbLastPassDistType"), "Wildfire")
+        Click(s4, "btnNextStep4")
+    End Sub
+
+    Private Shared ReadOnly ToolboxOptionsFile As String = Path.Combine(Global.Options.StartupPath, Global.Options.ToolboxOptionsFileName)
 
     ''' <summary>The Stand Level Project Creator template as the New Project window finds and runs it.</summary>
     Protected Function RunTemplate() As Boolean
@@ -89,6 +139,24 @@ Public MustInherit Class StandLevelFixture
             End If
         Next
         Assert.Fail(text & " not listed")
+    End Sub
+
+    ''' <summary>Texts of the message boxes answered by Answer.</summary>
+    Protected Shared Messages As New List(Of String)
+
+    ''' <summary>Answers the next message box with that button, as the user does, noting its text.</summary>
+    Protected Shared Sub Answer(ByVal result As DialogResult)
+        WhenModalOpens(Sub(f)
+                           Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                           Messages.Add(If(text IsNot Nothing, CStr(text.GetValue(f)), f.Text))
+                           f.DialogResult = result
+                       End Sub)
+    End Sub
+
+    ''' <summary>Cancels the wizard from a step: Cancel, then Yes to the question.</summary>
+    Protected Shared Sub CancelWizard(ByVal stepForm As Form)
+        Answer(DialogResult.Yes)
+        Click(stepForm, "btnCancel")
     End Sub
 
     Private Shared waker As Control

@@ -4,48 +4,6 @@ Imports NUnit.Framework
 <TestFixture()> Public Class StandLevelProjectTests
     Inherits StandLevelFixture
 
-    Private Shared ReadOnly ForestOnly As String = StringUtilities.GetStringResource("SLPCForestOnlyClassifierValue")
-    Private Shared ReadOnly NonForest As String = StringUtilities.GetStringResource("SLPCNonForestClassifierValue")
-
-    ''' <summary>Steps 1 to 3: a location, Spruce, the Grassland pre-type, a forest stand (age 20, 100 ha) and a non-forest stand (50 ha).</summary>
-    Private Shared Sub Steps1To3(ByVal main As Form)
-        Click(main, "btnNext")
-        Dim s1 As Form = WizardStep("frmStep1")
-        Pick(Find(Of ListBox)(s1, "lbDefaultSpecies"), "Spruce")
-        Click(s1, "btnSelectSpecies")
-        Pick(Find(Of ListBox)(s1, "lbDefaultPreTypes"), "Grassland")
-        Click(s1, "btnSelectPreType")
-        Click(s1, "btnNextStep1")
-        Dim s2 As Form = WizardStep("frmStep2")
-        Find(Of NumericUpDown)(s2, "udNumberOfStands").Value = 2
-        Click(s2, "btnNextStep2")
-        Dim s3 As Form = WizardStep("frmStep3")
-        SetStand(s3, 0, "?,Spruce," & ForestOnly, 20, 100)
-        SetStand(s3, 1, "?," & NonForest & ",Grassland", 0, 50)
-        Click(s3, "btnNextStep3")
-    End Sub
-
-    Private Shared Sub SetStand(ByVal s3 As Form, ByVal index As Integer, ByVal forestType As String, ByVal age As Integer, ByVal area As Integer)
-        Dim stands As ListBox = Find(Of ListBox)(s3, "lstStands")
-        stands.SetSelected(index, True)
-        For i As Integer = 0 To stands.Items.Count - 1
-            If i <> index Then stands.SetSelected(i, False)
-        Next
-        Find(Of ucFTC.clucFTC)(s3, "clucFTC").selFT = forestType
-        Find(Of TextBox)(s3, "txtStandAge").Text = CStr(age)
-        Find(Of TextBox)(s3, "txtStandArea").Text = CStr(area)
-        Click(s3, "btnSetStand")
-    End Sub
-
-    ''' <summary>Step 4: wildfire (always there) and clearcut, wildfire as historic and last-pass type.</summary>
-    Private Shared Sub Step4(ByVal s4 As Form)
-        Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
-        Click(s4, "btnSelect")
-        Pick(Find(Of ComboBox)(s4, "cbHistoricDistType"), "Wildfire")
-        Pick(Find(Of ComboBox)(s4, "cbLastPassDistType"), "Wildfire")
-        Click(s4, "btnNextStep4")
-    End Sub
-
     <Test()> Public Sub J22_BuildsAStandLevelProjectInSevenSteps()
         WhenModalOpens(Sub(main)
                            Steps1To3(main)

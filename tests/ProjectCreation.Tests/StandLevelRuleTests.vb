@@ -1,0 +1,72 @@
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
+Imports NUnit.Framework
+
+<TestFixture()> Public Class StandLevelRuleTests
+    Inherits StandLevelFixture
+
+    <Test()> Public Sub BackFromStep4TakesBackTheStandsOfStep3()
+        Dim written, afterBack As Integer
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           written = Query("SELECT * FROM tblInventory").Rows.Count
+                           Dim s4 As Form = WizardStep("frmStep4")
+                           Click(s4, "btnBackStep4")
+                           afterBack = Query("SELECT * FROM tblInventory").Rows.Count
+                           CancelWizard(WizardStep("frmStep3"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual(2, written)
+        Assert.AreEqual(0, afterBack)
+    End Sub
+
+    <Test()> Public Sub Step7KeepsTheBiomassTotalAndBackTakesItsUpdateBack()
+        Dim total As String = Nothing
+        Dim updated, afterBack As Single
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           Answer(DialogResult.Yes)
+                           Click(WizardStep("frmStep5"), "btnNextStep5")
+                           Click(WizardStep("frmStep6"), "btnNextStep6")
+                           Dim s7 As Form = WizardStep("frmStep7")
+                           Dim tabs As TabControl = Find(Of TabControl)(s7, "tabCtrlParameters")
+                           tabs.SelectedTab = Find(Of TabPage)(s7, "tpNonForestData")
+                           Click(s7, "btnSvoEdit")
+                           Find(Of TextBox)(s7, "SW_MerchantableBiomassCarbon").Text = "4"
+                           Find(Of TextBox)(s7, "HW_FineRootBiomassCarbon").Text = "1.25"
+                           total = Find(Of TextBox)(s7, "TotalBiomassCarbon").Text
+                           Click(s7, "btnSvoUpdate")
+                           tabs.SelectedTab = Find(Of TabPage)(s7, "tpDomTurnOver")
+                           Click(s7, "btnEditDOMTurn")
+                           Find(Of TextBox)(s7, "AverageAge").Text = "80"
+                           Click(s7, "btnUpdateDomTurn")
+                           updated = CSng(Query("SELECT AverageAge FROM tblRunDOMTurnoverScenarioLookup").Rows(0)(0))
+                           Click(s7, "btnBackStep7")
+                           afterBack = CSng(Query("SELECT AverageAge FROM tblRunDOMTurnoverScenarioLookup").Rows(0)(0))
+                           CancelWizard(WizardStep("frmStep6"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual((5.25).ToString(), total)
+        Assert.AreEqual(80, updated)
+        Assert.AreEqual(100, afterBack)
+    End Sub
+
+    <Test()> Public Sub Step3RefusesAStandWithAnUndefinedValue()
+        Dim stillThere As Boolean
+        WhenModalOpens(Sub(main)
+                           Click(main, "btnNext")
+                           Click(WizardStep("frmStep1"), "btnNextStep1")
+                           Click(WizardStep("frmStep2"), "btnNextStep2")
+                           Dim s3 As Form = WizardStep("frmStep3")
+                           SetStand(s3, 0, "?,?," & ForestOnly, 20, 100)
+                           Answer(DialogResult.OK)
+                           Click(s3, "btnNextStep3")
+                           stillThere = WizardStep("frmStep3") IsNot Nothing
+                           CancelWizard(s3)
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.IsTrue(stillThere)
+        Assert.AreEqual(StringUtilities.GetStringResource("SLPCDefineAllLandCoverValues"), Messages(0))
+        Assert.AreEqual(0, Query("SELECT * FROM tblInventory").Rows.Count)
+    End Sub
+End Class
