@@ -5,6 +5,7 @@ Imports NUnit.Framework
     Inherits StandLevelFixture
 
     <Test()> Public Sub J22_BuildsAStandLevelProjectInSevenSteps()
+        Dim viewed As String = Nothing
         WhenModalOpens(Sub(main)
                            Steps1To3(main)
                            Step4(WizardStep("frmStep4"))
@@ -23,6 +24,11 @@ Imports NUnit.Framework
                                r("Volume") = CShort(r("Age")) * 1.5
                            Next
                            Click(s6, "btnSaveGC")
+                           WhenModalOpens(Sub(view)
+                                              viewed = view.Text
+                                              view.Close()
+                                          End Sub)
+                           Click(s6, "btnViewGC")
                            Click(s6, "btnNextStep6")
                            Dim s7 As Form = WizardStep("frmStep7")
                            WhenModalOpens(Sub(summary) Click(summary, "btnDone"))
@@ -30,6 +36,7 @@ Imports NUnit.Framework
                        End Sub)
 
         Assert.IsTrue(RunTemplate())
+        StringAssert.EndsWith("Spruce", viewed)
 
         Dim inventory As DataTable = Query("SELECT i.Age, i.Area, s.Name FROM tblInventory i INNER JOIN tblClassifierSets s ON i.ClassifierSetID = s.ClassifierSetID ORDER BY i.InventoryID")
         Assert.AreEqual(2, inventory.Rows.Count)

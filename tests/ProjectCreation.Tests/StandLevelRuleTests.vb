@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), optional classifiers reach the stands' forest types, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -17,6 +17,32 @@ Imports NUnit.Framework
         Assert.IsFalse(RunTemplate())
         Assert.AreEqual(2, written)
         Assert.AreEqual(0, afterBack)
+    End Sub
+
+    <Test()> Public Sub AnOptionalClassifierOfStep2JoinsTheStandsForestTypes()
+        Dim forestType As String = Nothing
+        WhenModalOpens(Sub(main)
+                           Click(main, "btnNext")
+                           Click(WizardStep("frmStep1"), "btnNextStep1")
+                           Dim s2 As Form = WizardStep("frmStep2")
+                           WhenModalOpens(Sub(dialog)
+                                              Click(dialog, "btnAddNew")
+                                              Find(Of TextBox)(dialog, "txtNewClassifier").Text = "Site"
+                                              CType(Find(Of DataGrid)(dialog, "dgClassifierValues").DataSource, DataTable).Rows.Add("Good", "Good site")
+                                              Answer(DialogResult.OK)
+                                              Click(dialog, "btnSave")
+                                              Click(dialog, "btnClose")
+                                          End Sub)
+                           Click(s2, "btnAddClassifiers")
+                           Click(s2, "btnNextStep2")
+                           Dim s3 As Form = WizardStep("frmStep3")
+                           Find(Of ucFTC.clucFTC)(s3, "clucFTC").selFT = "?,?,?,Good"
+                           forestType = Find(Of ucFTC.clucFTC)(s3, "clucFTC").selFT
+                           CancelWizard(s3)
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual("?,?,?,Good", forestType)
+        Assert.AreEqual(StringUtilities.GetStringResource("OptionalClassifierAdded"), Messages(0))
     End Sub
 
     <Test()> Public Sub Step7KeepsTheBiomassTotalAndBackTakesItsUpdateBack()
