@@ -283,8 +283,8 @@ namespace CBMRunService
 
         public Exception GetLastException()
         {
-            if (runner != null)
-                return runner.LastException;
+            if (runner != null && runner.LastException != null)
+                return new Exception(runner.LastException.Message);
             return null;
         }
     }
