@@ -217,9 +217,9 @@ Partial Public Class frmToolbox
 #End Region
 
 #Region "Second parts"
-    Private Sub LaunchDocument(ByVal mainDock As DockControl, ByVal subContainer As DocumentContainer, ByVal ctrl As Control, ByVal id As Object)
+    Private Sub LaunchDocument(ByRef mainDock As DockControl, ByRef subContainer As DocumentContainer, ByVal ctrl As Control, ByVal id As Object, Optional ByVal replace As Boolean = False)
         If ctrl.Text = "" Then ctrl.Text = mainDock.TabText & " " & CStr(id)
-        Launch2ndPart(mainDock, subContainer, ctrl, mainDock.TabText, ctrl.Text, False)
+        Launch2ndPart(mainDock, subContainer, ctrl, mainDock.TabText, ctrl.Text, replace)
         SetToolbarUser(ctrl)
     End Sub
 
@@ -228,7 +228,7 @@ Partial Public Class frmToolbox
     End Sub
 
     Private Sub DEE_2ndPart(ByVal summary As ucDEE.ctrGraphSummary)
-        LaunchDocument(dcDEE2ndPartMain, dcrDEE, summary, "")
+        LaunchDocument(dcDEE2ndPartMain, dcrDEE, summary, "", True)
     End Sub
 
     Private Sub DME_2ndPart(ByVal matrixEditor As DMEditor.ctrDMListGrid)
@@ -246,7 +246,7 @@ Partial Public Class frmToolbox
     End Sub
 
     Private Sub ResultsExplorer_2ndPart(ByVal graph As Control)
-        LaunchDocument(dcResults2ndPartMain, dcrResults, graph, "")
+        LaunchDocument(dcResults2ndPartMain, dcrResults, graph, "", True)
     End Sub
 
     Private Sub HandleResExpCloseRequest()

@@ -285,4 +285,54 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub SecondPartDocumentOpensAgainAfterItsPaneWasClosed()
+        Dim tb As frmToolbox = Start()
+        Try
+            TestBed.Click(tb, "mnuDEDefault")
+            Dim defaults As Form = Application.OpenForms.OfType(Of DefaultInputEditor.FrmDefaultInputEditor)().Single()
+            Dim matrices As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcDME2ndPartMain"), TD.SandDock.DockControl)
+            For Each pass As Integer In {1, 2, 3}
+                TestBed.Find(Of Button)(defaults, "btnEditDM").PerformClick()
+                Dim search As Form = CType(TestBed.Member(tb, "_frmDMEDefaultSearch"), Form)
+                TestBed.Find(Of Button)(search, "btnSearch").PerformClick()
+                TestBed.Find(Of ListBox)(search, "lstDMs").SelectedIndex = 0
+                TestBed.Find(Of Button)(search, "btnEdit").PerformClick()
+                Application.DoEvents()
+                Assert.That(matrices.IsOpen, [Is].True, "pass " & pass)
+                Dim editor As Control = matrices.Controls.Find("ctrDMListGrid", True).Single(Function(c) c.Visible)
+                If pass = 1 Then CType(editor.Parent, TD.SandDock.DockControl).Close() Else matrices.Close()
+            Next
+            defaults.Close()
+        Finally
+            tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub EachEventsSummaryIsShownInTheDisturbanceEventsPane()
+        Dim db As String = TestBed.NewInputDb("DEE")
+        Insert(db, "tblDisturbanceGroupScenario", {"DisturbanceGroupScenarioID", "Name", "Description"}, 1, "first group", "")
+        Insert(db, "tblDisturbanceGroupScenario", {"DisturbanceGroupScenarioID", "Name", "Description"}, 2, "second group", "")
+        Dim tb As frmToolbox = Start(db)
+        Try
+            Dim pane As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcDEE2ndPartMain"), TD.SandDock.DockControl)
+            Dim shown As New List(Of Control)
+            For Each index As Integer In {0, 1}
+                TestBed.Click(tb, "mnuDEDistEvents")
+                Dim search As Form = CType(TestBed.Member(tb, "_frmDEESearch"), Form)
+                Dim groups As ListBox = TestBed.Find(Of ListBox)(search, "lstDistGrp")
+                groups.ClearSelected()
+                groups.SelectedIndex = index
+                TestBed.Find(Of Button)(search, "btnViewEvents").PerformClick()
+                Application.DoEvents()
+                shown.Add(pane.Controls.Find("ctrGraphSummary", True).Single(Function(c) c.Visible))
+            Next
+            Assert.That(pane.IsOpen, [Is].True)
+            Assert.That(shown(1), [Is].Not.SameAs(shown(0)))
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
 End Class
