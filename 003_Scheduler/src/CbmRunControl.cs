@@ -38,6 +38,10 @@ namespace Scheduler
 			this.editCBMExecutable = new System.Windows.Forms.TextBox();
 			this.panel1.SuspendLayout();
 			this.SuspendLayout();
+			this.panel1.Controls.Add(this.lblInputDB);
+			this.panel1.Controls.Add(this.editInputDB);
+			this.panel1.Controls.Add(this.lblCBMExecutable);
+			this.panel1.Controls.Add(this.editCBMExecutable);
 			this.editAuthor.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryCBMRunJoin.Author", true));
 			this.editName.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryCBMRunJoin.Name", true));
 			this.editDescription.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryCBMRunJoin.Description", true));
@@ -56,10 +60,6 @@ namespace Scheduler
 			this.editCBMExecutable.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryCBMRunJoin.CBMExecutable", true));
 			this.editCBMExecutable.Name = "editCBMExecutable";
 			this.editCBMExecutable.ReadOnly = true;
-			this.panel1.Controls.Add(this.lblInputDB);
-			this.panel1.Controls.Add(this.editInputDB);
-			this.panel1.Controls.Add(this.lblCBMExecutable);
-			this.panel1.Controls.Add(this.editCBMExecutable);
 			resources.ApplyResources(this, "$this");
 			this.Name = "CbmRunControl";
 			this.panel1.ResumeLayout(false);

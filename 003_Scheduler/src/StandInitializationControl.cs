@@ -38,6 +38,10 @@ namespace Scheduler
 			this.editMakelistExecutable = new System.Windows.Forms.TextBox();
 			this.panel1.SuspendLayout();
 			this.SuspendLayout();
+			this.panel1.Controls.Add(this.lblInputDB);
+			this.panel1.Controls.Add(this.editInputDB);
+			this.panel1.Controls.Add(this.lblMakelistExecutable);
+			this.panel1.Controls.Add(this.editMakelistExecutable);
 			this.editAuthor.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryStandInitializationJoin.Author", true));
 			this.editName.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryStandInitializationJoin.Name", true));
 			this.editDescription.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryStandInitializationJoin.Description", true));
@@ -56,10 +60,6 @@ namespace Scheduler
 			this.editMakelistExecutable.DataBindings.Add(new System.Windows.Forms.Binding("Text", data, "qryStandInitializationJoin.MakelistExecutable", true));
 			this.editMakelistExecutable.Name = "editMakelistExecutable";
 			this.editMakelistExecutable.ReadOnly = true;
-			this.panel1.Controls.Add(this.lblInputDB);
-			this.panel1.Controls.Add(this.editInputDB);
-			this.panel1.Controls.Add(this.lblMakelistExecutable);
-			this.panel1.Controls.Add(this.editMakelistExecutable);
 			resources.ApplyResources(this, "$this");
 			this.Name = "StandInitializationControl";
 			this.panel1.ResumeLayout(false);
