@@ -163,7 +163,7 @@ Public Class FrmClimateAssumptionComposer
 			Next
 			' Selecting the first node raises AfterSelect, which overwrites selRunClmId.
 			' Callers that need the previous selection save it before rebuilding.
-			trvClm.SelectedNode = trvClm.Nodes(0)
+			If trvClm.Nodes.Count > 0 Then trvClm.SelectedNode = trvClm.Nodes(0)
 			trvClm.EndUpdate()
 		Catch ex As Exception
 			Log.WriteLine(ex.ToString, LogIcons.Failed)

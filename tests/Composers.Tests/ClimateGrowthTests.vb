@@ -38,6 +38,19 @@ Imports AssumptionComposers
         Assert.AreEqual(spuClmID, CInt(opened.sgsClimId))
     End Sub
 
+    <Test()> Public Sub RunClimateTreeShowsTheFirstRunClimateOfAProject()
+        Execute(dbFile, "DELETE FROM tblRunClimateScenarioLookup", "DELETE FROM tblRunClimateScenario")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim clm As FrmClimateAssumptionComposer = FrmClimateAssumptionComposer.getInstance()
+        Host(clm)
+        Click(clm, "btnAddRc")
+        Find(Of TextBox)(clm, "txtRcName").Text = "Warming"
+        Click(clm, "btnSaveRc")
+        Dim trv As TreeView = Find(Of TreeView)(clm, "trvClm")
+        Assert.AreEqual("Warming", trv.Nodes(0).Text)
+        Assert.IsTrue(trv.Nodes(0).IsVisible)
+    End Sub
+
     <Test()> Public Sub J54_RunAndSpuGroupGrowthAssumptions()
         Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
         Host(gc)
