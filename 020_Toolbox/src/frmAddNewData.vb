@@ -29,7 +29,7 @@ Public Class frmAddNewData
         Me.New()
         Me.DialogResult = DialogResult.None
         ' Items added through LVItems go straight into lvProjectTemplates.
-        LVItems = New ListView.ListViewItemCollection(Me.lvProjectTemplates)
+        LVItems = Me.lvProjectTemplates.Items
         lvProjectTemplates.SmallImageList = _PluginImages
         lvProjectTemplates.LargeImageList = _PluginImages
         Dim imgIndex As Int16
@@ -99,6 +99,7 @@ Public Class frmAddNewData
             If Not creators Is Nothing Then
                 For Each creator In creators
                     className = creator.Name
+                    If className = "CBM Standard Import Tool" Then className = StringUtilities.GetStringResource("Universal_CBMstandardImportTool")
                     If className = Me.lvProjectTemplates.SelectedItems(0).Text Then
                         importToolIndex = count
                     End If
