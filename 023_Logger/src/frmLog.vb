@@ -86,11 +86,12 @@ Public Class frmLog
     End Sub
     Private Sub LogJamEventHandler(ByVal lj As LogJam)
         Dim result As String
+        If lvLog.InvokeRequired Then lvLog.BeginInvoke(New Action(Of LogJam)(AddressOf LogJamEventHandler), lj) : Exit Sub
         With lvLog.Items
             Dim s As String = lj.Message
             If s.Length > 90 Then s = s.Substring(0, 90) + "..."
             .Add(New LogItem(s, lj.Type))
-            If .Count > 0 AndAlso chkScroll.Checked Then .Item(.Count - 1).EnsureVisible()
+            If .Count > 0 AndAlso chkScroll.Checked AndAlso lvLog.IsHandleCreated Then .Item(.Count - 1).EnsureVisible()
         End With
         Select Case lj.Type
             Case LogIcons.Error : result = "ERROR: " & lj.Message

@@ -119,6 +119,24 @@ Public Class FoundationTests
     End Sub
 
     <Test>
+    Public Sub LogLinesFromAWorkerThreadLeaveTheWindowsThreadRunning()
+        Dim form As frmLog = frmLog.getInstance()
+        Dim worker As New Threading.Thread(Sub()
+                                               For i As Integer = 1 To 60
+                                                   Log.WriteLine("worker line " & i, EnumModule.LogIcons.Info)
+                                               Next
+                                           End Sub)
+        worker.IsBackground = True
+        worker.Start()
+        Dim until As DateTime = DateTime.Now.AddSeconds(20)
+        While worker.IsAlive AndAlso DateTime.Now < until
+            Application.DoEvents()
+        End While
+        Assert.That(worker.IsAlive, [Is].False)
+        Log.getInstance().Clear()
+    End Sub
+
+    <Test>
     Public Sub J86_StringTablesOfEachLanguageBecomeResx()
         File.WriteAllText(Path.Combine(_dir, "StringTableA.en.txt"), "Greeting=Hello {0}" & vbLf & "Unused=" & vbLf)
         File.WriteAllText(Path.Combine(_dir, "StringTableA.fr.txt"), "Greeting=Bonjour {0}" & vbLf)
