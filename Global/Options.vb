@@ -59,7 +59,7 @@ Namespace [Global]
         Public makelistVersionId As Integer = 1
         Public cbmVersionId As Integer = 1
         Public resultsPermArchId As Integer = 0
-        Public rulesVersionId As Integer = 1
+        Public rulesVersionId As Integer = 4
         Public allSPUsProcessed As Boolean = False
         Public isArchived As Boolean = False
         Public isInCombinedArchive As Boolean = False

@@ -109,7 +109,7 @@ namespace CarbonCurveProject
             if (!Directory.Exists(newPath))
                 Directory.CreateDirectory(newPath);
 
-            string projPathAndNameAsCC = newPath + "\\" + newName + ".cbmproj";
+            string projPathAndNameAsCC = newPath + Path.DirectorySeparatorChar + newName + ".cbmproj";
             // Existing copies are kept as they are. The project and database files are only copied
             // when absent, so a rerun reuses whatever is already in the "_cc" folder.
             if (!File.Exists(projFileAsCC))
@@ -141,7 +141,7 @@ namespace CarbonCurveProject
             // From here on the "_cc" project is the active options instance. Later calls to
             // getInstance("", true), including those in updateDatabase, read these settings.
             Options op2 = Options.getInstance(projPathAndNameAsCC, true);
-            op2.InputDbPath = newPath + "\\";
+            op2.InputDbPath = newPath + Path.DirectorySeparatorChar;
             // The trailing backslash on InputDbPath is needed. updateDatabase concatenates the
             // path and file name with no separator.
             op2.InputDbFileName = newName + ".mdb";
@@ -159,7 +159,7 @@ namespace CarbonCurveProject
             op2.fillAssumptions();
             op2.fillSimRunStandScection();
 
-            string thePath = newPath + "\\" + newName + ".cbmproj";
+            string thePath = newPath + Path.DirectorySeparatorChar + newName + ".cbmproj";
           
             op2.writerecent(thePath);
             op2.save();
@@ -401,7 +401,7 @@ namespace CarbonCurveProject
                 aName = string.Format(StringUtilities.GetStringResource("CC_CBMRunName"), name, cbmRunID);
                 aDescription = string.Format(StringUtilities.GetStringResource("CC_CBMRunDesc"), name, DateTime.Now.ToShortDateString());
                 isSuccessful = ArchiveIndexDataset.CbmRunController.AddRow(ref cbmRunID, aName, aDescription, op.standardImportAuthorName,
-                    op.inputCbmRunId, inputDbID, inputCbmRunBatchStatus, op.cbmVersionId, op.clientId, dTimeZero, dTimeZero);
+                    op.inputCbmRunId + 1, inputDbID, inputCbmRunBatchStatus, op.cbmVersionId, op.clientId, dTimeZero, dTimeZero);
 
                 if (isSuccessful)
                 {
@@ -412,7 +412,7 @@ namespace CarbonCurveProject
                     aDescription = string.Format(StringUtilities.GetStringResource("CC_MakelistDesc"), name, DateTime.Now.ToShortDateString());
                     isSuccessful = ArchiveIndexDataset.StandInitController.AddRow(ref standInitID, aName, aDescription,
                         op.standardImportAuthorName, inputStandInitBatchStatus, dTimeZero, dTimeZero, op.clientId, 
-                        inputDbID, op.inputStandInitializationId, op.makelistVersionId);
+                        inputDbID, op.inputStandInitializationId + 1, op.makelistVersionId);
 
                     if (isSuccessful)
                     {
@@ -422,7 +422,7 @@ namespace CarbonCurveProject
                         aName = string.Format(StringUtilities.GetStringResource("CC_SimulationName"), name, simulationID);
                         aDescription = string.Format(StringUtilities.GetStringResource("CC_SimulationDesc"), name, DateTime.Now.ToShortDateString());
                         isSuccessful = ArchiveIndexDataset.SimulationController.AddRow(ref simulationID, aName, aDescription,
-                            op.standardImportAuthorName, standInitID, cbmRunID, inputDbID, op.inputSimulationId, " ", " ", " ", " ",
+                            op.standardImportAuthorName, standInitID, cbmRunID, inputDbID, op.inputSimulationId + 1, " ", " ", " ", " ",
                                 op.resultsPermArchId, op.rulesVersionId, op.allSPUsProcessed, op.isArchived, op.isInCombinedArchive,
                                  dTimeZero, dTimeZero, inputSimBatchStatus, op.yearsInTimestep);
 

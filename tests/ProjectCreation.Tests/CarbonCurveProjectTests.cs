@@ -141,6 +141,8 @@ namespace CarbonCurveProject.Tests
             Assert.AreEqual("Forest_cc.mdb", copyProject.SelectSingleNode("/CBM/Options/InputDbFileName/@value").Value);
             DataTable registered = Query(Path.Combine(dir, "Archive.mdb"), "SELECT s.Name FROM tblInputDB i INNER JOIN tblSimulation s ON s.InputDBID = i.InputDBID WHERE i.Name = 'Forest_cc.mdb'");
             Assert.AreEqual(1, registered.Rows.Count);
+            Global.Options opened = Global.Options.getInstance(requests[0][1], true);
+            Assert.IsTrue(new ProjectManager2.Project(new ProjectManager2.ArchiveIndexDB(opened.ArchiveIndexDbPath, opened.ArchiveIndexDbFileName), new ProjectManager2.InputDB(opened.InputDbPath, opened.InputDbFileName, true)).IsValid());
             Assert.AreEqual(1, Query(sourceDb, "SELECT * FROM tblInventory").Rows.Count);
         }
 
