@@ -142,7 +142,7 @@ namespace CarbonCurveProject
             // getInstance("", true), including those in updateDatabase, read these settings.
             Options op2 = Options.getInstance(projPathAndNameAsCC, true);
             op2.InputDbPath = newPath + Path.DirectorySeparatorChar;
-            // The trailing backslash on InputDbPath is needed. updateDatabase concatenates the
+            // The trailing separator on InputDbPath is needed. updateDatabase concatenates the
             // path and file name with no separator.
             op2.InputDbFileName = newName + ".mdb";
             string aip = Path.Combine(op2.AiDbPath, op2.AiDbFileName);
