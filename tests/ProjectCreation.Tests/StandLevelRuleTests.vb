@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), optional classifiers reach the stands' forest types, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -75,6 +75,26 @@ Imports NUnit.Framework
         Assert.AreEqual((5.25).ToString(), total)
         Assert.AreEqual(80, updated)
         Assert.AreEqual(100, afterBack)
+    End Sub
+
+    <Test()> Public Sub Step6AddsASpeciesToACurveWithAnAgeVolumeTable()
+        Dim speciesOnCurve As Integer
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           Answer(DialogResult.Yes)
+                           Click(WizardStep("frmStep5"), "btnNextStep5")
+                           Dim s6 As Form = WizardStep("frmStep6")
+                           Pick(Find(Of ComboBox)(s6, "cbSpecies"), "Hardwood")
+                           Click(s6, "btnAddGCSpecies")
+                           speciesOnCurve = Find(Of ListBox)(s6, "lstSpeciesTypes").Items.Count
+                           CancelWizard(s6)
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual(2, speciesOnCurve)
+        Dim added As DataTable = Query("SELECT s.GCType, COUNT(y.Age) FROM tblGCSpecies s INNER JOIN tblYieldLookup y ON s.GCSpeciesID = y.GCSpeciesID WHERE s.SpeciesTypeID = 2 GROUP BY s.GCType")
+        Assert.AreEqual(1, CInt(added.Rows(0)(0)))
+        Assert.AreEqual(21, CInt(added.Rows(0)(1)))
     End Sub
 
     <Test()> Public Sub Step3RefusesAStandWithAnUndefinedValue()
