@@ -92,11 +92,7 @@ Public MustInherit Class StandLevelFixture
         For Each p As Interfaces.PluginServices.AvailablePlugin In Interfaces.PluginServices.FindPlugins(Global.Options.StartupPath, "Interfaces.IDBCreate")
             If p.Name = "Stand Level Project Creator" Then
                 Dim template As Interfaces.IDBCreate = CType(Interfaces.PluginServices.CreateInstance(p), Interfaces.IDBCreate)
-                Using pump As New Timer
-                    pump.Interval = 100
-                    pump.Start()
-                    Return template.Run(dbFile, Path.Combine(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName), Nothing)
-                End Using
+                Return template.Run(dbFile, Path.Combine(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName), Nothing)
             End If
         Next
         Assert.Fail("template not found")
@@ -159,19 +155,6 @@ Public MustInherit Class StandLevelFixture
         Click(stepForm, "btnCancel")
     End Sub
 
-    Private Shared waker As Control
-
-    ''' <summary>Posts an empty message, so a modal loop whose window closed from a timer sees it (Mono checks after each message).</summary>
-    Protected Shared Sub Wake()
-        If waker Is Nothing Then
-            waker = New Control
-            waker.CreateControl()
-        End If
-        Dim h As IntPtr = waker.Handle
-        waker.BeginInvoke(New MethodInvoker(Sub()
-                                            End Sub))
-    End Sub
-
     ''' <summary>Runs act on the next modal window (the wizard, a message box or a dialog) as soon as it opens.</summary>
     Protected Shared Sub WhenModalOpens(ByVal act As Action(Of Form))
         Dim known As New ArrayList(Application.OpenForms)
@@ -184,7 +167,6 @@ Public MustInherit Class StandLevelFixture
                                        t.Dispose()
                                        Try
                                            act(f)
-                                           Wake()
                                        Catch ex As Exception
                                            Console.WriteLine(ex)
                                            f.Close()
