@@ -23,7 +23,7 @@ namespace CarbonCurveProject.Tests
         [SetUp]
         public void CopyArchive()
         {
-            toolboxOptions = File.ReadAllBytes(ToolboxOptionsFile);
+            toolboxOptions = File.Exists(ToolboxOptionsFile) ? File.ReadAllBytes(ToolboxOptionsFile) : null;
             Global.Options op = Global.Options.getInstance("", true);
             dir = Path.Combine(Path.GetTempPath(), "cc" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(dir);
@@ -64,7 +64,7 @@ namespace CarbonCurveProject.Tests
         public void DropProjects()
         {
             GeneratedDataset.Utilities.EnsureConnectionIsClosed();
-            File.WriteAllBytes(ToolboxOptionsFile, toolboxOptions);
+            if (toolboxOptions == null) File.Delete(ToolboxOptionsFile); else File.WriteAllBytes(ToolboxOptionsFile, toolboxOptions);
             Global.Options.getInstance(ToolboxOptionsFile, true);
             GeneratedDataset.RefreshAll.DoRefreshAll();
             ArchiveIndexDataset.Utilities.DoRefreshAll();

@@ -9,7 +9,7 @@ Public MustInherit Class StandLevelFixture
     Private toolboxOptions As Byte()
 
     <SetUp()> Public Sub NewProject()
-        toolboxOptions = File.ReadAllBytes(ToolboxOptionsFile)
+        toolboxOptions = If(File.Exists(ToolboxOptionsFile), File.ReadAllBytes(ToolboxOptionsFile), Nothing)
         Dim op As Global.Options = Global.Options.getInstance("", True)
         dbDir = Path.Combine(Path.GetTempPath(), "slpc" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(dbDir, "Stands"))
@@ -30,7 +30,7 @@ Public MustInherit Class StandLevelFixture
             f.Dispose()
         Next
         GeneratedDataset.Utilities.EnsureConnectionIsClosed()
-        File.WriteAllBytes(ToolboxOptionsFile, toolboxOptions)
+        If toolboxOptions Is Nothing Then File.Delete(ToolboxOptionsFile) Else File.WriteAllBytes(ToolboxOptionsFile, toolboxOptions)
         Global.Options.getInstance(ToolboxOptionsFile, True)
         GeneratedDataset.RefreshAll.DoRefreshAll()
         ArchiveIndexDataset.Utilities.DoRefreshAll()
