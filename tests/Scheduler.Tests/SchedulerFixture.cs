@@ -65,9 +65,10 @@ namespace Scheduler.Tests
 			RefreshAll();
 		}
 
-		/// <summary>The project in the archive: simulation 1 queued with its stages, simulation 2 processed with its own.</summary>
+		/// <summary>The project alone in the archive: simulation 1 queued with its stages, simulation 2 processed with its own.</summary>
 		public static void RegisterProject(string archive, string projectDir)
 		{
+			foreach (string table in new[] { "tblInputDB", "tblSimulation", "tblStandInitialization", "tblCBMRun" }) Execute(archive, "DELETE FROM " + table);
 			Execute(archive, "INSERT INTO tblInputDB (InputDBID, Name, Path, Description, InputPermArchID) VALUES (1, 'Project.mdb', ?, 'Scheduler tests', 1)", projectDir);
 			foreach (int id in new[] { 1, 2 })
 			{

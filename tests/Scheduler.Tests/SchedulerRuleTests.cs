@@ -1,4 +1,4 @@
-// The rules the scheduler's jobs rest on: only queued simulations run, a rerun is asked first, the results DB never overwrites an earlier one.
+// The rules the scheduler's jobs rest on: only queued simulations run, a requeued one runs again into a new results DB, a rerun is asked first.
 using System.Data;
 using System.IO;
 using System.Windows.Forms;
@@ -20,6 +20,34 @@ namespace Scheduler.Tests
 			Assert.AreEqual(0, sim["Status"]);
 			Assert.AreEqual("B.mdb", sim["ResultsDBName"]);
 			Assert.IsFalse(Directory.Exists(Path.Combine(workDir, "Makelist")), "no stage started");
+		}
+
+		[Test]
+		public void ARequeuedSimulationRunsAgainIntoANewResultsDb()
+		{
+			frmRunScheduler form = OpenScheduler();
+			ListBox available = Find<ListBox>(form, "availableSimulationListBox");
+			AnswerMessageBoxes();
+			for (int run = 0; run < 2; run++)
+			{
+				available.ClearSelected();
+				available.SelectedIndex = 0;
+				Click(form, "addButton");
+				Click(form, "runButton");
+				if (run == 1) break;
+				Find<CheckBox>(form, "displayUnqueuedSimulationsCheckbox").Checked = true;
+				Application.DoEvents();
+				available.ClearSelected();
+				available.SelectedIndex = 0;
+				Click(form, "resetChosenStatusButton");
+				Find<CheckBox>(form, "displayUnqueuedSimulationsCheckbox").Checked = false;
+				Application.DoEvents();
+			}
+			StopAnswering();
+			DataRow sim = Query(archiveDb, "SELECT Status, ResultsDBName FROM tblSimulation WHERE SimulationID = 1").Rows[0];
+			Assert.AreEqual(0, sim["Status"], string.Join("\n", Messages));
+			Assert.AreEqual("1_Simulation A.mdb", sim["ResultsDBName"]);
+			Assert.IsTrue(File.Exists(Path.Combine(dir, "Simulation A Results", "Simulation A.mdb")), "the first run's results stay");
 		}
 
 		[Test]

@@ -25,7 +25,6 @@ namespace Scheduler.UnitTests
 			Directory.CreateDirectory(output);
 			File.Copy(project.projectDb, Path.Combine(db, "Templates", "InputDB_Template.mdb"));
 			File.Copy(Path.Combine(Scheduler.Tests.SchedulerFixture.ProgramFolder, "Admin", "DBs", "ArchiveIndex_Beta_Install.mdb"), Path.Combine(db, "ArchiveIndex_Beta_Install.mdb"));
-			Scheduler.Tests.SchedulerFixture.Execute(Path.Combine(db, "ArchiveIndex_Beta_Install.mdb"), "DELETE FROM tblInputDB");
 			Scheduler.Tests.SchedulerFixture.RegisterProject(Path.Combine(db, "ArchiveIndex_Beta_Install.mdb"), @"C:\CVS\dev\Unified\DB\Templates");
 			Scheduler.Tests.SchedulerFixture.Execute(Path.Combine(db, "ArchiveIndex_Beta_Install.mdb"), "UPDATE tblInputDB SET Name = 'InputDB_Template.mdb'");
 			File.WriteAllText(Path.Combine(output, "seed.txt"), "1 6 1106260253\n");
