@@ -176,7 +176,7 @@ Public Class FrmHistoricDistTypeComposer
     End Sub
 
     Private Sub UpdateForm()
-        If FormLoaded Then
+        If FormLoaded AndAlso StandInitDistAssumptionID <> -1 Then
             Me.BuildDisturbanceTable()
             Me.UpdateDataGridViewInventoryGroupLookup()
         End If

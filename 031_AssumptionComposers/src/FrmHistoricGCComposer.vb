@@ -190,7 +190,7 @@ Public Class FrmHistoricGCComposer
         ' SelectedIndexChanged already fires while the list is bound in Load, before the
         ' growth-curve lookups are filled. This guard keeps the grid from being built until both
         ' dictionaries are ready.
-        If FormLoaded Then
+        If FormLoaded AndAlso StandInitGCAssumptionID <> -1 Then
             BuildDisturbanceTable()
             UpdateDataGridViewInventoryGroupLookup()
         End If

@@ -34,6 +34,21 @@ Imports AssumptionComposers
         Assert.AreEqual("Harvested last", Query(dbFile, "SELECT Name FROM tblStandInitDistScenario WHERE StandInitDistAssumptionID = 1").Rows(0)(0))
     End Sub
 
+    <Test()> Public Sub HistoricComposersOpenOnAProjectWithoutTheirAssumptions()
+        Execute(dbFile, "DELETE FROM tblStandInitialization", "DELETE FROM tblStandInitHistoricGCLookup", "DELETE FROM tblStandInitHistoricGCScenario", "DELETE FROM tblStandInitDistScenarioLookup", "DELETE FROM tblStandInitDistScenario")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim thrown As New List(Of Exception)
+        Dim handler As New Threading.ThreadExceptionEventHandler(Sub(sender, e) thrown.Add(e.Exception))
+        AddHandler Application.ThreadException, handler
+        Try
+            Host(FrmHistoricGCComposer.getInstance())
+            Host(FrmHistoricDistTypeComposer.getInstance())
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.IsEmpty(thrown)
+    End Sub
+
     <Test()> Public Sub J63_NonForestPoolsAndLandClassPerInventoryGroup()
         Dim nf As FrmNonForestComposer = FrmNonForestComposer.getInstance()
         Host(nf)
