@@ -1,5 +1,4 @@
 -- A small project for the composer tests: one SPU, two species, a classifier, growth curves, an inventory group and one assumption of each kind (ID 1).
-UPDATE tblSpeciesType SET DefaultSpeciesTypeID = SpeciesTypeID;
 INSERT INTO tblAdminBoundary (AdminBoundaryID, AdminBoundaryName, DefaultAdminBoundaryID) VALUES (1, 'Admin Boundary 1', 1);
 INSERT INTO tblEcoBoundary (EcoBoundaryID, EcoBoundaryName, DefaultEcoBoundaryID) VALUES (1, 'Eco Boundary 1', 1);
 INSERT INTO tblSPU (SPUID, AdminBoundaryID, EcoBoundaryID, DefaultSPUID, MapsheetID, SPUOnOffSwitch) VALUES (1, 1, 1, 1, 0, 1);

@@ -39,6 +39,7 @@ Imports AssumptionComposers
         Click(bt, "btnSave")
         Dim id As Integer = CInt(Query(dbFile, "SELECT RunBiomassTurnoverScenarioID FROM tblRunBiomassTurnoverScenario WHERE Name = 'Fast roots'").Rows(0)(0))
         Assert.AreEqual(2, Query(dbFile, "SELECT * FROM tblRunBiomassTurnoverScenarioLookup WHERE RunBiomassTurnoverScenarioID = " & id).Rows.Count)
+        Assert.AreEqual(CSng(Query(archiveFile, "SELECT InterceptRootToTotal FROM tblSpeciesTypeDefault WHERE SpeciesTypeID = 2").Rows(0)(0)), CSng(Query(dbFile, "SELECT InterceptRootToTotal FROM tblRunBiomassTurnoverScenarioLookup WHERE SpeciesID = 2 AND RunBiomassTurnoverScenarioID = " & id).Rows(0)(0)))
 
         Find(Of ComboBox)(bt, "cbSpecies").SelectedItem = "Hardwood"
         Application.DoEvents()
@@ -58,6 +59,7 @@ Imports AssumptionComposers
         Click(bc, "btnSave")
         Dim id As Integer = CInt(Query(dbFile, "SELECT RunBiomassConversionScenarioID FROM tblRunBiomassConversionScenario WHERE Name = 'Regional equations'").Rows(0)(0))
         Assert.AreEqual(2, Query(dbFile, "SELECT * FROM tblBioTotalStemwood WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
+        Assert.AreEqual(CDbl(Query(archiveFile, "SELECT A FROM tblBioTotalStemwoodSpeciesTypeDefault WHERE DefaultSPUID = 1 AND DefaultSpeciesTypeID = 1").Rows(0)(0)), CDbl(Query(dbFile, "SELECT A FROM tblBioTotalStemwood WHERE SPUID = 1 AND SpeciesTypeID = 1 AND RunBiomassConversionScenarioID = " & id).Rows(0)(0)))
         Assert.AreEqual(Query(archiveFile, "SELECT * FROM tblBiomassToCarbonDefault").Rows.Count, Query(dbFile, "SELECT * FROM tblBiomassToCarbon WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
 
         Find(Of ComboBox)(bc, "cbSpecies").SelectedValue = CShort(1)
