@@ -43,6 +43,7 @@ Public Class ucInventoryGraph
             Me.chart.AxisY.Title.Text = StringUtilities.GetStringResource("ucInventoryGraphYAxisLabel")
             Me.chart.DataSource = dtGraph
             Me.chart.Visible = True
+            Me.lblFailedToGraph.Visible = False
             Me.chart.Dock = DockStyle.Fill
             Me.pnlGraph.Controls.Add(Me.chart)
 
@@ -51,6 +52,7 @@ Public Class ucInventoryGraph
             Me.lblFailedToGraph.Text = "Could not generate a graph because of the following error" & Chr(13) & Chr(10) & ex.Message & _
             Chr(13) & Chr(10) & "Please review the data using the summary page"
             Me.lblFailedToGraph.Visible = True
+            Me.chart.Visible = False
             Me.lblFailedToGraph.Dock = DockStyle.Fill
             Me.pnlGraph.Controls.Add(Me.lblFailedToGraph)
         End Try

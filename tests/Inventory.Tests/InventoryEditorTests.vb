@@ -60,6 +60,22 @@ Imports InventoryEditor
         Assert.AreEqual(7.0, CDbl(byAge.Select("Age = 30")(0)(1)))
     End Sub
 
+    <Test()> Public Sub TheChartReplacesTheNoDataMessageOnceInventoryIsAdded()
+        Execute("DELETE FROM tblInventory")
+        Dim editor As New ctrInventoyEditor
+        Host(editor)
+        Dim failed = Find(Of Label)(editor, "lblFailedToGraph")
+        Assert.IsTrue(failed.Visible)
+        Find(Of RadioButton)(editor, "rdiSummary").Checked = True
+        Dim summary = Find(Of ucInventoryEditor)(editor, "ucInventoryEditor")
+        AddRow(summary.ds.Tables("qryInventoryEditor"), "Pine", 40, 20)
+        Update(summary)
+        Find(Of RadioButton)(editor, "rdiGraph").Checked = True
+        Application.DoEvents()
+        Assert.IsFalse(failed.Visible)
+        Assert.IsTrue(Find(Of SoftwareFX.ChartFX.Chart)(editor, "chart").Visible)
+    End Sub
+
     <Test()> Public Sub AssignDomPoolValuesWritesStandAttributesForEachInventoryRecord()
         Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Pre-type', 3, 3, 3)",
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 4, 'Grassland', 'Grassland')",
