@@ -181,13 +181,13 @@ Public Class FrmAddingInventoryGroup
 
     ''' <summary>
     ''' A "?" in the partial key matches any value at that position, e.g. "?,B" matches "A,B" and
-    ''' "C,B". Only positions in partialkey are compared, so fullkey must have at least as many
-    ''' values.
+    ''' "C,B". Only positions in partialkey are compared; a "?" is not compared, so a shorter fullkey
+    ''' (a set named before a classifier was added) still matches it there.
     ''' </summary>
     Private Function CheckClassifierValueMatch(ByVal partialkey() As String, ByVal fullkey() As String) As Boolean
         Dim i As Int32
         For i = 0 To partialkey.Length - 1
-            If Not partialkey(i) = "?" And Not partialkey(i) = fullkey(i) Then
+            If Not partialkey(i) = "?" AndAlso Not partialkey(i) = fullkey(i) Then
                 Return False
             End If
         Next

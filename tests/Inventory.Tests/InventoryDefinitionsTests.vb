@@ -211,6 +211,24 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblInventoryGroupLookup").Rows.Count)
     End Sub
 
+    <Test()> Public Sub InventoryNamedBeforeAClassifierWasAddedMatchesTheWildcard()
+        Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Region', 3, 3, 3)",
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 101, 'North', 'North')")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim editor As New FrmInventoryGroup
+        Host(editor)
+        Dim found As Integer = -1
+        WhenModalOpens(Sub(f)
+                           Click(f, "ButtonUpdateMatches")
+                           Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
+                           WaitFor(Function() matches.Items.Count > 0)
+                           found = matches.Items.Count
+                           f.Close()
+                       End Sub)
+        Click(editor, "btnSaveDT")
+        Assert.AreEqual(2, found)
+    End Sub
+
     <Test()> Public Sub J31_GroupGrowthCurvesFoundByForestTypeThenDeleteTheGroup()
         Execute("INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (2, 1, 'Pine,Forest')",
                 "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (1, 1, 'Spruce curve')",
