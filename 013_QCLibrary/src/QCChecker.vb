@@ -83,6 +83,7 @@ Partial Public Class QCChecker
 
     Public Function CheckRemainingTasks() As Boolean
         Dim bCheck As Boolean = False
+        taskRequired = False
 
         ' Each group returns the shared taskRequired flag rather than a result of its own. Once
         ' any group has raised a task, AndAlso skips the remaining groups in this call. The result

@@ -31,6 +31,20 @@ Imports QCLibrary.QCConstHelper
         Assert.AreEqual("TODO|INVENTORYEDITOR|Add disturbance matrices.", rows(2))
     End Sub
 
+    <Test()> Public Sub ASecondCheckOfTheSameProjectListsTheSameRows()
+        AddDisturbanceType()
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim rows As New List(Of String)
+        Dim qc As New QCLibrary.QC
+        AddHandler qc.ToolboxQCMessage, Sub(type, msg, tool) rows.Add(type & "|" & tool.ToString() & "|" & msg)
+        qc.QCCheckCurrentProject()
+        Dim first As New List(Of String)(rows)
+        rows.Clear()
+        qc.QCCheckCurrentProject()
+        CollectionAssert.Contains(first, "TODO|INVENTORYEDITOR|Add disturbance matrices.")
+        CollectionAssert.AreEqual(first, rows)
+    End Sub
+
     <Test()> Public Sub MissingDefinitionsStopTheCheckBeforeTheInventory()
         Execute("INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (3, 1, 1, 10, -5, 0)")
         GeneratedDataset.RefreshAll.DoRefreshAll()
