@@ -206,7 +206,7 @@ namespace SoftwareFX.ChartFX
             int n = rows.Count;
             bool stack = _stacked == Stacked.Normal;
 
-            var values = series.Select(c => rows.Select(r => r[c] == DBNull.Value ? (double?)null : Convert.ToDouble(r[c])).ToArray()).ToList();
+            var values = series.Select(c => rows.Select(r => r[c] == DBNull.Value ? (double?)null : Convert.ToDouble(r[c])).Select(d => d.HasValue && (double.IsNaN(d.Value) || double.IsInfinity(d.Value)) ? null : d).ToArray()).ToList();
             var xs = rows.Select((r, i) => numericX ? Convert.ToDouble(r[xCol]) : i).ToArray();
             double yMin = 0, yMax = 0;
             for (int i = 0; i < n; i++)

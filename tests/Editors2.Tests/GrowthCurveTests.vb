@@ -122,6 +122,22 @@ Public Class GrowthCurveTests
         Assert.AreEqual(51.0F, carbon.Rows(50)("Merchantable C"), 0.001)
     End Sub
 
+    <Test, Timeout(30000)>
+    Public Sub ACarbonPreviewWithValuesBeyondTheChartsRangeIsDrawn()
+        AddConversionParameters()
+        BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 1, 1, 1, 1.5, 1, 1, 1, 1.5, 1, 1, 1, 1, 1, 1, 1, 1, 1, 0, 500, 0.6, 0.8, 0.1, 0.1, 0.1, 0.1, 0.05, 0.05, True)
+        Dim detail As New ucGCE.ucGCDetail(curve)
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        Dim before As Integer = Application.OpenForms.Count
+        detail.GraphHandler(Nothing, EventArgs.Empty)
+        Dim carbonChart As SoftwareFX.ChartFX.Chart = PreviewChart(CType(Application.OpenForms(before).Controls(0), SplitContainer).Panel2.Controls(0))
+        Application.OpenForms(before).Refresh()
+        Application.DoEvents()
+        Assert.AreEqual(101, CType(carbonChart.DataSource, DataTable).Rows.Count)
+    End Sub
+
     <Test>
     Public Sub SavingNewVolumesRedrawsTheOpenPreviews()
         AddConversionParameters()
