@@ -526,6 +526,16 @@ BEGIN
     WHERE CBMRunID = (SELECT CBMRunID FROM tblSimulation WHERE SimulationID = OLD.SimulationID);
   DELETE FROM tblProcessedSPU WHERE SimulationID = OLD.SimulationID;
 END;
+CREATE TRIGGER trgInputDBDelete AFTER DELETE ON tblInputDB
+BEGIN
+  DELETE FROM tblSimulation WHERE InputDBID = OLD.InputDBID;
+  DELETE FROM tblStandInitialization WHERE InputDBID = OLD.InputDBID;
+  DELETE FROM tblCBMRun WHERE InputDBID = OLD.InputDBID;
+END;
+CREATE TRIGGER trgSimulationDelete AFTER DELETE ON tblSimulation
+BEGIN
+  DELETE FROM tblProcessedSPU WHERE SimulationID = OLD.SimulationID;
+END;
 CREATE TABLE MSysJetQueries (
   [Name] VARCHAR(255) COLLATE NOCASE NOT NULL,
   [SQL] TEXT,

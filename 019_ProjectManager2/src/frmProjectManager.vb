@@ -786,8 +786,8 @@ Public Class frmProjectManager
     End Sub
 
     Private Sub EnableEnableables()
-        SetCMUItemsEnability()
         SetButtonsEnability()
+        SetCMUItemsEnability()
     End Sub
 
     Private Sub SetCMUItemsEnability()

@@ -54,6 +54,7 @@ Partial Public Class frmToolbox
     End Sub
 
     Private Sub _frmSplash_TimesUp() Handles _frmSplash.TimesUp
+        _frmSplash.Hide()
         _frmSplash.Close()
     End Sub
 #End Region

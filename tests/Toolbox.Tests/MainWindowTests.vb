@@ -335,4 +335,59 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub TheSplashGivesWayToTheDisclaimer()
+        Options.getInstance("", True).ShowDisclaimerAtStartup = True
+        Options.getInstance("", True).save()
+        Dim splashShown As Boolean = True
+        Dim tb As frmToolbox = Nothing
+        Try
+            Using New TestBed.DialogDriver(Sub(f As Form)
+                                               If TypeOf f Is frmDisclaimer Then
+                                                   Dim until As Date = Now.AddSeconds(4)
+                                                   While Now < until
+                                                       Application.DoEvents()
+                                                       Threading.Thread.Sleep(20)
+                                                   End While
+                                                   splashShown = Application.OpenForms.OfType(Of frmSplash3)().Any(Function(s) s.Visible)
+                                                   TestBed.Find(Of CheckBox)(f, "chkAccept").Checked = True
+                                                   TestBed.Find(Of Button)(f, "btnContinue").PerformClick()
+                                               End If
+                                           End Sub)
+                tb = Start()
+            End Using
+            Assert.That(splashShown, [Is].False)
+        Finally
+            Options.getInstance("", True).ShowDisclaimerAtStartup = False
+            Options.getInstance("", True).save()
+            If tb IsNot Nothing Then tb.Dispose()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub EachStartLanguageFindsItsArchiveAndViews()
+        Dim op As Options = Options.getInstance("", True)
+        Dim archivePath As String = op.ArchiveIndexDbPath, archiveName As String = op.ArchiveIndexDbFileName, views As String = op.PreMadeViewsNameAndPath
+        Try
+            op.ArchiveIndexDbPath = Path.Combine(Options.StartupPath, "Admin/DBs/")
+            For language As Integer = 0 To 4
+                Using selector As New frmLanguageSelector
+                    TestBed.Find(Of ComboBox)(selector, "ComboBoxAvailableLanguages").SelectedIndex = language
+                    TestBed.Find(Of Button)(selector, "btnSelectLangauge").PerformClick()
+                End Using
+                Assert.DoesNotThrow(Sub() Call New ProjectManager2.ArchiveIndexDB(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName).ToString())
+                Assert.That(File.Exists(op.PreMadeViewsNameAndPath), [Is].True, op.PreMadeViewsNameAndPath)
+            Next
+        Finally
+            StringUtilities.ci = New Globalization.CultureInfo("en-CA")
+            Threading.Thread.CurrentThread.CurrentUICulture = StringUtilities.ci
+            Options.Defaults.tutorialsDirectory = "Tutorials\"
+            op.StartupLanguage = "english"
+            op.ArchiveIndexDbPath = archivePath
+            op.ArchiveIndexDbFileName = archiveName
+            op.PreMadeViewsNameAndPath = views
+            op.save()
+        End Try
+    End Sub
+
 End Class

@@ -223,4 +223,51 @@ Public Class ProjectManagerTests
         Assert.That(Options.getInstance("", True).ProjectFile, [Is].Empty)
     End Sub
 
+    <Test>
+    Public Sub ReconnectingAProjectIndexesItsRecordsOnce()
+        Dim db As String = TestBed.NewInputDb("Reconnect")
+        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           For Each b As Button In f.Controls.OfType(Of Button)()
+                                               If b.Text = "OK" OrElse b.Text = "Yes" Then b.PerformClick()
+                                           Next
+                                       End Sub)
+            Dim pm As frmProjectManager = StartWith(db, True)
+            Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
+            Dim disconnected As ListBox = TestBed.Find(Of ListBox)(pm, "lstDisconnecteds")
+            connected.SelectedItem = Listed(connected, "Reconnect")
+            TestBed.Find(Of Button)(pm, "btnDisconnect").PerformClick()
+            disconnected.SelectedItem = Listed(disconnected, "Reconnect")
+            TestBed.Find(Of Button)(pm, "btnConnect").PerformClick()
+        End Using
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'Reconnect.mdb'").Single()("InputDBID")
+        Assert.That(ArchiveIndexDataset.StandInitController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
+        Assert.That(ArchiveIndexDataset.CbmRunController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
+        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub ContextMenuOffersWhatTheButtonsOfferForTheSelectedProject()
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("Menu"), True)
+        Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
+        connected.SelectedItem = Listed(connected, "Menu")
+        For Each item As String In {"cmuOpen", "cmuRename", "cmuRelocate", "cmuCopyTo", "cmuDisconnect"}
+            Assert.That(CType(TestBed.Member(pm, item), TD.SandBar.MenuButtonItem).Enabled, [Is].True, item)
+        Next
+    End Sub
+
+    <Test>
+    Public Sub AdvancedViewKeepsTheFolderBrowserAndProgressInside()
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("Advanced"), True)
+        Dim toggle As LinkLabel = TestBed.Find(Of LinkLabel)(pm, "llblAdvanceViewToggle")
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(toggle, {New LinkLabelLinkClickedEventArgs(toggle.Links(0))})
+        Application.DoEvents()
+        Assert.That(TestBed.Find(Of Button)(pm, "btnBrowseProjRoot").Right, [Is].LessThanOrEqualTo(TestBed.Find(Of GroupBox)(pm, "grbProjRoot").ClientSize.Width))
+        Assert.That(TestBed.Find(Of ProgressBar)(pm, "pBar").Right, [Is].LessThanOrEqualTo(TestBed.Find(Of GroupBox)(pm, "grbPBar").ClientSize.Width))
+        Assert.That(TestBed.Find(Of Panel)(pm, "pnlProjects").Bottom, [Is].LessThanOrEqualTo(pm.ClientSize.Height))
+    End Sub
+
 End Class
