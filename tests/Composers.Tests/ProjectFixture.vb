@@ -8,7 +8,6 @@ Public MustInherit Class ProjectFixture
     Protected dbFile As String
     Protected archiveFile As String
     Protected Const ProjectID As Integer = 1
-    Protected Shared Messages As New List(Of String)
     Private Shared saved() As String
     Private Shared toolboxOptions As [Global].Options
     Private Shared ReadOnly currentOptions As Reflection.FieldInfo = GetType([Global].Options).GetField("_instance", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
@@ -60,28 +59,6 @@ Public MustInherit Class ProjectFixture
         ArchiveIndexDataset.Utilities.DoRefreshAll()
     End Sub
 
-    Protected Shared Sub Execute(ByVal file As String, ByVal ParamArray sql() As String)
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            cn.Open()
-            For Each s As String In sql
-                Using cmd As New OleDbCommand(s, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-    End Sub
-
-    ''' <summary>Rows of a DB file as saved, read on a connection of its own.</summary>
-    Protected Shared Function Query(ByVal file As String, ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
     ''' <summary>Shows a composer in a window the size of the toolbox's composer panel.</summary>
     Protected Shared Function Host(ByVal ctrl As Control) As Form
         Dim f As New Form
@@ -90,10 +67,6 @@ Public MustInherit Class ProjectFixture
         f.Show()
         Application.DoEvents()
         Return f
-    End Function
-
-    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
     ''' <summary>Clicks a button as a user does, first opening the tabs it sits on.</summary>
@@ -112,46 +85,4 @@ Public MustInherit Class ProjectFixture
         End While
         Application.DoEvents()
     End Sub
-
-    ''' <summary>Runs answer on the next modal window (message box or dialog) as soon as it opens.</summary>
-    Protected Shared Sub WhenModalOpens(ByVal answer As Action(Of Form))
-        Dim known As New ArrayList(Application.OpenForms)
-        Dim t As New Timer
-        t.Interval = 50
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
-                                       t.Stop()
-                                       t.Dispose()
-                                       answer(f)
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
-    ''' <summary>Answers the next message box with the button of that result and keeps its text in Messages.</summary>
-    Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
-        WhenModalOpens(Sub(f)
-                           Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                           Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
-                           For Each b As Button In AllControls(f).OfType(Of Button)()
-                               If b.DialogResult = result Then
-                                   b.PerformClick()
-                                   Exit Sub
-                               End If
-                           Next
-                           f.DialogResult = result
-                       End Sub)
-    End Sub
-
-    Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim all As New List(Of Control)
-        For Each child As Control In c.Controls
-            all.Add(child)
-            all.AddRange(AllControls(child))
-        Next
-        Return all
-    End Function
 End Class

@@ -61,29 +61,12 @@ Public MustInherit Class ProjectDbFixture
     End Sub
 
     Protected Sub Execute(ByVal ParamArray sql() As String)
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            cn.Open()
-            For Each s As String In sql
-                Using cmd As New OleDbCommand(s, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+        DatabaseFiles.Execute(dbFile, sql)
     End Sub
 
     ''' <summary>Rows of the project DB file as saved (read on a connection of its own).</summary>
     Protected Function Query(ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
-    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+        Return DatabaseFiles.Query(dbFile, sql)
     End Function
 
     Protected Shared Function Picker(ByVal parent As Control, ByVal panel As String) As ucFTC.clucFTC
@@ -115,52 +98,4 @@ Public MustInherit Class ProjectDbFixture
         Find(Of Button)(parent, name).PerformClick()
         Application.DoEvents()
     End Sub
-
-    ''' <summary>Runs answer on the next modal window (message box or dialog) as soon as it opens; the texts of message boxes are collected in Messages.</summary>
-    Protected Shared Messages As New List(Of String)
-
-    Protected Shared Sub WhenModalOpens(ByVal answer As Action(Of Form))
-        Dim known As New ArrayList(Application.OpenForms)
-        Dim t As New Timer
-        t.Interval = 50
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
-                                       t.Stop()
-                                       t.Dispose()
-                                       answer(f)
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
-    Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
-        WhenModalOpens(Sub(f)
-                           Messages.Add(MessageText(f))
-                           For Each b As Button In AllControls(f).OfType(Of Button)()
-                               If b.DialogResult = result Then
-                                   b.PerformClick()
-                                   Exit Sub
-                               End If
-                           Next
-                           f.DialogResult = result
-                       End Sub)
-    End Sub
-
-    Private Shared Function MessageText(ByVal f As Form) As String
-        Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        If fld IsNot Nothing Then Return CStr(fld.GetValue(f))
-        Return f.Text
-    End Function
-
-    Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim all As New List(Of Control)
-        For Each child As Control In c.Controls
-            all.Add(child)
-            all.AddRange(AllControls(child))
-        Next
-        Return all
-    End Function
 End Class

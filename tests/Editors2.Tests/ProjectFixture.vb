@@ -112,16 +112,6 @@ Public MustInherit Class ProjectFixture
         Loop
     End Function
 
-    ''' <summary>Reads the saved rows back from a database file with a connection of its own.</summary>
-    Protected Shared Function Query(ByVal dbFile As String, ByVal sql As String) As DataTable
-        Dim table As New DataTable
-        Using connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            Dim adapter As New OleDbDataAdapter(sql, connection)
-            adapter.Fill(table)
-        End Using
-        Return table
-    End Function
-
     Protected ReadOnly Property ProjectDb() As String
         Get
             Return Path.Combine(dbDir, "Project.mdb")

@@ -63,29 +63,12 @@ Public MustInherit Class InventoryFixture
     End Sub
 
     Protected Sub Execute(ByVal ParamArray sql() As String)
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            cn.Open()
-            For Each s As String In sql
-                Using cmd As New OleDbCommand(s, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+        DatabaseFiles.Execute(dbFile, sql)
     End Sub
 
     ''' <summary>Rows of the project DB file as saved (read on a connection of its own).</summary>
     Protected Function Query(ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
-    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+        Return DatabaseFiles.Query(dbFile, sql)
     End Function
 
     Protected Shared Function Host(ByVal ctrl As Control) As Form
@@ -102,56 +85,4 @@ Public MustInherit Class InventoryFixture
         Find(Of Button)(parent, name).PerformClick()
         Application.DoEvents()
     End Sub
-
-    ''' <summary>Texts of the message boxes answered by AnswerMessageBox.</summary>
-    Protected Shared Messages As New List(Of String)
-
-    ''' <summary>Runs answer on the next modal window (message box or dialog) as soon as it opens.</summary>
-    Protected Shared Sub WhenModalOpens(ByVal answer As Action(Of Form))
-        Dim known As New ArrayList(Application.OpenForms)
-        Dim t As New Timer
-        t.Interval = 50
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
-                                       t.Stop()
-                                       t.Dispose()
-                                       Try
-                                           answer(f)
-                                       Catch ex As Exception
-                                           Console.WriteLine(ex)
-                                           f.Close()
-                                       End Try
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
-    Protected Shared Sub AnswerMessageBox(ByVal result As DialogResult)
-        WhenModalOpens(Sub(f) Answer(f, result))
-    End Sub
-
-    ''' <summary>Answers an open message box as the user does, noting its text in Messages.</summary>
-    Protected Shared Sub Answer(ByVal f As Form, ByVal result As DialogResult)
-        Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
-        For Each b As Button In AllControls(f).OfType(Of Button)()
-            If b.DialogResult = result OrElse b.Text.Replace("&", "") = result.ToString() Then
-                b.PerformClick()
-                Exit Sub
-            End If
-        Next
-        f.DialogResult = result
-    End Sub
-
-    Protected Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim all As New List(Of Control)
-        For Each child As Control In c.Controls
-            all.Add(child)
-            all.AddRange(AllControls(child))
-        Next
-        Return all
-    End Function
 End Class

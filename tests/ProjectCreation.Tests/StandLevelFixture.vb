@@ -100,13 +100,7 @@ Public MustInherit Class StandLevelFixture
     End Function
 
     Protected Function Query(ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
+        Return DatabaseFiles.Query(dbFile, sql)
     End Function
 
     Protected Shared Function WizardStep(ByVal name As String) As Form
@@ -114,10 +108,6 @@ Public MustInherit Class StandLevelFixture
             If f.Name = name AndAlso f.Visible Then Return f
         Next
         Return Nothing
-    End Function
-
-    Protected Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
-        Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
     Protected Shared Sub Click(ByVal parent As Control, ByVal name As String)
@@ -153,28 +143,5 @@ Public MustInherit Class StandLevelFixture
     Protected Shared Sub CancelWizard(ByVal stepForm As Form)
         Answer(DialogResult.Yes)
         Click(stepForm, "btnCancel")
-    End Sub
-
-    ''' <summary>Runs act on the next modal window (the wizard, a message box or a dialog) as soon as it opens.</summary>
-    Protected Shared Sub WhenModalOpens(ByVal act As Action(Of Form))
-        Dim known As New ArrayList(Application.OpenForms)
-        Dim t As New Timer
-        t.Interval = 50
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible AndAlso f.Created Then
-                                       t.Stop()
-                                       t.Dispose()
-                                       Try
-                                           act(f)
-                                       Catch ex As Exception
-                                           Console.WriteLine(ex)
-                                           f.Close()
-                                       End Try
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
     End Sub
 End Class

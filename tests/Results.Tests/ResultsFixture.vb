@@ -245,21 +245,4 @@ Public MustInherit Class ResultsFixture
         Loop
     End Function
 
-    Protected Shared Function Query(ByVal dbFile As String, ByVal sql As String) As DataTable
-        Dim table As New DataTable
-        Using connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            Dim adapter As New OleDbDataAdapter(sql, connection)
-            adapter.Fill(table)
-        End Using
-        Return table
-    End Function
-
-    Protected Shared Sub Execute(ByVal dbFile As String, ByVal sql As String)
-        Using connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbFile)
-            connection.Open()
-            Dim command As New OleDbCommand(sql, connection)
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
 End Class

@@ -107,26 +107,6 @@ Public MustInherit Class LoadFixture
         messageBoxes.Start()
     End Sub
 
-    Protected Shared Sub Execute(ByVal file As String, ByVal ParamArray sql() As String)
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            cn.Open()
-            For Each statement As String In sql
-                Using cmd As New OleDbCommand(statement, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-    End Sub
-
-    Protected Shared Function Query(ByVal file As String, ByVal sql As String) As DataTable
-        Dim table As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            Dim adapter As New OleDbDataAdapter(sql, cn)
-            adapter.Fill(table)
-        End Using
-        Return table
-    End Function
-
     Protected Shared Function Scalar(ByVal file As String, ByVal sql As String) As Object
         Return Query(file, sql).Rows(0)(0)
     End Function

@@ -55,27 +55,6 @@ Public MustInherit Class RetrieversFixture
         ArchiveIndexDataset.Utilities.DoRefreshAll()
     End Sub
 
-    Protected Shared Sub Execute(ByVal file As String, ByVal ParamArray sql() As String)
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            cn.Open()
-            For Each s As String In sql
-                Using cmd As New OleDbCommand(s, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-    End Sub
-
-    Protected Shared Function Query(ByVal file As String, ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
-
     ''' <summary>A forest stand of stand initialization 1 (SVO 1 in SPU 1), as makelist output loaded into the project.</summary>
     Protected Sub AddStand()
         Execute(dbFile, _
