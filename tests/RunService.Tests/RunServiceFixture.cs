@@ -73,9 +73,10 @@ namespace RunService.Tests
 		[TearDown]
 		public void CloseProject()
 		{
+			// The servers are released off this thread (see Off) before the client window's FormClosed releases what is left.
+			Off(ConnectionPool.Clear);
 			foreach (Form f in new ArrayList(Application.OpenForms)) f.Close();
 			foreach (Form f in new ArrayList(Application.OpenForms)) f.Dispose();
-			ConnectionPool.Clear();
 			foreach (ServiceHost host in hosts) host.Abort();
 			hosts.Clear();
 			Directory.SetCurrentDirectory(startDirectory);
