@@ -101,17 +101,6 @@ Public MustInherit Class ProjectFixture
         messageBoxes.Start()
     End Sub
 
-    Protected Shared Function Field(ByVal owner As Object, ByVal name As String) As Object
-        Dim t As Type = owner.GetType()
-        Do
-            Dim f As FieldInfo = t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
-            If f IsNot Nothing Then Return f.GetValue(owner)
-            Dim p As PropertyInfo = t.GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
-            If p IsNot Nothing Then Return p.GetValue(owner, Nothing)
-            t = t.BaseType
-        Loop
-    End Function
-
     Protected ReadOnly Property ProjectDb() As String
         Get
             Return Path.Combine(dbDir, "Project.mdb")
@@ -123,5 +112,4 @@ Public MustInherit Class ProjectFixture
             Return Path.Combine(dbDir, "Archive.mdb")
         End Get
     End Property
-
 End Class

@@ -34,6 +34,18 @@ Public Module WindowDriver
         Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>A field or property of an object, private ones and those of its base classes included.</summary>
+    Public Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Dim t As Type = owner.GetType()
+        Do
+            Dim f As Reflection.FieldInfo = t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static)
+            If f IsNot Nothing Then Return f.GetValue(owner)
+            Dim p As Reflection.PropertyInfo = t.GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.DeclaredOnly)
+            If p IsNot Nothing Then Return p.GetValue(owner, Nothing)
+            t = t.BaseType
+        Loop
+    End Function
+
     Public Function AllControls(ByVal c As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each child As Control In c.Controls
