@@ -290,7 +290,9 @@ Public Class Loader
             _delTrans = New TranslationDelegate(AddressOf _transMan.doTranslation)
             _ar = _delTrans.BeginInvoke(_archInd, classifierObject, _runResultsNameAndPath, Nothing, Nothing)
             Do Until _ar.IsCompleted
-                Application.DoEvents()
+                ' Only a shown loader window is kept painting: while the translation thread pumps
+                ' messages (FileOpening), a second pump here races it in Mono's X11 driver.
+                If _loaderGui.Visible Then Application.DoEvents()
                 Threading.Thread.Sleep(20)
             Loop
             _delTrans.EndInvoke(_ar)

@@ -125,6 +125,7 @@ namespace RunService.Tests
 			}
 			finally
 			{
+				Off(ConnectionPool.Clear);
 				form.Close();
 				Wait(() => false, 2);
 				File.Delete(log);
