@@ -97,6 +97,16 @@ Public Class GrowthCurveTests
         Return CType(Field(preview, "chPreview"), SoftwareFX.ChartFX.Chart)
     End Function
 
+    ''' <summary>The detail shown in a window of its own, and the carbon chart of the preview that its Graph button opens.</summary>
+    Private Shared Function CarbonPreviewOf(ByVal detail As ucGCE.ucGCDetail) As SoftwareFX.ChartFX.Chart
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        Dim before As Integer = Application.OpenForms.Count
+        detail.GraphHandler(Nothing, EventArgs.Empty)
+        Return PreviewChart(CType(Application.OpenForms(before).Controls(0), SplitContainer).Panel2.Controls(0))
+    End Function
+
     <Test>
     Public Sub J36_GraphPreviewsTheVolumeCurveAndTheCarbonCurvesConvertedFromIt()
         AddConversionParameters()
@@ -126,14 +136,8 @@ Public Class GrowthCurveTests
     Public Sub ACarbonPreviewWithValuesBeyondTheChartsRangeIsDrawn()
         AddConversionParameters()
         BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 1, 1, 1, 1.5, 1, 1, 1, 1.5, 1, 1, 1, 1, 1, 1, 1, 1, 1, 0, 500, 0.6, 0.8, 0.1, 0.1, 0.1, 0.1, 0.05, 0.05, True)
-        Dim detail As New ucGCE.ucGCDetail(curve)
-        Dim host As New Form
-        host.Controls.Add(detail)
-        host.Show()
-        Dim before As Integer = Application.OpenForms.Count
-        detail.GraphHandler(Nothing, EventArgs.Empty)
-        Dim carbonChart As SoftwareFX.ChartFX.Chart = PreviewChart(CType(Application.OpenForms(before).Controls(0), SplitContainer).Panel2.Controls(0))
-        Application.OpenForms(before).Refresh()
+        Dim carbonChart As SoftwareFX.ChartFX.Chart = CarbonPreviewOf(New ucGCE.ucGCDetail(curve))
+        carbonChart.FindForm().Refresh()
         Application.DoEvents()
         Assert.AreEqual(101, CType(carbonChart.DataSource, DataTable).Rows.Count)
     End Sub
@@ -142,12 +146,7 @@ Public Class GrowthCurveTests
     Public Sub SavingNewVolumesRedrawsTheOpenPreviews()
         AddConversionParameters()
         Dim detail As New ucGCE.ucGCDetail(curve)
-        Dim host As New Form
-        host.Controls.Add(detail)
-        host.Show()
-        Dim before As Integer = Application.OpenForms.Count
-        detail.GraphHandler(Nothing, EventArgs.Empty)
-        Dim carbonChart As SoftwareFX.ChartFX.Chart = PreviewChart(CType(Application.OpenForms(before).Controls(0), SplitContainer).Panel2.Controls(0))
+        Dim carbonChart As SoftwareFX.ChartFX.Chart = CarbonPreviewOf(detail)
         Dim merchAt50 As Single = CSng(CType(carbonChart.DataSource, DataTable).Rows(50)("Merchantable C"))
 
         CType(Field(detail, "lstGCSpecies"), ListBox).SelectedIndex = 0
