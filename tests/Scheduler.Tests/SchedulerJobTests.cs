@@ -85,7 +85,15 @@ namespace Scheduler.Tests
 			string results = Path.Combine((string)sim["ResultsDBPath"], (string)sim["ResultsDBName"]);
 			Assert.AreEqual(Path.Combine(dir, "Simulation A Results", "Simulation A.mdb"), results);
 			Assert.IsTrue(File.Exists(results));
-			Assert.AreEqual(160.0, (double)Query(results, "SELECT Sum(Area) FROM tblAgeIndicators WHERE TimeStep = 0").Rows[0][0], 0.01, "the inventory's area, forest and non-forest");
+			Assert.AreEqual(200.0, (double)Query(results, "SELECT Sum(Area) FROM tblAgeIndicators WHERE TimeStep = 0").Rows[0][0], 0.01, "the inventory's area, forest and non-forest");
+			DataTable biomass = Query(results, "SELECT c.Name, Sum(p.SW_Merch + p.SW_Foliage + p.SW_Coarse), Sum(p.HW_Merch + p.HW_Foliage + p.HW_Coarse) FROM tblPoolIndicators p INNER JOIN tblUserDefdClassSets c ON p.UserDefdClassSetID = c.UserDefdClassSetID WHERE p.TimeStep = 5 GROUP BY c.Name ORDER BY c.Name");
+			Assert.AreEqual(2, biomass.Rows.Count, "the Aspen and the Spruce stands");
+			foreach (DataRow set in biomass.Rows)
+			{
+				bool hardwood = (string)set[0] == "Aspen,Good";
+				Assert.Greater((double)set[hardwood ? 2 : 1], 0.0, "{0}: its species' biomass", set[0]);
+				Assert.AreEqual(0.0, (double)set[hardwood ? 1 : 2], "{0}: nothing in the other species' columns", set[0]);
+			}
 			Assert.Greater(Query(projectDb, "SELECT * FROM tblSVLAttributes WHERE StandInitID = 1").Rows.Count, 0, "makelist stands loaded");
 			Assert.AreEqual("Simulation A.mdb", Query(projectDb, "SELECT ResultsDBName FROM tblSimulation WHERE SimulationID = 1").Rows[0][0]);
 			Assert.IsEmpty(Items(Find<ListBox>(form, "chosenSimulationListBox")));

@@ -13,9 +13,9 @@ Public Class qryGCStrings
                 "WHERE (((tblRunGrowthScenarioLookup.RunGrowthScenarioID)="
     Public Shared _qryGCIdentify1 As String = ")) GROUP BY tblGCAssociation.GCID ORDER BY tblGCAssociation.GCID"
     ''' <summary>
-    ''' Per curve and component (type 1 softwood first): GCID, type, largest volume, last age.
+    ''' Per curve and component (the species' forest type: 1 softwood first, 2 hardwood): GCID, type, largest volume, last age.
     ''' </summary>
-    Public Shared _qryLSPbyVolume1 As String = "SELECT tblGCSpecies.GCID, tblGCSpecies.GCType, Max(tblYieldLookup.Volume) AS MaxOfVolume, Max(tblYieldLookup.Age) AS MaxOfAge " & _
-                "FROM tblGCSpecies INNER JOIN tblYieldLookup ON tblGCSpecies.GCSpeciesID = tblYieldLookup.GCSpeciesID GROUP BY tblGCSpecies.GCID, tblGCSpecies.GCType ORDER BY tblGCSpecies.GCID, tblGCSpecies.GCType"
+    Public Shared _qryLSPbyVolume1 As String = "SELECT tblGCSpecies.GCID, tblSpeciesType.ForestTypeID, Max(tblYieldLookup.Volume) AS MaxOfVolume, Max(tblYieldLookup.Age) AS MaxOfAge " & _
+                "FROM (tblGCSpecies INNER JOIN tblSpeciesType ON tblGCSpecies.SpeciesTypeID = tblSpeciesType.SpeciesTypeID) INNER JOIN tblYieldLookup ON tblGCSpecies.GCSpeciesID = tblYieldLookup.GCSpeciesID GROUP BY tblGCSpecies.GCID, tblSpeciesType.ForestTypeID ORDER BY tblGCSpecies.GCID, tblSpeciesType.ForestTypeID"
 End Class
 End Namespace
