@@ -22,15 +22,25 @@ namespace GeneratedDataset
 			return Utilities.UN_DEFINED;
 		}
 
+		// With matchAnyClassifierValue, a "?" in the forest type (one value per classifier, as the
+		// forest-type picker gives it) stands for any value of that classifier.
 		public static ArrayList GetClassiferSetID(string name, bool matchAnyClassifierValue)
 		{
 			ArrayList ids = new ArrayList();
+			string[] values = name.Split(',');
 			foreach (ClassifierSetsData.tblClassifierSetsRow row in Table.Rows)
 			{
-				if (row.Name == name || (matchAnyClassifierValue && Array.IndexOf(row.Name.Split(','), name) >= 0))
+				bool matches = row.Name == name;
+				string[] rowValues = row.Name.Split(',');
+				if (!matches && matchAnyClassifierValue && rowValues.Length == values.Length)
 				{
-					ids.Add(row.ClassifierSetID);
+					matches = true;
+					for (int i = 0; i < values.Length; i++)
+					{
+						if (values[i] != "?" && values[i] != rowValues[i]) matches = false;
+					}
 				}
+				if (matches) ids.Add(row.ClassifierSetID);
 			}
 			return ids;
 		}

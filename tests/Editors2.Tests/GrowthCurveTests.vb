@@ -84,6 +84,22 @@ Public Class GrowthCurveTests
         Assert.AreEqual(2, Query(ProjectDb, "SELECT GCID FROM tblGC").Rows.Count, "only the selected curve is deleted")
     End Sub
 
+    <Test>
+    Public Sub APartialForestTypeFindsTheCurvesOfTheForestTypesItCovers()
+        Dim stand As Short, standCurve As Integer
+        ClassifiersForm.AddRow(stand, "Stand", 1, 1, 1)
+        ClassifierValuesForm.AddRow(stand, 1, "Stand 1", "")
+        ClassifierValuesForm.AddRow(stand, 2, "Stand 2", "")
+        GCForm.AddRow(standCurve, "Stand 2 spruce", ClassifierSetsForm.AddClassifierSet("Spruce,Stand 2", True), group, False, 100)
+        Dim search As New ucGCE.frmGCSearch()
+        search.Show()
+        CType(Field(search, "chkForestType"), CheckBox).Checked = True
+        CType(Field(search, "userCtrolForestType"), ucFTC.clucFTC).selFT = "Spruce,?"
+        Click(search, "btnSearchForGCs")
+        Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
+        Assert.AreEqual(New String() {"Stand 2 spruce"}, (From item In found.Items Select found.GetItemText(item)).ToArray())
+    End Sub
+
     Private Sub AddConversionParameters()
         SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)
         BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
