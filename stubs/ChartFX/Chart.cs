@@ -72,6 +72,9 @@ namespace SoftwareFX.ChartFX
             if (Format == AxisFormat.Number && value is IConvertible && !(value is string))
             {
                 double d = Convert.ToDouble(value, CultureInfo.InvariantCulture);
+                // Past 15 digits (a double's precision) a number is written in exponent form: written
+                // out, its axis labels grew wider than the chart and left no room for the plot.
+                if (Math.Abs(d) >= 1e15) return d.ToString("G3", CultureInfo.CurrentCulture);
                 int dec = Decimals >= 0 ? Decimals : (d == Math.Floor(d) ? 0 : 2);
                 return d.ToString("N" + dec, CultureInfo.CurrentCulture);
             }

@@ -156,6 +156,18 @@ Public Class GrowthCurveTests
         carbonChart.FindForm().Refresh()
         Application.DoEvents()
         Assert.AreEqual(101, CType(carbonChart.DataSource, DataTable).Rows.Count)
+        Dim plot As Control = carbonChart.Controls(0)
+        Using drawn As New Drawing.Bitmap(plot.Width, plot.Height)
+            plot.DrawToBitmap(drawn, plot.ClientRectangle)
+            Dim coloured As Integer = 0
+            For x As Integer = 0 To drawn.Width - 1
+                For y As Integer = 0 To drawn.Height - 1
+                    Dim c As Drawing.Color = drawn.GetPixel(x, y)
+                    If Math.Max(c.R, Math.Max(c.G, c.B)) - Math.Min(c.R, Math.Min(c.G, c.B)) > 60 Then coloured += 1
+                Next
+            Next
+            Assert.Greater(coloured, 0, "the carbon curves are plotted, not only the titles")
+        End Using
     End Sub
 
     <Test>
