@@ -566,8 +566,6 @@ Partial Public Class ucGridView
         Try
             ' This runs on every paint, including before binding, when there is nothing to label.
             If Me.dmLookupGrid.DataSource Is Nothing Then Exit Sub
-            ' Expand first column to show entire row source name label
-            Me.dmLookupGrid.RowHeaderWidth = 2000
 
             ' Dims
             Dim cm As CurrencyManager

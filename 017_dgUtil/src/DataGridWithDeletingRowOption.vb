@@ -12,6 +12,15 @@ Public Class DataGridWithDeletingRowOption
             myAllowDelete = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Mono's DataGrid paints itself without raising Paint, so the grid raises it once it has
+    ''' painted, for the handlers that draw over it (the matrix editor's source pool names).
+    ''' </summary>
+    Public Shadows Event Paint As PaintEventHandler
+    Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)
+        MyBase.OnPaint(pe)
+        RaiseEvent Paint(Me, pe)
+    End Sub
     Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
         Try
             ' The low 16 bits of WParam hold the virtual-key code.

@@ -79,6 +79,31 @@ Public Class MatrixTests
         Return found
     End Function
 
+    Private Function GridOfMatrix() As DMEditor.ucGridView
+        Dim search As New DMEditor.frmDMSearch()
+        SearchAll(search, "Stand-replacing fire")
+        Dim editor As DMEditor.ctrDMListGrid = OpenFromSearch(search)
+        editor.Dock = DockStyle.Fill
+        editor.FindForm().ClientSize = New Drawing.Size(900, 600)
+        CType(Field(editor, "rbtnGrid"), RadioButton).Checked = True
+        Return CType(Field(editor, "dmGridView"), DMEditor.ucGridView)
+    End Function
+
+    <Test>
+    Public Sub TheMatrixGridNamesTheSourcePoolOfEachRowAndShowsItsValues()
+        Dim grid As DataGrid = CType(Field(GridOfMatrix(), "dmLookupGrid"), DataGrid)
+        grid.FindForm().Refresh()
+        Application.DoEvents()
+        Dim firstValue As Drawing.Rectangle = grid.GetCellBounds(0, 0)
+        Using drawn As New Drawing.Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(drawn, New Drawing.Rectangle(0, 0, grid.Width, grid.Height))
+            Dim dark = Function(area As Drawing.Rectangle) (From x In Enumerable.Range(area.Left, area.Width), y In Enumerable.Range(area.Top, area.Height)
+                                                            Let c = drawn.GetPixel(x, y) Where c.R < 30 AndAlso c.G < 30 AndAlso c.B < 30).Count()
+            Assert.Greater(dark(Drawing.Rectangle.FromLTRB(20, firstValue.Top, firstValue.Left, firstValue.Bottom)), 0, "the row header holds the source pool name")
+            Assert.Greater(dark(firstValue), 0, "the row's value is in view")
+        End Using
+    End Sub
+
     <Test>
     Public Sub J43_CopyAMatrixUnderANewName()
         Dim search As New DMEditor.frmDMSearch()
