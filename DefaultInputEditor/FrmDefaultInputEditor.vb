@@ -25,6 +25,9 @@ Public Class FrmDefaultInputEditor
         For Each formType As Type In DefaultForms
             lstTables.Items.Add(formType.Name.Substring(0, formType.Name.Length - "Form".Length))
         Next
+        ' The grid shows a table from the start: Mono's DataGrid fails when it loses the focus with
+        ' no data source (a click on the empty grid, then on the list, ended the toolbox).
+        lstTables.SelectedIndex = 0
     End Sub
 
     Private Shared Function GetFormInstance(ByVal formType As Type) As Object

@@ -24,4 +24,16 @@ Public Class DefaultDataTests
         Assert.AreEqual("Spruce budworm defoliation", saved.Rows(0)(0))
     End Sub
 
+    <Test>
+    Public Sub TheTableListWorksAfterTheGridHadTheFocus()
+        Dim editor As New DefaultInputEditor.FrmDefaultInputEditor()
+        editor.Show()
+        Dim grid As DataGrid = CType(Field(editor, "dgDefaults"), DataGrid)
+        Dim tables As ListBox = CType(Field(editor, "lstTables"), ListBox)
+        grid.Select()
+        tables.Select()
+        tables.SelectedIndex = tables.FindStringExact("PeatDefault")
+        Assert.AreEqual("tblPeatDefault", CType(grid.DataSource, DataTable).TableName)
+    End Sub
+
 End Class
