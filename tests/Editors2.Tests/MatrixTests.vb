@@ -105,6 +105,17 @@ Public Class MatrixTests
     End Sub
 
     <Test>
+    Public Sub RowsNotAddingUpTo1AskToGoBackAndYesKeepsThemUnsaved()
+        Dim grid As DMEditor.ucGridView = GridOfMatrix()
+        Click(grid, "btnEdit")
+        grid.distMatrixLookupTable.Rows(0)(0) = "0.5"
+        AnswerMessageBox(DialogResult.Yes)
+        Click(grid, "btnSave")
+        StringAssert.Contains("Go back", Messages(Messages.Count - 1))
+        Assert.AreEqual(1.0F, Query(ProjectDb, "SELECT Proportion FROM tblDMValuesLookup WHERE DMID = " & matrix & " AND DMRow = 1").Rows(0)(0))
+    End Sub
+
+    <Test>
     Public Sub J43_CopyAMatrixUnderANewName()
         Dim search As New DMEditor.frmDMSearch()
         Dim found As ListBox = SearchAll(search, "Stand-replacing fire")
