@@ -84,6 +84,22 @@ Public Class GrowthCurveTests
         Assert.AreEqual(2, Query(ProjectDb, "SELECT GCID FROM tblGC").Rows.Count, "only the selected curve is deleted")
     End Sub
 
+    <Test>
+    Public Sub APartialForestTypeFindsTheCurvesOfTheForestTypesItCovers()
+        Dim stand As Short, standCurve As Integer
+        ClassifiersForm.AddRow(stand, "Stand", 1, 1, 1)
+        ClassifierValuesForm.AddRow(stand, 1, "Stand 1", "")
+        ClassifierValuesForm.AddRow(stand, 2, "Stand 2", "")
+        GCForm.AddRow(standCurve, "Stand 2 spruce", ClassifierSetsForm.AddClassifierSet("Spruce,Stand 2", True), group, False, 100)
+        Dim search As New ucGCE.frmGCSearch()
+        search.Show()
+        CType(Field(search, "chkForestType"), CheckBox).Checked = True
+        CType(Field(search, "userCtrolForestType"), ucFTC.clucFTC).selFT = "Spruce,?"
+        Click(search, "btnSearchForGCs")
+        Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
+        Assert.AreEqual(New String() {"Stand 2 spruce"}, (From item In found.Items Select found.GetItemText(item)).ToArray())
+    End Sub
+
     Private Sub AddConversionParameters()
         SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)
         BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
@@ -140,6 +156,18 @@ Public Class GrowthCurveTests
         carbonChart.FindForm().Refresh()
         Application.DoEvents()
         Assert.AreEqual(101, CType(carbonChart.DataSource, DataTable).Rows.Count)
+        Dim plot As Control = carbonChart.Controls(0)
+        Using drawn As New Drawing.Bitmap(plot.Width, plot.Height)
+            plot.DrawToBitmap(drawn, plot.ClientRectangle)
+            Dim coloured As Integer = 0
+            For x As Integer = 0 To drawn.Width - 1
+                For y As Integer = 0 To drawn.Height - 1
+                    Dim c As Drawing.Color = drawn.GetPixel(x, y)
+                    If Math.Max(c.R, Math.Max(c.G, c.B)) - Math.Min(c.R, Math.Min(c.G, c.B)) > 60 Then coloured += 1
+                Next
+            Next
+            Assert.Greater(coloured, 0, "the carbon curves are plotted, not only the titles")
+        End Using
     End Sub
 
     <Test>
