@@ -428,31 +428,33 @@ namespace CBMRunClient
             DataTable data = connection.FillTable();
             DataRow simulation_row = data.Select("SimulationID = " + SimulationID)[0];
             int CBMRunID = Convert.ToInt32(simulation_row["CBMRunID"]);
+            int StandInitializationID = Convert.ToInt32(simulation_row["StandInitializationID"]);
+            int InputDBID = Convert.ToInt32(simulation_row["InputDBID"]);
+            // The simulation goes before the rows it points at: deleting its input DB row deletes
+            // that input DB's simulations with it.
+            simulation_row.Delete();
+            connection.Update();
+
             DataTable run_data = run_connection.FillTable();
-            if (data.Select("CBMRunID = " + CBMRunID).Length == 1)
+            if (data.Select("CBMRunID = " + CBMRunID).Length == 0)
             {
                 run_data.Select("CBMRunID = " + CBMRunID)[0].Delete();
                 run_connection.Update();
             }
 
-            int StandInitializationID = Convert.ToInt32(simulation_row["StandInitializationID"]);
             DataTable stand_init_data = stand_init_connection.FillTable();
-            if (data.Select("StandInitializationID = " + StandInitializationID).Length == 1)
+            if (data.Select("StandInitializationID = " + StandInitializationID).Length == 0)
             {
                 stand_init_data.Select("StandInitializationID = " + StandInitializationID)[0].Delete();
                 stand_init_connection.Update();
             }
 
-            int InputDBID = Convert.ToInt32(simulation_row["InputDBID"]);
             DataTable input_data = input_db_connection.FillTable();
-            if (data.Select("InputDBID = " + InputDBID).Length == 1)
+            if (data.Select("InputDBID = " + InputDBID).Length == 0)
             {
                 input_data.Select("InputDBID = " + InputDBID)[0].Delete();
                 input_db_connection.Update();
             }
-
-            simulation_row.Delete();
-            connection.Update();
         }
 
         public void Dispose()

@@ -48,6 +48,12 @@ namespace RunService.Tests
 			Execute(archiveDb, "UPDATE tblSimulation SET Name = 'Renamed' WHERE SimulationID = 1");
 			Click(form, "buttonRefresh");
 			StringAssert.EndsWith(", Renamed", (string)GridRow(form, 1).Cells["Name"].Value);
+
+			GridRow(form, 1).Selected = true;
+			Click(form, "buttonRemove");
+			Assert.AreEqual(0, grid.Rows.Count, "the project's last simulation");
+			Assert.AreEqual(0, Query(archiveDb, "SELECT * FROM tblInputDB").Rows.Count);
+			Assert.AreEqual(0, Query(archiveDb, "SELECT * FROM tblCBMRun").Rows.Count);
 		}
 
 		[Test]
