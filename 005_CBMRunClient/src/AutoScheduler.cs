@@ -116,8 +116,8 @@ namespace CBMRunClient
         /// <summary>
         /// Polls every 100 ms. Each finished worker that had been started adds one to
         /// RunsProcessed, then a fresh worker is started for that address, and a new worker pulls
-        /// work through GetNext. The loop ends as soon as the queue is empty, so runs still in
-        /// flight at that point are never counted.
+        /// work through GetNext. Once the queue is empty, the runs still in flight are counted as
+        /// they finish.
         /// </summary>
         public void Schedule()
         {
@@ -148,6 +148,14 @@ namespace CBMRunClient
                     }
                 }
                 System.Threading.Thread.Sleep(100);
+            }
+            foreach (string ip in IPs)
+            {
+                while (ExecutionThreads[ip].IsAlive)
+                {
+                    System.Threading.Thread.Sleep(100);
+                }
+                RunsProcessed++;
             }
         }
 

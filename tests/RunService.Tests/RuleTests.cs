@@ -115,6 +115,8 @@ namespace RunService.Tests
 			try
 			{
 				Assert.IsTrue(Wait(() => Text(log).Split('\n').Count(l => l.EndsWith(" Finished.")) == 2, 300), "both simulations on the server");
+				ScheduleProgressView view = Application.OpenForms.OfType<ScheduleProgressView>().Single();
+				Assert.IsTrue(Wait(() => Find<ProgressBar>(view, "progressBarSchedule").Value == 100, 10), "both runs counted");
 				string text = Text(log);
 				StringAssert.Contains("Starting Simulation", text);
 				StringAssert.Contains("Copying files from " + ip, text);
