@@ -136,13 +136,13 @@ namespace DefaultParameterUpdater
                 this.progressIndicator.Progress = 0;
             }
             // Progress is polled every 100 ms; once the thread has stopped, the timer halts and
-            // the dialog is disposed.
+            // the dialog is closed, which ends its ShowDialog in RunUpdates.
             if (UpdateThread.ThreadState == ThreadState.Stopped)
             {
                 ThreadMoniter.Enabled = false;
                 this.progressIndicator.task = StringUtilities.GetStringResource("PM_Completed");
                 this.progressIndicator.Progress = 0;
-                this.progressIndicator.Dispose();
+                this.progressIndicator.Close();
                 
             }
         }
