@@ -421,6 +421,15 @@ Partial Public Class frmToolbox
         Help.ShowHelp(Me, Path.Combine(Application.StartupPath, HelpProvider1.GetHelpKeyword(Me)))
     End Sub
 
+    ' F1 opens HelpProvider1's help file (Mono's X11 driver raises no help request on F1).
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData = Keys.F1 Then
+            Help.ShowHelp(Me, Path.Combine(Application.StartupPath, HelpProvider1.HelpNamespace))
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub mnuKnownIssues_Activate(ByVal sender As Object, ByVal e As EventArgs) Handles mnuKnownIssues.Activate
         Help.ShowHelp(Me, Path.Combine(Application.StartupPath, "html\KnownIssues.htm"))
     End Sub

@@ -146,9 +146,12 @@ Public Class MainWindowTests
             Dim opened As String = File.ReadAllText(record)
             Assert.That(opened, Does.Contain("hs100.htm"))
             Assert.That(opened, Does.Contain("KnownIssues.htm"))
-            Dim f1Page As String = CType(TestBed.Member(tb, "HelpProvider1"), HelpProvider).HelpNamespace
-            Assert.That(f1Page, [Is].Not.Null, "F1's help file")
-            Assert.That(opened, Does.Contain(Path.Combine(Application.StartupPath, f1Page).Replace("\", "/")), "F1 opens the page Help > Help opens")
+            tb.PreProcessMessage(Message.Create(tb.Handle, &H100, New IntPtr(Keys.F1), IntPtr.Zero))
+            deadline = Now.AddSeconds(10)
+            While File.ReadAllLines(record).Length < 3 AndAlso Now < deadline
+                Threading.Thread.Sleep(100)
+            End While
+            Assert.That(File.ReadAllLines(record).Last(), [Is].EqualTo(File.ReadAllLines(record).First()), "F1 opens the page Help > Help opens")
             Assert.That(File.Exists(Path.Combine(Application.StartupPath, "html/hs100.htm")) OrElse File.Exists(Path.Combine(Options.StartupPath, "html/hs100.htm")), [Is].True)
 
             TestBed.Click(tb, "mnuTutorials")
