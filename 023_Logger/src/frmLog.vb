@@ -90,7 +90,11 @@ Public Class frmLog
         With lvLog.Items
             Dim s As String = lj.Message
             If s.Length > 90 Then s = s.Substring(0, 90) + "..."
-            .Add(New LogItem(s, lj.Type))
+            ' A line from another thread arrives late: its row goes where the collection holds it,
+            ' so that a row's index stays its entry's (the details box reads the entry by index).
+            Dim at As Integer = CType(_ljc, IList).IndexOf(lj)
+            If at < 0 OrElse at > .Count Then at = .Count
+            .Insert(at, New LogItem(s, lj.Type))
             If .Count > 0 AndAlso chkScroll.Checked AndAlso lvLog.IsHandleCreated Then .Item(.Count - 1).EnsureVisible()
         End With
         Select Case lj.Type

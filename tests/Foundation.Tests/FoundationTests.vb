@@ -133,6 +133,17 @@ Public Class FoundationTests
             Application.DoEvents()
         End While
         Assert.That(worker.IsAlive, [Is].False)
+
+        ' Lines a worker logs while the window's thread is busy still show in the order logged, and each row's details are its own.
+        Dim list As ListView = Find(Of ListView)(form, "lvLog")
+        Assert.That(list.Handle, [Is].Not.EqualTo(IntPtr.Zero))
+        Dim late As New Threading.Thread(Sub() Log.WriteLine("late worker line", EnumModule.LogIcons.Info))
+        late.Start()
+        late.Join()
+        Log.WriteLine("window line", EnumModule.LogIcons.Info)
+        Application.DoEvents()
+        list.Items.Cast(Of ListViewItem)().Single(Function(row) row.Text.EndsWith("late worker line")).Selected = True
+        Assert.That(Find(Of TextBox)(form, "txtDetails").Text, Does.EndWith("late worker line"))
         Log.getInstance().Clear()
     End Sub
 
