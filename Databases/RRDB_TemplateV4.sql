@@ -379,6 +379,10 @@ CREATE TABLE tblTableIndex (
   [TablesEffectedByClassSetID] BIT,
   PRIMARY KEY ([BaseTableName])
 );
+-- The table whose presence marks a file as a results DB (019's ResultsDB opens it to validate a project's results DBs).
+CREATE TABLE tblThis_is_A_CBMResultsDB (
+  [ID] INTEGER
+);
 CREATE VIEW qryLastTimestep AS SELECT Max(tblAgeIndicators.TimeStep) AS LastTimeStep FROM tblAgeIndicators;
 INSERT INTO tblTableIndex (BaseTableName, IsFromInputDB, versionID, LoadingStage, IsPrimKeyAutoIncrement, NumPrimKeyFields, TablesEffectedByClassSetID) VALUES ('tblAdminBoundary', 1, 4, 1, 0, 1, 0);
 INSERT INTO tblTableIndex (BaseTableName, IsFromInputDB, versionID, LoadingStage, IsPrimKeyAutoIncrement, NumPrimKeyFields, TablesEffectedByClassSetID) VALUES ('tblEcoBoundary', 1, 4, 1, 0, 1, 0);

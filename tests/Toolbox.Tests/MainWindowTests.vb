@@ -1,5 +1,6 @@
 ' The main window's jobs (J1-J8, J10, J11, J17-J19), run through its menus as the user does.
 Imports System.IO
+Imports System.Data.OleDb
 Imports NUnit.Framework
 Imports Toolbox
 Imports [Global]
@@ -193,6 +194,46 @@ Public Class MainWindowTests
         Finally
             Quit(tb)
         End Try
+    End Sub
+
+    <Test>
+    Public Sub J10_AProjectWhoseSimulationHasAResultsDbReopensValid()
+        Dim db As String = TestBed.NewInputDb("J10results")
+        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
+        Dim answer As String = "Yes"
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           For Each b As Button In f.Controls.OfType(Of Button)()
+                                               If b.Text.Replace("&", "") = answer Then b.PerformClick()
+                                           Next
+                                       End Sub)
+            Quit(Start(db))
+            ' What a run leaves: the results DB, copied from the template as the loader makes it, named by the simulation in both DBs.
+            Dim results As String = Path.Combine(Path.GetDirectoryName(db), "Simulation Results")
+            Directory.CreateDirectory(results)
+            File.Copy(Options.getInstance("", True).RunResultsTemplateDbPath, Path.Combine(results, "Simulation.mdb"))
+            ArchiveIndexDataset.Utilities.DoRefreshAll()
+            Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J10results.mdb'").Single()("InputDBID")
+            For Each target As String() In {New String() {db, "SimulationID = 1"}, New String() {Path.Combine(TestBed.Work, "ArchiveIndex_Beta_Install.mdb"), "InputDBID = " & id.ToString}}
+                Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & target(0)), cmd As New OleDbCommand("UPDATE tblSimulation SET ResultsDBPath = ?, ResultsDBName = ? WHERE " & target(1), cn)
+                    cmd.Parameters.AddWithValue("p0", results)
+                    cmd.Parameters.AddWithValue("p1", "Simulation.mdb")
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+
+            answer = "No"
+            Dim tb As frmToolbox = Start()
+            Try
+                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
+                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+            Finally
+                Quit(tb)
+            End Try
+        End Using
     End Sub
 
     <Test>
