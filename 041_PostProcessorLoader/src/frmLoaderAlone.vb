@@ -102,6 +102,7 @@ Public Class frmLoaderAlone
     End Sub
 
     Private Sub CallLoader()
+        Dim oLoader As Loader = Nothing
 
         Try
 
@@ -122,7 +123,7 @@ Public Class frmLoaderAlone
             Me.btnClose.Enabled = False
 
             'create a loader
-            Dim oLoader As Loader = New Loader()
+            oLoader = New Loader()
             'call the loader
             oLoader.Load(Me.txtOutPutFilesPath.Text, Me.txtDBPathAndName.Text, CInt(Me.txtSimID.Text))
             Me.btnLoad.Enabled = True
@@ -140,6 +141,12 @@ Public Class frmLoaderAlone
             ' exception.
             Me.btnLoad.Enabled = True
             Me.btnClose.Enabled = True
+            ' As the scheduler does after each load: the loader's last file and its archive database (one shared
+            ' instance, holding the archive's rules) are released, so the next Load in this window starts afresh.
+            If oLoader IsNot Nothing Then
+                oLoader.CloseLastFile()
+                oLoader.ArchiveIndexDB.Dispose(True)
+            End If
 
         End Try
 

@@ -42,4 +42,24 @@ Imports PostProcessorLoader
         Assert.AreEqual(6, Query(resultsFile, "SELECT * FROM tblAgeIndicators").Rows.Count)
         Assert.AreEqual("Results.mdb", Scalar(archiveFile, "SELECT ResultsDBName FROM tblSimulation WHERE SimulationID = 1"))
     End Sub
+
+    <Test()> Public Sub J78_ASecondLoadInTheSameWindowFillsAFreshResultsDB()
+        AnswerMessageBoxes(DialogResult.OK)
+        Execute(archiveFile, "INSERT INTO tblSimulation (SimulationID, Name, InputDBID, InputSimulationID, RulesVersionID, YearsInTimestep, Status) VALUES (2, 'Simulation 2', 1, 1, 4, 1, 1)")
+        Dim secondResults As String = Path.Combine(dbDir, "Results2.mdb")
+        Using window As New frmLoaderAlone()
+            window.Show()
+            For Each box As String() In New String()() {New String() {"txtOutPutFilesPath", outputDir}, New String() {"txtDBPathAndName", resultsFile}, New String() {"txtRRDBTemplate", templateFile}, _
+                                                        New String() {"txtInputDBPathAndName", inputFile}, New String() {"txtAiDBPathandName", archiveFile}, New String() {"txtSimID", "1"}}
+                window.Controls(box(0)).Text = box(1)
+            Next
+            CType(window.Controls("btnLoad"), Button).PerformClick()
+            window.Controls("txtDBPathAndName").Text = secondResults
+            window.Controls("txtSimID").Text = "2"
+            CType(window.Controls("btnLoad"), Button).PerformClick()
+        End Using
+        CollectionAssert.AreEqual(New String() {"Finished loading", "Finished loading"}, messages)
+        Assert.AreEqual(2, Query(secondResults, "SELECT * FROM tblUserDefdClasses").Rows.Count)
+        Assert.AreEqual(6, Query(secondResults, "SELECT * FROM tblAgeIndicators").Rows.Count)
+    End Sub
 End Class
