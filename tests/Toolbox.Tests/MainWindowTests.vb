@@ -237,6 +237,40 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub J20_AddDataWithTheStandardImportToolKeepsItsDefaultSimulationAcrossAReopen()
+        Dim db As String = TestBed.NewInputDb("J20")
+        Dim answer As String = "OK"
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmAddNewData Then
+                                               ' The window looks for its import tools beside the running program, here the test runner: it is given those beside the toolbox.
+                                               GetType(frmAddNewData).GetField("creators", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, Interfaces.PluginServices.FindPlugins(Options.StartupPath, "Interfaces.IDBCreate"))
+                                               TestBed.Find(Of ListView)(f, "lvProjectTemplates").Items.Add(StringUtilities.GetStringResource("Universal_CBMstandardImportTool")).Selected = True
+                                               f.BeginInvoke(New Action(Sub() TestBed.Find(Of Button)(f, "btnOK").PerformClick()))
+                                           Else
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   If b.Text.Replace("&", "") = answer Then b.PerformClick()
+                                               Next
+                                           End If
+                                       End Sub)
+            Dim tb As frmToolbox = Start(db)
+            TestBed.Click(tb, "mnuAddToProj")
+            Quit(tb)
+            answer = "No"
+            tb = Start()
+            Try
+                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
+                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+            Finally
+                Quit(tb)
+            End Try
+        End Using
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J20.mdb'").Single()("InputDBID")
+        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString & " AND Name LIKE 'J20 Default Simulation*'").Length, [Is].EqualTo(1))
+    End Sub
+
+    <Test>
     Public Sub J11_CloseSavesLayoutResetsOptions_ExitAsksFirst()
         Dim db As String = TestBed.NewInputDb("J11")
         Dim tb As frmToolbox = Start(db)
