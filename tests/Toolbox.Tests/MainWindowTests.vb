@@ -1,5 +1,6 @@
 ' The main window's jobs (J1-J8, J10, J11, J17-J19), run through its menus as the user does.
 Imports System.IO
+Imports System.Data.OleDb
 Imports NUnit.Framework
 Imports Toolbox
 Imports [Global]
@@ -199,6 +200,80 @@ Public Class MainWindowTests
         Finally
             Quit(tb)
         End Try
+    End Sub
+
+    <Test>
+    Public Sub J10_AProjectWhoseSimulationHasAResultsDbReopensValid()
+        Dim db As String = TestBed.NewInputDb("J10results")
+        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
+        Dim answer As String = "Yes"
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           For Each b As Button In f.Controls.OfType(Of Button)()
+                                               If b.Text.Replace("&", "") = answer Then b.PerformClick()
+                                           Next
+                                       End Sub)
+            Quit(Start(db))
+            ' What a run leaves: the results DB, copied from the template as the loader makes it, named by the simulation in both DBs.
+            Dim results As String = Path.Combine(Path.GetDirectoryName(db), "Simulation Results")
+            Directory.CreateDirectory(results)
+            File.Copy(Options.getInstance("", True).RunResultsTemplateDbPath, Path.Combine(results, "Simulation.mdb"))
+            ArchiveIndexDataset.Utilities.DoRefreshAll()
+            Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J10results.mdb'").Single()("InputDBID")
+            For Each target As String() In {New String() {db, "SimulationID = 1"}, New String() {Path.Combine(TestBed.Work, "ArchiveIndex_Beta_Install.mdb"), "InputDBID = " & id.ToString}}
+                Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & target(0)), cmd As New OleDbCommand("UPDATE tblSimulation SET ResultsDBPath = ?, ResultsDBName = ? WHERE " & target(1), cn)
+                    cmd.Parameters.AddWithValue("p0", results)
+                    cmd.Parameters.AddWithValue("p1", "Simulation.mdb")
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+
+            answer = "No"
+            Dim tb As frmToolbox = Start()
+            Try
+                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
+                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+            Finally
+                Quit(tb)
+            End Try
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub J20_AddDataWithTheStandardImportToolKeepsItsDefaultSimulationAcrossAReopen()
+        Dim db As String = TestBed.NewInputDb("J20")
+        Dim answer As String = "OK"
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmAddNewData Then
+                                               ' The window looks for its import tools beside the running program, here the test runner: it is given those beside the toolbox.
+                                               GetType(frmAddNewData).GetField("creators", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, Interfaces.PluginServices.FindPlugins(Options.StartupPath, "Interfaces.IDBCreate"))
+                                               TestBed.Find(Of ListView)(f, "lvProjectTemplates").Items.Add(StringUtilities.GetStringResource("Universal_CBMstandardImportTool")).Selected = True
+                                               f.BeginInvoke(New Action(Sub() TestBed.Find(Of Button)(f, "btnOK").PerformClick()))
+                                           Else
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   If b.Text.Replace("&", "") = answer Then b.PerformClick()
+                                               Next
+                                           End If
+                                       End Sub)
+            Dim tb As frmToolbox = Start(db)
+            TestBed.Click(tb, "mnuAddToProj")
+            Quit(tb)
+            answer = "No"
+            tb = Start()
+            Try
+                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
+                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+            Finally
+                Quit(tb)
+            End Try
+        End Using
+        ArchiveIndexDataset.Utilities.DoRefreshAll()
+        Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J20.mdb'").Single()("InputDBID")
+        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString & " AND Name LIKE 'J20 Default Simulation*'").Length, [Is].EqualTo(1))
     End Sub
 
     <Test>
