@@ -170,3 +170,6 @@ INSERT INTO tblVersionRules VALUES (4, 1, 7);
 INSERT INTO tblFilterRules VALUES (7, 4, 'Disturbance Type', 0, 'SELECT tblDisturbanceType.DistTypeName FROM tblDisturbanceType', 'SELECT tblDisturbanceType.DistTypeID FROM tblDisturbanceType WHERE tblDisturbanceType.DistTypeName = {0}', 1, NULL, 'Disturbance Type');
 INSERT INTO tblFilterEffectedColumns VALUES (7, 'tblDistNotRealized.DistTypeID');
 INSERT INTO tblFiltersForEachTable VALUES (10, 7);
+-- The table whose row marks a file as a view-rules DB (051's properties check it).
+CREATE TABLE tblThis_is_A_CBM_BVE_Rules ([ID] INTEGER);
+INSERT INTO tblThis_is_A_CBM_BVE_Rules VALUES (1);

@@ -327,6 +327,24 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub J18_TheShippedViewRulesDbIsTakenAsTheToolboxRules()
+        Dim tb As frmToolbox = Start()
+        Try
+            TestBed.Click(tb, "mnuProp")
+            Dim grid As PropertyGrid = CType(TestBed.Member(tb, "dcProp"), Control).Controls(0).Controls.OfType(Of PropertyGrid)().Single()
+            Dim props As ToolboxProperties.ProjUnSelToolboxProperties = CType(grid.SelectedObject, ToolboxProperties.ProjUnSelToolboxProperties)
+            Dim rules As String = Path.Combine(Options.StartupPath, "Admin/DBs/BVERules.mdb")
+            Using driver As New TestBed.DialogDriver(Sub(f As Form) f.Close(), Application.OpenForms.Cast(Of Form).ToArray())
+                props.BasicViewEditorRule = rules
+                Assert.That(driver.Opened, [Is].Empty)
+            End Using
+            Assert.That(props.BasicViewEditorRule, [Is].EqualTo(rules))
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub J19_ExplorersShowTheOpenProject()
         Dim tb As frmToolbox = OpenNewProject("J19")
         Try
