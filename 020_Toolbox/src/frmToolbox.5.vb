@@ -171,7 +171,7 @@ Partial Public Class frmToolbox
             ' Any .cbmproj beside the startup project is deleted before the archive index record
             ' is created from the .mdb and the .cbmproj path is opened. Example:
             ' "C:\data\Forest.mdb" gives "C:\data\Forest.cbmproj".
-            Dim ArchiveIndexDatabasePath As String = Path.GetDirectoryName(InitialProject) & "\" & Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj"
+            Dim ArchiveIndexDatabasePath As String = Path.Combine(Path.GetDirectoryName(InitialProject), Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj")
             If File.Exists(ArchiveIndexDatabasePath) Then
                 File.Delete(ArchiveIndexDatabasePath)
             End If
@@ -180,14 +180,14 @@ Partial Public Class frmToolbox
             ' A .cbmproj argument is swapped for the .mdb of the same name in the same folder,
             ' because the record is created from that input database.
             If Path.GetExtension(InitialProject) = ".cbmproj" Then
-                InitialProject = Path.GetDirectoryName(InitialProject) & "\" & Path.GetFileNameWithoutExtension(InitialProject) & ".mdb"
+                InitialProject = Path.Combine(Path.GetDirectoryName(InitialProject), Path.GetFileNameWithoutExtension(InitialProject) & ".mdb")
             End If
             ' If that .mdb is missing, no record is created and nothing is opened, even though the
             ' .cbmproj has already been deleted.
             If File.Exists(InitialProject) Then
                 Dim ProjForCreate As Project = New Project(AIDB, New InputDB(InitialProject, False))
                 ProjectOperators.PerformOperation(ProjForCreate, ProjectOperators.ProjectOperationType.CreateArchiveIndexRecord, InitialProject, AIDB)
-                OpenProject(Path.GetDirectoryName(InitialProject) & "\" & Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj")
+                OpenProject(Path.Combine(Path.GetDirectoryName(InitialProject), Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj"))
                 dcProjectManager.Close()
             End If
         End If
