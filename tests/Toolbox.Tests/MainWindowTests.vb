@@ -61,7 +61,7 @@ Public Class MainWindowTests
         Try
             Dim projectFile As String = Path.ChangeExtension(db, ".cbmproj")
             Assert.That(File.Exists(projectFile), [Is].True)
-            Assert.That(Options.getInstance("", True).ProjectFile.Replace("\", "/"), [Is].EqualTo(projectFile))
+            Assert.That(Options.getInstance("", True).ProjectFile, [Is].EqualTo(projectFile))
             ArchiveIndexDataset.Utilities.DoRefreshAll()
             Assert.That(ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J2.mdb'").Length, [Is].EqualTo(1))
             Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
