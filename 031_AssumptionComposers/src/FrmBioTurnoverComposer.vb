@@ -444,9 +444,10 @@ Public Class FrmBioTurnoverComposer
 
     Private Sub lstBioTurn_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBioTurn.SelectedIndexChanged
         Try
-            If okToHandleIndexChanges Then
-                ' SelectedValue is narrowed to Short implicitly. With nothing selected, the lookup
-                ' finds no row and the resulting exception is only logged.
+            ' With nothing selected (a project without biomass turnover assumptions) there is no
+            ' row to show.
+            If okToHandleIndexChanges AndAlso lstBioTurn.SelectedIndex <> -1 Then
+                ' SelectedValue is narrowed to Short implicitly.
                 selBioTurnId = lstBioTurn.SelectedValue
                 txtName.Text = GeneratedDataset.RunBiomassTurnoverScenarioForm.Table.FindByRunBiomassTurnoverScenarioID(selBioTurnId).Name
                 txtDesc.Text = GeneratedDataset.RunBiomassTurnoverScenarioForm.Table.FindByRunBiomassTurnoverScenarioID(selBioTurnId).Description

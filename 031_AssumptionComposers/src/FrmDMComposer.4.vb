@@ -268,9 +268,8 @@ Partial Public Class FrmDMComposer
             Next
             TrvDm.EndUpdate()
 
-            ' Nodes(0) throws when there are no run DMs. EndUpdate has already run, so the tree is
-            ' simply left empty and the exception is logged.
-            TrvDm.SelectedNode = TrvDm.Nodes(0)
+            ' A project without run DMs leaves the tree empty.
+            If TrvDm.Nodes.Count > 0 Then TrvDm.SelectedNode = TrvDm.Nodes(0)
 
             If expandAll Then TrvDm.ExpandAll()
 

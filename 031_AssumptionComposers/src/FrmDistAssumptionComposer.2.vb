@@ -184,7 +184,8 @@ Partial Public Class FrmDistAssumptionComposer
 
             constructTreeview()
 
-            defaultHandleTreeNodeSelection(False)
+            ' A project without run disturbance assumptions leaves the tree empty.
+            If tvDisturbance.Nodes.Count > 0 Then defaultHandleTreeNodeSelection(False)
 
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, LogIcons.Information)

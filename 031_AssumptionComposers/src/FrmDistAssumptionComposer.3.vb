@@ -406,8 +406,7 @@ Partial Public Class FrmDistAssumptionComposer
             If selected Then
                 sNode = tvDisturbance.SelectedNode
             Else
-                ' With no selection the first root node is used. An empty tree throws here,
-                ' and the exception is only logged.
+                ' With no selection the first root node is used.
                 sNode = tvDisturbance.Nodes.Item(0)
             End If
             Dim pathStr As String = sNode.FullPath.Trim

@@ -51,8 +51,6 @@ Partial Public Class FrmDomTurnoverComposer
         Dim strSQL As String
         Dim dt As DataTable
 
-        ' If either combo's source is empty, SelectedIndex = 0 throws. Control then jumps to the
-        ' Catch, so the controls after it are never bound.
         Try
             'get dataset for combo
 
@@ -60,7 +58,8 @@ Partial Public Class FrmDomTurnoverComposer
 
             cbEco.DisplayMember = "EcoBoundaryName"
             cbEco.ValueMember = "EcoBoundaryID"
-            cbEco.SelectedIndex = 0
+            ' A project without eco boundaries leaves the combo empty.
+            If cbEco.Items.Count > 0 Then cbEco.SelectedIndex = 0
 
             ' The SQL converts the row number into a zero-based pool ID, e.g. Row 13 becomes
             ' SoilPoolID 0 and Row 25 becomes 12. Only rows above 12 with DMStructureID 2 are
@@ -73,7 +72,7 @@ Partial Public Class FrmDomTurnoverComposer
             cbSoil.DataSource = dt
             cbSoil.DisplayMember = "SoilPoolName"
             cbSoil.ValueMember = "SoilPoolID"
-            cbSoil.SelectedIndex = 0
+            If cbSoil.Items.Count > 0 Then cbSoil.SelectedIndex = 0
 
 
             lstDoms.DataSource = GeneratedDataset.RunDOMTurnoverScenarioForm.Table

@@ -85,10 +85,12 @@ Public Class FrmStand
             cbStandInitNonForestAssumption.DisplayMember = "Name"
             cbStandInitNonForestAssumption.ValueMember = "StandInitNonForestAssumptionID"
             ' Setting -1 first makes SelectedIndexChanged fire even when index 0 was already
-            ' selected, so the first row always loads. With an empty list, setting 0 throws and
-            ' the exception is only logged.
-            lstStds.SelectedIndex = -1
-            lstStds.SelectedIndex = 0
+            ' selected, so the first row always loads. A project without stand initializations
+            ' leaves the list empty.
+            If lstStds.Items.Count > 0 Then
+                lstStds.SelectedIndex = -1
+                lstStds.SelectedIndex = 0
+            End If
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString)
         End Try

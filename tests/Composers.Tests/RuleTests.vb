@@ -1,4 +1,4 @@
-' The rules the composers rest on: a processed assumption is edited only after the user agrees, which resets its simulations; what a simulation uses is not deleted; a copy carries its parameters.
+' The rules the composers rest on: they open without errors, also on a project without assumptions; a processed assumption is edited only after the user agrees, which resets its simulations; what a simulation uses is not deleted; a copy carries its parameters.
 Imports NUnit.Framework
 Imports AssumptionComposers
 Imports SimulationComposer.SimulationComposer
@@ -104,5 +104,22 @@ Imports SimulationComposer.SimulationComposer
         AnswerMessageBox(DialogResult.Yes)
         Click(bc, "btnDelete")
         Assert.AreEqual(0, Query(dbFile, "SELECT * FROM tblRunBiomassConversionScenario WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
+    End Sub
+    <Test()> Public Sub ComposersOpenWithoutErrorsOnThisProjectAndOnANewOne()
+        Dim logged As New List(Of String)
+        Dim handler As New Logger.LogJamCollection.NewLogJamEventEventHandler(Sub(lj) logged.Add(lj.Message))
+        AddHandler Logger.LogJamCollection.GetInstance.NewLogJamEvent, handler
+        Try
+            Host(FrmDMComposer.getInstance()).Dispose()
+            IO.File.Copy(IO.Path.Combine([Global].Options.StartupPath, "Admin/DBs/InputDB_Template.mdb"), IO.Path.Combine(dbDir, "New.mdb"))
+            [Global].Options.getInstance("", True).InputDbFileName = "New.mdb"
+            GeneratedDataset.RefreshAll.DoRefreshAll()
+            For Each composer As Control In New Control() {FrmDomTurnoverComposer.getInstance(), FrmBioTurnoverComposer.getInstance(), FrmDMComposer.getInstance(), FrmDistAssumptionComposer.getInstance(), FrmStand.getInstance()}
+                Host(composer)
+            Next
+        Finally
+            RemoveHandler Logger.LogJamCollection.GetInstance.NewLogJamEvent, handler
+        End Try
+        Assert.IsEmpty(logged)
     End Sub
 End Class
