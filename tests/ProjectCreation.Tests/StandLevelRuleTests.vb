@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -17,6 +17,40 @@ Imports NUnit.Framework
         Assert.IsFalse(RunTemplate())
         Assert.AreEqual(2, written)
         Assert.AreEqual(0, afterBack)
+    End Sub
+
+    <Test()> Public Sub BackTakesBackTheRowsTheDataLayerWroteForTheStepBefore()
+        Dim afterBack6, afterBack5, afterBack2 As String
+        Dim count As Func(Of String, String) = Function(tables) String.Join(",", tables.Split(","c).Select(Function(t) Query("SELECT COUNT(*) FROM " & t).Rows(0)(0).ToString()))
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           Dim s5 As Form = WizardStep("frmStep5")
+                           Pick(Find(Of ComboBox)(s5, "cbStand"), StringUtilities.GetStringResource("SLPCStandClassifierValue") & " 1")
+                           Pick(Find(Of ComboBox)(s5, "cbDistTYpe"), "Clearcut harvesting")
+                           Find(Of TextBox)(s5, "txtStartTiemStep").Text = "5"
+                           Find(Of TextBox)(s5, "txtInterval").Text = "10"
+                           Find(Of TextBox)(s5, "txtIterations").Text = "1"
+                           Find(Of ucFTC.clucFTC)(s5, "clucFTC").selFT = "?,Spruce," & ForestOnly
+                           Click(s5, "btnAdd")
+                           Click(s5, "btnNextStep5")
+                           Click(WizardStep("frmStep6"), "btnBackStep6")
+                           afterBack6 = count("tblDisturbanceEvents,tblRunDisturbanceScenarioLookup")
+                           Click(WizardStep("frmStep5"), "btnBackStep5")
+                           afterBack5 = count("tblDMAssociation,tblSPUGroupDMScenario")
+                           Click(WizardStep("frmStep4"), "btnBackStep4")
+                           Click(WizardStep("frmStep3"), "btnBackStep3")
+                           Answer(DialogResult.Yes)
+                           Click(WizardStep("frmStep2"), "btnBackStep2")
+                           afterBack2 = count("tblSPUGroup,tblBioTotalStemwood,tblRunBiomassTurnoverScenarioLookup,tblRunGrowthTopStumpProportion,tblSPUGroupClimateScenario,tblSpeciesType")
+                           Click(WizardStep("frmStep1"), "btnNextStep1")
+                           CancelWizard(WizardStep("frmStep2"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual("0,0", afterBack6)
+        Assert.AreEqual("0,0", afterBack5)
+        Assert.AreEqual("0,0,0,0,0,2", afterBack2)
+        Assert.AreEqual(1, Query("SELECT * FROM tblSPUGroupClimateScenario").Rows.Count)
     End Sub
 
     <Test()> Public Sub AnOptionalClassifierOfStep2JoinsTheStandsForestTypes()
