@@ -97,7 +97,7 @@ namespace GeneratedDataset
 				SPUData.tblSPURow spu = SPUForm.Table.FindBySPUID(SPUID);
 				if (spu != null && !spu.IsDefaultSPUIDNull())
 				{
-					foreach (DataRow source in BioTotalStemwoodSpeciesTypeDefaultForm.Table.Select("DefaultSPUID = " + spu.DefaultSPUID + " AND DefaultSpeciesTypeID = " + DefaultSpeciesTypeID))
+					foreach (DataRow source in BioTotalStemwoodDefaults(spu.DefaultSPUID, DefaultSpeciesTypeID))
 					{
 						foreach (DataColumn column in source.Table.Columns)
 						{
@@ -115,6 +115,21 @@ namespace GeneratedDataset
 				table.RejectChanges();
 				return false;
 			}
+		}
+
+		/// <summary>
+		/// The archive's volume-to-biomass defaults of a default species in a default SPU: those of
+		/// the species, else of its genus, else of its forest type.
+		/// </summary>
+		public static DataRow[] BioTotalStemwoodDefaults(int DefaultSPUID, short DefaultSpeciesTypeID)
+		{
+			DataRow[] found = BioTotalStemwoodSpeciesTypeDefaultForm.Table.Select("DefaultSPUID = " + DefaultSPUID + " AND DefaultSpeciesTypeID = " + DefaultSpeciesTypeID);
+			ArchiveIndexDataset.SpeciesTypeDefaultData.tblSpeciesTypeDefaultRow species = ArchiveIndexDataset.SpeciesTypeDefaultForm.Table.FindBySpeciesTypeID(DefaultSpeciesTypeID);
+			if (found.Length == 0 && species != null && !species.IsGenusIDNull())
+				found = BioTotalStemwoodGenusDefaultForm.Table.Select("DefaultSPUID = " + DefaultSPUID + " AND DefaultGenusID = " + species.GenusID);
+			if (found.Length == 0 && species != null && !species.IsForestTypeIDNull())
+				found = BioTotalStemwoodForestTypeDefaultForm.Table.Select("DefaultSPUID = " + DefaultSPUID + " AND DefaultForestTypeID = " + species.ForestTypeID);
+			return found;
 		}
 
 		private static bool AddBiomassTurnover(short RunBiomassTurnoverScenarioID, short SpeciesTypeID, short DefaultSpeciesTypeID)

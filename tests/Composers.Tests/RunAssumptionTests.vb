@@ -52,13 +52,15 @@ Imports AssumptionComposers
     End Sub
 
     <Test()> Public Sub J58_VolumeToBiomassCoefficientsAndCarbonMultipliers()
+        Execute(dbFile, "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, ForestTypeID, GenusID, CanFI_Code, DefaultSpeciesTypeID, Softwood) VALUES (3, 'Aspen', 2, 5, 5, 5, 0)")
         Dim bc As FrmBioConvComposer = FrmBioConvComposer.getInstance()
         Host(bc)
         Click(bc, "btnAdd")
         Find(Of TextBox)(bc, "txtName").Text = "Regional equations"
         Click(bc, "btnSave")
         Dim id As Integer = CInt(Query(dbFile, "SELECT RunBiomassConversionScenarioID FROM tblRunBiomassConversionScenario WHERE Name = 'Regional equations'").Rows(0)(0))
-        Assert.AreEqual(2, Query(dbFile, "SELECT * FROM tblBioTotalStemwood WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
+        Assert.AreEqual(3, Query(dbFile, "SELECT * FROM tblBioTotalStemwood WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
+        Assert.AreEqual(0, Query(dbFile, "SELECT * FROM tblBioTotalStemwood WHERE A IS NULL AND RunBiomassConversionScenarioID = " & id).Rows.Count, "Aspen takes its forest type's coefficients")
         Assert.AreEqual(CDbl(Query(archiveFile, "SELECT A FROM tblBioTotalStemwoodSpeciesTypeDefault WHERE DefaultSPUID = 1 AND DefaultSpeciesTypeID = 1").Rows(0)(0)), CDbl(Query(dbFile, "SELECT A FROM tblBioTotalStemwood WHERE SPUID = 1 AND SpeciesTypeID = 1 AND RunBiomassConversionScenarioID = " & id).Rows(0)(0)))
         Assert.AreEqual(Query(archiveFile, "SELECT * FROM tblBiomassToCarbonDefault").Rows.Count, Query(dbFile, "SELECT * FROM tblBiomassToCarbon WHERE RunBiomassConversionScenarioID = " & id).Rows.Count)
 

@@ -47,5 +47,6 @@ Imports NUnit.Framework
         Assert.AreEqual(1, Query("SELECT * FROM tblStandInitNonForestLookup").Rows.Count)
         Assert.AreEqual(1, Query("SELECT * FROM tblRunDOMTurnoverScenarioLookup").Rows.Count)
         Assert.AreEqual(1, Query("SELECT * FROM tblStandInitDistScenarioLookup WHERE HistoricDistTypeID = 1 AND LastPassDistTypeID = 1").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT * FROM tblBioTotalStemwood WHERE A IS NULL OR max_volume IS NULL").Rows.Count)
     End Sub
 End Class
