@@ -132,7 +132,14 @@ Public Class frmStep4
         cbLastPassDistType.DataSource = dvSelectedDistType
         cbLastPassDistType.DisplayMember = "DistTypeName"
         cbLastPassDistType.ValueMember = "DistTypeName"
+        AddHandler dvSelectedDistType.ListChanged, AddressOf KeepDistTypeSelections
 
+    End Sub
+
+    ''' <summary>Mono's combo boxes drop their selection when rows are added to or removed from their list: each shows its binding's row again.</summary>
+    Private Sub KeepDistTypeSelections(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+        cbHistoricDistType.SelectedIndex = cbHistoricDistType.BindingContext(dvSelectedDistType).Position
+        cbLastPassDistType.SelectedIndex = cbLastPassDistType.BindingContext(dvSelectedDistType).Position
     End Sub
 
     Private Sub GetAllDefaultDisturbanceTypes()

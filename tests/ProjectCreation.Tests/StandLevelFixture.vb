@@ -75,12 +75,12 @@ Public MustInherit Class StandLevelFixture
         Click(s3, "btnSetStand")
     End Sub
 
-    ''' <summary>Step 4: wildfire (always there) and clearcut, wildfire as historic and last-pass type.</summary>
+    ''' <summary>Step 4: wildfire (always there) as historic and last-pass type, then clearcut added.</summary>
     Protected Shared Sub Step4(ByVal s4 As Form)
-        Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
-        Click(s4, "btnSelect")
         Pick(Find(Of ComboBox)(s4, "cbHistoricDistType"), "Wildfire")
         Pick(Find(Of ComboBox)(s4, "cbLastPassDistType"), "Wildfire")
+        Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
+        Click(s4, "btnSelect")
         Click(s4, "btnNextStep4")
     End Sub
 
