@@ -91,7 +91,6 @@ INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, Proportion, 
 INSERT INTO tblSPUGroupTRScenario (SPUGroupTRScenarioID, Name, Description, DistTypeID, SPUGroupID) VALUES (1, 'Clearcut rules', '', 2, 1)
 INSERT INTO tblSPUGroupTRScenarioLookup (SPUGroupTRScenarioID, ClassifierSetID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge, OptionID) VALUES (1, 1, 0, 999, 0, 999, 1)
 INSERT INTO tblDisturbanceGroupScenario (DisturbanceGroupScenarioID, Name, Description, DistTypeID, SPUGroupID, SPUGroupTRScenarioID, ClassifierSetID, CriteriaID, IsMonteCarlo, TimeStepSize, SimulationStartYear, DisturbanceGenerationStartYear) VALUES (1, 'Harvest', '', 2, 1, 1, 1, 1, 0, 1, 2000, 2000)
-INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (17, 'Minimum softwood age')
 INSERT INTO tblDisturbanceEventCriteria (CriteriaID, Description) VALUES (1, 'Mature stands')
 INSERT INTO tblDisturbanceEventCriteriaLookup (CriteriaID, CriteriaTypeID, CRValue) VALUES (1, 17, 20)
 INSERT INTO tblDisturbanceEvents (DisturbanceEventID, DisturbanceGroupScenarioID, TimeStepStart, TimeStepFinish, Efficiency, SortingCondition, DistFormat, DistArea, MerchCarbonToDisturb, PropOfRecordToDisturb, OptionID, SVOID, CriteriaID, ClassifierSetID, OverrideStaticTR) VALUES (1, 1, 2, 2, 1, 2, 1, 30, 0, 0, 1, 0, 1, 1, 0)

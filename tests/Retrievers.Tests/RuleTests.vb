@@ -1,4 +1,4 @@
-' The rules the input-file writers and loaders rest on: inventory coverage, spatial layouts, growth curves by classifier set, loads that are not repeated.
+' The rules the input-file writers and loaders rest on: inventory coverage, spatial layouts, growth curves by classifier set, loads that are not repeated, events on the template's default criteria.
 Imports System.IO
 Imports NUnit.Framework
 
@@ -27,6 +27,14 @@ Imports NUnit.Framework
         Dim disturb()() As String = Lines(workDir, "CBMRun", "input", "disturb.lst")
         Assert.AreEqual("3", disturb(2)(0))
         Assert.AreEqual(New String() {"2", "1", "0", "2", "2"}, disturb(4).Take(5).ToArray())
+    End Sub
+
+    <Test()> Public Sub AnEventWithTheDefaultCriteria_IsWrittenWithNoEligibilityBounds()
+        Execute(dbFile, "UPDATE tblDisturbanceEvents SET CriteriaID = -1")
+        Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
+        Dim disturb()() As String = Lines(workDir, "CBMRun", "input", "disturb.lst")
+        Assert.AreEqual(71, disturb(4).Length)
+        CollectionAssert.AreEqual(Enumerable.Repeat("-1", 40), disturb(4).Skip(11).Take(40))
     End Sub
 
     <Test()> Public Sub RunGrowthCurvesDiffer_StandFilesTakeTheMostSpecificClassifierSetsCurve()
