@@ -38,6 +38,12 @@ CREATE TABLE tblBiomassToCarbon (
   [Multiplier] SINGLE,
   PRIMARY KEY ([BiomassID], [RunBiomassConversionScenarioID], [Softwood])
 );
+CREATE TABLE tblBiomassToHeightParameters (
+  [BiomassToHeightParameterID] INTEGER NOT NULL,
+  [a] DOUBLE,
+  [b] DOUBLE,
+  PRIMARY KEY ([BiomassToHeightParameterID])
+);
 CREATE TABLE tblBioTotalStemwood (
   [RunBiomassConversionScenarioID] SMALLINT NOT NULL,
   [SPUID] INTEGER NOT NULL,
@@ -175,6 +181,7 @@ CREATE TABLE tblDisturbanceEvents (
   [TimeStepStart] SMALLINT,
   [DistGroupID] INTEGER,
   [DistTypeScenarioID] INTEGER,
+  [FWIParameterSetID] INTEGER,
   PRIMARY KEY ([DisturbanceEventID])
 );
 CREATE TABLE tblDisturbanceEventsTemplate (
@@ -267,6 +274,22 @@ CREATE TABLE tblEcoBoundary (
   [EcoBoundaryID] SMALLINT NOT NULL,
   [EcoBoundaryName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([EcoBoundaryID])
+);
+CREATE TABLE tblFWIParameterSets (
+  [FWIParameterSetID] INTEGER NOT NULL,
+  [FireDate] DATETIME NOT NULL,
+  [FFMC] SINGLE,
+  [DMC] SINGLE,
+  [DC] SINGLE,
+  [ISI] SINGLE,
+  [BUI] SINGLE,
+  [FWI] SINGLE,
+  [DSR] SINGLE,
+  [TEMP] SINGLE,
+  [RH] SINGLE,
+  [WS] SINGLE,
+  [RAIN] SINGLE,
+  PRIMARY KEY ([FWIParameterSetID], [FireDate])
 );
 CREATE TABLE tblGC (
   [ClassifierSetID] INTEGER,

@@ -17,6 +17,17 @@ CREATE TABLE tblRandomSeed (
   [RandomSeed] INTEGER,
   PRIMARY KEY ([CBMRunID])
 );
+CREATE TABLE tblRootRatio (
+  [RunBiomassConversionScenarioID] SMALLINT NOT NULL,
+  [SPUID] INTEGER NOT NULL,
+  [ForestTypeID] SMALLINT NOT NULL,
+  [FineRootProportion_a] DOUBLE,
+  [FineRootProportion_b] DOUBLE,
+  [FineRootProportion_c] DOUBLE,
+  [RootBiomass_a] DOUBLE,
+  [RootBiomass_b] DOUBLE,
+  PRIMARY KEY ([RunBiomassConversionScenarioID], [SPUID], [ForestTypeID])
+);
 CREATE TABLE tblRunBiomassConversionScenario (
   [Description] VARCHAR(255) COLLATE NOCASE,
   [Name] VARCHAR(255) COLLATE NOCASE,
@@ -160,7 +171,7 @@ CREATE TABLE tblRunTableDetails (
   [PreDistInsertion] BIT,
   [RunID] INTEGER NOT NULL,
   [RunLength] INTEGER,
-  [SmallAreaSVOCriteria] INTEGER,
+  [SmallAreaSVOCriteria] DOUBLE,
   [SVOMerging] BIT,
   [SVOMergingAttributeAssumptionID] INTEGER,
   [SVOMergingToleranceAssumptionID] INTEGER,

@@ -76,6 +76,7 @@ Imports SimulationComposer.SimulationComposer
                            Choose(Find(Of ComboBox)(dialog, "comboBoxAttributeField"), "Species")
                            Find(Of CheckBox)(dialog, "checkBoxBiasedMerging").Checked = False
                            Find(Of TextBox)(dialog, "textBoxMaxMergeCandidates").Text = "50"
+                           Find(Of TextBox)(dialog, "textBoxSmallAreaCriteria").Text = "0.5"
                            Click(dialog, "buttonSave")
                            dialog.Close()
                        End Sub)
@@ -83,6 +84,7 @@ Imports SimulationComposer.SimulationComposer
         Dim details As DataTable = Query(dbFile, "SELECT * FROM tblRunTableDetails WHERE RunID = " & id)
         Assert.IsFalse(CBool(details.Rows(0)("BiasedSVOMerging")))
         Assert.AreEqual(50, CInt(details.Rows(0)("MaxNumMergeCandidates")))
+        Assert.AreEqual(0.5, CDbl(details.Rows(0)("SmallAreaSVOCriteria")), 0.000001)
         Dim attributes As DataTable = Query(dbFile, "SELECT CategoryID, FieldID FROM tblSVOMergingAttributeLookup WHERE MergingAttributeAssumptionID = " & CInt(details.Rows(0)("SVOMergingAttributeAssumptionID")))
         Assert.AreEqual(1, attributes.Rows.Count)
         Assert.AreEqual(3, CInt(attributes.Rows(0)("CategoryID")))

@@ -33,6 +33,7 @@ Imports NUnit.Framework
         Assert.AreEqual(71, disturb(4).Length)
         Assert.IsTrue(File.Exists(Path.Combine(input, "gc.inf")))
         Assert.IsTrue(File.Exists(Path.Combine(input, "suitcase.lst")))
+        Assert.IsTrue(File.Exists(Path.Combine(input, "height_parameters.txt")) AndAlso File.Exists(Path.Combine(input, "fireweather.txt")), "written from the template's tables")
     End Sub
 
     <Test()> Public Sub J69_StandFiles()
