@@ -38,6 +38,12 @@ CREATE TABLE tblBiomassToCarbon (
   [Multiplier] SINGLE,
   PRIMARY KEY ([BiomassID], [RunBiomassConversionScenarioID], [Softwood])
 );
+CREATE TABLE tblBiomassToHeightParameters (
+  [BiomassToHeightParameterID] INTEGER NOT NULL,
+  [a] DOUBLE,
+  [b] DOUBLE,
+  PRIMARY KEY ([BiomassToHeightParameterID])
+);
 CREATE TABLE tblBioTotalStemwood (
   [RunBiomassConversionScenarioID] SMALLINT NOT NULL,
   [SPUID] INTEGER NOT NULL,
@@ -175,6 +181,7 @@ CREATE TABLE tblDisturbanceEvents (
   [TimeStepStart] SMALLINT,
   [DistGroupID] INTEGER,
   [DistTypeScenarioID] INTEGER,
+  [FWIParameterSetID] INTEGER,
   PRIMARY KEY ([DisturbanceEventID])
 );
 CREATE TABLE tblDisturbanceEventsTemplate (
@@ -267,6 +274,22 @@ CREATE TABLE tblEcoBoundary (
   [EcoBoundaryID] SMALLINT NOT NULL,
   [EcoBoundaryName] VARCHAR(255) COLLATE NOCASE,
   PRIMARY KEY ([EcoBoundaryID])
+);
+CREATE TABLE tblFWIParameterSets (
+  [FWIParameterSetID] INTEGER NOT NULL,
+  [FireDate] DATETIME NOT NULL,
+  [FFMC] SINGLE,
+  [DMC] SINGLE,
+  [DC] SINGLE,
+  [ISI] SINGLE,
+  [BUI] SINGLE,
+  [FWI] SINGLE,
+  [DSR] SINGLE,
+  [TEMP] SINGLE,
+  [RH] SINGLE,
+  [WS] SINGLE,
+  [RAIN] SINGLE,
+  PRIMARY KEY ([FWIParameterSetID], [FireDate])
 );
 CREATE TABLE tblGC (
   [ClassifierSetID] INTEGER,
@@ -408,6 +431,21 @@ CREATE VIEW qryGCClassifierName AS SELECT tblClassifierSetValues.ClassifierID, t
 INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (-1, 1, '?');
 INSERT INTO tblGC (ClassifierSetID, DefaultSPUGroup, GCID, Managed, MaxAge, Name) VALUES (-1, 1, -1, 0, 0, 'Empty growth curve');
 INSERT INTO tblDMStructure (DMStructureID, NoOfCols, NoOfRows) VALUES (2, 29, 25);
+INSERT INTO tblDisturbanceEventCriteria (CriteriaID, Description) VALUES (-1, 'No eligibility criteria');
+INSERT INTO tblDisturbanceEventCriteriaLookup (CriteriaID, CriteriaTypeID, CRValue) VALUES (-1, 17, -1);
+INSERT INTO tblDisturbanceEventCriteriaLookup (CriteriaID, CriteriaTypeID, CRValue) VALUES (-1, 18, -1);
+INSERT INTO tblDisturbanceEventCriteriaLookup (CriteriaID, CriteriaTypeID, CRValue) VALUES (-1, 29, -1);
+INSERT INTO tblDisturbanceEventCriteriaLookup (CriteriaID, CriteriaTypeID, CRValue) VALUES (-1, 30, -1);
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (1, 'Minimum total biomass carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (2, 'Maximum total biomass carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (3, 'Minimum softwood merchantable carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (4, 'Maximum softwood merchantable carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (5, 'Minimum hardwood merchantable carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (6, 'Maximum hardwood merchantable carbon');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (17, 'Minimum softwood age class');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (18, 'Maximum softwood age class');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (29, 'Minimum hardwood age class');
+INSERT INTO tblDisturbanceEventCriteriaType (CriteriaTypeID, Name) VALUES (30, 'Maximum hardwood age class');
 CREATE TRIGGER trgAgeClassDelete AFTER DELETE ON tblAgeClass BEGIN DELETE FROM tblAgeClassLookup WHERE AgeClassID = OLD.AgeClassID; END;
 CREATE TRIGGER trgClassifiersDelete AFTER DELETE ON tblClassifiers BEGIN DELETE FROM tblClassifierValues WHERE ClassifierID = OLD.ClassifierID; END;
 CREATE TRIGGER trgInventoryGroupDelete AFTER DELETE ON tblInventoryGroup BEGIN DELETE FROM tblInventoryGroupLookup WHERE InventoryGroupID = OLD.InventoryGroupID; END;
