@@ -73,6 +73,9 @@ Public Class frmSpeciesType
             ' The name column stays read-only even after Edit clears the grid's ReadOnly.
             .GridColumnStyles.Item("SpeciesTypeName").ReadOnly = True
         End With
+        ' Mono's DataGridBoolColumn starts out as if row 0 were in an edit with no state, and
+        ' paints row 0 unticked until an edit there ends: it is ended (aborted) here at once.
+        If dvFordgSpecies.Count > 0 Then dgSpecies.EndEdit(cts1.GridColumnStyles.Item("Softwood"), 0, True)
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click

@@ -65,6 +65,31 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, Query("SELECT * FROM tblSpeciesType WHERE SpeciesTypeID > 2").Rows.Count)
     End Sub
 
+    <Test()> Public Sub J26_SoftwoodSpeciesShowTickedWhenTheEditorOpens()
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Dim defaults = Find(Of ListBox)(editor, "lstDefSpecies")
+        For i As Integer = 0 To defaults.Items.Count - 1
+            Dim name As String = defaults.GetItemText(defaults.Items(i))
+            defaults.SetSelected(i, name = "Spruce" OrElse name = "Pine")
+        Next
+        WhenModalOpens(Sub(f) Click(f, "btnDone"))
+        Click(editor, "btnAdd")
+        Host(New frmSpeciesType)
+        Dim grid = Find(Of DataGrid)(Application.OpenForms(Application.OpenForms.Count - 1), "dgSpecies")
+        Dim drawn As New Bitmap(grid.Width, grid.Height)
+        grid.DrawToBitmap(drawn, New Rectangle(0, 0, grid.Width, grid.Height))
+        Assert.AreEqual(DarkPixels(drawn, grid.GetCellBounds(1, 0)), DarkPixels(drawn, grid.GetCellBounds(0, 0)), "both boxes ticked")
+    End Sub
+
+    Private Shared Function DarkPixels(ByVal drawn As Bitmap, ByVal cell As Rectangle) As Integer
+        For x As Integer = cell.Left To cell.Right - 1
+            For y As Integer = cell.Top To cell.Bottom - 1
+                If drawn.GetPixel(x, y).GetBrightness() < 0.2 Then DarkPixels += 1
+            Next
+        Next
+    End Function
+
     <Test()> Public Sub J27_AddDisturbanceTypeFromArchiveDefaultThenDeleteIt()
         Dim editor As New frmDType
         Host(editor)
