@@ -196,14 +196,6 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblAgeClassLookup WHERE Age < 21").Rows.Count)
     End Sub
 
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(20)
-        Do Until done() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     <Test()> Public Sub J30_CreateInventoryGroupByAgeThenDeleteIt()
         Dim editor As New FrmInventoryGroup
         Host(editor)

@@ -60,6 +60,33 @@ Imports InventoryEditor
         Assert.AreEqual(7.0, CDbl(byAge.Select("Age = 30")(0)(1)))
     End Sub
 
+    <Test()> Public Sub RecordsAddedHereAreForestLandThatInventoryGroupsMatchByAge()
+        Dim editor As New ctrInventoyEditor
+        Host(editor)
+        Find(Of RadioButton)(editor, "rdiSummary").Checked = True
+        Dim summary = Find(Of ucInventoryEditor)(editor, "ucInventoryEditor")
+        AddRow(summary.ds.Tables("qryInventoryEditor"), "Pine", 40, 20)
+        AddRow(summary.ds.Tables("qryInventoryEditor"), "Pine", 45, 5)
+        Update(summary)
+        Assert.AreEqual(2, Query("SELECT * FROM tblInventory WHERE InventoryID > 2 AND LandClass = 0 AND Delay = 0").Rows.Count)
+
+        Dim groups As New InventoryDefinitions.FrmInventoryGroup
+        Host(groups)
+        Dim found As Integer = -1
+        WhenModalOpens(Sub(f)
+                           Find(Of RadioButton)(f, "RadioButtonAgeRange").Checked = True
+                           Find(Of TextBox)(f, "TextBoxAgeGreaterThan").Text = "10"
+                           Find(Of TextBox)(f, "TextBoxAgeLessThan").Text = "50"
+                           Click(f, "ButtonUpdateMatches")
+                           Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
+                           WaitFor(Function() matches.Items.Count > 0)
+                           found = matches.Items.Count
+                           f.Close()
+                       End Sub)
+        Click(groups, "btnSaveDT")
+        Assert.AreEqual(3, found)
+    End Sub
+
     <Test()> Public Sub TheChartReplacesTheNoDataMessageOnceInventoryIsAdded()
         Execute("DELETE FROM tblInventory")
         Dim editor As New ctrInventoyEditor

@@ -81,6 +81,14 @@ Public MustInherit Class InventoryFixture
         Return f
     End Function
 
+    Protected Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     Protected Shared Sub Click(ByVal parent As Control, ByVal name As String)
         Find(Of Button)(parent, name).PerformClick()
         Application.DoEvents()
