@@ -412,3 +412,4 @@ CREATE TRIGGER trgAgeClassDelete AFTER DELETE ON tblAgeClass BEGIN DELETE FROM t
 CREATE TRIGGER trgClassifiersDelete AFTER DELETE ON tblClassifiers BEGIN DELETE FROM tblClassifierValues WHERE ClassifierID = OLD.ClassifierID; END;
 CREATE TRIGGER trgInventoryGroupDelete AFTER DELETE ON tblInventoryGroup BEGIN DELETE FROM tblInventoryGroupLookup WHERE InventoryGroupID = OLD.InventoryGroupID; END;
 CREATE TRIGGER trgGCGroupDelete AFTER DELETE ON tblGCGroup BEGIN DELETE FROM tblGCGroupLookup WHERE GCGroupID = OLD.GCGroupID; END;
+CREATE TRIGGER trgGCDelete AFTER DELETE ON tblGC BEGIN DELETE FROM tblGCSpecies WHERE GCID = OLD.GCID; DELETE FROM tblGCAssociation WHERE GCID = OLD.GCID; END;

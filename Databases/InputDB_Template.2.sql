@@ -472,6 +472,7 @@ CREATE TABLE tblYieldLookup (
   [Volume] SINGLE,
   PRIMARY KEY ([GCSpeciesID], [Age])
 );
+CREATE TRIGGER trgGCSpeciesDelete AFTER DELETE ON tblGCSpecies BEGIN DELETE FROM tblYieldLookup WHERE GCSpeciesID = OLD.GCSpeciesID; END;
 CREATE TABLE tblSVLAttributesDefaultAfforestation (
   [AdminBoundaryID] SMALLINT NOT NULL,
   [EcoBoundaryID] SMALLINT NOT NULL,

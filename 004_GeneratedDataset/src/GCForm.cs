@@ -1,11 +1,26 @@
 // Data form of tblGC.
 using System.Collections;
+using System.Data;
+using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
 	public class GCForm : DataForm<GCForm, GCData>
 	{
-		protected GCForm() { }
+		/// <summary>
+		/// The input DB deletes a curve's species (with their yields) and associations with it
+		/// (trgGCDelete): once a curve's delete is written, the loaded tables let them go too.
+		/// </summary>
+		protected GCForm()
+		{
+			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
+			{
+				if (e.StatementType != StatementType.Delete || e.Errors != null) return;
+				string filter = "GCID = " + e.Row["GCID", DataRowVersion.Original];
+				foreach (GCSpeciesData.tblGCSpeciesRow species in GCSpeciesForm.Table.Select(filter)) GCSpeciesForm.Forget(species);
+				foreach (DataRow association in GCAssociationForm.Table.Select(filter)) GCAssociationForm.Table.Rows.Remove(association);
+			};
+		}
 
 		public static GCData.tblGCDataTable Table
 		{

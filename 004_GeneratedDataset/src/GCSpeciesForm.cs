@@ -1,12 +1,35 @@
 // Data form of tblGCSpecies.
 using System.Collections;
 using System.Data;
+using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
 	public class GCSpeciesForm : DataForm<GCSpeciesForm, GCSpeciesData>
 	{
-		protected GCSpeciesForm() { }
+		/// <summary>
+		/// The input DB deletes a curve species' yields with it (trgGCSpeciesDelete): once its
+		/// delete is written, the loaded yield table lets them go too.
+		/// </summary>
+		protected GCSpeciesForm()
+		{
+			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
+			{
+				if (e.StatementType == StatementType.Delete && e.Errors == null) ForgetYields(e.Row["GCSpeciesID", DataRowVersion.Original]);
+			};
+		}
+
+		/// <summary>A species row (and its yields) that the input DB deleted with its curve.</summary>
+		internal static void Forget(GCSpeciesData.tblGCSpeciesRow row)
+		{
+			ForgetYields(row.GCSpeciesID);
+			Table.Rows.Remove(row);
+		}
+
+		private static void ForgetYields(object GCSpeciesID)
+		{
+			foreach (DataRow yield in YieldLookupForm.Table.Select("GCSpeciesID = " + GCSpeciesID)) YieldLookupForm.Table.Rows.Remove(yield);
+		}
 
 		public static GCSpeciesData.tblGCSpeciesDataTable Table
 		{

@@ -84,6 +84,31 @@ Public Class GrowthCurveTests
         Assert.AreEqual(2, Query(ProjectDb, "SELECT GCID FROM tblGC").Rows.Count, "only the selected curve is deleted")
     End Sub
 
+    <Test>
+    Public Sub J35_DeletingACurveDeletesItsSpeciesYieldsAndAssociation()
+        GCAssociationForm.AddRow(pineSet, curve, assumption)
+        AnswerMessageBoxes()
+        Dim search As New ucGCE.frmGCSearch()
+        Dim launched As New List(Of Integer)
+        AddHandler search.GCDetail_Launch, Sub(id As Integer) launched.Add(id)
+        search.Show()
+        CType(Field(search, "chkSPUGroup"), CheckBox).Checked = True
+        CType(Field(search, "cbSPUGroup"), ComboBox).SelectedValue = group
+        Click(search, "btnSearchForGCs")
+        Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
+        found.SelectedIndex = found.FindStringExact("Pine curve")
+        Click(search, "btnDeleteGC")
+        For Each dependants As String In {"tblGCSpecies WHERE GCID = " & curve, "tblYieldLookup WHERE GCSpeciesID = " & curveSpecies, "tblGCAssociation WHERE GCID = " & curve}
+            Assert.AreEqual(0, Query(ProjectDb, "SELECT * FROM " & dependants).Rows.Count, dependants)
+        Next
+
+        CType(Field(search, "chkSPUGroupGrowthAssumption"), CheckBox).Checked = True
+        CType(Field(search, "userCtrolForestType"), ucFTC.clucFTC).selFT = "Pine"
+        Dim add As LinkLabel = CType(Field(search, "lnkAddGC"), LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(add, New Object() {New LinkLabelLinkClickedEventArgs(add.Links(0))})
+        Assert.AreEqual(1, Query(ProjectDb, "SELECT * FROM tblGC WHERE Name = 'Pine' AND GCID = " & launched(0)).Rows.Count, "the forest type gets a new curve")
+    End Sub
+
     Private Sub AddConversionParameters()
         SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)
         BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
