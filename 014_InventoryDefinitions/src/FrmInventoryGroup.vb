@@ -66,7 +66,6 @@ Partial Public Class FrmInventoryGroup
         ' Clearing first matters because this runs again after every add. A second table style
         ' with the same MappingName would throw.
         dgInventoryGroupLookup.TableStyles.Clear()
-        dgInventoryGroupLookup.TableStyles.Add(ts1)
         With ts1
             .AlternatingBackColor = System.Drawing.Color.GhostWhite
             .GridLineColor = System.Drawing.Color.LightBlue
@@ -76,6 +75,9 @@ Partial Public Class FrmInventoryGroup
             ' MappingName must equal the bound table's name, or the style is ignored. The column
             ' lookups below expect columns named InventoryGroupID and InventoryID.
             .MappingName = GeneratedDataset.InventoryGroupLookupForm.Table.TableName
+            ' Added once it is named: Mono makes a style's columns when a style of the bound
+            ' table's name is added, not when an added style is renamed.
+            dgInventoryGroupLookup.TableStyles.Add(ts1)
             .PreferredColumnWidth = 100
             .PreferredRowHeight = 15
             ' Sorting stays off so the grid keeps the view's InventoryGroupID ascending order.

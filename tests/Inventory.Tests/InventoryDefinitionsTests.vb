@@ -213,6 +213,7 @@ Imports InventoryDefinitions
                            Click(f, "ButtonWriteGroup")
                        End Sub)
         Click(editor, "btnSaveDT")
+        Assert.AreEqual(2, Find(Of DataGrid)(editor, "dgInventoryGroupLookup").TableStyles(0).GridColumnStyles.Count, "the members grid keeps its columns")
         Dim group = Query("SELECT InventoryGroupID, Name FROM tblInventoryGroup")
         Assert.AreEqual(1, group.Rows.Count)
         Assert.AreEqual("Young forest", group.Rows(0)("Name"))
