@@ -58,6 +58,8 @@ Public Class frmNewProject
         If lvProjectTemplates.SelectedItems.Count > 0 Then
             Dim template As Interfaces.IDBCreate = CType(Interfaces.PluginServices.CreateInstance(CType(lvProjectTemplates.SelectedItems(0).Tag, Interfaces.PluginServices.AvailablePlugin)), Interfaces.IDBCreate)
             template.Run(inputDbPathnName, Path.Combine(op.ArchiveIndexDbPath, op.ArchiveIndexDbFileName), _host)
+            ' The stand initializations, runs and simulations the template wrote get their archive records.
+            ProjectOperators.PerformOperation(newProject, ProjectOperators.ProjectOperationType.Validate)
         End If
 
         Me.DialogResult = DialogResult.OK

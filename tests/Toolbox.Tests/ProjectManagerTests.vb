@@ -1,4 +1,4 @@
-' Project jobs (J9, J12-J14, J16): the new-project wizard and the Project Manager panel, driven through their buttons.
+' Project jobs (J9, J12-J14, J16, J22 from File > New): the new-project wizard and the Project Manager panel, driven through their buttons.
 Imports System.IO
 Imports System.Data.OleDb
 Imports NUnit.Framework
@@ -54,6 +54,56 @@ Public Class ProjectManagerTests
         Assert.That(File.Exists(Path.Combine(location, "J9/J9.cbmproj")), [Is].True)
         Assert.That(InArchive("J9.mdb"), [Is].EqualTo(1))
         Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("J9.cbmproj"))
+    End Sub
+
+    <Test>
+    Public Sub J22_AStandLevelProjectFromTheNewProjectWindowOpensAsListed()
+        _tb = New frmToolbox("")
+        _tb.Show()
+        Messages.Clear()
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmNewProject Then
+                                               Find(Of TextBox)(f, "txtName").Text = "J22"
+                                               Find(Of TextBox)(f, "txtLocation").Text = Path.Combine(TestBed.Work, "J22new")
+                                               ' The window lists the templates beside the running executable; under the test runner, those of bin/.
+                                               Dim template = Interfaces.PluginServices.FindPlugins(Options.StartupPath, "Interfaces.IDBCreate").Single(Function(p) p.Name = "Stand Level Project Creator")
+                                               With Find(Of ListView)(f, "lvProjectTemplates").Items.Add(template.Name)
+                                                   .Tag = template
+                                                   .Selected = True
+                                               End With
+                                               f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnOK").PerformClick))
+                                           ElseIf f.Name = "frmMain" Then
+                                               f.BeginInvoke(New Action(Sub() ThroughTheSevenSteps(f)))
+                                           ElseIf f.Name = "frmStepSummary" Then
+                                               Find(Of Button)(f, "btnDone").PerformClick()
+                                           ElseIf f.GetType().Name = "MessageBoxForm" Then
+                                               Answer(f, DialogResult.Yes)
+                                           End If
+                                       End Sub, _tb)
+            TestBed.Click(_tb, "mnuNewProj")
+        End Using
+        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("J22.cbmproj"))
+        Assert.That(Messages, Has.No.Member(StringUtilities.GetStringResource("TBaddProjectToListAndOpenPrompt")))
+    End Sub
+
+    ''' <summary>The wizard's steps as a user takes them: Spruce, one forest stand, the rest as offered.</summary>
+    Private Shared Sub ThroughTheSevenSteps(ByVal main As Form)
+        Dim stepForm As Func(Of String, Form) = Function(name) Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Name = name AndAlso f.Visible)
+        Find(Of Button)(main, "btnNext").PerformClick()
+        Dim species As ListBox = Find(Of ListBox)(stepForm("frmStep1"), "lbDefaultSpecies")
+        species.SelectedIndex = Enumerable.Range(0, species.Items.Count).Single(Function(i) species.GetItemText(species.Items(i)) = "Spruce")
+        Find(Of Button)(stepForm("frmStep1"), "btnSelectSpecies").PerformClick()
+        Find(Of Button)(stepForm("frmStep1"), "btnNextStep1").PerformClick()
+        Find(Of Button)(stepForm("frmStep2"), "btnNextStep2").PerformClick()
+        Dim s3 As Form = stepForm("frmStep3")
+        CObj(Find(Of Control)(s3, "clucFTC")).selFT = "?,Spruce," & StringUtilities.GetStringResource("SLPCForestOnlyClassifierValue")
+        Find(Of TextBox)(s3, "txtStandAge").Text = "20"
+        Find(Of TextBox)(s3, "txtStandArea").Text = "100"
+        Find(Of Button)(s3, "btnSetStand").PerformClick()
+        For Each s As Integer In {3, 4, 5, 6, 7}
+            Find(Of Button)(stepForm("frmStep" & s), "btnNextStep" & s).PerformClick()
+            Application.DoEvents()
+        Next
     End Sub
 
     <Test>
