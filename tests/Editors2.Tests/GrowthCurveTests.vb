@@ -100,9 +100,9 @@ Public Class GrowthCurveTests
         Assert.AreEqual(New String() {"Stand 2 spruce"}, (From item In found.Items Select found.GetItemText(item)).ToArray())
     End Sub
 
-    Private Sub AddConversionParameters()
+    Private Sub AddConversionParameters(Optional ByVal shippedDefaults As Boolean = False)
         SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)
-        BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
+        If Not shippedDefaults Then BioTotalStemwoodForm.UpdateRow(conversion, spu, 1, 0.5, 1, 0, 1, 1.2, 2, 0, 1, 1.1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 30, 500, 0.5, 0.5, 0.1, 0.1, 0.2, 0.2, 0.2, 0.2, True)
         RunGrowthTopStumpProportionForm.AddRow(1, assumption, spu, 5, 10, 5, 10, True, True)
         For biomass As Short = 0 To 2
             BiomassToCarbonForm.AddRow(biomass, 0.5, conversion, True, True)
@@ -146,6 +146,20 @@ Public Class GrowthCurveTests
         Assert.AreEqual(CSng(expected.SWMerch(50)), carbon.Rows(50)("Merchantable C"))
         Assert.AreEqual(CSng(expected.SWFoliage(50)), carbon.Rows(50)("Foliage C"))
         Assert.AreEqual(51.0F, carbon.Rows(50)("Merchantable C"), 0.001)
+    End Sub
+
+    <Test>
+    Public Sub TheArchivesDefaultConversionGivesFinitePlausibleCarbon()
+        AddConversionParameters(True)
+        Dim carbon As DataTable = CType(CarbonPreviewOf(New ucGCE.ucGCDetail(curve)).DataSource, DataTable)
+        Assert.AreEqual(101, carbon.Rows.Count)
+        For age As Integer = 0 To 100
+            Dim total As Single = CSng(carbon.Rows(age)("Merchantable C")) + CSng(carbon.Rows(age)("Foliage C")) + CSng(carbon.Rows(age)("Other C"))
+            Assert.IsFalse(Single.IsNaN(total) OrElse Single.IsInfinity(total), "carbon at age " & age & " is " & total)
+            Assert.LessOrEqual(total, 188.0F, "age " & age & ": no more carbon (tC/ha) than the 188 m3/ha the curve ends at")
+        Next
+        Dim atEnd As Single = CSng(carbon.Rows(100)("Merchantable C")) + CSng(carbon.Rows(100)("Foliage C")) + CSng(carbon.Rows(100)("Other C"))
+        Assert.Greater(atEnd, 0.1F * 188, "about a quarter tonne of carbon per m3 at the end of the curve")
     End Sub
 
     <Test, Timeout(30000)>
