@@ -45,6 +45,17 @@ Public MustInherit Class StandLevelFixture
     Protected Shared ReadOnly ForestOnly As String = StringUtilities.GetStringResource("SLPCForestOnlyClassifierValue")
     Protected Shared ReadOnly NonForest As String = StringUtilities.GetStringResource("SLPCNonForestClassifierValue")
 
+    ''' <summary>Step 5: Clearcut harvesting on stand 1's forest, from time step 5 every 10 steps, the given number of times.</summary>
+    Protected Shared Sub AddClearcutEvents(ByVal s5 As Form, ByVal iterations As Integer)
+        Pick(Find(Of ComboBox)(s5, "cbStand"), StringUtilities.GetStringResource("SLPCStandClassifierValue") & " 1")
+        Pick(Find(Of ComboBox)(s5, "cbDistTYpe"), "Clearcut harvesting")
+        Find(Of TextBox)(s5, "txtStartTiemStep").Text = "5"
+        Find(Of TextBox)(s5, "txtInterval").Text = "10"
+        Find(Of TextBox)(s5, "txtIterations").Text = CStr(iterations)
+        Find(Of ucFTC.clucFTC)(s5, "clucFTC").selFT = "?,Spruce," & ForestOnly
+        Click(s5, "btnAdd")
+    End Sub
+
     ''' <summary>Steps 1 to 3: a location, Spruce, the Grassland pre-type, a forest stand (age 20, 100 ha) and a non-forest stand (50 ha).</summary>
     Protected Shared Sub Steps1To3(ByVal main As Form)
         Click(main, "btnNext")

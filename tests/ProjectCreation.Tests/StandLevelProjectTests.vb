@@ -10,13 +10,7 @@ Imports NUnit.Framework
                            Steps1To3(main)
                            Step4(WizardStep("frmStep4"))
                            Dim s5 As Form = WizardStep("frmStep5")
-                           Pick(Find(Of ComboBox)(s5, "cbStand"), StringUtilities.GetStringResource("SLPCStandClassifierValue") & " 1")
-                           Pick(Find(Of ComboBox)(s5, "cbDistTYpe"), "Clearcut harvesting")
-                           Find(Of TextBox)(s5, "txtStartTiemStep").Text = "5"
-                           Find(Of TextBox)(s5, "txtInterval").Text = "10"
-                           Find(Of TextBox)(s5, "txtIterations").Text = "2"
-                           Find(Of ucFTC.clucFTC)(s5, "clucFTC").selFT = "?,Spruce," & ForestOnly
-                           Click(s5, "btnAdd")
+                           AddClearcutEvents(s5, 2)
                            Click(s5, "btnNextStep5")
                            Dim s6 As Form = WizardStep("frmStep6")
                            Dim volumes As DataTable = CType(Find(Of DataGrid)(s6, "dgAgeVolume").DataSource, DataTable)

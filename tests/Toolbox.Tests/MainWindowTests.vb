@@ -19,6 +19,18 @@ Public Class MainWindowTests
         Return Start(TestBed.NewInputDb(name))
     End Function
 
+    ''' <summary>File > Recent Projects on a new start opens the last project (Close is enabled).</summary>
+    Private Shared Sub ReopenTheRecentProject()
+        Dim tb As frmToolbox = Start()
+        Try
+            Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
+            CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
+            Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
     Private Shared Sub Quit(ByVal tb As frmToolbox)
         If CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled Then TestBed.Click(tb, "mnuClose")
         tb.Dispose()
@@ -231,14 +243,7 @@ Public Class MainWindowTests
             Next
 
             answer = "No"
-            Dim tb As frmToolbox = Start()
-            Try
-                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
-                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
-                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
-            Finally
-                Quit(tb)
-            End Try
+            ReopenTheRecentProject()
         End Using
     End Sub
 
@@ -262,14 +267,7 @@ Public Class MainWindowTests
             TestBed.Click(tb, "mnuAddToProj")
             Quit(tb)
             answer = "No"
-            tb = Start()
-            Try
-                Dim recent As TD.SandBar.MenuButtonItem = CType(TestBed.Member(tb, "mnuRecentProj"), TD.SandBar.MenuButtonItem)
-                CType(TestBed.Member(recent.Items(0), "Strip"), ToolStripItem).PerformClick()
-                Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
-            Finally
-                Quit(tb)
-            End Try
+            ReopenTheRecentProject()
         End Using
         ArchiveIndexDataset.Utilities.DoRefreshAll()
         Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J20.mdb'").Single()("InputDBID")
