@@ -28,15 +28,20 @@ Imports PostProcessorLoader
         Assert.AreEqual(resultsFile, Path.Combine(CStr(sim(0)), CStr(sim(1))))
     End Sub
 
+    ''' <summary>Shows the loader window, fills in the fixture's files for simulation 1 and presses Load.</summary>
+    Private Sub ShowAndLoadSimulation1(ByVal window As frmLoaderAlone)
+        window.Show()
+        For Each box As String() In New String()() {New String() {"txtOutPutFilesPath", outputDir}, New String() {"txtDBPathAndName", resultsFile}, New String() {"txtRRDBTemplate", templateFile}, _
+                                                    New String() {"txtInputDBPathAndName", inputFile}, New String() {"txtAiDBPathandName", archiveFile}, New String() {"txtSimID", "1"}}
+            window.Controls(box(0)).Text = box(1)
+        Next
+        CType(window.Controls("btnLoad"), Button).PerformClick()
+    End Sub
+
     <Test()> Public Sub J78_StandAloneLoaderWindowLoadsTheOutputFolderItIsGiven()
         AnswerMessageBoxes(DialogResult.OK)
         Using window As New frmLoaderAlone()
-            window.Show()
-            For Each box As String() In New String()() {New String() {"txtOutPutFilesPath", outputDir}, New String() {"txtDBPathAndName", resultsFile}, New String() {"txtRRDBTemplate", templateFile}, _
-                                                        New String() {"txtInputDBPathAndName", inputFile}, New String() {"txtAiDBPathandName", archiveFile}, New String() {"txtSimID", "1"}}
-                window.Controls(box(0)).Text = box(1)
-            Next
-            CType(window.Controls("btnLoad"), Button).PerformClick()
+            ShowAndLoadSimulation1(window)
         End Using
         CollectionAssert.AreEqual(New String() {"Finished loading"}, messages)
         Assert.AreEqual(6, Query(resultsFile, "SELECT * FROM tblAgeIndicators").Rows.Count)
@@ -48,12 +53,7 @@ Imports PostProcessorLoader
         Execute(archiveFile, "INSERT INTO tblSimulation (SimulationID, Name, InputDBID, InputSimulationID, RulesVersionID, YearsInTimestep, Status) VALUES (2, 'Simulation 2', 1, 1, 4, 1, 1)")
         Dim secondResults As String = Path.Combine(dbDir, "Results2.mdb")
         Using window As New frmLoaderAlone()
-            window.Show()
-            For Each box As String() In New String()() {New String() {"txtOutPutFilesPath", outputDir}, New String() {"txtDBPathAndName", resultsFile}, New String() {"txtRRDBTemplate", templateFile}, _
-                                                        New String() {"txtInputDBPathAndName", inputFile}, New String() {"txtAiDBPathandName", archiveFile}, New String() {"txtSimID", "1"}}
-                window.Controls(box(0)).Text = box(1)
-            Next
-            CType(window.Controls("btnLoad"), Button).PerformClick()
+            ShowAndLoadSimulation1(window)
             window.Controls("txtDBPathAndName").Text = secondResults
             window.Controls("txtSimID").Text = "2"
             CType(window.Controls("btnLoad"), Button).PerformClick()
