@@ -235,7 +235,7 @@ CREATE TABLE tblNIRSpecialOutput (
   [Peat] DOUBLE
 );
 CREATE TABLE tblRunID (
-  [SimulationID] INTEGER
+  [RunID] INTEGER
 );
 CREATE TABLE tblTimeStep (
   [YearsInTimeStep] INTEGER

@@ -1,4 +1,4 @@
-INSERT INTO tblRunID (SimulationID) VALUES (1);
+INSERT INTO tblRunID (RunID) VALUES (1);
 INSERT INTO tblUserDefdClasses (UserDefdClassID, ClassDesc) VALUES (1, 'Leading Species'), (2, 'Site');
 INSERT INTO tblUserDefdSubclasses (UserDefdClassID, UserDefdSubclassID, UserDefdSubClassName) VALUES (1, 1, 'Softwood'), (1, 2, 'Hardwood'), (2, 1, 'Good'), (2, 2, 'Poor');
 INSERT INTO tblUserDefdClassSets (UserDefdClassSetID, Name) VALUES (1, 'Softwood,Good'), (2, 'Hardwood,Poor');

@@ -90,7 +90,7 @@ Public MustInherit Class ResultsFixture
                 If statement.Trim <> "" Then Execute(file, statement)
             Next
         End Using
-        Execute(file, "UPDATE tblRunID SET SimulationID = " & (900 + simulationID))
+        Execute(file, "UPDATE tblRunID SET RunID = " & (900 + simulationID))
         If simulationID = 2 Then Execute(file, "UPDATE tblPoolIndicators SET SW_Merch = SW_Merch * 2")
     End Sub
 

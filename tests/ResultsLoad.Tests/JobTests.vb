@@ -17,7 +17,7 @@ Imports PostProcessorLoader
             loader.ArchiveIndexDB.Dispose(True)
         End Try
         Assert.IsEmpty(messages, "the scheduler's load asks nothing")
-        Assert.AreEqual(1, Scalar(resultsFile, "SELECT SimulationID FROM tblRunID"))
+        Assert.AreEqual(1, Scalar(resultsFile, "SELECT RunID FROM tblRunID"))
         Assert.AreEqual(200.0, CDbl(Scalar(resultsFile, "SELECT Sum(Area) FROM tblAgeIndicators WHERE TimeStep = 0")), 0.001, "both stands' area")
         Assert.AreEqual(3, Query(resultsFile, "SELECT DISTINCT TimeStep FROM tblPoolIndicators").Rows.Count)
         Assert.AreEqual(6, Query(resultsFile, "SELECT * FROM tblFluxIndicators").Rows.Count)

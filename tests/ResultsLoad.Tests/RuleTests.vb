@@ -38,12 +38,12 @@ Imports PostProcessorLoader
 
     <Test()> Public Sub AFailedLoadIntoAnExistingResultsDBPutsItBack()
         File.Copy(templateFile, resultsFile)
-        Execute(resultsFile, "INSERT INTO tblRunID (SimulationID) VALUES (99)")
+        Execute(resultsFile, "INSERT INTO tblRunID (RunID) VALUES (99)")
         AnswerMessageBoxes(DialogResult.No)
         SpoilLastAgeRecord()
         Assert.IsInstanceOf(Of LoaderException)(Load())
         Assert.AreEqual(1, messages.Count, "asked whether to overwrite the results DB")
-        Assert.AreEqual(99, Scalar(resultsFile, "SELECT SimulationID FROM tblRunID"))
+        Assert.AreEqual(99, Scalar(resultsFile, "SELECT RunID FROM tblRunID"))
         Assert.AreEqual(0, Query(resultsFile, "SELECT * FROM tblAgeIndicators").Rows.Count)
         CollectionAssert.AreEquivalent(New String() {"Archive.mdb", "Project.mdb", "Results.mdb"}, Directory.GetFiles(dbDir).Select(Function(f) Path.GetFileName(f)).ToArray(), "no backup left behind")
     End Sub

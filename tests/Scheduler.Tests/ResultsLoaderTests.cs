@@ -35,7 +35,7 @@ namespace Scheduler.Tests
 			string results = Path.Combine(dir, "loaded", "Simulation A.mdb");
 			Assert.AreEqual(0, LoaderCL.Loader.Main(new[] { "1", results }));
 
-			Assert.AreEqual(1, Query(results, "SELECT SimulationID FROM tblRunID").Rows[0][0]);
+			Assert.AreEqual(1, Query(results, "SELECT RunID FROM tblRunID").Rows[0][0]);
 			Assert.AreEqual(150.0, (double)Query(results, "SELECT Sum(Area) FROM tblAgeIndicators WHERE TimeStep = 0").Rows[0][0], 0.001, "the stands' area");
 			Assert.AreEqual(11, Query(results, "SELECT DISTINCT TimeStep FROM tblPoolIndicators").Rows.Count, "time steps 0 to 10");
 			Assert.AreEqual(1, Query(results, "SELECT v.UserDefdSubclassID FROM tblAgeIndicators a INNER JOIN tblUserDefdClassSetValues v ON a.UserDefdClassSetID = v.UserDefdClassSetID WHERE a.TimeStep = 0 AND a.Area = 50").Rows[0][0], "the classifier value -99 is read as value 1");

@@ -274,11 +274,14 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub ReconnectingAProjectIndexesItsRecordsOnce()
+    Public Sub ReconnectingAProjectIndexesItsRecordsOnceAndTellsItsResultsDbItsSimulation()
         Dim db As String = TestBed.NewInputDb("Reconnect")
+        ' The simulation has run: its results DB, made from the template, is named in the project.
+        Dim results As String = Path.Combine(Path.GetDirectoryName(db), "Simulation.mdb")
+        File.Copy(Path.Combine(Options.StartupPath, "Admin/DBs/RRDB_TemplateV4.mdb"), results)
         Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
         Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
-        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "Simulation.mdb", Path.GetDirectoryName(db))
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            For Each b As Button In f.Controls.OfType(Of Button)()
                                                If b.Text = "OK" OrElse b.Text = "Yes" Then b.PerformClick()
@@ -296,7 +299,9 @@ Public Class ProjectManagerTests
         Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'Reconnect.mdb'").Single()("InputDBID")
         Assert.That(ArchiveIndexDataset.StandInitController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
         Assert.That(ArchiveIndexDataset.CbmRunController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
-        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString).Length, [Is].EqualTo(1))
+        Dim simulations() As DataRow = ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString)
+        Assert.That(simulations.Length, [Is].EqualTo(1))
+        Assert.That(Query(results, "SELECT * FROM tblRunID").Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))), [Is].EqualTo({CInt(simulations(0)("SimulationID"))}))
     End Sub
 
     <Test>
