@@ -1,4 +1,4 @@
-// The rules the scheduler's jobs rest on: only queued simulations run, a requeued one runs again into a new results DB, a rerun is asked first.
+// The rules the scheduler's jobs rest on: only queued simulations run, a requeued one runs again into a new results DB, an event disturbs only its classifier set's stands, a rerun is asked first.
 using System.Data;
 using System.IO;
 using System.Windows.Forms;
@@ -48,6 +48,23 @@ namespace Scheduler.Tests
 			Assert.AreEqual(0, sim["Status"], string.Join("\n", Messages));
 			Assert.AreEqual("1_Simulation A.mdb", sim["ResultsDBName"]);
 			Assert.IsTrue(File.Exists(Path.Combine(dir, "Simulation A Results", "Simulation A.mdb")), "the first run's results stay");
+		}
+
+		[Test]
+		public void AnEventDisturbsOnlyTheStandsOfItsClassifierSet()
+		{
+			Execute(projectDb, "UPDATE tblInventory SET Age = 40 WHERE InventoryID = 4");
+			frmRunScheduler form = OpenScheduler();
+			Find<ListBox>(form, "availableSimulationListBox").SelectedIndex = 0;
+			Click(form, "addButton");
+			AnswerMessageBoxes();
+			Click(form, "runButton");
+			StopAnswering();
+			DataRow sim = Query(archiveDb, "SELECT ResultsDBPath, ResultsDBName FROM tblSimulation WHERE SimulationID = 1").Rows[0];
+			DataTable disturbed = Query(Path.Combine((string)sim[0], (string)sim[1]), "SELECT c.Name, Sum(d.DistArea) FROM tblDistIndicators d INNER JOIN tblUserDefdClassSets c ON d.UserDefdClassSetID = c.UserDefdClassSetID GROUP BY c.Name");
+			Assert.AreEqual(1, disturbed.Rows.Count, "the harvest of the Spruce,Good set leaves the older Aspen stand");
+			Assert.AreEqual("Spruce,Good", disturbed.Rows[0][0]);
+			Assert.AreEqual(30.0, (double)disturbed.Rows[0][1], 0.01);
 		}
 
 		[Test]

@@ -14,6 +14,7 @@ namespace EngineStandIn
 	{
 		public int TimeStep, DistTypeID, SPUID;
 		public double Area;
+		public int[] Classifiers;
 	}
 
 	public static class CBM
@@ -75,7 +76,8 @@ namespace EngineStandIn
 		}
 
 		/// <summary>disturb.lst: three heading lines, then per time step a count line and its event lines: DistTypeID, SPU's
-		/// type value, first and last time step, efficiency, sorting, format (1 = area), area, merchantable carbon, proportion, ...</summary>
+		/// type value, first and last time step, efficiency, sorting, format (1 = area), area, merchantable carbon, proportion,
+		/// option, 40 eligibility values, then a pair of values per classifier (the classifier value ID, -1 = any).</summary>
 		static List<DisturbanceEvent> ReadDisturbances(string disturbLst)
 		{
 			List<DisturbanceEvent> events = new List<DisturbanceEvent>();
@@ -85,6 +87,8 @@ namespace EngineStandIn
 			{
 				string[] f = Num.Fields(lines[i]);
 				if (f.Length < 10) continue;
+				int[] classifiers = new int[ClassifierSlots];
+				for (int c = 0; c < ClassifierSlots; c++) classifiers[c] = 51 + 2 * c < f.Length ? Num.I(f[51 + 2 * c]) : -1;
 				for (int step = Num.I(f[2]); step <= Math.Max(Num.I(f[2]), Num.I(f[3])); step++)
 				{
 					DisturbanceEvent e = new DisturbanceEvent();
@@ -92,17 +96,18 @@ namespace EngineStandIn
 					e.SPUID = -1;
 					e.DistTypeID = Num.I(f[0]);
 					e.Area = Num.I(f[6]) == 1 ? Num.D(f[7]) : -Num.D(f[9]);
+					e.Classifiers = classifiers;
 					events.Add(e);
 				}
 			}
 			return events;
 		}
 
-		/// <summary>Disturbs the oldest stands of the SPU (all SPUs for -1) up to the event's area (a negative area is a
-		/// proportion of the stands' area); what can't be met is not realized.</summary>
+		/// <summary>Disturbs the oldest stands of the SPU (all SPUs for -1) whose classifier values match the event's, up to
+		/// the event's area (a negative area is a proportion of the stands' area); what can't be met is not realized.</summary>
 		static void Disturb(int t, DisturbanceEvent e, List<Stand> stands, Output output)
 		{
-			List<Stand> eligible = stands.FindAll(delegate(Stand s) { return (e.SPUID < 0 || s.SPUID == e.SPUID) && s.Age > 0; });
+			List<Stand> eligible = stands.FindAll(delegate(Stand s) { return (e.SPUID < 0 || s.SPUID == e.SPUID) && s.Age > 0 && Matches(e.Classifiers, s); });
 			double remaining = e.Area;
 			if (remaining < 0) remaining = -remaining * eligible.ConvertAll(delegate(Stand s) { return s.Area; }).Sum();
 			eligible.Sort(delegate(Stand a, Stand b) { return b.Age.CompareTo(a.Age); });
@@ -139,6 +144,15 @@ namespace EngineStandIn
 				output.Disturbance(t, e.DistTypeID, hit, hit.Area, product * hit.Area);
 			}
 			if (remaining > 1e-9) output.NotRealized(t, e.DistTypeID, e.SPUID, remaining);
+		}
+
+		static bool Matches(int[] eventValues, Stand s)
+		{
+			for (int c = 0; c < s.Classifiers.Length && c < eventValues.Length; c++)
+			{
+				if (eventValues[c] != -1 && eventValues[c] != Num.I(s.Classifiers[c])) return false;
+			}
+			return true;
 		}
 
 		/// <summary>One year of annual processes: biomass follows the growth curve, litter falls, dead organic matter decays.</summary>
