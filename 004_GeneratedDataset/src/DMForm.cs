@@ -1,10 +1,23 @@
 // Data form of tblDM.
+using System.Data;
+using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
 	public class DMForm : DataForm<DMForm, DMData>
 	{
-		protected DMForm() { }
+		/// <summary>
+		/// The input DB deletes a matrix's values with it (trgDMDelete): once a matrix's delete
+		/// is written, the loaded values table lets them go too.
+		/// </summary>
+		protected DMForm()
+		{
+			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
+			{
+				if (e.StatementType != StatementType.Delete || e.Errors != null) return;
+				foreach (DataRow value in DMValuesLookupForm.Table.Select("DMID = " + e.Row["DMID", DataRowVersion.Original])) DMValuesLookupForm.Table.Rows.Remove(value);
+			};
+		}
 
 		public static DMData.tblDMDataTable Table
 		{

@@ -47,6 +47,24 @@ Imports NUnit.Framework
         Assert.AreEqual(1, Query("SELECT * FROM tblSPUGroupClimateScenario").Rows.Count)
     End Sub
 
+    <Test()> Public Sub BackFromStep5TakesStep4sMatrixValuesAndNextCopiesThemAgain()
+        Dim written, afterBack, afterNext As Integer
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           written = Query("SELECT * FROM tblDMValuesLookup").Rows.Count
+                           Click(WizardStep("frmStep5"), "btnBackStep5")
+                           afterBack = Query("SELECT * FROM tblDMValuesLookup").Rows.Count
+                           Step4(WizardStep("frmStep4"))
+                           afterNext = Query("SELECT * FROM tblDMValuesLookup").Rows.Count
+                           CancelWizard(WizardStep("frmStep5"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.Greater(written, 0)
+        Assert.AreEqual(0, afterBack)
+        Assert.AreEqual(written, afterNext)
+    End Sub
+
     <Test()> Public Sub AnOptionalClassifierOfStep2JoinsTheStandsForestTypes()
         Dim forestType As String = Nothing
         WhenModalOpens(Sub(main)
