@@ -574,8 +574,6 @@ Partial Public Class ucGridView
             Dim lastrowdispy As Integer = 0
 
             Try
-                ' One row height plus one pixel is used as the step between labels, which assumes
-                ' every row has the same height.
                 lastrowdispy = Me.dmLookupGrid.GetCellBounds(rowInc, 0).Height + 1
             Catch exc As Exception
                 ' If exception occurs then probably the datasource wrapped
@@ -615,8 +613,8 @@ Partial Public Class ucGridView
                 New SolidBrush(Color.Black), 12, rowdispy)
 
                 ' Increment the display location and starting cell
-                rowdispy = rowdispy + lastrowdispy
                 rowInc = rowInc + 1
+                If rowInc < cm.Count Then rowdispy = Me.dmLookupGrid.GetCellBounds(rowInc, 0).Top + 2
             End While
         Catch ex As Exception
             Log.WriteLine(ex.ToString)

@@ -105,6 +105,22 @@ Public Class MatrixTests
     End Sub
 
     <Test>
+    Public Sub TheMatrixGridNamesNoRowBelowItsLast()
+        Dim grid As DataGrid = CType(Field(GridOfMatrix(), "dmLookupGrid"), DataGrid)
+        grid.FindForm().ClientSize = New Drawing.Size(900, 900)
+        grid.FindForm().Refresh()
+        Application.DoEvents()
+        Dim last As Drawing.Rectangle = grid.GetCellBounds(grid.BindingContext(grid.DataSource, grid.DataMember).Count - 1, 0)
+        Dim below As Drawing.Rectangle = Drawing.Rectangle.FromLTRB(20, last.Bottom + 1, last.Left, last.Bottom + 2 * last.Height)
+        Assert.Less(below.Bottom, grid.Height, "the grid has room below its last row")
+        Using drawn As New Drawing.Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(drawn, New Drawing.Rectangle(0, 0, grid.Width, grid.Height))
+            Assert.AreEqual(0, (From x In Enumerable.Range(below.Left, below.Width), y In Enumerable.Range(below.Top, below.Height)
+                                Let c = drawn.GetPixel(x, y) Where c.R < 30 AndAlso c.G < 30 AndAlso c.B < 30).Count(), "each pool name stays on its own row")
+        End Using
+    End Sub
+
+    <Test>
     Public Sub RowsNotAddingUpTo1AskToGoBackAndYesKeepsThemUnsaved()
         Dim grid As DMEditor.ucGridView = GridOfMatrix()
         Click(grid, "btnEdit")
