@@ -26,7 +26,8 @@ namespace StandardImportTool
             using (OleDbConnection cn = new OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DBPath))
             {
                 cn.Open();
-                Execute(cn, "INSERT INTO tblStandInitialization (StandInitID, Name, Description) VALUES (?, ?, ?)",
+                // It points at no assumption (0), as nothing was imported, and the stand initialization composer reads each one.
+                Execute(cn, "INSERT INTO tblStandInitialization (StandInitID, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthMultiplierScenarioID, RunGrowthScenarioID, StabilizeMaxPasses, StandInitDistAssumptionID, StandInitGCAssumptionID, StandInitNonForestAssumptionID) VALUES (?, ?, ?, 0, 0, 0, 0, 0, 0, 0, 1, 0, 0, 0)",
                     op.inputStandInitializationId + 1, name + " Stand Initialization", "");
                 Execute(cn, "INSERT INTO tblRunTable (RunID, Name, Description) VALUES (?, ?, ?)",
                     op.inputCbmRunId + 1, name + " Run", "");

@@ -265,6 +265,18 @@ Public Class MainWindowTests
                                        End Sub)
             Dim tb As frmToolbox = Start(db)
             TestBed.Click(tb, "mnuAddToProj")
+            ' The stand initialization composer reads the default stand initialization that the import left, as the project's next open loads it.
+            Dim logged As New List(Of String)
+            Dim handler As New Logger.LogJamCollection.NewLogJamEventEventHandler(Sub(lj) logged.Add(lj.Message))
+            AddHandler Logger.LogJamCollection.GetInstance.NewLogJamEvent, handler
+            GeneratedDataset.RefreshAll.DoRefreshAll()
+            Using f As New Form
+                f.Controls.Add(SimulationComposer.SimulationComposer.FrmStand.getInstance())
+                f.Show()
+                Application.DoEvents()
+            End Using
+            RemoveHandler Logger.LogJamCollection.GetInstance.NewLogJamEvent, handler
+            Assert.That(logged, [Is].Empty)
             Quit(tb)
             answer = "No"
             ReopenTheRecentProject()
