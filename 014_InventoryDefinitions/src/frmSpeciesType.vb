@@ -118,7 +118,10 @@ Public Class frmSpeciesType
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
-            ' Reloading discards unsaved edits; the grid is rebound so it shows the reloaded rows.
+            ' Reloading discards unsaved edits. The grid is unbound while the table is cleared and
+            ' refilled (Mono's DataGrid, if still bound, moves to a row it has not rebuilt yet and
+            ' stays empty), then rebound so it shows the reloaded rows.
+            dgSpecies.SetDataBinding(Nothing, "")
             GeneratedDataset.SpeciesTypeForm.GetInstance.LoadDataSet()
             dgSpecies.SetDataBinding(dvFordgSpecies, "")
             dgSpecies.ReadOnly = True

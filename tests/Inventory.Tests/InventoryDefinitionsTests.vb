@@ -82,6 +82,16 @@ Imports InventoryDefinitions
         Assert.AreEqual(DarkPixels(drawn, grid.GetCellBounds(1, 0)), DarkPixels(drawn, grid.GetCellBounds(0, 0)), "both boxes ticked")
     End Sub
 
+    <Test()> Public Sub J26_CancelAfterEditLeavesTheSpeciesInTheGrid()
+        Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)")
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Click(editor, "btnEdit")
+        Click(editor, "btnCancel")
+        Assert.AreEqual(2, Find(Of DataGrid)(editor, "dgSpecies").VisibleRowCount)
+    End Sub
+
     Private Shared Function DarkPixels(ByVal drawn As Bitmap, ByVal cell As Rectangle) As Integer
         For x As Integer = cell.Left To cell.Right - 1
             For y As Integer = cell.Top To cell.Bottom - 1
