@@ -138,8 +138,13 @@ Public Class frmSpeciesType
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
-            ' If the update throws, the buttons keep their state so the user can retry.
+            ' If the update throws, the buttons keep their state so the user can retry. The grid is
+            ' unbound while the update accepts the changes, as in Cancel: after the current last
+            ' row was deleted, Mono's DataGrid, if still bound, fails on that row and stops
+            ' following clicks.
+            dgSpecies.SetDataBinding(Nothing, "")
             GeneratedDataset.SpeciesTypeForm.GetInstance.UpdateDataSet()
+            dgSpecies.SetDataBinding(dvFordgSpecies, "")
             btnSave.BackColor = System.Drawing.SystemColors.ActiveCaption
             btnSave.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
             btnSave.Enabled = False

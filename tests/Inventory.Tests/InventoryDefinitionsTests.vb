@@ -92,6 +92,21 @@ Imports InventoryDefinitions
         Assert.AreEqual(2, Find(Of DataGrid)(editor, "dgSpecies").VisibleRowCount)
     End Sub
 
+    <Test()> Public Sub J26_GridFollowsTheUserAfterTheLastSpeciesIsDeletedAndSaved()
+        Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (5, 'Pine', 1, 4)")
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Dim grid = Find(Of DataGrid)(editor, "dgSpecies")
+        Click(editor, "btnEdit")
+        grid.CurrentRowIndex = 2
+        DirectCast(grid.DataSource, DataView).Delete(2)
+        Click(editor, "btnSave")
+        grid.CurrentRowIndex = 0
+        Assert.AreEqual(0, grid.CurrentRowIndex)
+    End Sub
+
     Private Shared Function DarkPixels(ByVal drawn As Bitmap, ByVal cell As Rectangle) As Integer
         For x As Integer = cell.Left To cell.Right - 1
             For y As Integer = cell.Top To cell.Bottom - 1
