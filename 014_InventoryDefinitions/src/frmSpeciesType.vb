@@ -93,7 +93,12 @@ Public Class frmSpeciesType
             Next
 
             Dim fm As New FrmAddingSpeciesOption(lstValues)
+            ' The grid is unbound while the dialog adds the species, as in Cancel: added to an
+            ' empty grid, they made Mono's DataGrid, if still bound, fail on a row it had not built
+            ' and stop following clicks.
+            dgSpecies.SetDataBinding(Nothing, "")
             fm.ShowDialog()
+            dgSpecies.SetDataBinding(dvFordgSpecies, "")
 
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Information)

@@ -58,6 +58,8 @@ Imports InventoryDefinitions
         Assert.IsTrue(CBool(added.Rows(1)("Softwood")))
         Dim grid = Find(Of DataGrid)(editor, "dgSpecies")
         Assert.AreEqual(2, DirectCast(grid.DataSource, DataView).Count)
+        grid.CurrentRowIndex = 1
+        Assert.AreEqual(1, grid.CurrentRowIndex)
 
         Click(editor, "btnEdit")
         DirectCast(grid.DataSource, DataView).Delete(0)
