@@ -93,7 +93,12 @@ Public Class frmSpeciesType
             Next
 
             Dim fm As New FrmAddingSpeciesOption(lstValues)
+            ' The grid is unbound while the dialog adds the species, as in Cancel: added to an
+            ' empty grid, they made Mono's DataGrid, if still bound, fail on a row it had not built
+            ' and stop following clicks.
+            dgSpecies.SetDataBinding(Nothing, "")
             fm.ShowDialog()
+            dgSpecies.SetDataBinding(dvFordgSpecies, "")
 
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Information)
@@ -118,7 +123,10 @@ Public Class frmSpeciesType
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
-            ' Reloading discards unsaved edits; the grid is rebound so it shows the reloaded rows.
+            ' Reloading discards unsaved edits. The grid is unbound while the table is cleared and
+            ' refilled (Mono's DataGrid, if still bound, moves to a row it has not rebuilt yet and
+            ' stays empty), then rebound so it shows the reloaded rows.
+            dgSpecies.SetDataBinding(Nothing, "")
             GeneratedDataset.SpeciesTypeForm.GetInstance.LoadDataSet()
             dgSpecies.SetDataBinding(dvFordgSpecies, "")
             dgSpecies.ReadOnly = True
@@ -135,8 +143,13 @@ Public Class frmSpeciesType
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
-            ' If the update throws, the buttons keep their state so the user can retry.
+            ' If the update throws, the buttons keep their state so the user can retry. The grid is
+            ' unbound while the update accepts the changes, as in Cancel: after the current last
+            ' row was deleted, Mono's DataGrid, if still bound, fails on that row and stops
+            ' following clicks.
+            dgSpecies.SetDataBinding(Nothing, "")
             GeneratedDataset.SpeciesTypeForm.GetInstance.UpdateDataSet()
+            dgSpecies.SetDataBinding(dvFordgSpecies, "")
             btnSave.BackColor = System.Drawing.SystemColors.ActiveCaption
             btnSave.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
             btnSave.Enabled = False

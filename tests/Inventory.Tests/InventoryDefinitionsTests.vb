@@ -58,6 +58,8 @@ Imports InventoryDefinitions
         Assert.IsTrue(CBool(added.Rows(1)("Softwood")))
         Dim grid = Find(Of DataGrid)(editor, "dgSpecies")
         Assert.AreEqual(2, DirectCast(grid.DataSource, DataView).Count)
+        grid.CurrentRowIndex = 1
+        Assert.AreEqual(1, grid.CurrentRowIndex)
 
         Click(editor, "btnEdit")
         DirectCast(grid.DataSource, DataView).Delete(0)
@@ -80,6 +82,31 @@ Imports InventoryDefinitions
         Dim drawn As New Bitmap(grid.Width, grid.Height)
         grid.DrawToBitmap(drawn, New Rectangle(0, 0, grid.Width, grid.Height))
         Assert.AreEqual(DarkPixels(drawn, grid.GetCellBounds(1, 0)), DarkPixels(drawn, grid.GetCellBounds(0, 0)), "both boxes ticked")
+    End Sub
+
+    <Test()> Public Sub J26_CancelAfterEditLeavesTheSpeciesInTheGrid()
+        Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)")
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Click(editor, "btnEdit")
+        Click(editor, "btnCancel")
+        Assert.AreEqual(2, Find(Of DataGrid)(editor, "dgSpecies").VisibleRowCount)
+    End Sub
+
+    <Test()> Public Sub J26_GridFollowsTheUserAfterTheLastSpeciesIsDeletedAndSaved()
+        Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)",
+                "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (5, 'Pine', 1, 4)")
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Dim grid = Find(Of DataGrid)(editor, "dgSpecies")
+        Click(editor, "btnEdit")
+        grid.CurrentRowIndex = 2
+        DirectCast(grid.DataSource, DataView).Delete(2)
+        Click(editor, "btnSave")
+        grid.CurrentRowIndex = 0
+        Assert.AreEqual(0, grid.CurrentRowIndex)
     End Sub
 
     Private Shared Function DarkPixels(ByVal drawn As Bitmap, ByVal cell As Rectangle) As Integer
