@@ -44,14 +44,8 @@ Public Class GrowthCurveTests
 
     <Test>
     Public Sub J35_FindAddEditAndDeleteGrowthCurves()
-        AnswerMessageBoxes()
-        Dim search As New ucGCE.frmGCSearch()
         Dim launched As New List(Of Integer)
-        AddHandler search.GCDetail_Launch, Sub(id As Integer) launched.Add(id)
-        search.Show()
-        CType(Field(search, "chkSPUGroup"), CheckBox).Checked = True
-        CType(Field(search, "cbSPUGroup"), ComboBox).SelectedValue = group
-        Click(search, "btnSearchForGCs")
+        Dim search As ucGCE.frmGCSearch = SearchTheGroup(launched)
         Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
         Assert.AreEqual(New String() {"Pine curve"}, (From item In found.Items Select found.GetItemText(item)).ToArray())
 
@@ -103,14 +97,8 @@ Public Class GrowthCurveTests
     <Test>
     Public Sub J35_DeletingACurveDeletesItsSpeciesYieldsAndAssociation()
         GCAssociationForm.AddRow(pineSet, curve, assumption)
-        AnswerMessageBoxes()
-        Dim search As New ucGCE.frmGCSearch()
         Dim launched As New List(Of Integer)
-        AddHandler search.GCDetail_Launch, Sub(id As Integer) launched.Add(id)
-        search.Show()
-        CType(Field(search, "chkSPUGroup"), CheckBox).Checked = True
-        CType(Field(search, "cbSPUGroup"), ComboBox).SelectedValue = group
-        Click(search, "btnSearchForGCs")
+        Dim search As ucGCE.frmGCSearch = SearchTheGroup(launched)
         Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
         found.SelectedIndex = found.FindStringExact("Pine curve")
         Click(search, "btnDeleteGC")
@@ -124,6 +112,18 @@ Public Class GrowthCurveTests
         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(add, New Object() {New LinkLabelLinkClickedEventArgs(add.Links(0))})
         Assert.AreEqual(1, Query(ProjectDb, "SELECT * FROM tblGC WHERE Name = 'Pine' AND GCID = " & launched(0)).Rows.Count, "the forest type gets a new curve")
     End Sub
+
+    ' The curve search, with the curves of the test's SPU group found; each curve it opens is added to launched.
+    Private Function SearchTheGroup(ByVal launched As List(Of Integer)) As ucGCE.frmGCSearch
+        AnswerMessageBoxes()
+        Dim search As New ucGCE.frmGCSearch()
+        AddHandler search.GCDetail_Launch, Sub(id As Integer) launched.Add(id)
+        search.Show()
+        CType(Field(search, "chkSPUGroup"), CheckBox).Checked = True
+        CType(Field(search, "cbSPUGroup"), ComboBox).SelectedValue = group
+        Click(search, "btnSearchForGCs")
+        Return search
+    End Function
 
     Private Sub AddConversionParameters(Optional ByVal shippedDefaults As Boolean = False)
         SpeciesTypeForm.AddBioTotalStemwoodAndRunBiomassTurnoverScenarioLookup(conversion, spu, 1, 1)

@@ -41,15 +41,7 @@ Imports InventoryDefinitions
     End Sub
 
     <Test()> Public Sub J26_AddSpeciesTypesFromArchiveDefaultsThenDeleteOne()
-        Dim editor As New frmSpeciesType
-        Host(editor)
-        Dim defaults = Find(Of ListBox)(editor, "lstDefSpecies")
-        For i As Integer = 0 To defaults.Items.Count - 1
-            Dim name As String = defaults.GetItemText(defaults.Items(i))
-            defaults.SetSelected(i, name = "Spruce" OrElse name = "Aspen")
-        Next
-        WhenModalOpens(Sub(f) Click(f, "btnDone"))
-        Click(editor, "btnAdd")
+        Dim editor As frmSpeciesType = AddDefaultSpecies("Spruce", "Aspen")
         Dim added = Query("SELECT SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID FROM tblSpeciesType WHERE SpeciesTypeID > 2 ORDER BY SpeciesTypeName")
         Assert.AreEqual(2, added.Rows.Count)
         Assert.AreEqual("Aspen", added.Rows(0)("SpeciesTypeName"))
@@ -68,15 +60,7 @@ Imports InventoryDefinitions
     End Sub
 
     <Test()> Public Sub J26_SoftwoodSpeciesShowTickedWhenTheEditorOpens()
-        Dim editor As New frmSpeciesType
-        Host(editor)
-        Dim defaults = Find(Of ListBox)(editor, "lstDefSpecies")
-        For i As Integer = 0 To defaults.Items.Count - 1
-            Dim name As String = defaults.GetItemText(defaults.Items(i))
-            defaults.SetSelected(i, name = "Spruce" OrElse name = "Pine")
-        Next
-        WhenModalOpens(Sub(f) Click(f, "btnDone"))
-        Click(editor, "btnAdd")
+        AddDefaultSpecies("Spruce", "Pine")
         Host(New frmSpeciesType)
         Dim grid = Find(Of DataGrid)(Application.OpenForms(Application.OpenForms.Count - 1), "dgSpecies")
         Dim drawn As New Bitmap(grid.Width, grid.Height)
@@ -108,6 +92,19 @@ Imports InventoryDefinitions
         grid.CurrentRowIndex = 0
         Assert.AreEqual(0, grid.CurrentRowIndex)
     End Sub
+
+    ' A species type editor with the named species added from the archive's defaults through its Add dialog.
+    Private Shared Function AddDefaultSpecies(ByVal ParamArray names As String()) As frmSpeciesType
+        Dim editor As New frmSpeciesType
+        Host(editor)
+        Dim defaults = Find(Of ListBox)(editor, "lstDefSpecies")
+        For i As Integer = 0 To defaults.Items.Count - 1
+            defaults.SetSelected(i, Array.IndexOf(names, defaults.GetItemText(defaults.Items(i))) >= 0)
+        Next
+        WhenModalOpens(Sub(f) Click(f, "btnDone"))
+        Click(editor, "btnAdd")
+        Return editor
+    End Function
 
     Private Shared Function DarkPixels(ByVal drawn As Bitmap, ByVal cell As Rectangle) As Integer
         For x As Integer = cell.Left To cell.Right - 1
