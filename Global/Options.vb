@@ -50,7 +50,7 @@ Namespace [Global]
 
         ' defaults of new archive-index records (not saved)
         Public standardImportAuthorName As String = Environment.UserName
-        Public status As Integer = 0
+        Public status As Integer = 2
         Public clientId As Integer = 1
         Public inputStandInitializationId As Integer = 0
         Public inputCbmRunId As Integer = 0

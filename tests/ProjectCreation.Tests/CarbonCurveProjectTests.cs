@@ -147,6 +147,16 @@ namespace CarbonCurveProject.Tests
         }
 
         [Test]
+        public void TheCopyOfAProjectThatNeverRanHasNoProcessedAssumption()
+        {
+            OpenSourceProject("Forest");
+            Global.Options opened = Global.Options.getInstance(RunPlugin()[0][1], true);
+            GeneratedDataset.RefreshAll.DoRefreshAll();
+            ProjectStatus.ProjectStatus.updateProjectStatus(opened.ProjectID);
+            Assert.IsTrue(ProjectStatus.ProjectStatus.isBiomassConversionAssumptionEditable(1));
+        }
+
+        [Test]
         public void AProjectThatIsAlreadyACarbonCurveCopyIsRefused()
         {
             OpenSourceProject("Forest_cc");
