@@ -120,6 +120,10 @@ Public Class frmStep3
             StringUtilities.GetStringResource("SLPCStandClassifierValue") & " " & (i + 1)
             dtFromStand.Rows.Add(datarow)
         Next
+        ' Bound again once it holds its rows: Mono's DataGrid, bound on its hidden Review tab, does
+        ' not take rows added after it was bound, and the tab showed none.
+        dgStandAttributes.SetDataBinding(Nothing, "")
+        dgStandAttributes.SetDataBinding(dtFromStand, "")
 
     End Sub
 

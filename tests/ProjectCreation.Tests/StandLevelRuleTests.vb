@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values and reviews its stands.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -160,5 +160,21 @@ Imports NUnit.Framework
         Assert.IsTrue(stillThere)
         Assert.AreEqual(StringUtilities.GetStringResource("SLPCDefineAllLandCoverValues"), Messages(0))
         Assert.AreEqual(0, Query("SELECT * FROM tblInventory").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub Step3ReviewListsTheStands()
+        Dim listed As Integer
+        WhenModalOpens(Sub(main)
+                           Click(main, "btnNext")
+                           Click(WizardStep("frmStep1"), "btnNextStep1")
+                           Click(WizardStep("frmStep2"), "btnNextStep2")
+                           Dim s3 As Form = WizardStep("frmStep3")
+                           Find(Of TabControl)(s3, "TabControl1").SelectedIndex = 1
+                           Application.DoEvents()
+                           listed = Find(Of DataGrid)(s3, "dgStandAttributes").VisibleRowCount
+                           CancelWizard(s3)
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual(1, listed)
     End Sub
 End Class
