@@ -146,10 +146,7 @@ Imports NUnit.Framework
     <Test()> Public Sub Step3RefusesAStandWithAnUndefinedValue()
         Dim stillThere As Boolean
         WhenModalOpens(Sub(main)
-                           Click(main, "btnNext")
-                           Click(WizardStep("frmStep1"), "btnNextStep1")
-                           Click(WizardStep("frmStep2"), "btnNextStep2")
-                           Dim s3 As Form = WizardStep("frmStep3")
+                           Dim s3 As Form = ToStep3(main)
                            SetStand(s3, 0, "?,?," & ForestOnly, 20, 100)
                            Answer(DialogResult.OK)
                            Click(s3, "btnNextStep3")
@@ -162,13 +159,18 @@ Imports NUnit.Framework
         Assert.AreEqual(0, Query("SELECT * FROM tblInventory").Rows.Count)
     End Sub
 
+    ''' <summary>Step 3, reached with steps 1 and 2 as they open (one stand).</summary>
+    Private Shared Function ToStep3(ByVal main As Form) As Form
+        Click(main, "btnNext")
+        Click(WizardStep("frmStep1"), "btnNextStep1")
+        Click(WizardStep("frmStep2"), "btnNextStep2")
+        Return WizardStep("frmStep3")
+    End Function
+
     <Test()> Public Sub Step3ReviewListsTheStands()
         Dim listed As Integer
         WhenModalOpens(Sub(main)
-                           Click(main, "btnNext")
-                           Click(WizardStep("frmStep1"), "btnNextStep1")
-                           Click(WizardStep("frmStep2"), "btnNextStep2")
-                           Dim s3 As Form = WizardStep("frmStep3")
+                           Dim s3 As Form = ToStep3(main)
                            Find(Of TabControl)(s3, "TabControl1").SelectedIndex = 1
                            Application.DoEvents()
                            listed = Find(Of DataGrid)(s3, "dgStandAttributes").VisibleRowCount
