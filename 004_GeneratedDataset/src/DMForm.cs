@@ -1,6 +1,4 @@
 // Data form of tblDM.
-using System.Data;
-using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
@@ -12,11 +10,7 @@ namespace GeneratedDataset
 		/// </summary>
 		protected DMForm()
 		{
-			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
-			{
-				if (e.StatementType != StatementType.Delete || e.Errors != null) return;
-				foreach (DataRow value in DMValuesLookupForm.Table.Select("DMID = " + e.Row["DMID", DataRowVersion.Original])) DMValuesLookupForm.Table.Rows.Remove(value);
-			};
+			AfterDeleteWritten("DMID", filter => DropLoaded(DMValuesLookupForm.Table, filter));
 		}
 
 		public static DMData.tblDMDataTable Table

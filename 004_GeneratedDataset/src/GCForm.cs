@@ -1,7 +1,5 @@
 // Data form of tblGC.
 using System.Collections;
-using System.Data;
-using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
@@ -13,13 +11,11 @@ namespace GeneratedDataset
 		/// </summary>
 		protected GCForm()
 		{
-			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
+			AfterDeleteWritten("GCID", filter =>
 			{
-				if (e.StatementType != StatementType.Delete || e.Errors != null) return;
-				string filter = "GCID = " + e.Row["GCID", DataRowVersion.Original];
 				foreach (GCSpeciesData.tblGCSpeciesRow species in GCSpeciesForm.Table.Select(filter)) GCSpeciesForm.Forget(species);
-				foreach (DataRow association in GCAssociationForm.Table.Select(filter)) GCAssociationForm.Table.Rows.Remove(association);
-			};
+				DropLoaded(GCAssociationForm.Table, filter);
+			});
 		}
 
 		public static GCData.tblGCDataTable Table

@@ -1,7 +1,6 @@
 // Data form of tblGCSpecies.
 using System.Collections;
 using System.Data;
-using System.Data.OleDb;
 
 namespace GeneratedDataset
 {
@@ -13,22 +12,14 @@ namespace GeneratedDataset
 		/// </summary>
 		protected GCSpeciesForm()
 		{
-			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
-			{
-				if (e.StatementType == StatementType.Delete && e.Errors == null) ForgetYields(e.Row["GCSpeciesID", DataRowVersion.Original]);
-			};
+			AfterDeleteWritten("GCSpeciesID", filter => DropLoaded(YieldLookupForm.Table, filter));
 		}
 
 		/// <summary>A species row (and its yields) that the input DB deleted with its curve.</summary>
 		internal static void Forget(GCSpeciesData.tblGCSpeciesRow row)
 		{
-			ForgetYields(row.GCSpeciesID);
+			DropLoaded(YieldLookupForm.Table, "GCSpeciesID = " + row.GCSpeciesID);
 			Table.Rows.Remove(row);
-		}
-
-		private static void ForgetYields(object GCSpeciesID)
-		{
-			foreach (DataRow yield in YieldLookupForm.Table.Select("GCSpeciesID = " + GCSpeciesID)) YieldLookupForm.Table.Rows.Remove(yield);
 		}
 
 		public static GCSpeciesData.tblGCSpeciesDataTable Table

@@ -193,6 +193,24 @@ namespace GeneratedDataset
 		}
 
 		/// <summary>
+		/// For the rows that the input DB deletes with one of this form's rows (its delete triggers): once such a
+		/// delete is written, forget is given their filter ("key = value") to drop them from the loaded tables.
+		/// </summary>
+		protected void AfterDeleteWritten(string key, Action<string> forget)
+		{
+			oleDbDataAdapter1.RowUpdated += delegate(object sender, OleDbRowUpdatedEventArgs e)
+			{
+				if (e.StatementType == StatementType.Delete && e.Errors == null) forget(key + " = " + e.Row[key, DataRowVersion.Original]);
+			};
+		}
+
+		/// <summary>Drops the loaded rows of a table that the filter selects, writing nothing.</summary>
+		protected static void DropLoaded(DataTable table, string filter)
+		{
+			foreach (DataRow row in table.Select(filter)) table.Rows.Remove(row);
+		}
+
+		/// <summary>
 		/// Runs a change on the table, saves it and commits the input-DB transaction as asked; on failure the pending changes are rejected and false is returned.
 		/// </summary>
 		static protected bool Save(Action change, bool doUpdate = true, bool doCommit = false)
