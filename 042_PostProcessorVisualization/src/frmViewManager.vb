@@ -50,6 +50,8 @@ Public Class frmViewManager
             pnlRRDB.Controls.Add(rrdbManager)
         End If
         trvViews.BeginUpdate()
+        ' Mono's TreeView keeps a removed node as its selection; the redrawn tree starts with none.
+        trvViews.SelectedNode = Nothing
         trvViews.Nodes.Clear()
         TreeViewOperations.DrawTree(trvViews, ViewsCollection.GetInstance.Paths, 0, SEP)
         ExpandAsBefore(trvViews.Nodes, True)

@@ -1,4 +1,4 @@
-' The main window's jobs (J1-J8, J10, J11, J17-J19), run through its menus as the user does.
+' The main window's jobs (J1-J8, J10, J11, J17-J19, J79), run through its menus as the user does.
 Imports System.IO
 Imports System.Data.OleDb
 Imports NUnit.Framework
@@ -391,6 +391,41 @@ Public Class MainWindowTests
             defaults.Close()
         Finally
             tb.Dispose()
+        End Try
+    End Sub
+
+    ' J79: after an add or delete inside a folder the Results Explorer draws its tree again; the toolbar then reads a node of that tree and follows the next selection.
+    <Test>
+    Public Sub J79_ResultsExplorerToolbarFollowsTheSelectionAfterARedrawInAFolder()
+        Dim tb As frmToolbox = OpenNewProject("J79")
+        Dim viewsKey As String = Options.getInstance("", True).GetViewsRegistryPath
+        Try
+            TestBed.Click(tb, "mnuResExp")
+            Dim tree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcResExp"), Control), "trvViews")
+            Dim edit As TD.SandBar.ButtonItem = CType(TestBed.Member(tb, "mbtnEdit"), TD.SandBar.ButtonItem)
+            Dim nodeAt As Func(Of String, TreeNode) = Function(p) tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).FirstOrDefault(Function(n) n.FullPath = p)
+            Dim name As String = "J79"
+            Using New TestBed.DialogDriver(Sub(f As Form)
+                                               If TypeOf f Is PostProcessorVisualization.frmViewRenameTV Then TestBed.Find(Of TextBox)(f, "txtName").Text = name
+                                               For Each b As Button In f.Controls.OfType(Of Button)()
+                                                   If b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
+                                               Next
+                                           End Sub, tb)
+                TestBed.Click(tb, "mbtnNewFolder")
+                tree.SelectedNode = nodeAt("Views\J79")
+                name = "Sub"
+                TestBed.Click(tb, "mbtnNewFolder")
+                Assert.That(tree.SelectedNode, [Is].Null)
+                Assert.That(edit.Enabled, [Is].False)
+                tree.SelectedNode = nodeAt("Views\J79\Sub")
+                Assert.That(edit.Enabled, [Is].True)
+                TestBed.Click(tb, "mbtnRemove")
+                Assert.That(nodeAt("Views\J79\Sub"), [Is].Null)
+                Assert.That(edit.Enabled, [Is].False)
+            End Using
+        Finally
+            Quit(tb)
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(viewsKey, False)
         End Try
     End Sub
 
