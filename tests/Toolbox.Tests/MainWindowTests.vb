@@ -221,11 +221,7 @@ Public Class MainWindowTests
         Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
         Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
         Dim answer As String = "Yes"
-        Using New TestBed.DialogDriver(Sub(f As Form)
-                                           For Each b As Button In f.Controls.OfType(Of Button)()
-                                               If b.Text.Replace("&", "") = answer Then b.PerformClick()
-                                           Next
-                                       End Sub)
+        Using New TestBed.DialogDriver(Sub(f As Form) TestBed.Press(f, answer))
             Quit(Start(db))
             ' What a run leaves: the results DB, copied from the template as the loader makes it, named by the simulation in both DBs.
             Dim results As String = Path.Combine(Path.GetDirectoryName(db), "Simulation Results")
@@ -258,9 +254,7 @@ Public Class MainWindowTests
                                                TestBed.Find(Of ListView)(f, "lvProjectTemplates").Items.Add(StringUtilities.GetStringResource("Universal_CBMstandardImportTool")).Selected = True
                                                f.BeginInvoke(New Action(Sub() TestBed.Find(Of Button)(f, "btnOK").PerformClick()))
                                            Else
-                                               For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = answer Then b.PerformClick()
-                                               Next
+                                               TestBed.Press(f, answer)
                                            End If
                                        End Sub)
             Dim tb As frmToolbox = Start(db)
@@ -296,11 +290,7 @@ Public Class MainWindowTests
         Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].False)
 
         Dim answer As String = "No"
-        Using New TestBed.DialogDriver(Sub(f As Form)
-                                           For Each b As Button In f.Controls.OfType(Of Button)()
-                                               If b.Text.Replace("&", "") = answer Then b.PerformClick()
-                                           Next
-                                       End Sub, tb)
+        Using New TestBed.DialogDriver(Sub(f As Form) TestBed.Press(f, answer), tb)
             TestBed.Click(tb, "mnuExit")
             Assert.That(tb.IsDisposed, [Is].False)
             answer = "Yes"
@@ -407,9 +397,7 @@ Public Class MainWindowTests
             Dim name As String = "J79"
             Using New TestBed.DialogDriver(Sub(f As Form)
                                                If TypeOf f Is PostProcessorVisualization.frmViewRenameTV Then TestBed.Find(Of TextBox)(f, "txtName").Text = name
-                                               For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = "Yes" Then b.PerformClick()
-                                               Next
+                                               TestBed.Press(f, "OK", "Yes")
                                            End Sub, tb)
                 TestBed.Click(tb, "mbtnNewFolder")
                 tree.SelectedNode = nodeAt("Views\J79")

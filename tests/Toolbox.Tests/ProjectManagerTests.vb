@@ -134,9 +134,7 @@ Public Class ProjectManagerTests
                                                TestBed.Find(Of TextBox)(f, "txtNewName").Text = "J13renamed"
                                                TestBed.Find(Of Button)(f, "btnRename").PerformClick()
                                            Else
-                                               For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = "Yes" OrElse b.Text = "OK" Then b.PerformClick()
-                                               Next
+                                               TestBed.Press(f, "Yes", "OK")
                                            End If
                                        End Sub, _tb, pm.FindForm())
             connected.SelectedItem = Listed(connected, "J13")
@@ -193,9 +191,7 @@ Public Class ProjectManagerTests
                                                shown("run") = TestBed.Find(Of TextBox)(f, "txtCBMRun").Text
                                                TestBed.Find(Of Button)(f, "btnDone").PerformClick()
                                            Else
-                                               For Each b As Button In f.Controls.OfType(Of Button)()
-                                                   If b.Text.Replace("&", "") = "Yes" OrElse b.Text = "OK" Then b.PerformClick()
-                                               Next
+                                               TestBed.Press(f, "Yes", "OK")
                                            End If
                                        End Sub)
             Dim pm As frmProjectManager = StartWith(db, True)

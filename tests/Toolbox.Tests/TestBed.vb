@@ -61,6 +61,13 @@ Public Class TestBed
         CType(Member(item, "Strip"), ToolStripItem).PerformClick()
     End Sub
 
+    ''' <summary>Clicks the dialog's buttons whose text, without its access-key ampersand, is one of the answers.</summary>
+    Public Shared Sub Press(ByVal dialog As Form, ByVal ParamArray answers() As String)
+        For Each b As Button In dialog.Controls.OfType(Of Button)()
+            If Array.IndexOf(answers, b.Text.Replace("&", "")) >= 0 Then b.PerformClick()
+        Next
+    End Sub
+
     Public Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True)(0), T)
     End Function
