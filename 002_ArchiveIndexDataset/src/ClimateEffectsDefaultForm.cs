@@ -145,6 +145,7 @@ namespace ArchiveIndexDataset
             // oleDbDataAdapter1
             // 
             this.oleDbDataAdapter1.InsertCommand = this.oleDbInsertCommand1;
+            this.SetKeylessUpdateCommands();
             this.oleDbDataAdapter1.SelectCommand = this.oleDbSelectCommand1;
             this.oleDbDataAdapter1.TableMappings.AddRange(new System.Data.Common.DataTableMapping[] {
                                                                                                         new System.Data.Common.DataTableMapping("Table", "tblClimateEffectsDefault", new System.Data.Common.DataColumnMapping[] {
@@ -451,6 +452,28 @@ namespace ArchiveIndexDataset
         }
 		#endregion
 
+		private void SetKeylessUpdateCommands()
+		{
+			// The table has no key column, so rows are matched on their original values.
+			string[] cols = { "GrowthIntercept", "GrowthSlope", "PrecipOnFireIntercept", "PrecipOnFireSlope", "PrecipOnInsectsIntercept", "PrecipOnInsectsSlope", "TempOnFireIntercept", "TempOnFireSlope", "TempOnInsectsIntercept", "TempOnInsectsSlope" };
+			string set = "", where = "";
+			foreach (string c in cols)
+			{
+				set += (set.Length == 0 ? "" : ", ") + c + " = ?";
+				where += (where.Length == 0 ? "" : " AND ") + "(" + c + " = ? OR ? IS NULL AND " + c + " IS NULL)";
+			}
+			OleDbCommand upd = new OleDbCommand("UPDATE tblClimateEffectsDefault SET " + set + " WHERE " + where, this.oleDbConnection1);
+			OleDbCommand del = new OleDbCommand("DELETE FROM tblClimateEffectsDefault WHERE " + where, this.oleDbConnection1);
+			foreach (string c in cols)
+				upd.Parameters.Add(new OleDbParameter(c, OleDbType.Double, 0, c));
+			foreach (OleDbCommand cmd in new OleDbCommand[] { upd, del })
+				foreach (string c in cols)
+					for (int i = 0; i < 2; i++)
+						cmd.Parameters.Add(new OleDbParameter("Original_" + c + i, OleDbType.Double, 0, ParameterDirection.Input, false, 0, 0, c, DataRowVersion.Original, null));
+			this.oleDbDataAdapter1.UpdateCommand = upd;
+			this.oleDbDataAdapter1.DeleteCommand = del;
+		}
+
 		public void FillDataSet(ArchiveIndexDataset.ClimateEffectsDefaultData dataSet)
 		{
 			// Constraint checks are off while rows stream in and come back on in the finally
@@ -541,8 +564,9 @@ namespace ArchiveIndexDataset
 				try
 				{
 					UpdateDataSource(objChangedData);
-					objClimateEffectsDefaultData.Merge(objChangedData);
-					// Mark the saved rows unchanged so the next update does not send them again.
+					// The table has no key, so the saved copies are not merged back (they would be
+					// added as new rows); the saved rows are marked unchanged so the next update
+					// does not send them again.
 					objClimateEffectsDefaultData.AcceptChanges();
 				}
 				catch(Exception err) 
