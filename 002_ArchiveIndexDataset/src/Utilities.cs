@@ -770,8 +770,9 @@ namespace ArchiveIndexDataset
             {
                 bool needToWaitForLockRelease = true;
                 int currentAttemptCount = 0;
-                // Stops after 10 attempts with no delay between them and no rethrow, so if every
-                // attempt fails the caller is not told.
+                Exception lastLockError = null;
+                // Stops after 10 attempts with no delay between them; if every attempt fails, the
+                // last error is rethrown to the caller.
                 while (needToWaitForLockRelease && currentAttemptCount < (int)Numeric.MaxRetryDbLockAttempts)
                 {
                     try
@@ -789,13 +790,19 @@ namespace ArchiveIndexDataset
                     catch (OleDbException oleDbExc)
                     {
                          ReportError(oleDbExc);
+                         lastLockError = oleDbExc;
                          Trace.WriteLine(oleDbExc.ToString());
                     }
                     catch (DBConcurrencyException dbConcurrencyExc)
                     {
                         ReportError(dbConcurrencyExc);
                         Trace.WriteLine(dbConcurrencyExc.ToString());
+                        lastLockError = dbConcurrencyExc;
                     }
+                }
+                if (needToWaitForLockRelease && lastLockError != null)
+                {
+                    throw lastLockError;
                 }
             }
             catch (Exception exc)
@@ -812,6 +819,7 @@ namespace ArchiveIndexDataset
             {
                 bool needToContactService = true;
                 int currentAttemptCount = 0;
+                Exception lastServiceError = null;
                 // Only InvalidOperationException is retried, up to 10 times with no delay; any
                 // other exception is rethrown after logging.
                 while(needToContactService && currentAttemptCount < (int)Numeric.MaxRetryServiceAttempts)
@@ -826,7 +834,12 @@ namespace ArchiveIndexDataset
                     {
                         ReportError(invalidOperationExc);
                         Trace.WriteLine(invalidOperationExc.ToString());
+                        lastServiceError = invalidOperationExc;
                     }
+                }
+                if (needToContactService && lastServiceError != null)
+                {
+                    throw lastServiceError;
                 }
             }
             catch (Exception exc)
