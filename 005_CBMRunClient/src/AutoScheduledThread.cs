@@ -109,6 +109,10 @@ namespace CBMRunClient
             // The scheduler decides which simulation this thread runs; one thread runs one
             // simulation.
             SimulationDescription desc = Scheduler.GetNext();
+            if (desc == null)
+            {
+                return;
+            }
             try
             {
                 // Unlike SimulationSet, this keys on the project directory, so two project files
