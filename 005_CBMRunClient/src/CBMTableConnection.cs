@@ -134,8 +134,21 @@ namespace CBMRunClient
                     // A new handler is attached on every call, so after n saves it runs n times
                     // per row.
                     accessOleAdapter.RowUpdated += new OleDbRowUpdatedEventHandler(accessOleAdapter_RowUpdated);
-                     accessOleAdapter.Update(dataChanges);
-                    pTransaction.Commit();
+                    try
+                    {
+                        accessOleAdapter.Update(dataChanges);
+                        pTransaction.Commit();
+                    }
+                    catch
+                    {
+                        pTransaction.Rollback();
+                        throw;
+                    }
+                    finally
+                    {
+                        pTransaction.Dispose();
+                    }
+                    AccessTable.AcceptChanges();
                 }
 
             }
