@@ -84,12 +84,12 @@ namespace CBMRunClient
         public void SendDirectory(string LocalDirectoryName, string RemoteDirectoryName)
         {
             if (!remoteConnection.client.DirectoryExists(RemoteDirectoryName)) remoteConnection.client.CreateDirectory(RemoteDirectoryName);
-            // Each file is sent to the same path it has locally, not under RemoteDirectoryName.
+            // Each file is sent under RemoteDirectoryName with its local file name.
             foreach (string filePath in Directory.GetFiles(LocalDirectoryName))
                 if (Path.GetFileName(filePath) != "log.txt") //Don't send this temp file
-                    SendFile(filePath, filePath);
+                    SendFile(filePath, Path.Combine(RemoteDirectoryName, Path.GetFileName(filePath)));
             foreach (string directoryPath in Directory.GetDirectories(LocalDirectoryName))
-                SendDirectory(Path.Combine(LocalDirectoryName, directoryPath), Path.Combine(RemoteDirectoryName, directoryPath));
+                SendDirectory(directoryPath, Path.Combine(RemoteDirectoryName, Path.GetFileName(directoryPath)));
         }
 
         public void Abort()
