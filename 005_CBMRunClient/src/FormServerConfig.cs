@@ -98,6 +98,8 @@ namespace CBMRunClient
         /// </summary>
         public void SearchFinished(IAsyncResult v)
         {
+            try
+            {
             this.Invoke(new MethodInvoker(delegate() { 
             listBoxHosts.DataSource = ConnectionPool.IPs;
             listBoxAutoScheduleHosts.DataSource = ConnectionPool.IPs;
@@ -106,6 +108,9 @@ namespace CBMRunClient
             // after the host lists change.
             listBoxSimulations.Invalidate();   
             }));
+            }
+            catch (ObjectDisposedException) { }
+            catch (InvalidOperationException) { }
 
         }
 
@@ -113,8 +118,15 @@ namespace CBMRunClient
         {
             // Each search starts from an empty pool, so hosts from an earlier scan are not kept.
             ConnectionPool.Clear();
-            int lower = ConvertIPStringToInt(textBoxLowerHostBound.Text);
-            int upper = ConvertIPStringToInt(textBoxUpperHostBound.Text);
+            int lower, upper;
+            try
+            {
+                lower = ConvertIPStringToInt(textBoxLowerHostBound.Text);
+                upper = ConvertIPStringToInt(textBoxUpperHostBound.Text);
+            }
+            catch (FormatException) { MessageBox.Show("Invalid IP ranges"); return; }
+            catch (OverflowException) { MessageBox.Show("Invalid IP ranges"); return; }
+            catch (ArgumentException) { MessageBox.Show("Invalid IP ranges"); return; }
             
             if (lower <= upper)
             {
@@ -153,7 +165,7 @@ namespace CBMRunClient
             else
             {
                 // Anything other than exactly four dot-separated parts is rejected here, and the
-                // exception leaves the click handler.
+                // click handler reports it.
                 throw new ArgumentException();
             }
 
