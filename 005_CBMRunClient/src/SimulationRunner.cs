@@ -213,6 +213,7 @@ namespace CBMRunClient
                         }
                         Status = this.simulationDescription.ToString() + ": moving makelist results";
                         UpdateProgress(tasknum++, TotalTasks);
+                        MoveMakelistResults(Path.Combine(MakelistRunDirectory, "output"));
                     }
                     else
                     {
@@ -227,6 +228,7 @@ namespace CBMRunClient
                         RunMakelist();
                         Status = this.simulationDescription.ToString() + ": moving makelist results";
                         UpdateProgress(tasknum++, TotalTasks);
+                        MoveMakelistResults(Path.Combine(MakelistRunDirectory, "output"));
                     }
                 }
                 else if (CheckOption(SimulationOptions.DumpMakelistSVLs))
@@ -437,11 +439,11 @@ namespace CBMRunClient
             };
             foreach (string filename in dlls)
             {
-                string path = Path.Combine(Path.Combine(CBMExecutableDirectory, "CanFireDLL"), filename);
-                // Support files that are missing are skipped. These copies do not overwrite, so an
-                // existing file in the run directory makes File.Copy throw.
+                string path = Path.Combine(Path.Combine(Path.GetDirectoryName(CBMExecutableDirectory), "CanFireDLL"), filename);
+                // Support files that are missing are skipped; a copy left by an earlier run is
+                // overwritten.
                 if (File.Exists(path))
-                    File.Copy(path, Path.Combine(CBMRunDirectory, filename));
+                    File.Copy(path, Path.Combine(CBMRunDirectory, filename), true);
             }
             File.Copy(CBMExecutableDirectory, CBMRunDirectory + "\\CBM.exe", true);
         }
