@@ -94,6 +94,7 @@ namespace DefaultParameterUpdater {
                     Changes.RowChanged += new DataRowChangeEventHandler(Changes_RowChanged);
                     task = string.Format(StringUtilities.GetStringResource("PM_UpdateMessage"), table);
                     accessOleAdapter.Update(Changes);
+                    AccessTable.AcceptChanges();
                     task = "";
                     Changes.RowChanged -= new DataRowChangeEventHandler(Changes_RowChanged);
                 }
