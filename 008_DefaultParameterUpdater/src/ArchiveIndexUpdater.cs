@@ -138,6 +138,7 @@ namespace DefaultParameterUpdater {
                                 _tblDisturbanceTypeDefault["MultiYearCount"] = 0;
 
                                 tblDisturbanceTypeDefault.Rows.Add(_tblDisturbanceTypeDefault);
+                                tblDisturbanceTypeDefaultLookup.ImportRow(_tblDisturbanceTypeDefault);
 
                                 DataTable tblUserDMAssoc = dbt.SelectQuery(MDBPath, "SELECT tblDMDefault.DistTypeID, tblDMDefault.DefaultEcoBoundaryID, tblDMDefault.DefaultDMID, 1 AS AnnualOrder, " +
                                 "tblDMDefault.Name, tblDMDefault.Description FROM tblDMDefault " +
