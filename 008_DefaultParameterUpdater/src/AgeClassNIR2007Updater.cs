@@ -13,6 +13,9 @@ namespace DefaultParameterUpdater {
             
             DBTool dbt = new DBTool();
             DataTable OldTable = dbt.GetDBData(TableName, LegacyDBPath);
+            if (OldTable == null) {
+                return;
+            }
 
             foreach(DataRow OldRow in OldTable.Rows) {
                 //we want to ignore the older -1 style record, since it's no longer needed.

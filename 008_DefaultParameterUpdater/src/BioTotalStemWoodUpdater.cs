@@ -18,6 +18,10 @@ namespace DefaultParameterUpdater
             {
                 DBTool dbt = new DBTool();
                 DataTable OldTable = dbt.GetDBData(TableName, LegacyDBPath);
+                if (OldTable == null)
+                {
+                    return;
+                }
 
                 DataTable DefaultsForestTypeTable = ArchiveIndexDataSet.Tables["tblBioTotalStemwoodForestTypeDefault"];
                 DataTable DefaultsGeneraTable = ArchiveIndexDataSet.Tables["tblBioTotalStemwoodGenusDefault"];
