@@ -75,8 +75,9 @@ namespace DefaultParameterUpdater
                         UpdateThread.SetApartmentState(ApartmentState.STA);
                         this.ThreadMoniter.Interval = 100;
                         this.ThreadMoniter.Enabled = true;
-                        // Tick is attached on every run, so repeated runs on the same instance add
-                        // handlers again.
+                        // Tick is detached before it is attached, so repeated runs on the same
+                        // instance keep a single handler.
+                        this.ThreadMoniter.Tick -= new EventHandler(ThreadMoniter_Tick);
                         this.ThreadMoniter.Tick += new EventHandler(ThreadMoniter_Tick);
                         this.ThreadMoniter.Start();
                         UpdateThread.Start();
@@ -102,6 +103,7 @@ namespace DefaultParameterUpdater
                         UpdateThread.SetApartmentState(ApartmentState.STA);
                         this.ThreadMoniter.Interval = 100;
                         this.ThreadMoniter.Enabled = true;
+                        this.ThreadMoniter.Tick -= new EventHandler(ThreadMoniter_Tick);
                         this.ThreadMoniter.Tick += new EventHandler(ThreadMoniter_Tick);
                         this.ThreadMoniter.Start();
                         UpdateThread.Start();
