@@ -52,7 +52,7 @@ namespace DefaultParameterUpdater
 			foreach(string s in ManyValues)
 				this.comboBox1.Items.Add(s);
 
-			this.comboBox1.SelectedText = SelectedValue;
+			this.comboBox1.SelectedItem = SelectedValue;
 			this.txtOne.Text = OneValue;
 
 		}
