@@ -994,6 +994,7 @@ namespace DefaultParameterUpdater
             AllUpdates.Add("tblAfforestationPreType", AfforestationPreType);
 
             Exemption[] AgeClassExemptions = new Exemption[1];
+            AgeClassExemptions[0] = new Exemption("AgeClassID", "-1");
             TableUpdate AgeClass = new TableUpdate("tblAgeClass", this, null, AgeClassExemptions, UpdateType.tblAgeClassNoEndAges);
             AllUpdates.Add("tblAgeClass", AgeClass);
 
