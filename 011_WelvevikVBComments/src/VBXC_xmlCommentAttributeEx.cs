@@ -235,7 +235,7 @@ namespace Welvevik.VB.Comments
 		}
 
 		[VBXC_Summary("Create a new 'exception' attribute.")]
-		[AttributeUsage(AttributeTargets.Class, Inherited = false, AllowMultiple = false)]
+		[AttributeUsage(AttributeTargets.Class | AttributeTargets.Constructor | AttributeTargets.Method | AttributeTargets.Property | AttributeTargets.Event | AttributeTargets.Delegate, Inherited = false, AllowMultiple = true)]
 		public class VBXC_ExceptionAttribute : Attribute
 		{
 			private string m_member;
