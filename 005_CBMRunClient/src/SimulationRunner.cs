@@ -469,7 +469,8 @@ namespace CBMRunClient
 
         private void RunLoader(int SimulationID)
         {
-            LoaderCL.Loader.Main(new string[] { SimulationID.ToString() });
+            if (LoaderCL.Loader.Main(new string[] { SimulationID.ToString() }) != 0)
+                throw new ApplicationException("CBM results loading failed");
         }
 
         /// <summary>

@@ -57,10 +57,16 @@ namespace LoaderCL
             {
                 //tell the user they need to provide at least one argument
                 Console.WriteLine("Argument 0: Archive index simulation id for the simulation to load. Optional Argument 1: the path into which the results will be loaded. If this is ommited the path will be projectpath\\#\\#.mdb where # is the project simulation id associated with the given archive index id.");
+                return 1;
             }
-            // With no arguments the usage text is printed but execution still continues here with
-            // ai_SimulationID left at 0.
+            // With no arguments the usage text is printed and the program exits before reaching
+            // this point.
             SimulationData.tblSimulationRow sim = ArchiveIndexDataset.SimulationController.Table.FindBySimulationID(ai_SimulationID);
+            if (sim == null)
+            {
+                Console.WriteLine(string.Format("No simulation found with archive index simulation id {0}.", ai_SimulationID));
+                return 1;
+            }
             CBMRunData.tblCBMRunRow cbmrun = ArchiveIndexDataset.CbmRunController.Table.FindByCBMRunID(sim.CBMRunID);
 
             InputDBData.tblInputDBRow input_db = ArchiveIndexDataset.InputDbController.Table.FindByInputDBID(cbmrun.InputDBID);
@@ -117,7 +123,8 @@ namespace LoaderCL
             // SimulationID.
             fl.Initialize(RRDBNameAndPath, RRDBTemplateNameAndPath, inputDBNameAndPath, AiDBPathandName, conversionRulesDBNameAndPath, OutPutFilesPath, sim.InputSimulationID, ai_SimulationID);
             fl.doLoad();
-            // Exit code 0 is returned whenever doLoad returns; only a bad output path returns 1.
+            // Exit code 0 is returned whenever doLoad returns; missing arguments, an unknown
+            // simulation id or a bad output path return 1.
             return 0;
         }
 
