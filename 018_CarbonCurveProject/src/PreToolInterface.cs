@@ -59,9 +59,8 @@ namespace CarbonCurveProject
 
 
             // Single quotes are doubled so that a path or name containing an apostrophe stays a
-            // valid DataTable.Select literal. The name is built from the project name, not from
-            // the input database name, so it only matches when the two agree.
-            string condition = "Path = '" + projFolderAsCC.Replace("'", "''") + "' AND name = '" + projOnlyName.Replace("'", "''") + "_cc.mdb'";
+            // valid DataTable.Select literal.
+            string condition = "Path = '" + projFolderAsCC.Replace("'", "''") + "' AND name = '" + inputDBFileName.Replace("'", "''") + "'";
             DataRow[] rows = ((DataTable)ArchiveIndexDataset.InputDBForm.Table).Select(condition);
             // An archive index entry for the copy already exists. If the copy's folder and file
             // are still on disk, the user chooses between deleting that project and aborting.
@@ -123,8 +122,8 @@ namespace CarbonCurveProject
             else
             {
                 // If the project's input database is missing, the user picks one. If the dialog is
-                // cancelled, nothing is copied and the run continues against whatever database is,
-                // or is not, at the "_cc" path.
+                // cancelled, nothing is copied; the run continues against a database already at the
+                // "_cc" path, and stops if there is none.
                 OpenFileDialog ofd = new OpenFileDialog();
 
                 ofd.Filter = "Microsoft Access Database (*.mdb)|*.mdb";
@@ -136,6 +135,11 @@ namespace CarbonCurveProject
                     if (!File.Exists(inputDBasCCPath))
                         File.Copy(currentInputDBProjPath, inputDBasCCPath);
                 }
+                else if (!File.Exists(inputDBasCCPath))
+                {
+                    MessageBox.Show(StringUtilities.GetStringResource("CC_ExitingTool"));
+                    return null;
+                }
             }
 
             // From here on the "_cc" project is the active options instance. Later calls to
@@ -144,7 +148,7 @@ namespace CarbonCurveProject
             op2.InputDbPath = newPath + Path.DirectorySeparatorChar;
             // The trailing separator on InputDbPath is needed. updateDatabase concatenates the
             // path and file name with no separator.
-            op2.InputDbFileName = newName + ".mdb";
+            op2.InputDbFileName = inputDBFileName;
             string aip = Path.Combine(op2.AiDbPath, op2.AiDbFileName);
             op2.save();
 
