@@ -26,9 +26,8 @@ namespace GeneratedDataSetWrapper
 		  switch(Action.Actiontype)
 		  {
 			case ActionType.AddRow:
-			  // The value is converted with ToInt16 and then widened to int, so IDs above 32767
-			  // throw OverflowException here even though the column type is int.
-			  GeneratedDataset.ClimateEffectsForm.DeleteRow((int)Convert.ToInt16(Action.Parameters[0]));
+			  // The value is converted with ToInt32 to match the int column type.
+			  GeneratedDataset.ClimateEffectsForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]));
 			  break;
 
 			case ActionType.DeleteRow:
