@@ -124,7 +124,7 @@ namespace GeneratedDataSetWrapper {
             // The base call runs first so that SimulationID holds the assigned ID before it is
             // recorded for undo.
             bool returnVal = GeneratedDataset.SimulationAssumptionForm.AddRow(ref SimulationID, Name, Description, StandInitID, RunID, ResultsDBName, ResultsDBPath, RulesVersionID, NumberOfYearsInTimestep, doUpdate, doCommit);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSimulation, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSimulation, ActionType.AddRow,
                 new object[]{ SimulationID, Name, Description, StandInitID, RunID, ResultsDBName, ResultsDBPath, RulesVersionID, NumberOfYearsInTimestep, doUpdate, doCommit }));
             return returnVal;
         }
@@ -149,7 +149,7 @@ namespace GeneratedDataSetWrapper {
             // This table is keyed by scenario ID and soil pool ID, which sit in slots 0 and 1
             // where the undo deletion reads them.
             bool returnVal = GeneratedDataset.DOMParametersForm.AddRow(RunDOMTurnoverScenarioID, SoilPoolID, MaxDecayRate_hard, MaxDecayRate_soft, OrganicMatterDecayRate, PropToAtmosphere, Q10, ReferenceTemp, doUpdate);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDOMParameters, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDOMParameters, ActionType.AddRow,
                 new object[]{ RunDOMTurnoverScenarioID, SoilPoolID, MaxDecayRate_hard, MaxDecayRate_soft, OrganicMatterDecayRate, PropToAtmosphere, Q10, ReferenceTemp, doUpdate }));
             return returnVal;
         }
@@ -206,7 +206,7 @@ namespace GeneratedDataSetWrapper {
             bool returnVal = GeneratedDataset.DisturbanceTypeForm.AddRow(ref DistTypeID, DistTypeName, OnOffSwitch, Description, DefaultDistTypeID, IsStandReplacing, IsMultiYear, MultiYearCount, IsMonteCarlo, doUpdate, doCommit);
             // DistTypeID is recorded after the base call, so it holds the ID assigned by AddRow;
             // the undo deletion reads it from slot 0.
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDisturbanceType, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDisturbanceType, ActionType.AddRow,
                 new object[]{ DistTypeID, DistTypeName, OnOffSwitch, Description, DefaultDistTypeID, IsStandReplacing, IsMultiYear, MultiYearCount, IsMonteCarlo, doUpdate, doCommit }));
             return returnVal;
         }
@@ -227,12 +227,9 @@ namespace GeneratedDataSetWrapper {
     public class RunTableDetailsForm : GeneratedDataset.RunTableDetailsForm {
         public static new bool AddRow(int RunID, int RunLength, bool SVOMerging, bool BiasedSVOMerging, bool PreDistInsertion, bool NegativeDiffMerging, int MaxNumMergeCandidates, bool DeleteZeroAreaSVOs, int ZeroAreaSVOOption, int SmallAreaSVOCriteria, int SVOMergingAttributeAssumptionID, int SVOMergingToleranceAssumptionID) {
             bool returnVal = false;
-            // Unlike the other AddRow wrappers, the entry is pushed before the base call. RunID is
-            // passed by value, so the recorded key is the same either way, and an entry is added
-            // even if the base add returns false.
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunTableDetails, ActionType.AddRow,
-                    new object[]{ RunID, RunLength, SVOMerging, BiasedSVOMerging, PreDistInsertion, NegativeDiffMerging, MaxNumMergeCandidates, DeleteZeroAreaSVOs, ZeroAreaSVOOption, SmallAreaSVOCriteria, SVOMergingAttributeAssumptionID, SVOMergingToleranceAssumptionID }));
             returnVal = GeneratedDataset.RunTableDetailsForm.AddRow(RunID, RunLength, SVOMerging, BiasedSVOMerging, PreDistInsertion, NegativeDiffMerging, MaxNumMergeCandidates, DeleteZeroAreaSVOs, ZeroAreaSVOOption, SmallAreaSVOCriteria, SVOMergingAttributeAssumptionID, SVOMergingToleranceAssumptionID);
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunTableDetails, ActionType.AddRow,
+                    new object[]{ RunID, RunLength, SVOMerging, BiasedSVOMerging, PreDistInsertion, NegativeDiffMerging, MaxNumMergeCandidates, DeleteZeroAreaSVOs, ZeroAreaSVOOption, SmallAreaSVOCriteria, SVOMergingAttributeAssumptionID, SVOMergingToleranceAssumptionID }));
             RunTableDetailsForm.GetInstance.UpdateDataSet();
             return returnVal;
         }
@@ -242,7 +239,7 @@ namespace GeneratedDataSetWrapper {
             RunTableDetailsData.tblRunTableDetailsRow editRow = RunTableDetailsForm.Table.FindByRunID(RunID);
             if (editRow != null) {
                 UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunTableDetails, ActionType.UpdateRow,
-                   new object[]{ RunID, RunLength, SVOMerging, BiasedSVOMerging, PreDistInsertion, NegativeDiffMerging, MaxNumMergeCandidates, DeleteZeroAreaSVOs, ZeroAreaSVOOption, SmallAreaSVOCriteria, SVOMergingAttributeAssumptionID, SVOMergingToleranceAssumptionID}));
+                   new object[]{ RunID, editRow.ItemArray }));
                 editRow.BiasedSVOMerging = BiasedSVOMerging;
                 editRow.DeleteZeroAreaSVOs = DeleteZeroAreaSVOs;
                 editRow.MaxNumMergeCandidates = MaxNumMergeCandidates;
@@ -266,9 +263,9 @@ namespace GeneratedDataSetWrapper {
                     RunTableDetailsForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]), true, true);
                     break;
                 case ActionType.UpdateRow:
-                    // The base UpdateRow is used so this undo leaves no new entry. UpdateDataSet
-                    // is called afterwards to push the restored row to the data set.
-                    GeneratedDataset.RunTableDetailsForm.UpdateRow(Convert.ToInt32(Action.Parameters[0]), Convert.ToInt32(Action.Parameters[1]), Convert.ToBoolean(Action.Parameters[2]), Convert.ToBoolean(Action.Parameters[3]), Convert.ToBoolean(Action.Parameters[4]), Convert.ToBoolean(Action.Parameters[5]), Convert.ToInt32(Action.Parameters[6]), Convert.ToBoolean(Action.Parameters[7]), Convert.ToInt32(Action.Parameters[8]), Convert.ToInt32(Action.Parameters[9]), Convert.ToInt32(Action.Parameters[10]), Convert.ToInt32(Action.Parameters[11]));
+                    // The saved values, empty ones included, are written straight back to the row,
+                    // so this undo leaves no new entry; UpdateDataSet then saves the row.
+                    RunTableDetailsForm.Table.FindByRunID(Convert.ToInt32(Action.Parameters[0])).ItemArray = (object[])Action.Parameters[1];
                     RunTableDetailsForm.GetInstance.UpdateDataSet();
                     break;
             }
@@ -280,7 +277,7 @@ namespace GeneratedDataSetWrapper {
             // The ref ID is read after the base call, so the undo entry carries the assigned
             // scenario ID.
             bool returnVal = GeneratedDataset.RunDOMTurnoverScenarioForm.AddRow(ref RunDOMTurnoverScenarioID, name, description);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDOMTurnoverScenario, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDOMTurnoverScenario, ActionType.AddRow,
                 new object[]{ RunDOMTurnoverScenarioID, name, description }));
 
             return returnVal;
@@ -303,7 +300,7 @@ namespace GeneratedDataSetWrapper {
         public static new bool AddRow(ref short RunDisturbanceScenarioID, string Name, string Description, bool doUpdate, bool doCommit) {
             // Recorded after the base call so RunDisturbanceScenarioID holds the assigned ID.
             bool returnVal = GeneratedDataset.RunDisturbanceScenarioForm.AddRow(ref RunDisturbanceScenarioID, Name, Description, doUpdate, doCommit);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDisturbanceScenario, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDisturbanceScenario, ActionType.AddRow,
                 new object[]{ RunDisturbanceScenarioID, Name, Description, doUpdate, doCommit }));
 
             return returnVal;
@@ -327,7 +324,7 @@ namespace GeneratedDataSetWrapper {
             bool returnVal = GeneratedDataset.RunBiomassTurnoverScenarioLookupForm.AddRow(RunBiomassTurnoverScenarioID, SpeciesID, BranchesToBranchSnag, CoarseRootTurnProp, FineRootTurnPropIntercept, FineRootTurnPropSlope, HwoodDecayMultiplier, InterceptRootToTotal, SlopeRootToTotal, doUpdate);
             // Undo deletes by the scenario ID and species ID pair in slots 0 and 1, so those two
             // must keep their positions.
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunBiomassTurnoverScenarioLookup, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunBiomassTurnoverScenarioLookup, ActionType.AddRow,
                 new object[]{ RunBiomassTurnoverScenarioID, SpeciesID, BranchesToBranchSnag, CoarseRootTurnProp, FineRootTurnPropIntercept, FineRootTurnPropSlope, HwoodDecayMultiplier, InterceptRootToTotal, SlopeRootToTotal, doUpdate }));
 
             return returnVal;
@@ -349,7 +346,7 @@ namespace GeneratedDataSetWrapper {
     public class BiomassToCarbonForm : GeneratedDataset.BiomassToCarbonForm {
         public static new bool AddRow(short BiomassID, Single Multiplier, short RunBiomassConversionScenarioID, bool Softwood, bool doUpdate) {
             bool returnVal = GeneratedDataset.BiomassToCarbonForm.AddRow(BiomassID, Multiplier, RunBiomassConversionScenarioID, Softwood, doUpdate);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblBiomassToCarbon, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblBiomassToCarbon, ActionType.AddRow,
                 new object[]{ BiomassID, Multiplier, RunBiomassConversionScenarioID, Softwood, doUpdate }));
 
             return returnVal;
@@ -391,7 +388,7 @@ namespace GeneratedDataSetWrapper {
         public static new bool AddRow(ref short StandInitGCAssumptionID, string Name, string Description, bool doUpdate, bool doCommit) {
             // Recorded after the base call so the ref ID holds the assigned value.
             bool returnVal = GeneratedDataset.StandInitHistoricGCScenarioForm.AddRow(ref StandInitGCAssumptionID, Name, Description, doUpdate, doCommit);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitHistoricGCScenario, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitHistoricGCScenario, ActionType.AddRow,
                 new object[]{ StandInitGCAssumptionID, Name, Description, doUpdate, doCommit }));
 
             return returnVal;
@@ -414,7 +411,7 @@ namespace GeneratedDataSetWrapper {
         public static new bool AddRow(ref int SPUID, short AdminBoundaryID, int DefaultSPUID, short EcoBoundaryID, int MapsheetID, bool SPUOnOffSwitch, bool doUpdate, bool doCommit) {
             // SPUID is an int here, not a short, so undo converts slot 0 with ToInt32.
             bool returnVal = GeneratedDataset.SPUForm.AddRow(ref SPUID, AdminBoundaryID, DefaultSPUID, EcoBoundaryID, MapsheetID, SPUOnOffSwitch, doUpdate, doCommit);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSPU, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSPU, ActionType.AddRow,
                 new object[]{ SPUID, AdminBoundaryID, DefaultSPUID, EcoBoundaryID, MapsheetID, SPUOnOffSwitch, doUpdate, doCommit }));
 
             return returnVal;
@@ -441,7 +438,7 @@ namespace GeneratedDataSetWrapper {
         public static new bool AddRow(ref short RunGrowthScenarioID, string Name, string Description) {
             // The ref ID is read after the base call, and undo deletes by slot 0 alone.
             bool returnVal = GeneratedDataset.RunGrowthScenarioForm.AddRow(ref RunGrowthScenarioID, Name, Description);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunGrowthScenario, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunGrowthScenario, ActionType.AddRow,
                 new object[]{ RunGrowthScenarioID, Name, Description }));
 
             return returnVal;
@@ -465,7 +462,7 @@ namespace GeneratedDataSetWrapper {
             // Recorded after the base call so the assigned conversion scenario ID is the one undo
             // deletes.
             bool returnVal = GeneratedDataset.RunBiomassConversionScenarioForm.AddRow(ref RunBiomassConversionScenarioId, name, description);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunBiomassConversionScenario, ActionType.AddRow,
+            if (returnVal) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunBiomassConversionScenario, ActionType.AddRow,
                new object[]{ RunBiomassConversionScenarioId, name, description }));
 
             return returnVal;
