@@ -19,7 +19,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.AgeClassForm.AddRowWithoutUpdate(AgeClassID, AgeClassNo, AgeClassSize, Description, StartingAge, EndingAge);
 
       UndoBuffer undoBuf = UndoBufferStack.Stack.CurrentBuffer;
-			undoBuf.AddItem(new UndoAction(AffectedTable.AgeClassTemp, ActionType.AddRow, new object[]{AgeClassID, AgeClassNo, AgeClassSize, Description, StartingAge, EndingAge}));
+			if (retVal) undoBuf.AddItem(new UndoAction(AffectedTable.AgeClassTemp, ActionType.AddRow, new object[]{AgeClassID, AgeClassNo, AgeClassSize, Description, StartingAge, EndingAge}));
 
 			return retVal;
 		}

@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // Age is stored before AgeClassID; undo reads them back in that order as the delete
             // key.
-            buf.AddItem(new UndoAction(AffectedTable.AgeClassLookup, ActionType.AddRow, Age, AgeClassID));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.AgeClassLookup, ActionType.AddRow, Age, AgeClassID));
 
             return retVal;
         }

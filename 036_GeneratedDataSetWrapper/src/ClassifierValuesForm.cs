@@ -88,7 +88,7 @@ namespace GeneratedDataSetWrapper
             // buffer entries.
             bool retVal = GeneratedDataset.ClassifierValuesForm.AddRow(ClassifierID, ClassifierValueID, Name, Description);
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
-            buf.AddItem(new UndoAction(AffectedTable.ClassifierValues, ActionType.AddRow, ClassifierID, ClassifierValueID, Name, Description));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.ClassifierValues, ActionType.AddRow, ClassifierID, ClassifierValueID, Name, Description));
 
             return retVal;
         }

@@ -23,7 +23,7 @@ namespace GeneratedDataSetWrapper
 			Int16 Classifier = new Int16();
 			bool Result = GeneratedDataset.ClassifiersForm.AddRow(ref Classifier, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs);
 			ClassifierID = Classifier;
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblClassifiers, ActionType.AddRow, new object[] {Classifier, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblClassifiers, ActionType.AddRow, new object[] {Classifier, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs}));
 
 			return Result;
 		}

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.ClimateEffectsForm.AddRow(SPUGroupClimateScenarioID, GrowthIntercept, GrowthSlope, PrecipOnFireIntercept, PrecipOnFireSlope, PrecipOnInsectsIntercept, PrecipOnInsectsSlope, TempOnFireIntercept, TempOnFireSlope, TempOnInsectsIntercept, TempOnInsectsSlope);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.ClimateEffects, ActionType.AddRow, new object[]{SPUGroupClimateScenarioID, GrowthIntercept, GrowthSlope, PrecipOnFireIntercept, PrecipOnFireSlope, PrecipOnInsectsIntercept, PrecipOnInsectsSlope, TempOnFireIntercept, TempOnFireSlope, TempOnInsectsIntercept, TempOnInsectsSlope}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.ClimateEffects, ActionType.AddRow, new object[]{SPUGroupClimateScenarioID, GrowthIntercept, GrowthSlope, PrecipOnFireIntercept, PrecipOnFireSlope, PrecipOnInsectsIntercept, PrecipOnInsectsSlope, TempOnFireIntercept, TempOnFireSlope, TempOnInsectsIntercept, TempOnInsectsSlope}));
 
 			return retVal;
 		}

@@ -19,7 +19,7 @@ namespace GeneratedDataSetWrapper
 			// The row is keyed by scenario ID and time step, which are parameters 0 and 1 of the
 			// record.
 			bool Result = GeneratedDataset.ClimateForm.AddRow(SPUGroupClimateScenarioID, TimeStep, MeanAnnualPrecip, MeanAnnualTemp);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblClimate, ActionType.AddRow, new object[] {SPUGroupClimateScenarioID, TimeStep, MeanAnnualPrecip, MeanAnnualTemp}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblClimate, ActionType.AddRow, new object[] {SPUGroupClimateScenarioID, TimeStep, MeanAnnualPrecip, MeanAnnualTemp}));
 
 			return Result;
 		}

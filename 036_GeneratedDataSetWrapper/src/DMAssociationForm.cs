@@ -18,7 +18,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.DMAssociationForm.AddRow(DMID, DistTypeID, SPUGroupDMScenarioID, AnnualOrder, Name, Description, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.DMAssociationForm, ActionType.AddRow, new object[]{DMID, DistTypeID, SPUGroupDMScenarioID, AnnualOrder, Name, Description, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.DMAssociationForm, ActionType.AddRow, new object[]{DMID, DistTypeID, SPUGroupDMScenarioID, AnnualOrder, Name, Description, doUpdate, doCommit}));
 
       return retVal;
     }

@@ -22,7 +22,7 @@ namespace GeneratedDataSetWrapper
 			// The add runs before the record is made. The undo path uses only the DMID in
 			// parameter 0.
 			bool Result = GeneratedDataset.DMForm.AddRowWithExistingDMID(DMID, Name, Description, DMStructureID, doUpdate, doCommit);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDM, ActionType.AddRow, new object[] {DMID, Name, Description, DMStructureID, doUpdate, doCommit}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDM, ActionType.AddRow, new object[] {DMID, Name, Description, DMStructureID, doUpdate, doCommit}));
 
 			return Result;
 		}

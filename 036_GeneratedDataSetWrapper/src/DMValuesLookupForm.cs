@@ -18,7 +18,7 @@ namespace GeneratedDataSetWrapper
 			// The row is written through the base AddRow and recorded as an add, so undo removes
 			// it by the key (DMID, row, column).
 			bool Result = GeneratedDataset.DMValuesLookupForm.AddRow(DMID, DMRow, DMColumn, Proportion, doUpdate, doCommit);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDMValuesLookup, ActionType.AddRow, new object[] {DMID, DMRow, DMColumn, Proportion, doUpdate, doCommit}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblDMValuesLookup, ActionType.AddRow, new object[] {DMID, DMRow, DMColumn, Proportion, doUpdate, doCommit}));
 
 			return Result;
 		}

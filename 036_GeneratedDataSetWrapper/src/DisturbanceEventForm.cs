@@ -38,7 +38,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.DisturbanceEventForm.AddRow(ref DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepSize, NumberOfSteps, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR);
 
 			UndoBuffer undoBuf = UndoBufferStack.Stack.CurrentBuffer;
-			undoBuf.AddItem(new UndoAction(AffectedTable.DisturbanceEvent, ActionType.AddRow, new object[]{DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepSize, NumberOfSteps, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR}));
+			if (retVal) undoBuf.AddItem(new UndoAction(AffectedTable.DisturbanceEvent, ActionType.AddRow, new object[]{DisturbanceEventID, DisturbanceGroupScenarioID, DistArea, TimeStepStart, TimeStepSize, NumberOfSteps, SVOID, Efficiency, SortingCondition, DistFormat, MerchCarbonToDisturb, PropOfRecordToDisturb, ClassifierSetID, CriteriaID, OptionID, OverrideStaticTR}));
 
             return retVal;
 		}

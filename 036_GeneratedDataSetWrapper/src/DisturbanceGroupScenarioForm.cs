@@ -14,9 +14,8 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.DisturbanceGroupScenarioForm.AddRow(ref DisturbanceGroupScenarioID, Name, Description, SimulationStartYear, SPUGroupID, SPUGroupTRScenarioID, DistTypeID, TimeStepSize, DisturbanceGenerationStartYear, IsMonteCarlo, ClassifierSetID, CriteriaID, doUpdate, doCommit);
 
 			UndoBuffer undoBuf = UndoBufferStack.Stack.CurrentBuffer;
-			// Parameters[0] must stay the row ID, because undo deletes by that index. The entry is
-			// recorded whatever the base call returned.
-			undoBuf.AddItem(new UndoAction(AffectedTable.DisturbanceGroupScenarios, ActionType.AddRow, new object[]{DisturbanceGroupScenarioID, Name, Description, SimulationStartYear, SPUGroupID, SPUGroupTRScenarioID, DistTypeID, TimeStepSize, DisturbanceGenerationStartYear, IsMonteCarlo, ClassifierSetID, CriteriaID, doUpdate, doCommit}));
+			// Parameters[0] must stay the row ID, because undo deletes by that index.
+			if (retVal) undoBuf.AddItem(new UndoAction(AffectedTable.DisturbanceGroupScenarios, ActionType.AddRow, new object[]{DisturbanceGroupScenarioID, Name, Description, SimulationStartYear, SPUGroupID, SPUGroupTRScenarioID, DistTypeID, TimeStepSize, DisturbanceGenerationStartYear, IsMonteCarlo, ClassifierSetID, CriteriaID, doUpdate, doCommit}));
 
 			return retVal;
 		}

@@ -21,7 +21,7 @@ namespace GeneratedDataSetWrapper
 			// The base call fills EcoBoundaryID through ref before the undo record is built, so
 			// the record holds the assigned ID.
 			bool Result = GeneratedDataset.EcoBoundaryForm.AddRow(ref EcoBoundaryID, EcoBoundaryName, DefaultEcoBoundaryID);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblEcoBoundary, ActionType.AddRow, new object[] {EcoBoundaryID, EcoBoundaryName, DefaultEcoBoundaryID}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblEcoBoundary, ActionType.AddRow, new object[] {EcoBoundaryID, EcoBoundaryName, DefaultEcoBoundaryID}));
 
 			return Result;
 		}

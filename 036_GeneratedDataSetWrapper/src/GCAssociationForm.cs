@@ -28,7 +28,7 @@ namespace GeneratedDataSetWrapper
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // All three recorded values form the key that undo passes back to DeleteRow, in this
             // order.
-            buf.AddItem(new UndoAction(AffectedTable.GCAssociation, ActionType.AddRow, ClassifierSetID, GCID, SPUGroupGrowthScenarioID));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.GCAssociation, ActionType.AddRow, ClassifierSetID, GCID, SPUGroupGrowthScenarioID));
 
             return retVal;
         }

@@ -23,7 +23,7 @@ namespace GeneratedDataSetWrapper
 			// one stored in the undo record.
 			bool Result = GeneratedDataset.GCForm.AddRow(ref GCID, Name, ClassifierSetID, DefaultSPUGroup, Managed, MaxAge);
 			// Parameter 0 holds the GCID, which is all UndoAction needs to delete the row again.
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblGC, ActionType.AddRow, new object[] {GCID, Name, ClassifierSetID, DefaultSPUGroup, Managed, MaxAge}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblGC, ActionType.AddRow, new object[] {GCID, Name, ClassifierSetID, DefaultSPUGroup, Managed, MaxAge}));
 
 			return Result;
 		}

@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.GCGroupForm.AddRow(ref GCGroupID, GCGroupName);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.GCGroup, ActionType.AddRow, new object[]{GCGroupID, GCGroupName}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.GCGroup, ActionType.AddRow, new object[]{GCGroupID, GCGroupName}));
 
       return retVal;
     }

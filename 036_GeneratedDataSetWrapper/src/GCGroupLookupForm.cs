@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.GCGroupLookupForm.AddRow(GCGroupID, GCID);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.GCGroupLookup, ActionType.AddRow, new object[]{GCGroupID, GCID}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.GCGroupLookup, ActionType.AddRow, new object[]{GCGroupID, GCID}));
 
       return retVal;
     }

@@ -66,7 +66,7 @@ namespace GeneratedDataSetWrapper
             // the undo key.
             bool retVal = GeneratedDataset.GCSpeciesForm.AddRow(ref GCSpeciesID, GCID, SpeciesTypeID, GCType, MerchantabilityID, SpeciesComposition);
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
-            buf.AddItem(new UndoAction(AffectedTable.GCSpecies, ActionType.AddRow, GCSpeciesID, GCID, SpeciesTypeID, GCType, MerchantabilityID, SpeciesComposition));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.GCSpecies, ActionType.AddRow, GCSpeciesID, GCID, SpeciesTypeID, GCType, MerchantabilityID, SpeciesComposition));
 
             return retVal;
         }

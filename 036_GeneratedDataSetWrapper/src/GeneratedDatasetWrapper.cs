@@ -12,14 +12,15 @@ namespace GeneratedDataSetWrapper
         /// current undo buffer, which UndoAction below can reverse.
         /// </summary>
         new public static bool AddRow(short StandInitNonForestAssumptionID, short InventoryGroupID, bool IsMappedPreType, int YearsNonForest, int HistoricalForestClassifierSetID, float VFSoilPoolC_AG, float VFSoilPoolC_BG, float FSoilPoolC_AG, float FSoilPoolC_BG, float MSoilPoolC, float SSoilPoolC_AG, float SSoilPoolC_BG, float StemSnagPoolC_SW, float BranchSnagPoolC_SW, float StemSnagPoolC_HW, float BranchSnagPoolC_HW, float BlackCPool, float PSoilPoolC, Int16 UNFCCForestType, bool isKF33, Int32 UNFCCCYear, bool isKF34, Int32 UNFCCProjectType, Int32 projectID, Int16 CreationDisturbance, Int32 YearsSinceLastDist, Int32 YearsSinceLUC, float HW_CoarseRootBiomassCarbon, float HW_FineRootBiomassCarbon, float HW_FoliageBiomassCarbon, float HW_MerchantableBiomassCarbon, float HW_OtherBiomassCarbon, float HW_SubMerchantableBiomassCarbon, float SW_CoarseRootBiomassCarbon, float SW_FineRootBiomassCarbon, float SW_FoliageBiomassCarbon, float SW_MerchantableBiomassCarbon, float SW_OtherBiomassCarbon, float SW_SubMerchantableBiomassCarbon) {
-            // The base call runs first. The undo entry is recorded whatever it returns, so a
-            // failed add still leaves an AddRow entry.
+            // The base call runs first. The undo entry is recorded only when it succeeds, so a
+            // failed add leaves no AddRow entry.
             bool retval = GeneratedDataset.StandInitNonForestLookupForm.AddRow(StandInitNonForestAssumptionID, InventoryGroupID, IsMappedPreType, YearsNonForest, HistoricalForestClassifierSetID, VFSoilPoolC_AG, VFSoilPoolC_BG, FSoilPoolC_AG, FSoilPoolC_BG, MSoilPoolC, SSoilPoolC_AG, SSoilPoolC_BG, StemSnagPoolC_SW, BranchSnagPoolC_SW, StemSnagPoolC_HW, BranchSnagPoolC_HW, BlackCPool, PSoilPoolC, UNFCCForestType, isKF33, UNFCCCYear, isKF34, UNFCCProjectType, projectID, CreationDisturbance, YearsSinceLastDist, YearsSinceLUC, HW_CoarseRootBiomassCarbon, HW_FineRootBiomassCarbon, HW_FoliageBiomassCarbon, HW_MerchantableBiomassCarbon, HW_OtherBiomassCarbon, HW_SubMerchantableBiomassCarbon, SW_CoarseRootBiomassCarbon, SW_FineRootBiomassCarbon, SW_FoliageBiomassCarbon, SW_MerchantableBiomassCarbon, SW_OtherBiomassCarbon, SW_SubMerchantableBiomassCarbon);
             // The arguments are stored in signature order, so the assumption ID goes to
             // Parameters[0] and the inventory group ID to Parameters[1]. UndoAction reads them
             // back by those positions. Both are boxed as short, which the direct (Int16) unboxing
             // casts in UndoAction depend on.
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.StandInitNonForestLookup, ActionType.AddRow, StandInitNonForestAssumptionID, InventoryGroupID, IsMappedPreType, YearsNonForest, HistoricalForestClassifierSetID, VFSoilPoolC_AG, VFSoilPoolC_BG, FSoilPoolC_AG, FSoilPoolC_BG, MSoilPoolC, SSoilPoolC_AG, SSoilPoolC_BG, StemSnagPoolC_SW, BranchSnagPoolC_SW, StemSnagPoolC_HW, BranchSnagPoolC_HW, BlackCPool, PSoilPoolC, UNFCCForestType, isKF33, UNFCCCYear, isKF34, UNFCCProjectType, projectID, CreationDisturbance, YearsSinceLastDist, YearsSinceLUC, HW_CoarseRootBiomassCarbon, HW_FineRootBiomassCarbon, HW_FoliageBiomassCarbon, HW_MerchantableBiomassCarbon, HW_OtherBiomassCarbon, HW_SubMerchantableBiomassCarbon, SW_CoarseRootBiomassCarbon, SW_FineRootBiomassCarbon, SW_FoliageBiomassCarbon, SW_MerchantableBiomassCarbon, SW_OtherBiomassCarbon, SW_SubMerchantableBiomassCarbon));
+            if (retval)
+                UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.StandInitNonForestLookup, ActionType.AddRow, StandInitNonForestAssumptionID, InventoryGroupID, IsMappedPreType, YearsNonForest, HistoricalForestClassifierSetID, VFSoilPoolC_AG, VFSoilPoolC_BG, FSoilPoolC_AG, FSoilPoolC_BG, MSoilPoolC, SSoilPoolC_AG, SSoilPoolC_BG, StemSnagPoolC_SW, BranchSnagPoolC_SW, StemSnagPoolC_HW, BranchSnagPoolC_HW, BlackCPool, PSoilPoolC, UNFCCForestType, isKF33, UNFCCCYear, isKF34, UNFCCProjectType, projectID, CreationDisturbance, YearsSinceLastDist, YearsSinceLUC, HW_CoarseRootBiomassCarbon, HW_FineRootBiomassCarbon, HW_FoliageBiomassCarbon, HW_MerchantableBiomassCarbon, HW_OtherBiomassCarbon, HW_SubMerchantableBiomassCarbon, SW_CoarseRootBiomassCarbon, SW_FineRootBiomassCarbon, SW_FoliageBiomassCarbon, SW_MerchantableBiomassCarbon, SW_OtherBiomassCarbon, SW_SubMerchantableBiomassCarbon));
             return retval;
         }
         new public static bool UpdateRow(short StandInitNonForestAssumptionID, short InventoryGroupID, bool IsMappedPreType, int YearsNonForest, int HistoricalForestClassifierSetID, float VFSoilPoolC_AG, float VFSoilPoolC_BG, float FSoilPoolC_AG, float FSoilPoolC_BG, float MSoilPoolC, float SSoilPoolC_AG, float SSoilPoolC_BG, float StemSnagPoolC_SW, float BranchSnagPoolC_SW, float StemSnagPoolC_HW, float BranchSnagPoolC_HW, float BlackCPool, float PSoilPoolC, Int16 UNFCCForestType, bool isKF33, Int32 UNFCCCYear, bool isKF34, Int32 UNFCCProjectType, Int32 projectID, Int16 CreationDisturbance, Int32 YearsSinceLastDist, Int32 YearsSinceLUC, float HW_CoarseRootBiomassCarbon, float HW_FineRootBiomassCarbon, float HW_FoliageBiomassCarbon, float HW_MerchantableBiomassCarbon, float HW_OtherBiomassCarbon, float HW_SubMerchantableBiomassCarbon, float SW_CoarseRootBiomassCarbon, float SW_FineRootBiomassCarbon, float SW_FoliageBiomassCarbon, float SW_MerchantableBiomassCarbon, float SW_OtherBiomassCarbon, float SW_SubMerchantableBiomassCarbon)
@@ -129,7 +130,7 @@ namespace GeneratedDataSetWrapper
         new public static bool AddRow(ref Int16 SPUGroupGrowthScenarioID, string Name, string Description, Int16 SPUGroupID)
         {
             bool retval = GeneratedDataset.SPUGroupGrowthScenarioForm.AddRow(ref SPUGroupGrowthScenarioID, Name, Description, SPUGroupID);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.SPUGroupGrowthScenario, ActionType.AddRow, SPUGroupGrowthScenarioID, Name, Description, SPUGroupID));
+            if (retval) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.SPUGroupGrowthScenario, ActionType.AddRow, SPUGroupGrowthScenarioID, Name, Description, SPUGroupID));
             return retval;
         }
         new public static void UndoAction(UndoAction Action)
@@ -513,7 +514,7 @@ namespace GeneratedDataSetWrapper
         new public static bool AddRow(ref Int16 InventoryGroupID, string InventoryGroupName)
         {
             bool retval = GeneratedDataset.InventoryGroupForm.AddRow(ref InventoryGroupID, InventoryGroupName);
-            UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.InventoryGroup, ActionType.AddRow, InventoryGroupID, InventoryGroupName));
+            if (retval) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.InventoryGroup, ActionType.AddRow, InventoryGroupID, InventoryGroupName));
             return retval;
         }
         new public static void UndoAction(UndoAction Action)

@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.InventoryForm.AddRow(ref InventoryID, SPUID, ClassifierSetID, Age, Area, PolygonID, Delay, LandClass);
 			
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.Inventory, ActionType.AddRow, new object[]{InventoryID, SPUID, ClassifierSetID, Age, Area, PolygonID, Delay, LandClass}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.Inventory, ActionType.AddRow, new object[]{InventoryID, SPUID, ClassifierSetID, Age, Area, PolygonID, Delay, LandClass}));
 
 			return retVal;
 		}

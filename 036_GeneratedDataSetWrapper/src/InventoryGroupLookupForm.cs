@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.InventoryGroupLookupForm.AddRow(InventoryGroupID, InventoryID);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.InventoryGroupLookup, ActionType.AddRow, new object[]{InventoryGroupID, InventoryID}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.InventoryGroupLookup, ActionType.AddRow, new object[]{InventoryGroupID, InventoryID}));
 
       return retVal;
     }

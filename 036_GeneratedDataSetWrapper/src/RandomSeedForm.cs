@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RandomSeedForm.AddRow(RunId, randSeed, beingUsed);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RandomSeedForm, ActionType.AddRow, new object[]{RunId, randSeed, beingUsed}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RandomSeedForm, ActionType.AddRow, new object[]{RunId, randSeed, beingUsed}));
 
 			return retVal;
 		}

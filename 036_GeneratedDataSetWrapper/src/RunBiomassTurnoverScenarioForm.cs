@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunBiomassTurnoverScenarioForm.AddRow(ref RunBiomassTurnoverScenarioId, name, description);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunBiomassTurnoverScenario, ActionType.AddRow, new object[]{RunBiomassTurnoverScenarioId, name, description}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunBiomassTurnoverScenario, ActionType.AddRow, new object[]{RunBiomassTurnoverScenarioId, name, description}));
 
       return retVal;
     }

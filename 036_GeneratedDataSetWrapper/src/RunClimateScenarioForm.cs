@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunClimateScenarioForm.AddRow(ref RunClimateScenarioID, Name, Description);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunClimateScenario, ActionType.AddRow, new object[]{RunClimateScenarioID, Name, Description}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunClimateScenario, ActionType.AddRow, new object[]{RunClimateScenarioID, Name, Description}));
 
       return retVal;
 		}

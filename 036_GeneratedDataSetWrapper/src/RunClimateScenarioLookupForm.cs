@@ -19,7 +19,7 @@ namespace GeneratedDataSetWrapper
 			// After the base add, parameters 0 and 1 of the record hold the key that the undo path
 			// deletes by.
 			bool Result = GeneratedDataset.RunClimateScenarioLookupForm.AddRow(RunClimateScenarioID, SPUGroupClimateScenarioID, SPUID);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunClimateScenarioLookup, ActionType.AddRow, new object[] {RunClimateScenarioID, SPUGroupClimateScenarioID, SPUID}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunClimateScenarioLookup, ActionType.AddRow, new object[] {RunClimateScenarioID, SPUGroupClimateScenarioID, SPUID}));
 
 			return Result;
 		}

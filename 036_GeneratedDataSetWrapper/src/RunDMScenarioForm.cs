@@ -30,7 +30,7 @@ namespace GeneratedDataSetWrapper
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // The doUpdate and doCommit flags are stored, yet undo always deletes with both set to
             // true.
-            buf.AddItem(new UndoAction(AffectedTable.RunDMScenario, ActionType.AddRow, RunDMScenarioID, Name, Description, doUpdate, doCommit));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.RunDMScenario, ActionType.AddRow, RunDMScenarioID, Name, Description, doUpdate, doCommit));
 
             return retVal;
         }

@@ -31,7 +31,7 @@ namespace GeneratedDataSetWrapper
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // Parameter order matters: undo reads the first two entries as the key of the row to
             // delete.
-            buf.AddItem(new UndoAction(AffectedTable.RunDMScenarioLookup, ActionType.AddRow, RunDMScenarioID, SPUGroupDMScenarioID, SPUID, DistTypeID, doUpdate, doCommit));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.RunDMScenarioLookup, ActionType.AddRow, RunDMScenarioID, SPUGroupDMScenarioID, SPUID, DistTypeID, doUpdate, doCommit));
 
             return retVal;
         }

@@ -19,7 +19,7 @@ namespace GeneratedDataSetWrapper
 			// The record keeps every argument in parameter order. The key fields are EcoBoundaryID
 			// at index 3 and RunDOMTurnoverScenarioID at index 8.
 			bool Result = GeneratedDataset.RunDOMTurnoverScenarioLookupForm.AddRow(AverageAge, AverageDOM, DecayMult, EcoBoundaryID, HardwoodBranchSnagToDOM, HardwoodBranchTurnOverRate, HardwoodFoliageFallRate, HardwoodStemSnagToDOM, RunDOMTurnoverScenarioID, SoftwoodBranchSnagToDOM, SoftwoodBranchTurnOverRate, SoftwoodFoliageFallRate, SoftwoodStemSnagToDOM, StemAnnualTurnOverRate, doUpdate);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDOMTurnoverScenarioLookup, ActionType.AddRow, new object[] {AverageAge, AverageDOM, DecayMult, EcoBoundaryID, HardwoodBranchSnagToDOM, HardwoodBranchTurnOverRate, HardwoodFoliageFallRate, HardwoodStemSnagToDOM, RunDOMTurnoverScenarioID, SoftwoodBranchSnagToDOM, SoftwoodBranchTurnOverRate, SoftwoodFoliageFallRate, SoftwoodStemSnagToDOM, StemAnnualTurnOverRate, doUpdate}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDOMTurnoverScenarioLookup, ActionType.AddRow, new object[] {AverageAge, AverageDOM, DecayMult, EcoBoundaryID, HardwoodBranchSnagToDOM, HardwoodBranchTurnOverRate, HardwoodFoliageFallRate, HardwoodStemSnagToDOM, RunDOMTurnoverScenarioID, SoftwoodBranchSnagToDOM, SoftwoodBranchTurnOverRate, SoftwoodFoliageFallRate, SoftwoodStemSnagToDOM, StemAnnualTurnOverRate, doUpdate}));
 
 			return Result;
 		}

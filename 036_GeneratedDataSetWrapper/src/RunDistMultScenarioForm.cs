@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			// RunDistMultScenarioID is assigned through ref before the record is built. Undo uses
 			// only parameter 0.
 			bool Result = GeneratedDataset.RunDistMultScenarioForm.AddRow(ref RunDistMultScenarioID, Name, Description, doUpdate, doCommit);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDistMultScenario, ActionType.AddRow, new object[] {RunDistMultScenarioID, Name, Description, doUpdate, doCommit}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblRunDistMultScenario, ActionType.AddRow, new object[] {RunDistMultScenarioID, Name, Description, doUpdate, doCommit}));
 
 			return Result;
 		}

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunDistMultScenarioLookupForm.AddRow(RunDistMultScenarioID, DisturbanceGroupScenarioID, Multiplier, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunDistMultLookup, ActionType.AddRow, new object[]{RunDistMultScenarioID, DisturbanceGroupScenarioID, Multiplier, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunDistMultLookup, ActionType.AddRow, new object[]{RunDistMultScenarioID, DisturbanceGroupScenarioID, Multiplier, doUpdate, doCommit}));
 
       return retVal;
     }

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunGrowthMultScenarioForm.AddRow(ref RunGrowthMultScenarioID, Name, Description, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthMultScenarios, ActionType.AddRow, new object[]{RunGrowthMultScenarioID, Name, Description, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthMultScenarios, ActionType.AddRow, new object[]{RunGrowthMultScenarioID, Name, Description, doUpdate, doCommit}));
 
       return retVal;
     }

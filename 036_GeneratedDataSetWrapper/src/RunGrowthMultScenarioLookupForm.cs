@@ -15,7 +15,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunGrowthMultScenarioLookupForm.AddRow(RunGrowthMultiplierScenarioID,GCGroupID,biomaxMult, growthMult, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthMultLookup, ActionType.AddRow, new object[]{RunGrowthMultiplierScenarioID, GCGroupID, biomaxMult, growthMult, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthMultLookup, ActionType.AddRow, new object[]{RunGrowthMultiplierScenarioID, GCGroupID, biomaxMult, growthMult, doUpdate, doCommit}));
 
       return retVal;
     }

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunGrowthScenarioLookupForm.AddRow(RunGrowthScenarioID, SPUGroupGrowthScenarioID, SPUID);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthScenarioLookup, ActionType.AddRow, new object[]{RunGrowthScenarioID, SPUGroupGrowthScenarioID, SPUID}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.RunGrowthScenarioLookup, ActionType.AddRow, new object[]{RunGrowthScenarioID, SPUGroupGrowthScenarioID, SPUID}));
 
       return retVal;
     }

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.RunTableForm.AddRow(ref RunID, runLength, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDisturbanceScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, RunGrowthMultiplierScenarioID, RunDisturbanceMultiplierScenarioID, randSeedValue, isRandSeedOn, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.runTable, ActionType.AddRow, new object[]{RunID, runLength, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDisturbanceScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, RunGrowthMultiplierScenarioID, RunDisturbanceMultiplierScenarioID, randSeedValue, isRandSeedOn, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.runTable, ActionType.AddRow, new object[]{RunID, runLength, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDisturbanceScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, RunGrowthMultiplierScenarioID, RunDisturbanceMultiplierScenarioID, randSeedValue, isRandSeedOn, doUpdate, doCommit}));
 
 			return retVal;
 		}

@@ -18,7 +18,7 @@ namespace GeneratedDataSetWrapper
 		{
 			// SPUGroupID is assigned through ref before the undo record captures it.
 			bool Result = GeneratedDataset.SPUGroupForm.AddRow(ref SPUGroupID, Description, doUpdate, doCommit);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSPUGroup, ActionType.AddRow, new object[] {SPUGroupID, Description, doUpdate, doCommit}));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblSPUGroup, ActionType.AddRow, new object[] {SPUGroupID, Description, doUpdate, doCommit}));
 
 			return Result;
 		}

@@ -16,7 +16,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.SPUGroupLookupForm.AddRow(SPUGroupID, SPUID, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.SPUGroupLookup, ActionType.AddRow, new object[]{SPUGroupID, SPUID, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.SPUGroupLookup, ActionType.AddRow, new object[]{SPUGroupID, SPUID, doUpdate, doCommit}));
 
       return retVal;
 		}

@@ -30,9 +30,7 @@ namespace GeneratedDataSetWrapper
             // before it is stored for undo.
             bool retVal = GeneratedDataset.SPUGroupTRScenarioForm.AddRow(ref SPUGroupTRScenarioID, Name, Description, DistTypeID, SPUGroupID, doUpdate, doCommit);
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
-            // The action is recorded even when the base call returns false, so undo may try to
-            // delete a row that was never added.
-            buf.AddItem(new UndoAction(AffectedTable.SPUGroupTRScenario, ActionType.AddRow, SPUGroupTRScenarioID, Name, Description, DistTypeID, SPUGroupID, doUpdate, doCommit));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.SPUGroupTRScenario, ActionType.AddRow, SPUGroupTRScenarioID, Name, Description, DistTypeID, SPUGroupID, doUpdate, doCommit));
 
             return retVal;
         }

@@ -31,7 +31,7 @@ namespace GeneratedDataSetWrapper
             bool retVal = GeneratedDataset.SPUGroupTRScenarioLookupForm.AddRow(SPUGroupTRScenarioID, ClassifierSetID, OptionID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge);
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // The order of this list fixes the indexes undo reads later.
-            buf.AddItem(new UndoAction(AffectedTable.SPUGroupTRScenarioLookup, ActionType.AddRow, SPUGroupTRScenarioID, ClassifierSetID, OptionID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.SPUGroupTRScenarioLookup, ActionType.AddRow, SPUGroupTRScenarioID, ClassifierSetID, OptionID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge));
 
             return retVal;
         }

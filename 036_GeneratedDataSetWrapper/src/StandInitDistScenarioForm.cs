@@ -14,7 +14,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.StandInitDistScenarioForm.AddRow(ref StandInitDistScenarioID, Name, Description, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.StandInitDistScenarios, ActionType.AddRow, new object[]{StandInitDistScenarioID, Name, Description, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.StandInitDistScenarios, ActionType.AddRow, new object[]{StandInitDistScenarioID, Name, Description, doUpdate, doCommit}));
 
       return retVal;
 		}

@@ -14,7 +14,7 @@ namespace GeneratedDataSetWrapper
 			bool retVal = GeneratedDataset.StandInitNonForestScenarioForm.AddRow(ref StandInitNonForestAssumptionID, Name, Description, doUpdate, doCommit);
 
 			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.StandInitNonForestAssumptions, ActionType.AddRow, new object[]{StandInitNonForestAssumptionID, Name, Description, doUpdate, doCommit}));
+			if (retVal) undobuf.AddItem(new UndoAction(AffectedTable.StandInitNonForestAssumptions, ActionType.AddRow, new object[]{StandInitNonForestAssumptionID, Name, Description, doUpdate, doCommit}));
 
 			return retVal;
 		}

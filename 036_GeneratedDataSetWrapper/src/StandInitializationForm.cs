@@ -17,7 +17,7 @@ namespace GeneratedDataSetWrapper
 			bool Result = GeneratedDataset.StandInitializationForm.AddRow(ref StandInitID, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, StabilizeMaxPasses, RunGrowthMultiplierScenarioID, StandInitDistAssumptionID, StandInitGCAssumptionID, StandInitNonForestAssumptionID, doUpdate, doCommit);
 			// The undo path reads only parameter 0, so the remaining recorded fields are not used
 			// to reverse the add.
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitialization, ActionType.AddRow, new object[] {StandInitID, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, StabilizeMaxPasses, doUpdate, doCommit       }));
+			if (Result) UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitialization, ActionType.AddRow, new object[] {StandInitID, Name, Description, RunBiomassConversionScenarioID, RunBiomassTurnoverScenarioID, RunClimateScenarioID, RunDMScenarioID, RunDOMTurnoverScenarioID, RunGrowthScenarioID, StabilizeMaxPasses, doUpdate, doCommit       }));
 
 			return Result;
 		}

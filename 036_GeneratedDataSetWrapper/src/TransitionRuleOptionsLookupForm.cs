@@ -26,13 +26,12 @@ namespace GeneratedDataSetWrapper
         /// <returns></returns>
         new public static bool AddRow(int OptionID, int OptionNumber, int ClassifierSetID, Int16 ManagementTypeID, double Proportion, int RegenDelay, Int16 ResetAgeClassNo)
         {
-            // The base add runs first; its result is returned unchanged even when the undo entry
-            // is recorded for a failed add.
+            // The base add runs first; a failed add records no undo entry.
             bool retVal = GeneratedDataset.TransitionRuleOptionsLookupForm.AddRow(OptionID, OptionNumber, ClassifierSetID, ManagementTypeID, Proportion, RegenDelay, ResetAgeClassNo);
             UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
             // Every argument is recorded, but undo needs only OptionID and OptionNumber to find
             // the row.
-            buf.AddItem(new UndoAction(AffectedTable.TransitionRuleOptionsLookup, ActionType.AddRow, OptionID, OptionNumber, ClassifierSetID, ManagementTypeID, Proportion, RegenDelay, ResetAgeClassNo));
+            if (retVal) buf.AddItem(new UndoAction(AffectedTable.TransitionRuleOptionsLookup, ActionType.AddRow, OptionID, OptionNumber, ClassifierSetID, ManagementTypeID, Proportion, RegenDelay, ResetAgeClassNo));
 
             return retVal;
         }
