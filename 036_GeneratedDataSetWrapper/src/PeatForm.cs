@@ -21,7 +21,8 @@ namespace GeneratedDataSetWrapper
 			// The undo record stores the composite key (scenario ID, soil pool ID) in parameters 0
 			// and 1, and the undo path deletes the row by that key.
 			bool Result = GeneratedDataset.PeatForm.AddRow(RunDOMTurnoverScenarioID, SoilPoolID, AnnualCarbonAddition, AnnualCarbonLossRate, doUpdate);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblPeat, ActionType.AddRow, new object[] {RunDOMTurnoverScenarioID, SoilPoolID, AnnualCarbonAddition, AnnualCarbonLossRate, doUpdate }));
+			if (Result)
+				UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblPeat, ActionType.AddRow, new object[] {RunDOMTurnoverScenarioID, SoilPoolID, AnnualCarbonAddition, AnnualCarbonLossRate, doUpdate }));
 
 			return Result;
 		}
