@@ -18,7 +18,8 @@ namespace GeneratedDataSetWrapper
 		{
 			// The key is the assumption ID and the inventory group ID, stored at indices 0 and 1.
 			bool Result = GeneratedDataset.StandInitDistScenarioLookupForm.AddRow(StandInitDistAssumptionID, InventoryGroupID, HistoricDistTypeID, LastPassDistTypeID);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitDistScenarioLookup, ActionType.AddRow, new object[] {StandInitDistAssumptionID, InventoryGroupID, HistoricDistTypeID, LastPassDistTypeID}));
+			if (Result)
+				UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitDistScenarioLookup, ActionType.AddRow, new object[] {StandInitDistAssumptionID, InventoryGroupID, HistoricDistTypeID, LastPassDistTypeID}));
 
 			return Result;
 		}
