@@ -20,7 +20,8 @@ namespace GeneratedDataSetWrapper
 		{
 			// The first two arguments form the key that the undo path deletes by.
 			bool Result = GeneratedDataset.StandInitHistoricGCLookupForm.AddRow(StandInitGCAssumptionID, InventoryGroupID, HistoricGCID, LastPassGCID);
-			UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitHistoricGCLookup, ActionType.AddRow, new object[] {StandInitGCAssumptionID,InventoryGroupID,HistoricGCID,LastPassGCID}));
+			if (Result)
+				UndoBufferStack.Stack.CurrentBuffer.AddItem(new UndoAction(AffectedTable.tblStandInitHistoricGCLookup, ActionType.AddRow, new object[] {StandInitGCAssumptionID,InventoryGroupID,HistoricGCID,LastPassGCID}));
 
 			return Result;
 		}
