@@ -15,8 +15,11 @@ namespace GeneratedDataSetWrapper
 		{
 			bool retVal = GeneratedDataset.TransitionRuleOptionsForm.AddRow(ref OptionID, Description, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge);
 
-			UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
-			undobuf.AddItem(new UndoAction(AffectedTable.TransitionRuleOptions, ActionType.AddRow, new object[]{OptionID, Description, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge}));
+			if (retVal)
+			{
+				UndoBuffer undobuf = UndoBufferStack.Stack.CurrentBuffer;
+				undobuf.AddItem(new UndoAction(AffectedTable.TransitionRuleOptions, ActionType.AddRow, new object[]{OptionID, Description, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge}));
+			}
 
       return retVal;
     }
