@@ -304,11 +304,13 @@ namespace InventoryGroupTools
             if (ValidateExpression(inputBox.Text, out NewExpression))
             {
                 // Expression must be set before BuildRanges, which reads it rather than the text
-                // box. Unhooking KeyUp and the panel Click lets the next Operand_Click add them
+                // box. Unhooking the editor handlers lets the next Operand_Click add them
                 // again without doubling.
                 Expression = NewExpression;
                 inputBox.KeyUp -= inputBox_KeyUp;
                 panelRanges.Click -= panelRanges_Click;
+                inputBox.LostFocus -= inputBox_LostFocus;
+                inputBox.TextChanged -= inputBox_TextChanged;
                 // RenderExpression clears the panel, which removes the text box and error label
                 // and ends editing.
                 RenderExpression();
@@ -448,6 +450,10 @@ namespace InventoryGroupTools
             else if (e.KeyData == Keys.Escape)
             {
                 // Escape redraws from the last accepted Expression, dropping the typed text.
+                inputBox.KeyUp -= inputBox_KeyUp;
+                panelRanges.Click -= panelRanges_Click;
+                inputBox.LostFocus -= inputBox_LostFocus;
+                inputBox.TextChanged -= inputBox_TextChanged;
                 RenderExpression();
             }
         }
