@@ -248,7 +248,7 @@ namespace MergeComposer.ObjectModel
             foreach (MergingAttribute ma in Suitcase.AttributeAssumption.Attributes)
             {
                 // A criterion with a row already in the dataset is either marked deleted or
-                // updated in place; one with no row is added as a new row.
+                // updated in place; one with no row is added as a new row unless it is marked deleted.
                 if (ma.RowOrigin != null)
                 {
                     if (ma.IsDeleted)
@@ -262,7 +262,7 @@ namespace MergeComposer.ObjectModel
                         ma.RowOrigin["FieldID"] = ma.Field.FieldID;
                     }
                 }
-                else
+                else if (!ma.IsDeleted)
                 {
                     // The assumption and lookup IDs come from the object unchanged; this method
                     // does not check them for uniqueness.
@@ -293,7 +293,7 @@ namespace MergeComposer.ObjectModel
                         mat.RowOrigin["MaximumTolerance"] = Convert.ToSingle(mat.UpperBound);                        
                     }
                 }
-                else
+                else if (!mat.IsDeleted)
                 {
                     newRow = SVOMergingToleranceLookup.NewRow();
                     newRow["MergingToleranceAssumptionID"] = mat.MergingToleranceAssumptionID;
@@ -516,10 +516,14 @@ namespace MergeComposer.ObjectModel
             returnString.AppendLine(suitcase.SmallSVOCriteria.ToString());
             returnString.AppendLine("# How many SVO attributes must match to be considered for merging?");
             // The count line must equal the number of lines written by the loop that follows.
-            returnString.AppendLine(suitcase.AttributeAssumption.Attributes.Count.ToString());
+            returnString.AppendLine(CountActiveAttributes(suitcase.AttributeAssumption.Attributes).ToString());
             returnString.AppendLine("# What are the SVO attributes that must match to be considered for merging? ");
             foreach (MergingAttribute ma in suitcase.AttributeAssumption.Attributes)
             {
+                if (ma.IsDeleted)
+                {
+                    continue;
+                }
 
                 // Classifier attributes write the classifier ID, not the field name, by taking
                 // away the +100 offset; for example field 105 writes 5.
@@ -535,10 +539,14 @@ namespace MergeComposer.ObjectModel
                 }
             }
             returnString.AppendLine("# How many tolerance checks must candidate SVO's pass before being considered for merging? ");
-            returnString.AppendLine(suitcase.ToleranceAssumption.Tolerances.Count.ToString());
+            returnString.AppendLine(suitcase.ToleranceAssumption.Tolerances.FindAll(delegate(MergingTolerance t) { return !t.IsDeleted; }).Count.ToString());
             returnString.AppendLine("# The list of tolerences:");
             foreach (MergingTolerance mt in suitcase.ToleranceAssumption.Tolerances)
             {
+                if (mt.IsDeleted)
+                {
+                    continue;
+                }
                 returnString.AppendLine(mt.Category.Name + "     " +
                         mt.SubCategory.Name + " " + mt.Field.Name + " " + mt.LowerBound + " " + mt.UpperBound);
             }
@@ -547,13 +555,26 @@ namespace MergeComposer.ObjectModel
                 returnString.AppendLine("# How many levels (n) in the merge parameter hierarchy? ");
                 // The level count is capped at 3; for example 5 attributes give 3 and 2 attributes
                 // give 2.
-                returnString.AppendLine(Math.Min(hierarchyLevels, suitcase.AttributeAssumption.Attributes.Count).ToString());
+                returnString.AppendLine(Math.Min(hierarchyLevels, CountActiveAttributes(suitcase.AttributeAssumption.Attributes)).ToString());
                 returnString.AppendLine("# What criteria should be used to judge tolerance in the binary tree? ");
                 // This tolerance line is always written the same way, whatever the suitcase holds.
                 returnString.AppendLine("species     softwood growthCurve             0.0    0.0");
             }
 
             return returnString.ToString();
+        }
+
+        private static int CountActiveAttributes(IEnumerable<MergingAttribute> attributes)
+        {
+            int count = 0;
+            foreach (MergingAttribute ma in attributes)
+            {
+                if (!ma.IsDeleted)
+                {
+                    count++;
+                }
+            }
+            return count;
         }
     }
 }

@@ -19,8 +19,8 @@ namespace MergeComposer.ObjectModel
         public DataRow RowOrigin;
 
         /// <summary>
-        /// Only used for rows that already exist; a new tolerance marked deleted is still inserted
-        /// by SaveSuitCase.
+        /// SaveSuitCase deletes the row of a tolerance marked deleted, and does not insert a new
+        /// one.
         /// </summary>
         public Boolean IsDeleted;
         public override string ToString()
