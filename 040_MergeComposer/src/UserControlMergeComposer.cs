@@ -89,7 +89,11 @@ namespace MergeComposer
                     this.comboBoxSmallSVOOption.Items.Add(e);
                 }
 
-                comboBoxSmallSVOOption.SelectedIndex = 0;
+                // Show the selected run's stored option; the first option only when no run exists.
+                if (suitcase != null)
+                    comboBoxSmallSVOOption.SelectedItem = suitcase.SmallSVOOption;
+                else
+                    comboBoxSmallSVOOption.SelectedIndex = 0;
 
                 SetToleranceEnabled(false);
                 SetAttributesEnabled(false);
@@ -234,20 +238,26 @@ namespace MergeComposer
 
             if (comboBoxCBMRunAssumption.SelectedItem == null) return;
 
+            MergeSuitcase previousSuitcase = suitcase;
+
             suitcase = (MergeSuitcase)comboBoxCBMRunAssumption.SelectedItem;
 
             Int32 RunID = suitcase.RunID;
 
-            //Populate all the little checkboxes and text fields.
-            checkBoxMergingOn.Checked = suitcase.MergingOn;
-            checkBoxDeleteZeroAreaSVOs.Checked = suitcase.DeleteZeroAreas;
-            checkBoxBiasedMerging.Checked = suitcase.BiasedMerging;
-            checkBoxNegativeDiffMerging.Checked = suitcase.NegativeDiffMerging;
-            checkBoxPreInsertion.Checked = suitcase.PreInsertion;
-            comboBoxSmallSVOOption.SelectedItem = suitcase.SmallSVOOption;
+            //Populate all the little checkboxes and text fields when a different run is shown,
+            //so unsaved edits stay while the same run is refreshed.
+            if (!object.ReferenceEquals(previousSuitcase, suitcase))
+            {
+                checkBoxMergingOn.Checked = suitcase.MergingOn;
+                checkBoxDeleteZeroAreaSVOs.Checked = suitcase.DeleteZeroAreas;
+                checkBoxBiasedMerging.Checked = suitcase.BiasedMerging;
+                checkBoxNegativeDiffMerging.Checked = suitcase.NegativeDiffMerging;
+                checkBoxPreInsertion.Checked = suitcase.PreInsertion;
+                comboBoxSmallSVOOption.SelectedItem = suitcase.SmallSVOOption;
 
-            textBoxMaxMergeCandidates.Text = suitcase.MaxNumberOfMergeCandidates.ToString();
-            textBoxSmallAreaCriteria.Text = suitcase.SmallSVOCriteria.ToString();
+                textBoxMaxMergeCandidates.Text = suitcase.MaxNumberOfMergeCandidates.ToString();
+                textBoxSmallAreaCriteria.Text = suitcase.SmallSVOCriteria.ToString();
+            }
 
             listBoxAttributeAssumptions.Items.Clear();
 
@@ -385,6 +395,14 @@ namespace MergeComposer
             }
 
             MergingTolerance mergingTolerance = (MergingTolerance)listBoxToleranceAssumptions.SelectedItem;
+
+            // The bound handlers are detached so showing the stored bounds does not write them back.
+            textBoxToleranceUpper.TextChanged -= new EventHandler(textBoxToleranceUpper_TextChanged);
+            textBoxToleranceLower.TextChanged -= new EventHandler(textBoxToleranceLower_TextChanged);
+            textBoxToleranceUpper.Text = mergingTolerance.UpperBound.ToString();
+            textBoxToleranceLower.Text = mergingTolerance.LowerBound.ToString();
+            textBoxToleranceUpper.TextChanged += new EventHandler(textBoxToleranceUpper_TextChanged);
+            textBoxToleranceLower.TextChanged += new EventHandler(textBoxToleranceLower_TextChanged);
 
             // The category combo handler stays attached. If the value differs, this write can
             // refresh the form and reselect the tolerance before the lists below are rebuilt.
@@ -562,9 +580,14 @@ namespace MergeComposer
                 mergingTolerance.UpperBound = Double.NaN;
             }
 
+            // The list handler is detached so the box keeps its text, stays enabled and keeps focus.
+            listBoxToleranceAssumptions.SelectedIndexChanged -= new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
+
             RefreshForm();
 
             listBoxToleranceAssumptions.SelectedItem = mergingTolerance;
+
+            listBoxToleranceAssumptions.SelectedIndexChanged += new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
         }
 
         private void textBoxToleranceLower_TextChanged(object sender, EventArgs e)
@@ -584,9 +607,13 @@ namespace MergeComposer
                 mergingTolerance.LowerBound = Double.NaN;
             }
 
+            listBoxToleranceAssumptions.SelectedIndexChanged -= new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
+
             RefreshForm();
 
             listBoxToleranceAssumptions.SelectedItem = mergingTolerance;
+
+            listBoxToleranceAssumptions.SelectedIndexChanged += new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
         }
 
         private void SetAttributesEnabled(Boolean Enabled)
