@@ -207,6 +207,8 @@ namespace Scheduler
             // InputDbPath is switched to the working directory so that option-based database paths
             // point at the copy while results are loaded.
             Global.Options.getInstance().InputDbPath = WorkingDirectory;
+            try
+            {
 
             //remove any SVLs currently stored for these standIDs
             SVLDumper dumper = new SVLDumper("", "", inputSimulationId,"");
@@ -227,10 +229,12 @@ namespace Scheduler
             
             // The loaded copy replaces the original input database.
             MoveFile(tempDBPath, pathToInputMDB);
-
-            // Restores InputDbPath to the original folder; if an earlier step throws, the option
-            // keeps pointing at the working directory.
+            }
+            finally
+            {
+            // Restores InputDbPath to the original folder, also when an earlier step throws.
             Global.Options.getInstance().InputDbPath = System.IO.Path.GetDirectoryName(pathToInputMDB);
+            }
 
             if (Global.Options.getInstance().PreserveTempFiles)
             {
