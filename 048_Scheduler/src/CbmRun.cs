@@ -28,6 +28,7 @@ namespace Scheduler
 		protected override void RejectChanges()
 		{
 			DataSet.RejectChanges();
+			EditableDataSet.RejectChanges();
 		}
 		public override void SetupProcessToExecute()
 		{
