@@ -83,6 +83,7 @@ namespace Scheduler
 		protected override void RejectChanges()
 		{
 			DataSet.RejectChanges();
+			EditableDataSet.RejectChanges();
 		}
 
 		#endregion
@@ -368,10 +369,10 @@ namespace Scheduler
                 } else { 
                     Log.WriteLine(string.Format(StringUtilities.GetStringResource("SimulationNotFound"), string.Format("{0} (Input Db: {1})", InputSimulationId, CurrentRow.InputDB)), EnumModule.LogIcons.Error);
                 }
-                ArchiveIndexDataset.Utilities.CommitTransaction();
+                GeneratedDataset.Utilities.CommitTransaction();
             } catch (Exception e) { 
                 Trace.WriteLine(e.ToString()); 
-                ArchiveIndexDataset.Utilities.RollbackTransaction(); 
+                GeneratedDataset.Utilities.RollbackTransaction(); 
             } 
 
         }
