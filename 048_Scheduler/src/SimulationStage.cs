@@ -664,7 +664,7 @@ namespace Scheduler
 				}
 				// Responding needs a process with a graphical interface and may throw once the
 				// process has exited.
-				if ( ( ProcessThread.ThreadState == System.Threading.ThreadState.Running )  && ( ProcessToExecute.Responding ) )
+				if ( ( ( ProcessThread.ThreadState & ~System.Threading.ThreadState.Background ) == System.Threading.ThreadState.Running )  && ( ProcessToExecute.Responding ) )
 				{
 					return true;
 				}
@@ -676,7 +676,7 @@ namespace Scheduler
 		{
 			get
 			{
-				return (ProcessThread.ThreadState == System.Threading.ThreadState.Suspended);
+				return ((ProcessThread.ThreadState & ~System.Threading.ThreadState.Background) == System.Threading.ThreadState.Suspended);
 			}
 		}
 
@@ -819,10 +819,9 @@ namespace Scheduler
 				{
 					toFilePath = GetUniqueFileName(Path.Combine(targetDirectory, Path.GetFileName(filePath)));
 				}
-				// The source path is rebuilt from the target's file name. When a numbered name
-				// such as "1_a.txt" was chosen, the copy looks for "1_a.txt" in the source, not
-				// the original file.
-				CopyFile(Path.Combine(sourceDirectory, Path.GetFileName(toFilePath)), toFilePath);
+				// The source path is rebuilt from the original file name. When a numbered name
+				// such as "1_a.txt" was chosen, only the target uses it.
+				CopyFile(Path.Combine(sourceDirectory, Path.GetFileName(filePath)), toFilePath);
 			}
 		}
 
