@@ -224,6 +224,7 @@ namespace Scheduler
         protected override void RejectChanges()
         {
             DataSet.RejectChanges();
+            EditableDataSet.RejectChanges();
         }
 
         /// <summary>
@@ -315,6 +316,8 @@ namespace Scheduler
             //Here we use the directory ./Output to contain the MLMForm.txt input.
             String pathToOutput = Path.Combine(WorkingDirectory, CommonInputFiles.OutputSubDirectory);
             Global.Options.getInstance().InputDbPath = WorkingDirectory;
+            try
+            {
 
             //remove any SVLs currently stored for these standIDs
             SVLDumper dumper = new SVLDumper("", "", inputSimulationId, "");
@@ -329,15 +332,18 @@ namespace Scheduler
             GC.WaitForPendingFinalizers();
 
             MoveFile(tempDBPath, InputDbNameWithPath);
+            }
+            finally
+            {
             // TrimEnd removes characters, not a suffix, so any trailing path characters that also
             // occur in the file name are removed as well.
             Global.Options.getInstance().InputDbPath = InputDbNameWithPath.TrimEnd(Path.GetFileName(InputDbNameWithPath).ToCharArray());
+            }
 
             if (IsMonteCarlo == true)
             {
-                // Checked relative to the current directory, while deletion uses the folder of the
-                // input database.
-                if (Directory.Exists(CommonInputFiles.ProjectResultsDirectory))
+                // Checked and deleted in the results folder beside the input database.
+                if (Directory.Exists(Path.Combine(Path.GetDirectoryName(InputDbNameWithPath), CommonInputFiles.ProjectResultsDirectory)))
                 {
                     string pathToResults = Path.Combine(Path.GetDirectoryName(InputDbNameWithPath), CommonInputFiles.ProjectResultsDirectory);
                     //remove the Monte Carlo summary results because we are performing a simulation
