@@ -20,8 +20,8 @@ namespace Scheduler.UnitTests
         }
 
         /// <summary>
-        /// Not marked as a test or setup, so it runs only when called directly; simulationId stays
-        /// 0 until then.
+        /// Not marked as a test or setup; CreateSimulation calls it, and simulationId stays 0 until
+        /// then.
         /// </summary>
         public void InsertItemIntoDatabase()
         {
@@ -72,6 +72,9 @@ namespace Scheduler.UnitTests
             simulation = new Simulation(@"C:\TORLERO_Runs\Temp");
             Options.getInstance().ArchiveIndexDbPath = @"C:\CVS\dev\Unified\DB\";
             Options.getInstance().ArchiveIndexDbFileName = "ArchiveIndex_Beta_Install.mdb";
+            InsertItemIntoDatabase();
+            SimulationJoinController.LoadDataSet();
+            simulation.RowId = SimulationJoinController.Table.Rows.IndexOf(SimulationJoinController.Table.FindBySimulationID(simulationId));
         }
 
         [Test]
