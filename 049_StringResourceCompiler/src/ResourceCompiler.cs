@@ -161,12 +161,15 @@ namespace StringResourceCompiler
 			p.StartInfo.RedirectStandardOutput = true;
 			p.StartInfo.RedirectStandardError = true;
 			p.Start();
-			p.WaitForExit();
+			string y = "";
+			System.Threading.Thread outReader = new System.Threading.Thread(delegate() { y = p.StandardOutput.ReadToEnd(); });
+			outReader.Start();
 			string x = p.StandardError.ReadToEnd();
+			outReader.Join();
+			p.WaitForExit();
 			// Failure is judged only by text on standard error, and the exit code is not checked.
 			if (x.Length>0)
 			{
-				string y = p.StandardOutput.ReadToEnd();
 				Trace.WriteLine(y);
 				Trace.WriteLine(x);
 				// For example, StringTable.ru.txt gives StringTable.ru.txt_errors, which sits
