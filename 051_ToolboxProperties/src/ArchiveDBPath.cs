@@ -79,13 +79,14 @@ public class ArchiveDBPathConverter : ExpandableObjectConverter
 //Converts the given value object to the specified type, using the specified context and culture information.
 public override object ConvertFrom(ITypeDescriptorContext context, System.Globalization.CultureInfo culture, object value)
 {
-    // The string itself is not used; the result is a new object with both fields null.
+    // The string becomes the Path of a new object; Name is taken from its last segment.
     if (value is string)
     {
         try
         {
             string     s   = (string)value;
             ArchiveDBPath arch = new ArchiveDBPath();
+            arch.Path = s;
             return arch;
         }
         catch
