@@ -257,10 +257,9 @@ namespace ToolboxProperties
             _simulationPath = prjOptions.SimulationSchedulerWorkingDirectory;
             _loadDBTemplate = prjOptions.LoaderTemplateDbPath;
             _runResultDBTemplate = prjOptions.RunResultsTemplateDbPath;
-            // Plain concatenation, unlike the other paths, so the stored folder must end with a
-            // separator; writeToSink stores it split by GetDirectoryName, which drops that
-            // separator.
-            _inputDBTemplate = prjOptions.InputDbTemplatePath + prjOptions.InputDbTemplateFileName;
+            // Joined like the other paths, since writeToSink stores it split by GetDirectoryName,
+            // which drops the trailing separator.
+            _inputDBTemplate = System.IO.Path.Combine(prjOptions.InputDbTemplatePath, prjOptions.InputDbTemplateFileName);
             // Row 1 of the version tables is the only CBM and makelist entry this panel reads or
             // writes; updateCbmMakelistExe uses the same id.
             int CBMId = 1;
