@@ -197,7 +197,10 @@ namespace VolumeToBioLib
                 }
             }
             //pad growthcurves
-            PadGrowthCurves(result);
+            if (result != null)
+            {
+                PadGrowthCurves(result);
+            }
             return result;
         }
 
