@@ -101,7 +101,7 @@ namespace WoodStockImportTool
                 {
                     task = "Updating " + numrows + " rows of data in database: " + path + " table: " + table;
                     woodStock.updateTask(task);
-                    accessOleAdapter.Update(AccessTable.GetChanges());
+                    accessOleAdapter.Update(AccessTable);
                     task = "";
                 }
             }
