@@ -562,7 +562,7 @@ namespace WoodStockImportTool
                         // integer. Any other numeric type throws here.
                         int redistPeriod = (int)drSource[numClassifiers + 2];
 
-                        if (redistPeriod == -1) //If redist is -1 and action is Redis inv rows need to be filled
+                        if (redistPeriod >= 0) //A redist period of -1 leaves the current age range in place
                         {
                             sourceRowMinAge = redistPeriod == 0 ? 0 : numYearsInAgeClass * redistPeriod + (1 - numYearsInAgeClass);
                             sourceRowMaxAge = redistPeriod * numYearsInAgeClass;
@@ -592,9 +592,9 @@ namespace WoodStockImportTool
                     drDestin[templeteRowClassifiers++] = sourceRowMaxAge;
                     drDestin[templeteRowClassifiers++] = sourceRowMinAge; 
                     drDestin[templeteRowClassifiers++] = sourceRowMaxAge;
-                    // Throws NullReferenceException if the action has no entry in the lookup, for
+                    // Writes "Not Found" if the action has no entry in the lookup, for
                     // example a Wild Fire action or when Actions was not imported.
-                    drDestin[templeteRowClassifiers++] = htDistTypesLookup[drSource[1].ToString()].ToString();
+                    drDestin[templeteRowClassifiers++] = (htDistTypesLookup[drSource[1].ToString()] ?? "Not Found").ToString();
 
                     for (int i = 0; i < numClassifiers + 2; i++)
                     {
@@ -686,13 +686,14 @@ namespace WoodStockImportTool
                 else if (dr[1].ToString().CompareTo(lastRow[1].ToString()) == 0 || dr[1].ToString().CompareTo("") != 0)
                 {
 
-                    // A new non-empty value starts a new row. That row is not added to the table
-                    // until a following row with the same value appends to it.
+                    // A new non-empty value starts a new row, which is added to the table at once.
+                    // A following row with the same value replaces it with an extended copy.
                     if (dr[1].ToString().CompareTo("") != 0 && dr[1].ToString().CompareTo(lastRow[1].ToString()) != 0)
                     {
                         drClassifiers[0] = Convert.ToDouble(dr[0]);
                         drClassifiers[1] = dr[1];
                         drClassifiers[2] = dr[3];
+                        destData.Tables[tableNames[CLASSIFIERS]].Rows.Add(drClassifiers);
                         lastRow = drClassifiers;
                         threshCount = 0;
                     }
