@@ -54,4 +54,20 @@ Imports InventoryGroupTools
         Assert.AreEqual(1, members.Rows.Count)
         Assert.AreEqual(2, CInt(members.Rows(0)(0)))
     End Sub
+
+    <Test()> Public Sub EscapeDropsTheTypedRangesAndReopeningCommitsOnce()
+        Dim partition As New RangePartition("Age")
+        Dim changes As Integer = 0
+        AddHandler partition.ExpressionChangedEvent, Sub(s, e) changes += 1
+        Dim panel = Find(Of Panel)(partition, "panelRanges")
+        RaiseClick(panel.Controls(1))
+        Dim box = panel.Controls.OfType(Of TextBox)().First()
+        box.Text = "Age0 < 50 <= Age1"
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {New KeyEventArgs(Keys.Escape)})
+        RaiseClick(panel)
+        Assert.AreEqual(0, changes)
+        Assert.AreEqual(3, panel.Controls.Count)
+        SetRanges(partition, "Age0 < 50 <= Age1")
+        Assert.AreEqual(1, changes)
+    End Sub
 End Class

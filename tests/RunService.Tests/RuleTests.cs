@@ -134,6 +134,18 @@ namespace RunService.Tests
 			}
 		}
 
+		[Test]
+		public void AWorkerStartedWithTheQueueEmptyEndsQuietly()
+		{
+			AddProject();
+			string log = Path.Combine(dir, "worker.txt");
+			ClientConnection server = new ClientConnection(Connect(HostService(FreeAddress())));
+			AutoScheduledThread worker = new AutoScheduledThread("127.0.0.1", new AutoScheduler(new System.Collections.Generic.List<SimulationDescription>()), server, new LogFile(log));
+			worker.Start();
+			Assert.IsTrue(Wait(() => !worker.IsAlive, 60));
+			Assert.AreEqual(1, Text(log).Trim().Split('\n').Length, "only the archive DB sent: " + Text(log));
+		}
+
 		/// <summary>The log as written so far ("" while its writer holds it open).</summary>
 		private static string Text(string log)
 		{

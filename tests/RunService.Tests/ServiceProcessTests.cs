@@ -91,6 +91,20 @@ namespace RunService.Tests
 		}
 
 		[Test]
+		public void SendDirectoryWritesTheFolderUnderTheRemoteName()
+		{
+			string local = Path.Combine(folder, "client", "2");
+			string remote = Path.Combine(folder, "server", "project", "2");
+			Directory.CreateDirectory(Path.Combine(local, "Makelist", "output"));
+			File.WriteAllText(Path.Combine(local, "log.txt"), "run log");
+			File.WriteAllText(Path.Combine(local, "Makelist", "output", "svl001.dat"), "stands");
+			new ClientConnection(RunServiceFixture.Connect(address)).SendDirectory(local, remote);
+			Assert.AreEqual("stands", File.ReadAllText(Path.Combine(remote, "Makelist", "output", "svl001.dat")));
+			Assert.AreEqual("stands", File.ReadAllText(Path.Combine(local, "Makelist", "output", "svl001.dat")), "the client keeps its own");
+			Assert.IsFalse(File.Exists(Path.Combine(remote, "log.txt")), "the log is not sent");
+		}
+
+		[Test]
 		public void J76_Lock()
 		{
 			CBMRunClient.ServiceReference1.Service1Client owner = Client(), other = Client();

@@ -88,5 +88,21 @@ namespace Scheduler.Tests
 			Assert.AreEqual(0, Query(archiveDb, "SELECT Status FROM tblSimulation WHERE SimulationID = 2").Rows[0][0]);
 			Assert.IsFalse(Directory.Exists(Path.Combine(workDir, "Makelist")));
 		}
+
+		[Test]
+		public void AMonteCarloRunClearsTheSummaryResultsBesideTheProject()
+		{
+			Global.Options.getInstance().ReportType = (int)Global.Options.ProjectTypes.FullAnalysisMonteCarlo;
+			string summary = Path.Combine(dir, "Results", "old.sum");
+			Directory.CreateDirectory(Path.GetDirectoryName(summary));
+			File.WriteAllText(summary, "");
+			frmRunScheduler form = OpenScheduler();
+			Find<ListBox>(form, "availableSimulationListBox").SelectedIndex = 0;
+			Click(form, "addButton");
+			AnswerMessageBoxes();
+			Click(form, "runButton");
+			StopAnswering();
+			Assert.IsFalse(File.Exists(summary), string.Join("\n", Messages));
+		}
 	}
 }

@@ -183,5 +183,12 @@ namespace VolumeToBio.Tests
             lm.lmMinimize(1, 2, new double[] { 1, 1 }, (double[] p, int m, double[] f, object d, ref LMMinInfo i) => { f[0] = p[0]; }, (n, p, m, f, d, fl, it, nf) => { }, null, control);
             Assert.That(control.info, Is.EqualTo(LMMinInfo.InproperInput));
         }
+
+        [Test]
+        public void CurveWhoseSpeciesHaveNoVolumesGivesNoCurves()
+        {
+            AddCurve(1, 1, 5);
+            Assert.That(new BiomassConverter().VolumeToBiomass(dbPath, 1, 1, true), Is.Null);
+        }
     }
 }

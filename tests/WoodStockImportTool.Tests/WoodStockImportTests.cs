@@ -160,5 +160,23 @@ namespace WoodStockImportTool.Tests
             var ex = Assert.Throws<Exception>(() => Import(10, WoodStock.RoundingOption.MidPointRoundedDown));
             Assert.That(ex.Message, Does.Contain("MIXVOL"));
         }
+
+        [Test]
+        public void WildFireTransitionIsImportedWithItsTypeNotFound()
+        {
+            Exec("UPDATE Transitions SET Action = ?", "FIRE");
+            Import(10, WoodStock.RoundingOption.MidPointRoundedDown);
+            Assert.That(Read("SIT_Transitions").Rows[0]["DistType"], Is.EqualTo("Not Found"));
+        }
+
+        [Test]
+        public void SourceAgeClassSetsTheTransitionAges()
+        {
+            Exec("UPDATE Transitions SET AgeClass = ? WHERE Kind = ?", 3, "SOURCE");
+            Import(10, WoodStock.RoundingOption.MidPointRoundedDown);
+            var transitions = Read("SIT_Transitions");
+            Assert.That(transitions.Rows[0]["SWMinAge"], Is.EqualTo(21));
+            Assert.That(transitions.Rows[0]["SWMaxAge"], Is.EqualTo(30));
+        }
     }
 }
