@@ -25,6 +25,21 @@ Public Class DefaultDataTests
     End Sub
 
     <Test>
+    Public Sub AnEditOfTheClimateEffectsDefaultsWhichHaveNoKeyIsSaved()
+        Dim editor As New DefaultInputEditor.FrmDefaultInputEditor()
+        editor.Show()
+        Dim tables As ListBox = CType(Field(editor, "lstTables"), ListBox)
+        tables.SelectedIndex = tables.FindStringExact("ClimateEffectsDefault")
+        Dim shown As DataTable = CType(CType(Field(editor, "dgDefaults"), DataGrid).DataSource, DataTable)
+        shown.Rows(0)("GrowthSlope") = 0.5
+        Click(editor, "btnSave")
+        Assert.AreEqual(1, shown.Rows.Count)
+        Click(editor, "btnClose")
+
+        Assert.AreEqual(0.5, Query(ArchiveDb, "SELECT GrowthSlope FROM tblClimateEffectsDefault").Rows(0)(0))
+    End Sub
+
+    <Test>
     Public Sub TheTableListWorksAfterTheGridHadTheFocus()
         Dim editor As New DefaultInputEditor.FrmDefaultInputEditor()
         editor.Show()

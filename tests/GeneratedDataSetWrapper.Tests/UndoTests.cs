@@ -28,5 +28,24 @@ namespace GeneratedDataSetWrapper.Tests
 			Assert.IsNull(GeneratedDataset.GCForm.Table.FindByGCID(gc));
 			Assert.IsNotNull(GeneratedDataset.GCForm.Table.FindByGCID(-1));
 		}
+
+		[Test]
+		public void UndoOfAnUpdateRestoresTheRunLengthAndOfAFailedAddKeepsTheRowThatWasThere()
+		{
+			UndoBuffer buffer = new UndoBuffer();
+			UndoBufferStack.Stack.PushUndoBuffer(buffer);
+			int runID = 0;
+			Assert.IsTrue(GeneratedDataset.RunTableForm.AddRow(ref runID, 150, "Run", "run", 1, 1, 1, 1, 1, 1, 1, 1, 1, 42, true, true, true));
+			Assert.IsTrue(GeneratedDataset.StandInitHistoricGCLookupForm.AddRow(1, 1, 1, 1));
+			Assert.IsTrue(RunTableDetailsForm.UpdateRow(runID, 20, false, true, true, true, 5, true, 1, 0, 0, 0));
+			Assert.IsFalse(StandInitHistoricGCLookupForm.AddRow(1, 1, 2, 2));
+
+			buffer.UndoAllActions();
+
+			GeneratedDataset.RunTableDetailsForm.DisposeFrm();
+			GeneratedDataset.StandInitHistoricGCLookupForm.DisposeFrm();
+			Assert.AreEqual(150, GeneratedDataset.RunTableDetailsForm.Table.FindByRunID(runID).RunLength);
+			Assert.IsNotNull(GeneratedDataset.StandInitHistoricGCLookupForm.Table.FindByStandInitGCAssumptionIDInventoryGroupID(1, 1));
+		}
 	}
 }

@@ -181,5 +181,17 @@ namespace CarbonCurveProject.Tests
             Assert.AreEqual(new[] { Global.StringUtilities.GetStringResource("CC_OverwriteExisting"), Global.StringUtilities.GetStringResource("CC_ExitingTool") }, messages.ToArray());
             Assert.AreEqual(3, Query(copyDb, "SELECT * FROM tblInventory").Rows.Count);
         }
+
+        [Test]
+        public void TheToolStopsWhenTheInputDbIsMissingAndNoneIsPicked()
+        {
+            OpenSourceProject("Forest");
+            GeneratedDataset.Utilities.EnsureConnectionIsClosed();
+            File.Delete(sourceDb);
+            answers.Enqueue(DialogResult.Cancel);
+
+            Assert.IsNull(RunPlugin());
+            Assert.AreEqual(Global.StringUtilities.GetStringResource("CC_ExitingTool"), messages[messages.Count - 1]);
+        }
     }
 }

@@ -49,5 +49,11 @@ namespace Scheduler.Tests
 			File.WriteAllText(Path.Combine(dir, "blocked"), "");
 			Assert.AreEqual(1, LoaderCL.Loader.Main(new[] { "1", Path.Combine(dir, "blocked", "x.mdb") }));
 		}
+
+		[Test]
+		public void LoaderRefusesASimulationIdTheArchiveDoesNotHold()
+		{
+			Assert.AreEqual(1, LoaderCL.Loader.Main(new[] { "999" }));
+		}
 	}
 }

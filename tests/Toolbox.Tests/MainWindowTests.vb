@@ -339,6 +339,7 @@ Public Class MainWindowTests
                 Assert.That(driver.Opened, [Is].Empty)
             End Using
             Assert.That(props.BasicViewEditorRule, [Is].EqualTo(rules))
+            Assert.That(File.Exists(New ToolboxProperties.ProjUnSelToolboxProperties().InputDBTemplate), [Is].True, "the saved input DB template")
         Finally
             Quit(tb)
         End Try
