@@ -11,7 +11,7 @@ using System.Globalization;
 using System.Threading;
 using Logger;
 using Global;
-using DBXMLUtilities;
+using DbXmlUtilities;
 
 public class SimulationJoinForm : System.Windows.Forms.Form {
 	public System.Data.OleDb.OleDbConnection oleDbConnection1;
