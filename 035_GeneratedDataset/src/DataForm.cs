@@ -53,8 +53,7 @@ namespace GeneratedDataset
 
 		private OleDbCommand NewCommand(string sql)
 		{
-			OleDbCommand command = new OleDbCommand(sql, oleDbConnection1);
-			return command;
+			return new OleDbCommand(sql, oleDbConnection1);
 		}
 
 		private static string ColumnList(System.Collections.IEnumerable columns, string format, string separator)
