@@ -110,8 +110,7 @@ namespace GeneratedDataSetWrapper
                 UndoBuffer buf = UndoBufferStack.Stack.CurrentBuffer;
                 buf.AddItem(new UndoAction(AffectedTable.ClassifierValues, ActionType.AddRow, ClassifierID, NextClassifierValueID, RowName, RowDescription));
 
-                // Description and name are passed in the opposite order from the undo record, so
-                // the stored row swaps them against what undo restores.
+                // The generated AddtblClassifierValuesRow takes the description before the name.
                 GeneratedDataset.ClassifierValuesForm.Table.AddtblClassifierValuesRow(ClassifierID, NextClassifierValueID, RowDescription, RowName);
                 NextClassifierValueID++;
             }
