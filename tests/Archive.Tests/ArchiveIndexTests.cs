@@ -40,7 +40,7 @@ namespace Archive.Tests
 			Directory.Delete(dbDir, true);
 		}
 
-		// J20: a project's default stand initialization, run and simulation records, as frmAddNewData adds them.
+		// A project's default stand initialization, run and simulation records, as frmAddNewData adds them.
 		private int AddProjectRecords(string name, int status, DateTime date)
 		{
 			int inputDbId = 0, standInitId = 0, simulationId = 0;

@@ -1,11 +1,11 @@
-' J37, J54, J55: the climate and growth composers of 031 (run and SPU-group assumptions, the climate editor and the growth-curve assignment they open).
+' The climate and growth composers of 031 (run and SPU-group assumptions, the climate editor and the growth-curve assignment they open).
 Imports NUnit.Framework
 Imports AssumptionComposers
 
 <TestFixture()> Public Class ClimateGrowthTests
     Inherits ProjectFixture
 
-    <Test()> Public Sub J55_RunAndSpuGroupClimateAssumptions()
+    <Test()> Public Sub RunAndSpuGroupClimateAssumptions()
         Dim clm As FrmClimateAssumptionComposer = FrmClimateAssumptionComposer.getInstance()
         Host(clm)
         Click(clm, "btnAddSpuRc")
@@ -51,7 +51,7 @@ Imports AssumptionComposers
         Assert.IsTrue(trv.Nodes(0).IsVisible)
     End Sub
 
-    <Test()> Public Sub J54_RunAndSpuGroupGrowthAssumptions()
+    <Test()> Public Sub RunAndSpuGroupGrowthAssumptions()
         Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
         Host(gc)
         Click(gc, "btnAddSgs")
@@ -75,7 +75,7 @@ Imports AssumptionComposers
         Assert.AreEqual(1, CInt(lookup.Rows(0)(1)))
     End Sub
 
-    <Test()> Public Sub J37_AssignGrowthCurvesToClassifierSets()
+    <Test()> Public Sub AssignGrowthCurvesToClassifierSets()
         Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
         Host(gc)
         Dim groups As ListBox = Find(Of ListBox)(gc, "lstSpuGa")

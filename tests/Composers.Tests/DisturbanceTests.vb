@@ -1,11 +1,11 @@
-' J52, J53: the disturbance and disturbance-matrix composers of 031, and the editors they open.
+' The disturbance and disturbance-matrix composers of 031, and the editors they open.
 Imports NUnit.Framework
 Imports AssumptionComposers
 
 <TestFixture()> Public Class DisturbanceTests
     Inherits ProjectFixture
 
-    <Test()> Public Sub J52_RunDisturbanceGroupAndTransitionRuleAssumptions()
+    <Test()> Public Sub RunDisturbanceGroupAndTransitionRuleAssumptions()
         Dim dist As FrmDistAssumptionComposer = FrmDistAssumptionComposer.getInstance()
         Host(dist)
         Click(dist, "btnNewTr")
@@ -55,7 +55,7 @@ Imports AssumptionComposers
         Assert.AreEqual(trID, CInt(rules))
     End Sub
 
-    <Test()> Public Sub J53_DisturbanceMatrixAssumptionsPerSpuGroupAndType()
+    <Test()> Public Sub DisturbanceMatrixAssumptionsPerSpuGroupAndType()
         Dim dm As FrmDMComposer = FrmDMComposer.getInstance()
         Host(dm)
         Click(dm, "btnAddGrpDm")

@@ -1,11 +1,11 @@
-' J59, J60: the growth and disturbance multiplier composers of 031.
+' The growth and disturbance multiplier composers of 031.
 Imports NUnit.Framework
 Imports AssumptionComposers
 
 <TestFixture()> Public Class MultiplierTests
     Inherits ProjectFixture
 
-    <Test()> Public Sub J59_GrowthMultiplierPerGrowthCurveGroup()
+    <Test()> Public Sub GrowthMultiplierPerGrowthCurveGroup()
         Dim gm As FrmGrowthMultiplierComposer = FrmGrowthMultiplierComposer.getInstance()
         Host(gm)
         Click(gm, "ButtonAddScenario")
@@ -23,7 +23,7 @@ Imports AssumptionComposers
         Assert.AreEqual(1.2F, CSng(saved.Rows(0)(0)))
     End Sub
 
-    <Test()> Public Sub J60_DisturbanceMultiplierPerDisturbanceGroup()
+    <Test()> Public Sub DisturbanceMultiplierPerDisturbanceGroup()
         Dim dm As FrmDistMultComposer = FrmDistMultComposer.getInstance()
         Host(dm)
         Click(dm, "ButtonAddScenario")

@@ -1,4 +1,4 @@
-' J56-J58: the DOM turnover, biomass turnover and volume-to-biomass composers of 031, each adding an assumption from the defaults and editing its parameters.
+' The DOM turnover, biomass turnover and volume-to-biomass composers of 031, each adding an assumption from the defaults and editing its parameters.
 Imports NUnit.Framework
 Imports AssumptionComposers
 
@@ -9,7 +9,7 @@ Imports AssumptionComposers
         Return IO.File.ReadAllText(IO.Path.Combine(dbDir, "Project.cbmproj"))
     End Function
 
-    <Test()> Public Sub J56_DomTurnoverAssumptionCopiesTheDefaults()
+    <Test()> Public Sub DomTurnoverAssumptionCopiesTheDefaults()
         Dim dom As FrmDomTurnoverComposer = FrmDomTurnoverComposer.getInstance()
         Host(dom)
         Click(dom, "btnAdd")
@@ -31,7 +31,7 @@ Imports AssumptionComposers
         Assert.AreEqual(123.0F, CSng(Query(dbFile, "SELECT AverageAge FROM tblRunDOMTurnoverScenarioLookup WHERE EcoBoundaryID = 1 AND RunDOMTurnoverScenarioID = " & id).Rows(0)(0)))
     End Sub
 
-    <Test()> Public Sub J57_BiomassTurnoverParametersPerSpecies()
+    <Test()> Public Sub BiomassTurnoverParametersPerSpecies()
         Dim bt As FrmBioTurnoverComposer = FrmBioTurnoverComposer.getInstance()
         Host(bt)
         Click(bt, "btnAdd")
@@ -51,7 +51,7 @@ Imports AssumptionComposers
         Assert.AreEqual(0.02F, CSng(Query(dbFile, "SELECT CoarseRootTurnProp FROM tblRunBiomassTurnoverScenarioLookup WHERE SpeciesID = 1 AND RunBiomassTurnoverScenarioID = " & id).Rows(0)(0)))
     End Sub
 
-    <Test()> Public Sub J58_VolumeToBiomassCoefficientsAndCarbonMultipliers()
+    <Test()> Public Sub VolumeToBiomassCoefficientsAndCarbonMultipliers()
         Execute(dbFile, "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, ForestTypeID, GenusID, CanFI_Code, DefaultSpeciesTypeID, Softwood) VALUES (3, 'Aspen', 2, 5, 5, 5, 0)")
         Dim bc As FrmBioConvComposer = FrmBioConvComposer.getInstance()
         Host(bc)

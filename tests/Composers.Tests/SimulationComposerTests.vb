@@ -1,11 +1,11 @@
-' J48-J50: the simulation, stand initialization and run composers of 047, as the toolbox's composer panel shows them.
+' The simulation, stand initialization and run composers of 047, as the toolbox's composer panel shows them.
 Imports NUnit.Framework
 Imports SimulationComposer.SimulationComposer
 
 <TestFixture()> Public Class SimulationComposerTests
     Inherits ProjectFixture
 
-    <Test()> Public Sub J49_StandInitializationIsComposedAndIndexed()
+    <Test()> Public Sub StandInitializationIsComposedAndIndexed()
         Dim stand As FrmStand = FrmStand.getInstance()
         Host(stand)
         Click(stand, "ButtonAddNew")
@@ -21,7 +21,7 @@ Imports SimulationComposer.SimulationComposer
         Assert.AreEqual("Spruce stands", Query(archiveFile, "SELECT Name FROM tblStandInitialization WHERE InputStandInitializationID = " & id).Rows(0)(0))
     End Sub
 
-    <Test()> Public Sub J50_RunIsComposedWithItsLength()
+    <Test()> Public Sub RunIsComposedWithItsLength()
         Dim run As FrmRun = FrmRun.getInstance()
         Host(run)
         Click(run, "ButtonAddNew")
@@ -39,7 +39,7 @@ Imports SimulationComposer.SimulationComposer
         Assert.AreEqual("Base run", archived.Rows(0)("Name"))
     End Sub
 
-    <Test()> Public Sub J48_SimulationJoinsAStandInitializationAndARun()
+    <Test()> Public Sub SimulationJoinsAStandInitializationAndARun()
         Host(FrmStand.getInstance())
         Click(FrmStand.getInstance(), "ButtonAddNew")
         Host(FrmRun.getInstance())
@@ -65,7 +65,7 @@ Imports SimulationComposer.SimulationComposer
         Application.DoEvents()
     End Sub
 
-    <Test()> Public Sub J51_RunMergingOptionsAndCriteria()
+    <Test()> Public Sub RunMergingOptionsAndCriteria()
         Dim run As FrmRun = FrmRun.getInstance()
         Host(run)
         Click(run, "ButtonAddNew")

@@ -1,4 +1,4 @@
-' J34, J61-J63: the stand-initialization composers of 031 (historic growth curves, historic disturbance types, non-forest), and the inventory grouping their Add opens.
+' The stand-initialization composers of 031 (historic growth curves, historic disturbance types, non-forest), and the inventory grouping their Add opens.
 Imports NUnit.Framework
 Imports AssumptionComposers
 
@@ -9,7 +9,7 @@ Imports AssumptionComposers
         Return CType(grid.DataSource, DataView).Table
     End Function
 
-    <Test()> Public Sub J61_HistoricGrowthCurvePerInventoryGroup()
+    <Test()> Public Sub HistoricGrowthCurvePerInventoryGroup()
         Dim gc As FrmHistoricGCComposer = FrmHistoricGCComposer.getInstance()
         Host(gc)
         Dim rows As DataTable = GridRows(Find(Of DataGridView)(gc, "DataGridViewGCLookup"))
@@ -21,7 +21,7 @@ Imports AssumptionComposers
         Assert.AreEqual(1, CInt(saved.Rows(0)("LastPassGCID")))
     End Sub
 
-    <Test()> Public Sub J62_HistoricAndLastPassDisturbanceTypes()
+    <Test()> Public Sub HistoricAndLastPassDisturbanceTypes()
         Dim dt As FrmHistoricDistTypeComposer = FrmHistoricDistTypeComposer.getInstance()
         Host(dt)
         Dim rows As DataTable = GridRows(Find(Of DataGridView)(dt, "DataGridViewInventoryGroupLookup"))
@@ -49,7 +49,7 @@ Imports AssumptionComposers
         Assert.IsEmpty(thrown)
     End Sub
 
-    <Test()> Public Sub J63_NonForestPoolsAndLandClassPerInventoryGroup()
+    <Test()> Public Sub NonForestPoolsAndLandClassPerInventoryGroup()
         Dim nf As FrmNonForestComposer = FrmNonForestComposer.getInstance()
         Host(nf)
         Assert.AreEqual("Non-forest", Find(Of ComboBox)(nf, "ComboBoxInventoryGroup").Text)
@@ -63,7 +63,7 @@ Imports AssumptionComposers
         Assert.AreEqual(2, CInt(saved.Rows(0)("CreationDisturbance")))
     End Sub
 
-    <Test()> Public Sub J34_AddPartitionsTheInventoryIntoNewGroups()
+    <Test()> Public Sub AddPartitionsTheInventoryIntoNewGroups()
         Dim dt As FrmHistoricDistTypeComposer = FrmHistoricDistTypeComposer.getInstance()
         Host(dt)
         WhenModalOpens(Sub(dialog)

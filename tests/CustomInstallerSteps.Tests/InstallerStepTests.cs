@@ -1,4 +1,4 @@
-// The installer step (J85) run as a program in a copy of its folder, then its folder-permission rule.
+// The installer step run as a program in a copy of its folder, then its folder-permission rule.
 using System.Diagnostics;
 using System.IO;
 using Mono.Unix;
@@ -26,7 +26,7 @@ namespace CustomInstallerSteps.Tests
         }
 
         [Test]
-        public void J85_InstallStepWritesTheProgramFoldersIntoBothSettingsFiles()
+        public void InstallStepWritesTheProgramFoldersIntoBothSettingsFiles()
         {
             string bin = Path.GetDirectoryName(typeof(PermissionSetter).Assembly.Location);
             File.Copy(Path.Combine(bin, "CustomInstallerSteps.exe"), Path.Combine(appDir, "CustomInstallerSteps.exe"));

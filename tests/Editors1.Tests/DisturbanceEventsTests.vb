@@ -1,4 +1,4 @@
-' J38-J40: disturbance events (search, summary chart and list, delete; rules generation; single-event editor) on the input DB.
+' Disturbance events (search, summary chart and list, delete; rules generation; single-event editor) on the input DB.
 Imports NUnit.Framework
 Imports ucDEE
 
@@ -21,7 +21,7 @@ Imports ucDEE
         Return summary
     End Function
 
-    <Test()> Public Sub J38_SummaryChartsAreaPerTimeStepListsEventsAndDeletes()
+    <Test()> Public Sub SummaryChartsAreaPerTimeStepListsEventsAndDeletes()
         Dim summary = OpenSummary("Fire events")
         Dim chart = Find(Of SoftwareFX.ChartFX.Chart)(summary, "chartAreaToDisturb")
         Dim area = DirectCast(chart.DataSource, DataTable)
@@ -44,7 +44,7 @@ Imports ucDEE
         Assert.AreEqual(0.0F, DirectCast(chart.DataSource, DataTable).Rows(1)("Fire events"))
     End Sub
 
-    <Test()> Public Sub J39_GenerateRepeatsEventsWithOverridingTransitionOptions()
+    <Test()> Public Sub GenerateRepeatsEventsWithOverridingTransitionOptions()
         Dim summary = OpenSummary("Empty group")
         Dim grid = Find(Of DataGrid)(summary, "dgDisturbanceEventsSummary")
         Click(summary, "btnAddNew")
@@ -95,7 +95,7 @@ Imports ucDEE
         Assert.AreEqual(New Double() {80, 80}, ages.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("CRValue"))).ToArray())
     End Sub
 
-    <Test()> Public Sub J40_EditOneEventAndAddOne()
+    <Test()> Public Sub EditOneEventAndAddOne()
         Dim editor As New frmIndividualDistEventEditor(2)
         editor.Show()
         Assert.AreEqual("70", Find(Of TextBox)(editor, "txtDisturbanceAmount").Text)
@@ -128,7 +128,7 @@ Imports ucDEE
         Assert.AreEqual(2, Query("SELECT * FROM tblDisturbanceEventCriteria WHERE CriteriaID IN (" & CStr(row("CriteriaID")) & "," & CStr(added.Rows(0)("CriteriaID")) & ")").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J5_ToolbarNewAndEditOpenTheEventEditors()
+    <Test()> Public Sub ToolbarNewAndEditOpenTheEventEditors()
         Dim summary As Interfaces.IToolBarButtons = OpenSummary("Harvest events")
         Assert.IsTrue(summary.New AndAlso summary.Edit AndAlso Not summary.Save)
         summary.EditHandler(Nothing, EventArgs.Empty)

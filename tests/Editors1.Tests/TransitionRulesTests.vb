@@ -1,4 +1,4 @@
-' J41: transition-rule search and editor (source forest types, age ranges, target options) on the input DB.
+' Transition-rule search and editor (source forest types, age ranges, target options) on the input DB.
 Imports NUnit.Framework
 Imports TRE
 
@@ -32,7 +32,7 @@ Imports TRE
         Application.DoEvents()
     End Sub
 
-    <Test()> Public Sub J41_EditSourceForestTypeAgeRangesAndTargetOptions()
+    <Test()> Public Sub EditSourceForestTypeAgeRangesAndTargetOptions()
         Dim editor = OpenEditor()
         Dim forestTypes = Find(Of ListBox)(editor, "lstForestTypes")
         Assert.AreEqual("Spruce,Forest", forestTypes.GetItemText(forestTypes.Items(0)))

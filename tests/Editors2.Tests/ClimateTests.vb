@@ -1,4 +1,4 @@
-' J47: climate assumptions of an SPU group found in the climate search and edited in the climate table editor.
+' Climate assumptions of an SPU group found in the climate search and edited in the climate table editor.
 Imports NUnit.Framework
 Imports GeneratedDataset
 
@@ -19,7 +19,7 @@ Public Class ClimateTests
     End Sub
 
     <Test>
-    Public Sub J47_FindAnSPUGroupsClimateAssumptionAndEditItsTemperatureAndPrecipitation()
+    Public Sub FindAnSPUGroupsClimateAssumptionAndEditItsTemperatureAndPrecipitation()
         AddClimateAssumption()
         Dim search As New ucClimate.frmClimateSearch(ucClimate.frmClimateSearch.DisplayState.SearchOnly)
         Dim opened As New List(Of Integer)

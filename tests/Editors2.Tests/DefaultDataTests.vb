@@ -1,4 +1,4 @@
-' J45: the archive DB's default input data edited in the defaults editor.
+' The archive DB's default input data edited in the defaults editor.
 Imports NUnit.Framework
 
 <TestFixture>
@@ -6,7 +6,7 @@ Public Class DefaultDataTests
     Inherits ProjectFixture
 
     <Test>
-    Public Sub J45_EditADefaultTableOfTheArchiveAndSaveIt()
+    Public Sub EditADefaultTableOfTheArchiveAndSaveIt()
         Dim editor As New DefaultInputEditor.FrmDefaultInputEditor()
         Dim closed As Boolean
         AddHandler editor.FrmColsedEvent, Sub() closed = True

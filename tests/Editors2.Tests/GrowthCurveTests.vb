@@ -1,4 +1,4 @@
-' J35-J37: growth curves found, added, edited and deleted; their volume and carbon previews; their assignment to classifier sets.
+' Growth curves found, added, edited and deleted; their volume and carbon previews; their assignment to classifier sets.
 Imports NUnit.Framework
 Imports GeneratedDataset
 
@@ -43,7 +43,7 @@ Public Class GrowthCurveTests
     End Sub
 
     <Test>
-    Public Sub J35_FindAddEditAndDeleteGrowthCurves()
+    Public Sub FindAddEditAndDeleteGrowthCurves()
         Dim launched As New List(Of Integer)
         Dim search As ucGCE.frmGCSearch = SearchTheGroup(launched)
         Dim found As ListBox = CType(Field(search, "lbGCNames"), ListBox)
@@ -95,7 +95,7 @@ Public Class GrowthCurveTests
     End Sub
 
     <Test>
-    Public Sub J35_DeletingACurveDeletesItsSpeciesYieldsAndAssociation()
+    Public Sub DeletingACurveDeletesItsSpeciesYieldsAndAssociation()
         GCAssociationForm.AddRow(pineSet, curve, assumption)
         Dim launched As New List(Of Integer)
         Dim search As ucGCE.frmGCSearch = SearchTheGroup(launched)
@@ -149,7 +149,7 @@ Public Class GrowthCurveTests
     End Function
 
     <Test>
-    Public Sub J36_GraphPreviewsTheVolumeCurveAndTheCarbonCurvesConvertedFromIt()
+    Public Sub GraphPreviewsTheVolumeCurveAndTheCarbonCurvesConvertedFromIt()
         AddConversionParameters()
         Dim detail As New ucGCE.ucGCDetail(curve)
         Dim host As New Form
@@ -227,7 +227,7 @@ Public Class GrowthCurveTests
     End Sub
 
     <Test>
-    Public Sub J37_AssignGrowthCurvesToClassifierSetsOfAGrowthAssumption()
+    Public Sub AssignGrowthCurvesToClassifierSetsOfAGrowthAssumption()
         AnswerMessageBoxes()
         WhenOpen(Of ucGCE.frmGCAssignment)(Sub(dialog)
                                               Dim assignment As ucGCE.ucGcAss = CType(dialog.Controls(0), ucGCE.ucGcAss)

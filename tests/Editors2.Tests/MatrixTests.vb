@@ -1,4 +1,4 @@
-' J42-J44, J46: disturbance matrices found, edited (grid and list), copied and associated, in the project and in the archive defaults.
+' Disturbance matrices found, edited (grid and list), copied and associated, in the project and in the archive defaults.
 Imports NUnit.Framework
 Imports GeneratedDataset
 
@@ -37,7 +37,7 @@ Public Class MatrixTests
     End Function
 
     <Test>
-    Public Sub J42_FindAProjectMatrixAndEditItsProportionsAsGridAndAsList()
+    Public Sub FindAProjectMatrixAndEditItsProportionsAsGridAndAsList()
         Dim search As New DMEditor.frmDMSearch()
         search.Show()
         CType(Field(search, "chkDistType"), CheckBox).Checked = True
@@ -132,7 +132,7 @@ Public Class MatrixTests
     End Sub
 
     <Test>
-    Public Sub J43_CopyAMatrixUnderANewName()
+    Public Sub CopyAMatrixUnderANewName()
         Dim search As New DMEditor.frmDMSearch()
         Dim found As ListBox = SearchAll(search, "Stand-replacing fire")
         WhenOpen(Of DMEditor.CopyDistMatrixForm)(Sub(copy)
@@ -153,7 +153,7 @@ Public Class MatrixTests
     End Sub
 
     <Test>
-    Public Sub J44_MapAnEmptyMatrixToATypeLocationAndOrderFillingItFromTheDefaults()
+    Public Sub MapAnEmptyMatrixToATypeLocationAndOrderFillingItFromTheDefaults()
         Dim harvest As Short = DisturbanceTypeForm.GetIDFromName("Harvest")
         Dim eco As Short, spu As Integer, group As Short = SPUGroupForm.Table(0).SPUGroupID
         EcoBoundaryForm.AddRow(eco, "Boreal Shield", 1)
@@ -189,7 +189,7 @@ Public Class MatrixTests
     End Sub
 
     <Test>
-    Public Sub J46_FindAndEditADefaultMatrixFromTheDefaultsEditor()
+    Public Sub FindAndEditADefaultMatrixFromTheDefaultsEditor()
         Dim defaults As New DefaultInputEditor.FrmDefaultInputEditor()
         Dim search As DMEditor.frmDMSearch = Nothing
         AddHandler defaults.EditDmEvent, Sub() search = New DMEditor.frmDMDefaultSearch()

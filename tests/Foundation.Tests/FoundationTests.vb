@@ -1,4 +1,4 @@
-' Options saved to and read back from project files, string look-up, the message log (J6) and the string-resource compiler (J86).
+' Options saved to and read back from project files, string look-up, the message log and the string-resource compiler.
 Imports System.IO
 Imports System.Xml
 Imports NUnit.Framework
@@ -97,7 +97,7 @@ Public Class FoundationTests
     End Sub
 
     <Test>
-    Public Sub J6_LogLinesAreKeptWrittenToTheLogFileSavedAndCleared()
+    Public Sub LogLinesAreKeptWrittenToTheLogFileSavedAndCleared()
         Dim message As String = "fnd test " & Guid.NewGuid.ToString("N")
         Log.WriteLine(message, EnumModule.LogIcons.WARNING)
         Assert.That(Log.Saved, [Is].False)
@@ -148,7 +148,7 @@ Public Class FoundationTests
     End Sub
 
     <Test>
-    Public Sub J86_StringTablesOfEachLanguageBecomeResx()
+    Public Sub StringTablesOfEachLanguageBecomeResx()
         File.WriteAllText(Path.Combine(_dir, "StringTableA.en.txt"), "Greeting=Hello {0}" & vbLf & "Unused=" & vbLf)
         File.WriteAllText(Path.Combine(_dir, "StringTableA.fr.txt"), "Greeting=Bonjour {0}" & vbLf)
         Dim exe As String = Path.Combine([Global].Options.StartupPath, "StringResourceCompiler.exe")

@@ -1,4 +1,4 @@
-// Saved queries of the input DB read through their forms (J38 events list and chart, J22 review, J65 SVO counts, J33 crosstab).
+// Saved queries of the input DB read through their forms (the events list and chart, the wizard review, SVO counts, the inventory crosstab).
 using System.Data;
 using System.Data.OleDb;
 using NUnit.Framework;

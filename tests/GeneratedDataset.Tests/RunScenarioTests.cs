@@ -1,4 +1,4 @@
-// Run assumptions (J50, J52-J55, J22): the run table with its details and seed, scenario keys, lookups.
+// Run assumptions: the run table with its details and seed, scenario keys, lookups.
 using NUnit.Framework;
 
 namespace GeneratedDataset.Tests

@@ -1,4 +1,4 @@
-// Stand initialization and simulation assumptions (J48, J49, J63, J70, J22): non-forest pools, SVL rows, species, results paths.
+// Stand initialization and simulation assumptions: non-forest pools, SVL rows, species, results paths.
 using System.Data;
 using System.Data.OleDb;
 using NUnit.Framework;

@@ -1,11 +1,11 @@
-' J25-J32: the inventory-definition editors on a project input DB, as the toolbox opens them.
+' The inventory-definition editors on a project input DB, as the toolbox opens them.
 Imports NUnit.Framework
 Imports InventoryDefinitions
 
 <TestFixture()> Public Class InventoryDefinitionsTests
     Inherits InventoryFixture
 
-    <Test()> Public Sub J25_AddClassifierWithValuesThenEditAValue()
+    <Test()> Public Sub AddClassifierWithValuesThenEditAValue()
         Dim editor As New frmClassifiers
         Host(editor)
         WhenModalOpens(Sub(f)
@@ -40,7 +40,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblClassifierValues WHERE ClassifierID = 3").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J26_AddSpeciesTypesFromArchiveDefaultsThenDeleteOne()
+    <Test()> Public Sub AddSpeciesTypesFromArchiveDefaultsThenDeleteOne()
         Dim editor As frmSpeciesType = AddDefaultSpecies("Spruce", "Aspen")
         Dim added = Query("SELECT SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID FROM tblSpeciesType WHERE SpeciesTypeID > 2 ORDER BY SpeciesTypeName")
         Assert.AreEqual(2, added.Rows.Count)
@@ -59,7 +59,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, Query("SELECT * FROM tblSpeciesType WHERE SpeciesTypeID > 2").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J26_SoftwoodSpeciesShowTickedWhenTheEditorOpens()
+    <Test()> Public Sub SoftwoodSpeciesShowTickedWhenTheEditorOpens()
         AddDefaultSpecies("Spruce", "Pine")
         Host(New frmSpeciesType)
         Dim grid = Find(Of DataGrid)(Application.OpenForms(Application.OpenForms.Count - 1), "dgSpecies")
@@ -68,7 +68,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(DarkPixels(drawn, grid.GetCellBounds(1, 0)), DarkPixels(drawn, grid.GetCellBounds(0, 0)), "both boxes ticked")
     End Sub
 
-    <Test()> Public Sub J26_CancelAfterEditLeavesTheSpeciesInTheGrid()
+    <Test()> Public Sub CancelAfterEditLeavesTheSpeciesInTheGrid()
         Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
                 "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)")
         Dim editor As New frmSpeciesType
@@ -78,7 +78,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(2, Find(Of DataGrid)(editor, "dgSpecies").VisibleRowCount)
     End Sub
 
-    <Test()> Public Sub J26_GridFollowsTheUserAfterTheLastSpeciesIsDeletedAndSaved()
+    <Test()> Public Sub GridFollowsTheUserAfterTheLastSpeciesIsDeletedAndSaved()
         Execute("INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (3, 'Spruce', 1, 3)",
                 "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (4, 'Aspen', 0, 5)",
                 "INSERT INTO tblSpeciesType (SpeciesTypeID, SpeciesTypeName, Softwood, DefaultSpeciesTypeID) VALUES (5, 'Pine', 1, 4)")
@@ -114,7 +114,7 @@ Imports InventoryDefinitions
         Next
     End Function
 
-    <Test()> Public Sub J27_AddDisturbanceTypeFromArchiveDefaultThenDeleteIt()
+    <Test()> Public Sub AddDisturbanceTypeFromArchiveDefaultThenDeleteIt()
         Dim editor As New frmDType
         Host(editor)
         Find(Of ListBox)(editor, "lbDTDef").SelectedValue = CShort(2)
@@ -139,7 +139,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblDisturbanceType").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J28_AddBoundariesSpuAndGroupWithArchiveDefaults()
+    <Test()> Public Sub AddBoundariesSpuAndGroupWithArchiveDefaults()
         Dim editor As New ucSpuAdmEco
         Host(editor)
         Dim tabs = Find(Of TabControl)(editor, "tbCtrDetails")
@@ -185,7 +185,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, tree.Nodes(1).Nodes.Count)
     End Sub
 
-    <Test()> Public Sub J29_AddForestTypeWithThePicker()
+    <Test()> Public Sub AddForestTypeWithThePicker()
         Dim editor As New FrmForestType
         Host(editor)
         Dim picker = DirectCast(Find(Of Panel)(editor, "Panel3").Controls(0), ucFTC.clucFTC)
@@ -220,7 +220,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblAgeClassLookup WHERE Age < 21").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J30_CreateInventoryGroupByAgeThenDeleteIt()
+    <Test()> Public Sub CreateInventoryGroupByAgeThenDeleteIt()
         Dim editor As New FrmInventoryGroup
         Host(editor)
         WhenModalOpens(Sub(f)
@@ -271,7 +271,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(2, found)
     End Sub
 
-    <Test()> Public Sub J31_GroupGrowthCurvesFoundByForestTypeThenDeleteTheGroup()
+    <Test()> Public Sub GroupGrowthCurvesFoundByForestTypeThenDeleteTheGroup()
         Execute("INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (2, 1, 'Pine,Forest')",
                 "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (1, 1, 'Spruce curve')",
                 "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (2, 2, 'Pine curve')")
@@ -302,7 +302,7 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblGCGroupLookup").Rows.Count)
     End Sub
 
-    <Test()> Public Sub J32_ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
+    <Test()> Public Sub ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
         Dim editors As Control() = {New frmAgeClass, New frmClassifiers, New frmSpeciesType, New frmDType, New ucSpuAdmEco, New FrmForestType, New FrmInventoryGroup, New FrmGCGroup}
         For Each editor As Control In editors
             Host(editor)

@@ -1,4 +1,4 @@
-' J33: the inventory grid editor of one SPU (add, merge, replace through Update) and its area-by-age chart.
+' The inventory grid editor of one SPU (add, merge, replace through Update) and its area-by-age chart.
 Imports NUnit.Framework
 Imports InventoryEditor
 
@@ -30,7 +30,7 @@ Imports InventoryEditor
         Return CDbl(Query("SELECT i.Area FROM tblInventory i INNER JOIN tblClassifierSets s ON s.ClassifierSetID = i.ClassifierSetID WHERE s.Name = '" & setName & "' AND i.Age = " & age).Rows(0)(0))
     End Function
 
-    <Test()> Public Sub J33_UpdateAddsMergesAndReplacesInventoryAndTheChartFollows()
+    <Test()> Public Sub UpdateAddsMergesAndReplacesInventoryAndTheChartFollows()
         Dim editor As New ctrInventoyEditor
         Host(editor)
         Find(Of RadioButton)(editor, "rdiSummary").Checked = True

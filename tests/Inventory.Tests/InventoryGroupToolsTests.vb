@@ -1,4 +1,4 @@
-' J34: the inventory-grouping dialog the composers open, partitioning the inventory into new groups.
+' The inventory-grouping dialog the composers open, partitioning the inventory into new groups.
 Imports System.Reflection
 Imports NUnit.Framework
 Imports InventoryGroupTools
@@ -18,7 +18,7 @@ Imports InventoryGroupTools
         RaiseClick(panel)
     End Sub
 
-    <Test()> Public Sub J34_PartitionInventoryByAgeIntoNewGroups()
+    <Test()> Public Sub PartitionInventoryByAgeIntoNewGroups()
         Execute("INSERT INTO tblInventoryGroup (InventoryGroupID, Name) VALUES (1, 'Existing')")
         GeneratedDataset.RefreshAll.DoRefreshAll()
         Dim dialog As New InventoryGroupDialog(True, "Historic", "Historic groups", New List(Of Integer))

@@ -1,4 +1,4 @@
-' J21: the project QC check that the toolbox runs (Project > QC Check), and the rules that flag errors.
+' The project QC check that the toolbox runs (Project > QC Check), and the rules that flag errors.
 Imports NUnit.Framework
 Imports QCLibrary.QCConstHelper
 
@@ -17,7 +17,7 @@ Imports QCLibrary.QCConstHelper
         Execute("INSERT INTO tblDisturbanceType (DistTypeID, DistTypeName, Description, DefaultDistTypeID) VALUES (1, 'Wildfire', 'Stand-replacing wildfire', 1)")
     End Sub
 
-    <Test()> Public Sub J21_ProjectCheckListsTodoWarningAndErrorRowsNamingTheEditors()
+    <Test()> Public Sub ProjectCheckListsTodoWarningAndErrorRowsNamingTheEditors()
         AddDisturbanceType()
         Execute("INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (1, 103, 'Pine again', 'Pine')",
                 "INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass) VALUES (3, 1, 1, 10, -5, 0)")

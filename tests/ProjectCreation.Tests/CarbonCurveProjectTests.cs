@@ -1,4 +1,4 @@
-// J24: a carbon-curve copy of the open project made through the Tools > Plugins entry, then the rules it rests on.
+// A carbon-curve copy of the open project made through the Tools > Plugins entry, then the rules it rests on.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -123,7 +123,7 @@ namespace CarbonCurveProject.Tests
         }
 
         [Test]
-        public void J24_MakesACarbonCurveCopyOfTheOpenProject()
+        public void MakesACarbonCurveCopyOfTheOpenProject()
         {
             OpenSourceProject("Forest");
             List<List<string>> requests = RunPlugin();

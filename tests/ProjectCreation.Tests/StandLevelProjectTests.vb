@@ -1,10 +1,10 @@
-' J22: a stand-level project built in the 7-step wizard, then the rules the steps rest on (undo per step, the step 7 totals, refused stands).
+' A stand-level project built in the 7-step wizard, then the rules the steps rest on (undo per step, the step 7 totals, refused stands).
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelProjectTests
     Inherits StandLevelFixture
 
-    <Test()> Public Sub J22_BuildsAStandLevelProjectInSevenSteps()
+    <Test()> Public Sub BuildsAStandLevelProjectInSevenSteps()
         Dim viewed As String = Nothing
         WhenModalOpens(Sub(main)
                            Steps1To3(main)

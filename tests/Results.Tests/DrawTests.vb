@@ -38,7 +38,7 @@ Public Class DrawTests
         Return Nothing
     End Function
 
-    ' J81: two checked views compared on both results DBs; grid and per-hectare tables; the cache is read again after refresh.
+    ' Two checked views compared on both results DBs; grid and per-hectare tables; the cache is read again after refresh.
     <Test>
     Public Sub ComparesViewsAndResultsDBs()
         AnswerMessageBoxes()
@@ -80,7 +80,7 @@ Public Class DrawTests
         Return FindControl(Draw(manager)(0), "llblExport").FindForm()
     End Function
 
-    ' J82: the chart window's Export writes the shown table as delimited text (space, column headers).
+    ' The chart window's Export writes the shown table as delimited text (space, column headers).
     <Test>
     Public Sub ExportsTheTableAsText()
         AnswerMessageBoxes()
@@ -89,7 +89,7 @@ Public Class DrawTests
         Assert.That(IO.File.ReadAllLines(textFile), [Is].EqualTo(New String() {"""TimeStep"" ""Softwood Merchantable"" ", "0 10 ", "1 12 ", "2 14 "}))
     End Sub
 
-    ' J82: Export to Excel goes through the Excel driver (a sheet table in the workbook file).
+    ' Export to Excel goes through the Excel driver (a sheet table in the workbook file).
     <Test>
     Public Sub ExportsTheTableToExcel()
         AnswerMessageBoxes()

@@ -5,7 +5,7 @@ Imports PostProcessorVisualization
 Public Class ResultsDbTests
     Inherits ResultsFixture
 
-    ' J83: from the explorer's results DB picture: Add Results lists the archive's simulations, both go to the analysis list
+    ' From the explorer's results DB picture: Add Results lists the archive's simulations, both go to the analysis list
     ' (kept in Current_ResultsList_UnderAnalysis.xml), and Use This Result makes run 2 the current results DB.
     <Test>
     Public Sub ChoosesResultsDBsForAnalysis()

@@ -5,7 +5,7 @@ Imports PostProcessorVisualization
 Public Class ViewEditorTests
     Inherits ResultsFixture
 
-    ' J80: Stocks, two pools summed, a classifier filter, a title; the SQL tab shows the query the view keeps.
+    ' Stocks, two pools summed, a classifier filter, a title; the SQL tab shows the query the view keeps.
     <Test>
     Public Sub DefinesAViewWithSummationAndFilter()
         AnswerMessageBoxes()

@@ -5,7 +5,7 @@ Imports PostProcessorVisualization
 Public Class ViewTreeTests
     Inherits ResultsFixture
 
-    ' J79: the shipped views at start; folder, add, edit, clone, rename, move and delete in the Results Explorer; the next explorer shows the same tree.
+    ' The shipped views at start; folder, add, edit, clone, rename, move and delete in the Results Explorer; the next explorer shows the same tree.
     <Test>
     Public Sub KeepsAFolderTreeOfViews()
         AnswerMessageBoxes()

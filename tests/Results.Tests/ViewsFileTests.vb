@@ -26,7 +26,7 @@ Public Class ViewsFileTests
                                                     End Sub)
     End Sub
 
-    ' J84: Save asks the default-views password (a wrong one is refused, Yes tries again) and writes the views file;
+    ' Save asks the default-views password (a wrong one is refused, Yes tries again) and writes the views file;
     ' Open replaces the views with the file's after the user confirms.
     <Test>
     Public Sub SavesAndOpensAViewsFile()

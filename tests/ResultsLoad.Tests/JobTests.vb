@@ -1,5 +1,5 @@
-' One test per job that loads engine output by the archive's rules: the load step the scheduler runs after the engine (J65), and the
-' stand-alone loader window (J78).
+' One test per job that loads engine output by the archive's rules: the load step the scheduler runs after the engine, and the
+' stand-alone loader window.
 Imports System.IO
 Imports NUnit.Framework
 Imports PostProcessorLoader
@@ -7,7 +7,7 @@ Imports PostProcessorLoader
 <TestFixture()> Public Class JobTests
     Inherits LoadFixture
 
-    <Test()> Public Sub J65_SchedulerLoadsTheEngineOutputIntoANewResultsDB()
+    <Test()> Public Sub SchedulerLoadsTheEngineOutputIntoANewResultsDB()
         AnswerMessageBoxes(DialogResult.OK)
         Dim loader As New Loader()
         Try
@@ -38,7 +38,7 @@ Imports PostProcessorLoader
         CType(window.Controls("btnLoad"), Button).PerformClick()
     End Sub
 
-    <Test()> Public Sub J78_StandAloneLoaderWindowLoadsTheOutputFolderItIsGiven()
+    <Test()> Public Sub StandAloneLoaderWindowLoadsTheOutputFolderItIsGiven()
         AnswerMessageBoxes(DialogResult.OK)
         Using window As New frmLoaderAlone()
             ShowAndLoadSimulation1(window)
@@ -48,7 +48,7 @@ Imports PostProcessorLoader
         Assert.AreEqual("Results.mdb", Scalar(archiveFile, "SELECT ResultsDBName FROM tblSimulation WHERE SimulationID = 1"))
     End Sub
 
-    <Test()> Public Sub J78_ASecondLoadInTheSameWindowFillsAFreshResultsDB()
+    <Test()> Public Sub ASecondLoadInTheSameWindowFillsAFreshResultsDB()
         AnswerMessageBoxes(DialogResult.OK)
         Execute(archiveFile, "INSERT INTO tblSimulation (SimulationID, Name, InputDBID, InputSimulationID, RulesVersionID, YearsInTimestep, Status) VALUES (2, 'Simulation 2', 1, 1, 4, 1, 1)")
         Dim secondResults As String = Path.Combine(dbDir, "Results2.mdb")

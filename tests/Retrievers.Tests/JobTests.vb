@@ -1,11 +1,11 @@
-' One test per job (J67-J70), through each step's own Main as the run client calls it, on simulation 1 of the test project.
+' One test per job, through each step's own Main as the run client calls it, on simulation 1 of the test project.
 Imports System.IO
 Imports NUnit.Framework
 
 <TestFixture()> Public Class JobTests
     Inherits RetrieversFixture
 
-    <Test()> Public Sub J67_MakelistInputFiles()
+    <Test()> Public Sub MakelistInputFiles()
         Assert.AreEqual(0, createMakelistFiles.MakelistFileCreator.Main(New String() {"1"}))
         Dim input As String = Path.Combine(workDir, "Makelist", "input")
         Assert.AreEqual(".\input\", File.ReadAllLines(Path.Combine(workDir, "Makelist", "paths.inf"))(0))
@@ -19,7 +19,7 @@ Imports NUnit.Framework
         Assert.AreEqual(".5", File.ReadAllText(Path.Combine(input, "bioToC.dat")).Trim())
     End Sub
 
-    <Test()> Public Sub J68_EngineInputFiles()
+    <Test()> Public Sub EngineInputFiles()
         Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
         Dim input As String = Path.Combine(workDir, "CBMRun", "input")
         Dim model() As String = File.ReadAllLines(Path.Combine(input, "model.inf")).Where(Function(l) Not l.StartsWith("#")).ToArray()
@@ -36,7 +36,7 @@ Imports NUnit.Framework
         Assert.IsTrue(File.Exists(Path.Combine(input, "height_parameters.txt")) AndAlso File.Exists(Path.Combine(input, "fireweather.txt")), "written from the template's tables")
     End Sub
 
-    <Test()> Public Sub J69_StandFiles()
+    <Test()> Public Sub StandFiles()
         AddStand()
         Assert.AreEqual(0, DumpMakelistSVL.MakelistSVLDumper.Main(New String() {"1"}))
         Dim svl()() As String = Lines(workDir, "CBMRun", "input", "svl001.ini")
@@ -45,7 +45,7 @@ Imports NUnit.Framework
         Assert.AreEqual("2 2 2 0 0 0 0 0", String.Join(" ", svl(5)))
     End Sub
 
-    <Test()> Public Sub J70_LoadMakelistStands()
+    <Test()> Public Sub LoadMakelistStands()
         WriteMakelistOutput()
         Assert.AreEqual(0, MakelistSVLLoader.SVLLoader.Main(New String() {"1"}))
         Dim attributes As DataTable = Query(dbFile, "SELECT SVOID, SPUID, SVOArea, ClassifierSetID FROM tblSVLAttributes ORDER BY SVOID")

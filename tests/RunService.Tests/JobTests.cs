@@ -1,4 +1,4 @@
-// One test per job of the run client (J71-J73, from its window) and of the run service as the client calls it (J75); J74 and J76 are in ServiceProcessTests.
+// One test per job of the run client (from its window) and of the run service as the client calls it; the service process and its lock are in ServiceProcessTests.
 using System;
 using System.Data;
 using System.IO;
@@ -14,7 +14,7 @@ namespace RunService.Tests
 	public class JobTests : RunServiceFixture
 	{
 		[Test]
-		public void J71_SimulationList()
+		public void SimulationList()
 		{
 			FormRunClient form = OpenClient();
 			OpenFileDialog dialog = (OpenFileDialog)typeof(FormRunClient).GetField("openFileDialogProject", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
@@ -57,7 +57,7 @@ namespace RunService.Tests
 		}
 
 		[Test]
-		public void J72_ServerConfiguration()
+		public void ServerConfiguration()
 		{
 			AddProject();
 			string ip = FreeServerIP();
@@ -98,7 +98,7 @@ namespace RunService.Tests
 		}
 
 		[Test]
-		public void J73_RunLocallyAndOnServer()
+		public void RunLocallyAndOnServer()
 		{
 			AddProject();
 			string ip = FreeServerIP();
@@ -132,7 +132,7 @@ namespace RunService.Tests
 		}
 
 		[Test]
-		public void J75_StartSimulation()
+		public void StartSimulation()
 		{
 			AddProject();
 			ClientConnection server = new ClientConnection(Connect(HostService(FreeAddress())));

@@ -1,4 +1,4 @@
-// J77: the results loader console loads a simulation's engine output (from the engine's run folder) into a fresh results DB.
+// The results loader console loads a simulation's engine output (from the engine's run folder) into a fresh results DB.
 using System.Diagnostics;
 using System.IO;
 using NUnit.Framework;
@@ -29,7 +29,7 @@ namespace Scheduler.Tests
 		}
 
 		[Test]
-		public void J77_LoaderConsoleLoadsTheEngineOutputIntoAFreshResultsDb()
+		public void LoaderConsoleLoadsTheEngineOutputIntoAFreshResultsDb()
 		{
 			Assert.IsTrue(File.Exists(Path.Combine(RunEngine(), "ageind.out")));
 			string results = Path.Combine(dir, "loaded", "Simulation A.mdb");

@@ -1,4 +1,4 @@
-// J64 (run queue), J65 (run), J66 (requeue) through the Simulation Scheduler window as Tools › Simulation Scheduler opens it.
+// The run queue, the run and the requeue through the Simulation Scheduler window as Tools › Simulation Scheduler opens it.
 using System.Data;
 using System.IO;
 using System.Windows.Forms;
@@ -10,7 +10,7 @@ namespace Scheduler.Tests
 	public class SchedulerJobTests : SchedulerFixture
 	{
 		[Test]
-		public void J64_QueueListsQueuedSimulationsChoosesAndOrdersThem()
+		public void QueueListsQueuedSimulationsChoosesAndOrdersThem()
 		{
 			frmRunScheduler form = OpenScheduler();
 			ListBox available = Find<ListBox>(form, "availableSimulationListBox");
@@ -45,7 +45,7 @@ namespace Scheduler.Tests
 		}
 
 		[Test]
-		public void J66_ResetChosenStatusRequeuesTheSimulationAndClearsItsResults()
+		public void ResetChosenStatusRequeuesTheSimulationAndClearsItsResults()
 		{
 			frmRunScheduler form = OpenScheduler();
 			Find<CheckBox>(form, "displayUnqueuedSimulationsCheckbox").Checked = true;
@@ -70,7 +70,7 @@ namespace Scheduler.Tests
 		}
 
 		[Test]
-		public void J65_RunLoadsTheStandsRunsTheEngineAndLoadsResultsBesideTheProject()
+		public void RunLoadsTheStandsRunsTheEngineAndLoadsResultsBesideTheProject()
 		{
 			frmRunScheduler form = OpenScheduler();
 			ListBox available = Find<ListBox>(form, "availableSimulationListBox");

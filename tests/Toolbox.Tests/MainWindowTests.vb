@@ -1,4 +1,4 @@
-' The main window's jobs (J1-J8, J10, J11, J17-J19, J79), run through its menus as the user does.
+' The main window's jobs, run through its menus as the user does.
 Imports System.IO
 Imports System.Data.OleDb
 Imports NUnit.Framework
@@ -37,7 +37,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J1_StartGoesThroughDisclaimerAndLanguageToAnEmptyMainWindow()
+    Public Sub StartGoesThroughDisclaimerAndLanguageToAnEmptyMainWindow()
         Options.getInstance("", True).ShowDisclaimerAtStartup = True
         Options.getInstance("", True).ShowLanguageSelectionAtStartup = True
         Options.getInstance("", True).save()
@@ -68,7 +68,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J2_ProjectOnTheCommandLineGetsAnArchiveRecordAndOpens()
+    Public Sub ProjectOnTheCommandLineGetsAnArchiveRecordAndOpens()
         Dim db As String = TestBed.NewInputDb("J2")
         Dim tb As frmToolbox = Start(db)
         Try
@@ -84,7 +84,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J3_DisplayLanguageIsSavedForTheNextStart()
+    Public Sub DisplayLanguageIsSavedForTheNextStart()
         Dim tb As frmToolbox = Start()
         Try
             Using New TestBed.DialogDriver(Sub(f As Form)
@@ -104,7 +104,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J4_ToolbarToggles_AndTheProjectLayoutComesBack()
+    Public Sub ToolbarToggles_AndTheProjectLayoutComesBack()
         Dim db As String = TestBed.NewInputDb("J4")
         Dim tb As frmToolbox = Start(db)
         Dim toolbar As TD.SandBar.ToolBar = CType(TestBed.Member(tb, "ToolBar"), TD.SandBar.ToolBar)
@@ -126,7 +126,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J6_LogLinesReachTheMessageWindow_AndCloseClearsIt()
+    Public Sub LogLinesReachTheMessageWindow_AndCloseClearsIt()
         Dim tb As frmToolbox = OpenNewProject("J6")
         Try
             Dim output As TextBox = CType(TestBed.Member(tb, "txtOutput"), TextBox)
@@ -142,7 +142,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J7_HelpKnownIssuesAndTutorialsOpenTheirDocuments()
+    Public Sub HelpKnownIssuesAndTutorialsOpenTheirDocuments()
         Dim record As String = Path.Combine(TestBed.Work, "viewer.txt")
         Dim viewer As String = Path.Combine(TestBed.Work, "viewer.sh")
         File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & record & "'" & vbLf)
@@ -178,7 +178,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J8_AboutShowsTheVersion()
+    Public Sub AboutShowsTheVersion()
         Dim tb As frmToolbox = Start()
         Dim shown As String = Nothing
         Try
@@ -197,7 +197,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J10_RecentProjectReopensWithExplorersAndTaskList()
+    Public Sub RecentProjectReopensWithExplorersAndTaskList()
         Dim db As String = TestBed.NewInputDb("J10")
         Quit(Start(db))
         Dim tb As frmToolbox = Start()
@@ -215,7 +215,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J10_AProjectWhoseSimulationHasAResultsDbReopensValid()
+    Public Sub AProjectWhoseSimulationHasAResultsDbReopensValid()
         Dim db As String = TestBed.NewInputDb("J10results")
         Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
         Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
@@ -244,7 +244,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J20_AddDataWithTheStandardImportToolKeepsItsDefaultSimulationAcrossAReopen()
+    Public Sub AddDataWithTheStandardImportToolKeepsItsDefaultSimulationAcrossAReopen()
         Dim db As String = TestBed.NewInputDb("J20")
         Dim answer As String = "OK"
         Using New TestBed.DialogDriver(Sub(f As Form)
@@ -281,7 +281,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J11_CloseSavesLayoutResetsOptions_ExitAsksFirst()
+    Public Sub CloseSavesLayoutResetsOptions_ExitAsksFirst()
         Dim db As String = TestBed.NewInputDb("J11")
         Dim tb As frmToolbox = Start(db)
         TestBed.Click(tb, "mnuClose")
@@ -300,7 +300,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J17_ProjectSummaryReportsTheOpenProject()
+    Public Sub ProjectSummaryReportsTheOpenProject()
         Dim tb As frmToolbox = OpenNewProject("J17")
         Try
             TestBed.Click(tb, "mnuProjectSummary")
@@ -313,7 +313,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J18_PropertiesShowTheProjectOptions()
+    Public Sub PropertiesShowTheProjectOptions()
         Dim tb As frmToolbox = OpenNewProject("J18")
         Try
             TestBed.Click(tb, "mnuProp")
@@ -327,7 +327,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J18_TheShippedViewRulesDbIsTakenAsTheToolboxRules()
+    Public Sub TheShippedViewRulesDbIsTakenAsTheToolboxRules()
         Dim tb As frmToolbox = Start()
         Try
             TestBed.Click(tb, "mnuProp")
@@ -346,7 +346,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J19_ExplorersShowTheOpenProject()
+    Public Sub ExplorersShowTheOpenProject()
         Dim tb As frmToolbox = OpenNewProject("J19")
         Try
             Dim projectTree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcProjExp"), Control), "trvPro")
@@ -359,7 +359,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
-    Public Sub J5_ToolbarServesTheEditorInFront()
+    Public Sub ToolbarServesTheEditorInFront()
         Dim tb As frmToolbox = Start()
         Try
             TestBed.Click(tb, "mnuDEDefault")
@@ -385,9 +385,9 @@ Public Class MainWindowTests
         End Try
     End Sub
 
-    ' J79: after an add or delete inside a folder the Results Explorer draws its tree again; the toolbar then reads a node of that tree and follows the next selection.
+    ' After an add or delete inside a folder the Results Explorer draws its tree again; the toolbar then reads a node of that tree and follows the next selection.
     <Test>
-    Public Sub J79_ResultsExplorerToolbarFollowsTheSelectionAfterARedrawInAFolder()
+    Public Sub ResultsExplorerToolbarFollowsTheSelectionAfterARedrawInAFolder()
         Dim tb As frmToolbox = OpenNewProject("J79")
         Dim viewsKey As String = Options.getInstance("", True).GetViewsRegistryPath
         Try

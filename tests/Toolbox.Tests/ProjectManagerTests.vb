@@ -1,4 +1,4 @@
-' Project jobs (J9, J12-J14, J16, J22 from File > New): the new-project wizard and the Project Manager panel, driven through their buttons.
+' Project jobs: the new-project wizard and the Project Manager panel, driven through their buttons.
 Imports System.IO
 Imports System.Data.OleDb
 Imports NUnit.Framework
@@ -37,7 +37,7 @@ Public Class ProjectManagerTests
     End Function
 
     <Test>
-    Public Sub J9_NewProjectWizardCreatesAndOpensTheProject()
+    Public Sub NewProjectWizardCreatesAndOpensTheProject()
         _tb = New frmToolbox("")
         _tb.Show()
         Dim location As String = Path.Combine(TestBed.Work, "J9new")
@@ -57,7 +57,7 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub J22_AStandLevelProjectFromTheNewProjectWindowOpensAsListed()
+    Public Sub AStandLevelProjectFromTheNewProjectWindowOpensAsListed()
         _tb = New frmToolbox("")
         _tb.Show()
         Messages.Clear()
@@ -107,7 +107,7 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub J12_ProjectManagerListsConnectedProjectsAndFindsOthersOnDisk()
+    Public Sub ProjectManagerListsConnectedProjectsAndFindsOthersOnDisk()
         Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J12"))
         Assert.That(CType(TestBed.Member(_tb, "dcProjectManager"), TD.SandDock.DockControl).IsOpen, [Is].True)
         Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstConnecteds"), "J12"), [Is].Not.Null)
@@ -120,7 +120,7 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub J13_CopyRenameAndDeleteKeepFilesAndArchiveInStep()
+    Public Sub CopyRenameAndDeleteKeepFilesAndArchiveInStep()
         Dim db As String = TestBed.NewInputDb("J13")
         Dim pm As frmProjectManager = StartWith(db, True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
@@ -161,7 +161,7 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub J14_DisconnectAndConnectMoveTheProjectBetweenLists()
+    Public Sub DisconnectAndConnectMoveTheProjectBetweenLists()
         Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J14"), True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
         Dim disconnected As ListBox = TestBed.Find(Of ListBox)(pm, "lstDisconnecteds")
@@ -177,7 +177,7 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
-    Public Sub J16_ProjectInfoShowsPathsSimulationStandInitAndRun()
+    Public Sub ProjectInfoShowsPathsSimulationStandInitAndRun()
         Dim db As String = TestBed.NewInputDb("J16")
         Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "J16 run", "")
         Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "J16 stand init", "")

@@ -1,4 +1,4 @@
-// Volume-to-biomass conversion (J36) on a small project DB made here, then the rules it rests on.
+// Volume-to-biomass conversion on a small project DB made here, then the rules it rests on.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -61,7 +61,7 @@ namespace VolumeToBio.Tests
         }
 
         [Test]
-        public void J36_VolumeCurveBecomesSmoothedCarbonCurves()
+        public void VolumeCurveBecomesSmoothedCarbonCurves()
         {
             AddCurve(1, 1, 5, 0, 0, 10, 40, 80, 120, 150, 170, 180, 185, 188);
             var converter = new BiomassConverter();

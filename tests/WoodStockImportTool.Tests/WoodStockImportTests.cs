@@ -1,4 +1,4 @@
-// The Woodstock import (J23) on a small wsum database made here, then the rounding, action and yield rules it rests on.
+// The Woodstock import on a small wsum database made here, then the rounding, action and yield rules it rests on.
 using System;
 using System.Data;
 using System.Data.OleDb;
@@ -79,7 +79,7 @@ namespace WoodStockImportTool.Tests
         }
 
         [Test]
-        public void J23_WoodstockModelBecomesStandardImportTables()
+        public void WoodstockModelBecomesStandardImportTables()
         {
             Import(10, WoodStock.RoundingOption.MidPointRoundedDown);
 
