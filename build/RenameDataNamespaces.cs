@@ -1,6 +1,6 @@
 // Build step: copies a System.Data reference assembly with the namespaces
 // System.Data.OleDb and System.Data.Odbc renamed away, so that the project's
-// own "Imports System.Data.OleDb" binds to stubs/JetStandIn (see shared/DESIGN.md).
+// own "Imports System.Data.OleDb" binds to stubs/JetStandIn (see README.md, "Stand-ins").
 using System;
 using Mono.Cecil;
 
