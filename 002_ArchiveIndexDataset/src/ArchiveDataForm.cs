@@ -25,22 +25,31 @@ namespace ArchiveIndexDataset
 			oleDbDataAdapter1.SelectCommand = NewCommand(string.Format("SELECT {0} FROM {1}", ColumnList(table.Columns, "{0}", ", "), table.TableName));
 			if (table.TableName.StartsWith("tbl"))
 			{
-				DataColumn[] keys = table.PrimaryKey.Length > 0 ? table.PrimaryKey : null;
-				string where = keys != null ? ColumnList(keys, "{0} = ?", " AND ") : ColumnList(table.Columns, "({0} = ? OR ? IS NULL AND {0} IS NULL)", " AND ");
 				oleDbDataAdapter1.InsertCommand = NewCommand(string.Format("INSERT INTO {0} ({1}) VALUES ({2})", table.TableName, ColumnList(table.Columns, "{0}", ", "), ColumnList(table.Columns, "?", ", ")));
-				oleDbDataAdapter1.UpdateCommand = NewCommand(string.Format("UPDATE {0} SET {1} WHERE {2}", table.TableName, ColumnList(table.Columns, "{0} = ?", ", "), where));
-				oleDbDataAdapter1.DeleteCommand = NewCommand(string.Format("DELETE FROM {0} WHERE {1}", table.TableName, where));
 				AddParameters(oleDbDataAdapter1.InsertCommand, table.Columns, DataRowVersion.Current, 1);
-				AddParameters(oleDbDataAdapter1.UpdateCommand, table.Columns, DataRowVersion.Current, 1);
-				foreach (OleDbCommand command in new OleDbCommand[] { oleDbDataAdapter1.UpdateCommand, oleDbDataAdapter1.DeleteCommand })
-				{
-					if (keys != null)
-						AddParameters(command, keys, DataRowVersion.Original, 1);
-					else
-						AddParameters(command, table.Columns, DataRowVersion.Original, 2);
-				}
+				SetUpdateAndDeleteCommands(oleDbDataAdapter1, table, oleDbConnection1);
 			}
 			Utilities.ConnectToGlobalArchiveIndexDb(oleDbConnection1);
+		}
+
+		/// <summary>
+		/// The adapter's UPDATE and DELETE of the table: rows are matched on its key or, for a table
+		/// with none, on all their original values.
+		/// </summary>
+		public static void SetUpdateAndDeleteCommands(OleDbDataAdapter adapter, DataTable table, OleDbConnection connection)
+		{
+			DataColumn[] keys = table.PrimaryKey.Length > 0 ? table.PrimaryKey : null;
+			string where = keys != null ? ColumnList(keys, "{0} = ?", " AND ") : ColumnList(table.Columns, "({0} = ? OR ? IS NULL AND {0} IS NULL)", " AND ");
+			adapter.UpdateCommand = new OleDbCommand(string.Format("UPDATE {0} SET {1} WHERE {2}", table.TableName, ColumnList(table.Columns, "{0} = ?", ", "), where), connection);
+			adapter.DeleteCommand = new OleDbCommand(string.Format("DELETE FROM {0} WHERE {1}", table.TableName, where), connection);
+			AddParameters(adapter.UpdateCommand, table.Columns, DataRowVersion.Current, 1);
+			foreach (OleDbCommand command in new OleDbCommand[] { adapter.UpdateCommand, adapter.DeleteCommand })
+			{
+				if (keys != null)
+					AddParameters(command, keys, DataRowVersion.Original, 1);
+				else
+					AddParameters(command, table.Columns, DataRowVersion.Original, 2);
+			}
 		}
 
 		private OleDbCommand NewCommand(string sql)

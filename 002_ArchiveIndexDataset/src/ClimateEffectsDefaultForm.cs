@@ -145,7 +145,8 @@ namespace ArchiveIndexDataset
             // oleDbDataAdapter1
             // 
             this.oleDbDataAdapter1.InsertCommand = this.oleDbInsertCommand1;
-            this.SetKeylessUpdateCommands();
+            // The table has no key column, so rows are matched on their original values.
+            ArchiveDataForm<ClimateEffectsDefaultData>.SetUpdateAndDeleteCommands(this.oleDbDataAdapter1, this.objClimateEffectsDefaultData.tblClimateEffectsDefault, this.oleDbConnection1);
             this.oleDbDataAdapter1.SelectCommand = this.oleDbSelectCommand1;
             this.oleDbDataAdapter1.TableMappings.AddRange(new System.Data.Common.DataTableMapping[] {
                                                                                                         new System.Data.Common.DataTableMapping("Table", "tblClimateEffectsDefault", new System.Data.Common.DataColumnMapping[] {
@@ -451,28 +452,6 @@ namespace ArchiveIndexDataset
 
         }
 		#endregion
-
-		private void SetKeylessUpdateCommands()
-		{
-			// The table has no key column, so rows are matched on their original values.
-			string[] cols = { "GrowthIntercept", "GrowthSlope", "PrecipOnFireIntercept", "PrecipOnFireSlope", "PrecipOnInsectsIntercept", "PrecipOnInsectsSlope", "TempOnFireIntercept", "TempOnFireSlope", "TempOnInsectsIntercept", "TempOnInsectsSlope" };
-			string set = "", where = "";
-			foreach (string c in cols)
-			{
-				set += (set.Length == 0 ? "" : ", ") + c + " = ?";
-				where += (where.Length == 0 ? "" : " AND ") + "(" + c + " = ? OR ? IS NULL AND " + c + " IS NULL)";
-			}
-			OleDbCommand upd = new OleDbCommand("UPDATE tblClimateEffectsDefault SET " + set + " WHERE " + where, this.oleDbConnection1);
-			OleDbCommand del = new OleDbCommand("DELETE FROM tblClimateEffectsDefault WHERE " + where, this.oleDbConnection1);
-			foreach (string c in cols)
-				upd.Parameters.Add(new OleDbParameter(c, OleDbType.Double, 0, c));
-			foreach (OleDbCommand cmd in new OleDbCommand[] { upd, del })
-				foreach (string c in cols)
-					for (int i = 0; i < 2; i++)
-						cmd.Parameters.Add(new OleDbParameter("Original_" + c + i, OleDbType.Double, 0, ParameterDirection.Input, false, 0, 0, c, DataRowVersion.Original, null));
-			this.oleDbDataAdapter1.UpdateCommand = upd;
-			this.oleDbDataAdapter1.DeleteCommand = del;
-		}
 
 		public void FillDataSet(ArchiveIndexDataset.ClimateEffectsDefaultData dataSet)
 		{
