@@ -304,16 +304,9 @@ namespace InventoryGroupTools
             if (ValidateExpression(inputBox.Text, out NewExpression))
             {
                 // Expression must be set before BuildRanges, which reads it rather than the text
-                // box. Unhooking the editor handlers lets the next Operand_Click add them
-                // again without doubling.
+                // box.
                 Expression = NewExpression;
-                inputBox.KeyUp -= inputBox_KeyUp;
-                panelRanges.Click -= panelRanges_Click;
-                inputBox.LostFocus -= inputBox_LostFocus;
-                inputBox.TextChanged -= inputBox_TextChanged;
-                // RenderExpression clears the panel, which removes the text box and error label
-                // and ends editing.
-                RenderExpression();
+                EndEditing();
                 ExpressionChangedEvent(this, new ExpressionChangedEventArgs(BuildRanges()));
             }
             else
@@ -450,12 +443,21 @@ namespace InventoryGroupTools
             else if (e.KeyData == Keys.Escape)
             {
                 // Escape redraws from the last accepted Expression, dropping the typed text.
-                inputBox.KeyUp -= inputBox_KeyUp;
-                panelRanges.Click -= panelRanges_Click;
-                inputBox.LostFocus -= inputBox_LostFocus;
-                inputBox.TextChanged -= inputBox_TextChanged;
-                RenderExpression();
+                EndEditing();
             }
+        }
+
+        /// <summary>
+        /// Unhooking the editor handlers lets the next Operand_Click add them again without
+        /// doubling; RenderExpression clears the panel, which removes the text box and error label.
+        /// </summary>
+        private void EndEditing()
+        {
+            inputBox.KeyUp -= inputBox_KeyUp;
+            panelRanges.Click -= panelRanges_Click;
+            inputBox.LostFocus -= inputBox_LostFocus;
+            inputBox.TextChanged -= inputBox_TextChanged;
+            RenderExpression();
         }
 
         /// <summary>
