@@ -580,14 +580,7 @@ namespace MergeComposer
                 mergingTolerance.UpperBound = Double.NaN;
             }
 
-            // The list handler is detached so the box keeps its text, stays enabled and keeps focus.
-            listBoxToleranceAssumptions.SelectedIndexChanged -= new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
-
-            RefreshForm();
-
-            listBoxToleranceAssumptions.SelectedItem = mergingTolerance;
-
-            listBoxToleranceAssumptions.SelectedIndexChanged += new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
+            RefreshFormKeeping(mergingTolerance);
         }
 
         private void textBoxToleranceLower_TextChanged(object sender, EventArgs e)
@@ -607,6 +600,15 @@ namespace MergeComposer
                 mergingTolerance.LowerBound = Double.NaN;
             }
 
+            RefreshFormKeeping(mergingTolerance);
+        }
+
+        /// <summary>
+        /// Refreshes the form and selects the tolerance again; the list handler is detached so the
+        /// bound box being typed in keeps its text, stays enabled and keeps focus.
+        /// </summary>
+        private void RefreshFormKeeping(MergingTolerance mergingTolerance)
+        {
             listBoxToleranceAssumptions.SelectedIndexChanged -= new EventHandler(listBoxToleranceAssumptions_SelectedIndexChanged);
 
             RefreshForm();

@@ -516,7 +516,8 @@ namespace MergeComposer.ObjectModel
             returnString.AppendLine(suitcase.SmallSVOCriteria.ToString());
             returnString.AppendLine("# How many SVO attributes must match to be considered for merging?");
             // The count line must equal the number of lines written by the loop that follows.
-            returnString.AppendLine(CountActiveAttributes(suitcase.AttributeAssumption.Attributes).ToString());
+            int activeAttributes = suitcase.AttributeAssumption.Attributes.FindAll(delegate(MergingAttribute a) { return !a.IsDeleted; }).Count;
+            returnString.AppendLine(activeAttributes.ToString());
             returnString.AppendLine("# What are the SVO attributes that must match to be considered for merging? ");
             foreach (MergingAttribute ma in suitcase.AttributeAssumption.Attributes)
             {
@@ -555,26 +556,13 @@ namespace MergeComposer.ObjectModel
                 returnString.AppendLine("# How many levels (n) in the merge parameter hierarchy? ");
                 // The level count is capped at 3; for example 5 attributes give 3 and 2 attributes
                 // give 2.
-                returnString.AppendLine(Math.Min(hierarchyLevels, CountActiveAttributes(suitcase.AttributeAssumption.Attributes)).ToString());
+                returnString.AppendLine(Math.Min(hierarchyLevels, activeAttributes).ToString());
                 returnString.AppendLine("# What criteria should be used to judge tolerance in the binary tree? ");
                 // This tolerance line is always written the same way, whatever the suitcase holds.
                 returnString.AppendLine("species     softwood growthCurve             0.0    0.0");
             }
 
             return returnString.ToString();
-        }
-
-        private static int CountActiveAttributes(IEnumerable<MergingAttribute> attributes)
-        {
-            int count = 0;
-            foreach (MergingAttribute ma in attributes)
-            {
-                if (!ma.IsDeleted)
-                {
-                    count++;
-                }
-            }
-            return count;
         }
     }
 }
