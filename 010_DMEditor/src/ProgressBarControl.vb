@@ -86,6 +86,10 @@ Partial Public Class ProgressBarControl
 
             gpanel.DrawString(txt, font, brush, rect, format)
             gform.DrawString(txt, font, brush, rect, format)
+            gpanel.Dispose()
+            brush.Dispose()
+            font.Dispose()
+            format.Dispose()
 
         Catch ex As Exception
             Log.WriteLine(ex.ToString, EnumModule.LogIcons.Err)
