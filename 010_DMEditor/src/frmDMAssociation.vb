@@ -33,9 +33,9 @@ Public Class frmDMAssociation
 
             If rows.Length > 0 Then
                 Dim distType As String = CType(rows(0).Item("DistTypeName"), String)
-                ' FindString matches the first item whose text starts with the name, ignoring
-                ' case. A shorter name that is a prefix of another can select the wrong item.
-                cbDistType.SelectedIndex = cbDistType.FindString(distType)
+                ' FindStringExact matches the first item whose whole text equals the name,
+                ' ignoring case.
+                cbDistType.SelectedIndex = cbDistType.FindStringExact(distType)
             End If
         Else
             cbDistType.DataSource = ArchiveIndexDataset.DisturbanceTypeDefaultForm.Table
@@ -48,7 +48,7 @@ Public Class frmDMAssociation
             ' Here disturbanceTypeID must match a default row. Select(...)(0) has no empty check,
             ' unlike the project branch.
             Dim distType As String = CType(ArchiveIndexDataset.DisturbanceTypeDefaultForm.Table.Select("DistTypeID = " & disturbanceTypeID)(0).Item("DistTypeName"), String)
-            cbDistType.SelectedIndex = cbDistType.FindString(distType)
+            cbDistType.SelectedIndex = cbDistType.FindStringExact(distType)
         End If
         ' The handler already ran when DataSource was assigned, but LocationDataView was still
         ' Nothing then, so no location filter was applied. This call applies it now.
@@ -74,8 +74,8 @@ Public Class frmDMAssociation
             If targetProject Then
                 Dim dmAssociationRows As DataRow() = GeneratedDataset.DMAssociationForm.Table.Select("DistTypeID = " & selectedDistTypeID)
                 Dim filter As String = "SPUGroupDMScenarioID in ("
-                ' With no association rows for this disturbance type, RowFilter is left as it was,
-                ' so the locations of the previous type stay listed.
+                ' With no association rows for this disturbance type, RowFilter is set so that
+                ' no locations are listed.
                 If dmAssociationRows.Length > 0 Then
                     For Each dmAssociationRow As DataRow In dmAssociationRows
                         filter = filter & dmAssociationRow.Item("SPUGroupDMScenarioID").ToString & ","
@@ -83,6 +83,8 @@ Public Class frmDMAssociation
                     ' Drops the trailing comma. IDs 4 and 7 give "SPUGroupDMScenarioID in (4,7)".
                     filter = filter.Substring(0, filter.Length - 1) & ")"
                     LocationDataView.RowFilter = filter
+                Else
+                    LocationDataView.RowFilter = "SPUGroupDMScenarioID IS NULL"
                 End If
             Else
                 Dim dmAssociationRows As DataRow() = ArchiveIndexDataset.DMAssociationDefaultForm.Table.Select("DefaultDisturbanceTypeID = " & selectedDistTypeID)
@@ -94,6 +96,8 @@ Public Class frmDMAssociation
                     ' Drops the trailing comma, as in the project branch.
                     filter = filter.Substring(0, filter.Length - 1) & ")"
                     LocationDataView.RowFilter = filter
+                Else
+                    LocationDataView.RowFilter = "EcoBoundaryID IS NULL"
                 End If
             End If
         End If
@@ -148,15 +152,15 @@ Public Class frmDMAssociation
                 Dim selectedDMName As String = GeneratedDataset.DMForm.Table.Select("DMID = " & selectedDMID)(0).Item("Name").ToString
                 ' Setting SelectedIndex raises lstDms_SelectedIndexChanged, which runs
                 ' UpdateMappingButton again. That is what enables btnMap and lstDms once the
-                ' current DM is shown. With no match, FindString returns -1 and the selection is
+                ' current DM is shown. With no match, FindStringExact returns -1 and the selection is
                 ' cleared.
-                lstDms.SelectedIndex = lstDms.FindString(selectedDMName)
+                lstDms.SelectedIndex = lstDms.FindStringExact(selectedDMName)
             Else
                 Dim selectedEcoBoundaryID As Integer = CType(selectedLocationRow("EcoBoundaryID"), Integer)
                 Dim dmAssociationRow As DataRow = ArchiveIndexDataset.DMAssociationDefaultForm.Table.Select("DefaultEcoBoundaryID = " & selectedEcoBoundaryID & " AND DefaultDisturbanceTypeID = " & selectedDistTypeID & " AND AnnualOrder = " & selectedOrder)(0)
                 Dim selectedDMID As Integer = Convert.ToInt32(dmAssociationRow("DMID"))
                 Dim selectedDMName As String = ArchiveIndexDataset.DMForm.Table.Select("DMID = " & selectedDMID)(0).Item("Name").ToString
-                lstDms.SelectedIndex = lstDms.FindString(selectedDMName)
+                lstDms.SelectedIndex = lstDms.FindStringExact(selectedDMName)
             End If
         End If
     End Sub
