@@ -610,7 +610,7 @@ Partial Public Class ucGridView
 
                 ' display the prop name
                 e.Graphics.DrawString(colLabel, Me.dmLookupGrid.Font, _
-                New SolidBrush(Color.Black), 12, rowdispy)
+                Brushes.Black, 12, rowdispy)
 
                 ' Increment the display location and starting cell
                 rowInc = rowInc + 1
