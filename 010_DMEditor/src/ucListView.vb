@@ -459,11 +459,11 @@ Partial Public Class ucListView
             Dim enum1 As IEnumerator
             Dim newFilter As New Text.StringBuilder("(") 'check completion
 
-            Dim enum2 As IEnumerator = dvSourceNames.Table.Rows.GetEnumerator
+            Dim enum2 As IEnumerator = New DataView(dvSourceNames.Table, "[DMStructureID] = " & _distMatrixStructureId, "", DataViewRowState.CurrentRows).GetEnumerator
             Do While enum2.MoveNext
-                value = CType(enum2.Current, DataRow)
+                value = CType(enum2.Current, DataRowView).Row
                 count = 0
-                dvHelp.RowFilter = "DMRow = " & value.Item("DMRow")
+                dvHelp.RowFilter = "[DMID] = " & _distMatrixId & " AND DMRow = " & value.Item("Row")
                 enum1 = dvHelp.GetEnumerator
                 Do While enum1.MoveNext
                     count += CDec(enum1.Current.item("Proportion"))
@@ -478,14 +478,14 @@ Partial Public Class ucListView
             If newFilter.Length > 1 Then
                 newFilter.Chars(newFilter.Length - 1) = ")"
                 ' Shows only the incomplete sources, e.g. "Row in (3,8)".
-                dvSourceNames.RowFilter = "Row in " & newFilter.ToString
+                dvSourceNames.RowFilter = "[DMStructureID] = " & _distMatrixStructureId & " AND Row in " & newFilter.ToString
                 GetSinksAndProportionForSelectedSource()
                 Me._completionView = True
             Else
                 If popup Then
                     MessageBox.Show(StringUtilities.GetStringResource("msgAllCompleted"), "", MessageBoxButtons.OK)
                 End If
-                dvSourceNames.RowFilter = Nothing
+                dvSourceNames.RowFilter = "[DMStructureID] = " & _distMatrixStructureId
                 GetSinksAndProportionForSelectedSource()
             End If
         Catch f As Exception
@@ -501,8 +501,8 @@ Partial Public Class ucListView
         Try
             'checks whether there r values displayed in the lvListview
             If lvValues.Items.Count > 0 Then
-                'Check whether the mouse click is left click
-                If e.Button = MouseButtons.Left Then
+                'Check whether the mouse click is left or right click
+                If e.Button = MouseButtons.Left Or e.Button = MouseButtons.Right Then
                     Try
                         ' With no listview item selected, SelectedIndices(0) throws and the click
                         ' is ignored.
@@ -523,7 +523,7 @@ Partial Public Class ucListView
                         popAdd.MenuItems.Add(StringUtilities.GetStringResource("mcAdd") & " " & Me.lstSinks.SelectedItem.item("Description"), AddressOf addremaining)
                     End If
                     'Display the new context menu
-                    popAdd.Show(Me.lstSinks, New System.Drawing.Point(e.X, e.Y))
+                    popAdd.Show(Me.lvValues, New System.Drawing.Point(e.X, e.Y))
                     Exit Sub
                 End If
             End If
@@ -617,6 +617,7 @@ Partial Public Class ucListView
                     MessageBox.Show(StringUtilities.GetStringResource("ucGVinvalidProportionValueNoeSaved"), _
                                         StringUtilities.GetStringResource("ucGVeditDisturbanceProportionValue"), _
                                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    e.CancelEdit = True
                     Exit Sub
                 Else
                     'OK
