@@ -14,8 +14,9 @@ Imports StringUtilities
         ' Any exception ends in a message box with its stack trace and a False result, instead of
         ' reaching the host.
         Try
-            Dim mainForm As New frmMain(System.IO.Path.GetFileNameWithoutExtension(DBPath))
-            Return (mainForm.ShowDialog() = DialogResult.OK)
+            Using mainForm As New frmMain(System.IO.Path.GetFileNameWithoutExtension(DBPath))
+                Return (mainForm.ShowDialog() = DialogResult.OK)
+            End Using
 
         Catch ex As Exception
 
