@@ -250,13 +250,13 @@ Public Class ProjectRecords
             DEFAULT_RECORD_KEY, _
               True, True)
 
-        CopyOK = GeneratedDataSetWrapper.RunTableForm.AddRow(DEFAULT_RECORD_KEY, 100, String.Format(NAME_RUN_ASSUMPTION, ProjectName), DESC_RUN_ASSUMPTION, _
+        CopyOK = CopyOK And GeneratedDataSetWrapper.RunTableForm.AddRow(DEFAULT_RECORD_KEY, 100, String.Format(NAME_RUN_ASSUMPTION, ProjectName), DESC_RUN_ASSUMPTION, _
                                                            Util.DEFAULT_KEY, Util.DEFAULT_KEY, _
                                                            Util.DEFAULT_KEY, Util.DEFAULT_KEY, Util.DEFAULT_KEY, _
                                                            Util.DEFAULT_KEY, Util.DEFAULT_KEY, Util.DEFAULT_KEY, Util.DEFAULT_KEY, _
                                                            DEFAULT_CLIENT_ID, False, True, True)
 
-        CopyOK = GeneratedDataSetWrapper.SimulationAssumptionForm.AddRow(DEFAULT_RECORD_KEY, _
+        CopyOK = CopyOK And GeneratedDataSetWrapper.SimulationAssumptionForm.AddRow(DEFAULT_RECORD_KEY, _
             String.Format(NAME_SIMULATION_ASSUMPTION, ProjectName), _
             DESC_SIMULATION_ASSUMPTION, Util.DEFAULT_KEY, Util.DEFAULT_KEY, _
             " ", " ", _
@@ -500,6 +500,7 @@ Public Class ProjectRecords
                             ' archive row.
                             DMIDAddedAlready = HashtableOfDMIDsAddedAlready.Contains(.Item("DMID"))
                             If DMIDAddedAlready Then
+                                newDMID = CType(.Item("DMID"), Short)
                             Else
                                 HashtableOfDMIDsAddedAlready.Add(.Item("DMID"), 1)  'second data item not used in conjunction with first item
                                 tempDMID = CType(.Item("DMID"), Short)
@@ -616,6 +617,8 @@ Public Class ProjectRecords
                 ClassifierSetID = GeneratedDataSetWrapper.ClassifierSetsForm.AddClassifierSetWithCheckDupicalte(forestTypeName, True, Duplicate)
             End If
 
+        Else
+            Return False
         End If
 
         ' A classifier set that already exists stops here, before any growth curve rows are added.
