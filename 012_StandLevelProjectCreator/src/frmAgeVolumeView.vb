@@ -17,9 +17,8 @@ Public Class frmAgeVolumeView
     End Sub
     Private Sub FormatXAxis(ByVal chartToBeFormatted As Chart, ByRef dtSource As DataTable, ByVal xColIndex As Integer)
         Dim c As Integer
-        ' The first row decides the axis type, so dtSource must have at least one row; an empty
-        ' table throws here.
-        If TypeOf (dtSource.Rows(0).Item(0)) Is String Then
+        ' The first row decides the axis type; an empty table is treated as numeric.
+        If dtSource.Rows.Count > 0 AndAlso TypeOf (dtSource.Rows(0).Item(0)) Is String Then
             chartToBeFormatted.DataType(xColIndex) = CType(1, DataType)
         Else
             chartToBeFormatted.DataType(xColIndex) = CType(3, DataType)
