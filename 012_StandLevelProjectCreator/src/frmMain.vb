@@ -301,7 +301,7 @@ Public Class frmMain
                 UndoBufferStack.Stack.Push(New UndoBuffer)
                 step6.Visible = True
             Case Global.StandLevelProjectCreator.frmMain.STEP_6
-                projectStepDone(STEP_5) = Global.StandLevelProjectCreator.frmStep5.step5Done
+                projectStepDone(STEP_5) = Global.StandLevelProjectCreator.frmStep6.step6Done
                 If IsNothing(step7) Then
                     step7 = New frmStep7
                 Else
@@ -311,7 +311,7 @@ Public Class frmMain
                 UndoBufferStack.Stack.Push(New UndoBuffer)
                 step7.Visible = True
             Case Global.StandLevelProjectCreator.frmMain.STEP_7
-                projectStepDone(STEP_6) = frmStep6.step6Done
+                projectStepDone(STEP_6) = frmStep7.step7Done
                 step7.Visible = False
                 If IsNothing(stepSummary) Then stepSummary = New frmStepSummary()
                 Me.Cursor = Cursors.Default
@@ -444,7 +444,7 @@ Public Class frmMain
         Dim title As Object
         title = Global.Stringutilities.GetStringResource("SLPC_CancelTitle")
         msg = Global.Stringutilities.GetStringResource("SLPC_CancelMessage")
-        Dim Result As DialogResult = MessageBox.Show("Do you wish to cancel your Stand Level Project Creator session?", "Cancel", MessageBoxButtons.YesNo)
+        Dim Result As DialogResult = MessageBox.Show(CStr(msg), CStr(title), MessageBoxButtons.YesNo)
         If Result = System.Windows.Forms.DialogResult.Yes Then
             ' No DialogResult is set here, unlike btnCancel_Click and the Done handler.
             Close()
