@@ -192,8 +192,8 @@ Public Class frmOptionalClassifiers
 			Exit Sub
 		End If
 
-		' The count grows only on a successful add made by this instance of the form.
-		If Me.optionalClassifierCount = 5 Then
+		' The limit counts every optional classifier already in the project when adding.
+		If forAdding And dvAddtionalClassifier.Count >= 5 Then
 			MessageBox.Show(GetStringResource("FiveOptionClassifiers"), _
 				addClassifierCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			Exit Sub
@@ -246,6 +246,10 @@ Public Class frmOptionalClassifiers
 				success = GeneratedDataSetWrapper.ClassifierValuesForm.AddRow(classifierId, i, row("Name"), row("Description"))
 				i += 1S
 			Next
+			' Values left over beyond the rewritten rows were removed in the grid.
+			For Each oldRow As DataRow In GeneratedDataset.ClassifierValuesForm.Table.Select("ClassifierID = " & classifierId & " AND ClassifierValueID >= " & i)
+				success = GeneratedDataSetWrapper.ClassifierValuesForm.DeleteRow(classifierId, CShort(oldRow("ClassifierValueID")))
+			Next
 			success = GeneratedDataset.ClassifiersForm.UpdateRow(classifierId, _
 					  txtNewClassifier.Text, classifierId, classifierId, classifierId)
 
@@ -288,7 +292,9 @@ Public Class frmOptionalClassifiers
 	Private Sub dgClassifierValues_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgClassifierValues.KeyDown
 		If e.KeyCode = Keys.Delete Then
 			'delete the value in the data grid
-			dtNewClassifiers.Rows(Me.dgClassifierValues.CurrentRowIndex).Delete()
+			If Me.dgClassifierValues.CurrentRowIndex >= 0 AndAlso Me.dgClassifierValues.CurrentRowIndex < dtNewClassifiers.Rows.Count Then
+				dtNewClassifiers.Rows(Me.dgClassifierValues.CurrentRowIndex).Delete()
+			End If
 		End If
 	End Sub
 
