@@ -70,7 +70,7 @@ Friend Class frmStep1
         ' dvDefaultSpecies is the table's DefaultView, which outlives rebinding. Its old filter
         ' would hide species that the rebuilt default list holds again.
         dvDefaultSpecies.RowFilter = ""
-        dvDefaultAffPreType.RowFilter = ""
+        If Not dvDefaultAffPreType Is Nothing Then dvDefaultAffPreType.RowFilter = ""
 
         ' rebuild the array lists for selected and default species
         ' and afforestaion typese
@@ -354,6 +354,8 @@ Friend Class frmStep1
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        ' The list holds only a placeholder text when the location has no default pre-types.
+        If lbDefaultPreTypes.DataSource Is Nothing Then Exit Sub
 
         ' remove all selected elements from the default list and 
         ' add to the selected list
@@ -421,22 +423,29 @@ Friend Class frmStep1
         '************************'
 
         ' add project records
-        retBool = CBool(AddLocationRelatedRecords(DefaultAdmin, DefaultEco))
+        retBool = retBool AndAlso CBool(AddLocationRelatedRecords(DefaultAdmin, DefaultEco))
 
         ' add default records, soft and hardwood spu groups and assumption
-        retBool = AddDefaultSPUGroupAssumptionAndLookupRecords()
+        retBool = retBool AndAlso AddDefaultSPUGroupAssumptionAndLookupRecords()
 
         ' add related records for default softwood and hardwood species
-        retBool = AddDefaultSoftHardWoodSpeciesData()
+        retBool = retBool AndAlso AddDefaultSoftHardWoodSpeciesData()
 
         ' add other species and related records
-        retBool = AddNewSpeciesAndRelatedRecords(aryLstSelectedSpecies)
+        retBool = retBool AndAlso AddNewSpeciesAndRelatedRecords(aryLstSelectedSpecies)
 
         ' add afforestation types
-        retBool = GeneratedDataSetWrapper.AfforestationPreTypeForm.AddRow(dvSelectedAffPreType)
+        retBool = retBool AndAlso GeneratedDataSetWrapper.AfforestationPreTypeForm.AddRow(dvSelectedAffPreType)
 
         ' update climate records
-        retBool = CBool(CopyDefaultClimateInfo())
+        retBool = retBool AndAlso CBool(CopyDefaultClimateInfo())
+
+        If Not retBool Then
+            ' Records may be partly added, so the next attempt deletes them first.
+            stepInBackStatus = True
+            Windows.Forms.Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
 
         ' btnBackStep1_Click clears this flag again when the user goes back.
         step1Done = True
