@@ -77,6 +77,8 @@ Partial Public Class frmStep2
     End If
 
     SetOptionalProjectStandInfo()
+    currentStandNumbers = CInt(ProjectRecords.standNumbers)
+    lastStandNumbers = currentStandNumbers
 
 
     'fill the runTable
@@ -183,14 +185,12 @@ Partial Public Class frmStep2
   End Sub
 
   Private Sub udNumberOfStands_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles udNumberOfStands.KeyUp
-    ' On the first edit both counts match, so no renumbering happens; later edits keep the
-    ' previous value in lastStandNumbers.
+    ' On the first edit both counts match, so no renumbering happens; later edits leave the
+    ' saved count in lastStandNumbers.
     Dim tempCurrStand As Integer = currentStandNumbers
     currentStandNumbers = udNumberOfStands.Value
     If lastStandNumbers = -1 Then
       lastStandNumbers = currentStandNumbers
-    Else
-      lastStandNumbers = tempCurrStand
     End If
   End Sub
 
@@ -199,8 +199,6 @@ Partial Public Class frmStep2
     currentStandNumbers = udNumberOfStands.Value
     If lastStandNumbers = -1 Then
       lastStandNumbers = currentStandNumbers
-    Else
-      lastStandNumbers = tempCurrStand
     End If
   End Sub
 End Class
