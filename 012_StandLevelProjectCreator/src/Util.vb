@@ -57,6 +57,7 @@ Public Class Util
     Public Shared Function IsForestTypeValid(ByVal forestTypeName As String) As Boolean
 
 
+        If forestTypeName Is Nothing Then Return False
         IsForestTypeValid = True
         Dim ErrorMessage As String
         'ECL Notation: *** start ecl 102 ***

@@ -129,6 +129,10 @@ Public Class frmStep3
 
     Private Sub BindControls()
 
+        If ucForestType IsNot Nothing Then
+            pnlFTC.Controls.Remove(ucForestType)
+            ucForestType.Dispose()
+        End If
         ucForestType = New clucFTC()
         Me.ucForestType.SetGridCaptionText(StringUtilities.GetStringResource("StandForestType"))
         pnlFTC.Controls.Add(ucForestType)
@@ -149,6 +153,10 @@ Public Class frmStep3
 
     End Sub
     Public Sub UpdateUCFTC()
+        If ucForestType IsNot Nothing Then
+            pnlFTC.Controls.Remove(ucForestType)
+            ucForestType.Dispose()
+        End If
         ucForestType = New clucFTC()
         Me.ucForestType.SetGridCaptionText(StringUtilities.GetStringResource("StandForestType"))
         pnlFTC.Controls.Add(ucForestType)
@@ -160,7 +168,7 @@ Public Class frmStep3
     End Sub
     ''' <summary>
     ''' Writes one inventory record set per stand, in list order. It returns False only when a
-    ''' forest type still holds "?". Records already added for earlier stands stay in place.
+    ''' forest type still holds "?". Every stand is checked before any record is written.
     ''' </summary>
     Private Function CommitDatabase() As Boolean
         Dim forestTypeId As Short
@@ -172,6 +180,13 @@ Public Class frmStep3
         Dim datarow As DataRow
         Dim success As Boolean = True
         Dim isForested As Boolean = False
+
+        For i As Integer = 0 To lstStands.Items.Count - 1
+            If Not ValidateClassifierSets(CType(dtFromStand.Rows(i)("forestTypeName"), String)) Then
+                Me.Cursor = Cursors.Default
+                Return False
+            End If
+        Next
 
         For i As Integer = 0 To lstStands.Items.Count - 1
             datarow = dtFromStand.Rows(i)
@@ -312,7 +327,7 @@ Public Class frmStep3
     Private Sub lstStands_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstStands.SelectedIndexChanged
         ' settingDone is False until the first Set and during btnSetStand, so selection changes
         ' then do not reload the fields.
-        If settingDone Then
+        If settingDone AndAlso Me.lstStands.SelectedIndex <> -1 Then
             Dim datarow As DataRow
             Dim forestTypeName As String
             datarow = dtFromStand.Rows(Me.lstStands.SelectedIndex)
@@ -331,6 +346,7 @@ Public Class frmStep3
 
     Private Sub btnSetStand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetStand.Click
         ' Keeps the list handler from overwriting the fields while the selected rows are written.
+        Dim wasSettingDone As Boolean = settingDone
         settingDone = False
 
         If lstStands.SelectedIndex = -1 Then
@@ -341,10 +357,12 @@ Public Class frmStep3
             MessageBoxIcon.Asterisk, _
             MessageBoxDefaultButton.Button1)
 
+            settingDone = wasSettingDone
             Return
         Else
             ' The label shows the reason when the combination is rejected.
             If Not IsForestTypeValid(ucForestType.selFT) Then
+                settingDone = wasSettingDone
                 Return
             End If
         End If
@@ -427,6 +445,7 @@ Public Class frmStep3
     ''' specific tree type paired with a specific non-treed value unless one of them is WILDCARD.
     ''' </summary>
     Private Function IsForestTypeValid(ByVal forestTypeName As String) As Boolean
+        If forestTypeName Is Nothing Then Return False
         Dim tokens As String() = forestTypeName.Split(","c)
         Dim nonTreedType As String = tokens(tokens.Length - 1)
         Dim treeType As String = tokens(tokens.Length - 2)
