@@ -174,6 +174,7 @@ Public Class frmStep4
         ' Counter 0 on fire marks the required row that btnRemove refuses to delete.
         Fire("Counter") = 0
         dtAddedDistType.Rows.Add(Fire)
+        aryLstSelectedDefaultDistTypes.Add(Fire("DistTypeName"))
 
     End Sub
 
@@ -201,10 +202,10 @@ Public Class frmStep4
                 counter = 0
 
                 For Each rowSel In dtAddedDistType.Rows
-                    ' Count how many rows of this type are already selected, so each copy gets a
-                    ' distinct counter.
-                    If CShort(rowSel("DefaultDistTypeId")) = selectdefaultDistType Then
-                        counter = counter + 1
+                    ' Take one more than the highest counter of this type already selected, so
+                    ' each copy gets a distinct counter.
+                    If CShort(rowSel("DefaultDistTypeId")) = selectdefaultDistType AndAlso CShort(rowSel("Counter")) >= counter Then
+                        counter = CShort(rowSel("Counter")) + 1
                     End If
                 Next rowSel
                 row = dtAddedDistType.NewRow
