@@ -140,8 +140,8 @@ Public Class frmStep5
 		'Setup defaults
 		'---------------------------------------------------------- 
 		dtStandFrom.Columns("DisturbanceTypeID").DefaultValue = -1
-		' Stand inventory rows keep this default name. PartialUpdateInternalTable therefore keeps
-		' them only while this name is in step 4's selection list.
+		' Stand inventory rows keep this default name. PartialUpdateInternalTable does not prune
+		' them by name, since their DisturbanceEventID stays -1.
 		dtStandFrom.Columns("defaultDistTypeName").DefaultValue = "Wild Fire"
 		dtStandFrom.Columns("Disturbance Type").DefaultValue = "N/A"
 		dtStandFrom.Columns("Time Step").DefaultValue = 1
@@ -235,9 +235,9 @@ Public Class frmStep5
             ' actual DISTURBANCE object type name
             defaultDistType = CType(dtStandFrom.Rows(i).Item("defaultDistTypeName"), String)
             forestTypeID = CType(dtStandFrom.Rows(i).Item("ForestTypeID"), Short)
-            ' A row is dropped when its disturbance type name is no longer in step 4's selection
-            ' or its forest type ID no longer exists in the classifier sets table.
-            If Not (aryLstSelectedDefaultDistTypes.Contains(defaultDistType)) Or IsNothing(GeneratedDataset.ClassifierSetsForm.Table.FindByClassifierSetID(forestTypeID)) Then
+            ' A scheduled row is dropped when its disturbance type name is no longer in step 4's selection;
+            ' any row is dropped when its forest type ID no longer exists in the classifier sets table.
+            If (Not (aryLstSelectedDefaultDistTypes.Contains(defaultDistType)) And CInt(dtStandFrom.Rows(i).Item("DisturbanceEventID")) <> -1) Or IsNothing(GeneratedDataset.ClassifierSetsForm.Table.FindByClassifierSetID(forestTypeID)) Then
                 ' type object was deleted from internal selection or at the table level
                 ' add its index to arry store list for further deletion
                 aryLstDeleteStandored.Add(i)
@@ -333,6 +333,7 @@ Public Class frmStep5
 		'Puts toForestType into parts array...parse out from name
 		Dim parts() As String = classifierSetStringTO.Split(CType(",", Char()))
 		Dim newRow As System.Data.DataRow = Nothing
+		Dim batchEventID As Integer = DisturbanceEventID
 
 		'-----------------------------------------------------------------------
 		'Adds a new row entr for each iteration of the distrubance event
@@ -358,9 +359,9 @@ Public Class frmStep5
 			'----------------------------------------------------------------------
 			'Updates global dist event ID
 			'----------------------------------------------------------------------
-            newRow.Item("DisturbanceEventID") = DisturbanceEventID
-			' Each row of one batch gets its own event ID, counting down from the current value. A
-			' batch starting at 7 with three repetitions gets 7, 6 and 5.
+            newRow.Item("DisturbanceEventID") = batchEventID
+			' Every row of one batch carries the batch's event ID. The counter itself still counts
+			' down once per repetition.
 			DisturbanceEventID = DisturbanceEventID - 1
 
 			'----------------------------------------------------------------------
@@ -523,7 +524,7 @@ Public Class frmStep5
             ' allow multiple row deleting
             Dim i As Integer
             For i = 1 To dvStand.Count - 1
-                If dgStandFrom.IsSelected(i) Then
+                If dgStandFrom.IsSelected(i) AndAlso CInt(dvStand(i).Row.Item("DisturbanceEventID")) <> -1 Then
                     aryLst.Add(i)
 
                 End If
@@ -910,7 +911,7 @@ Public Class frmStep5
             ' iteration count.
             If Not IsNumeric(output) Then
                 err.SetError(txtIterations, GetStringResource("NumericOnly"))
-            ElseIf Int16.Parse(output) < 0 Then
+            ElseIf CDbl(output) < 0 Then
                 err.SetError(txtIterations, GetStringResource("IDPositive"))
             Else
                 err.SetError(txtIterations, "")
@@ -927,7 +928,7 @@ Public Class frmStep5
 
             If Not IsNumeric(output) Then
                 err.SetError(txtStartTiemStep, GetStringResource("NumericOnly"))
-            ElseIf Int16.Parse(output) < 0 Then
+            ElseIf CDbl(output) < 0 Then
                 err.SetError(txtStartTiemStep, GetStringResource("IDPositive"))
             Else
                 err.SetError(txtStartTiemStep, "")
@@ -943,7 +944,7 @@ Public Class frmStep5
 
             If Not IsNumeric(output) Then
                 err.SetError(txtInterval, GetStringResource("NumericOnly"))
-            ElseIf Int16.Parse(output) < 0 Then
+            ElseIf CDbl(output) < 0 Then
                 err.SetError(txtInterval, GetStringResource("IDPositive"))
             Else
                 err.SetError(txtInterval, "")
