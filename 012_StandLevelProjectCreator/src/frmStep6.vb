@@ -461,7 +461,7 @@ Public Class frmStep6
         tblTo = Nothing
 
         'Fill the Column Names array
-        ColNames = clipboardData.GetFormats
+        If Not IsNothing(clipboardData) Then ColNames = clipboardData.GetFormats
         stringMessage = Nothing
         ttlTitle = GetStringResource("SaveGrowthCurve")
 
