@@ -229,7 +229,11 @@ Partial Public Class frmStep7
         ' BlackCPool. Empty boxes count as 0. For example, FSoilPoolC_AG = "1.5", MSoilPoolC = "2"
         ' and the rest empty gives "3.5". It runs on every TextChanged of those boxes, so filling
         ' them from code recalculates once per box.
-        Me.TotalSoilPoolCarbon.Text = (CSng(CheckEmptyStr(Me.FSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.FSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.SSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.SSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.VFSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.VFSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.MSoilPoolC.Text)) + CSng(CheckEmptyStr(Me.PSoilPoolC.Text)) + CSng(CheckEmptyStr(Me.BlackCPool.Text)) + CSng(CheckEmptyStr(Me.BranchSnagPoolC_HW.Text)) + CSng(CheckEmptyStr(Me.BranchSnagPoolC_SW.Text)) + CSng(CheckEmptyStr(Me.StemSnagPoolC_HW.Text)) + CSng(CheckEmptyStr(Me.StemSnagPoolC_SW.Text))).ToString
+        ' Text that is not yet a number, such as a lone "-", leaves the total as it was.
+        Try
+            Me.TotalSoilPoolCarbon.Text = (CSng(CheckEmptyStr(Me.FSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.FSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.SSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.SSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.VFSoilPoolC_AG.Text)) + CSng(CheckEmptyStr(Me.VFSoilPoolC_BG.Text)) + CSng(CheckEmptyStr(Me.MSoilPoolC.Text)) + CSng(CheckEmptyStr(Me.PSoilPoolC.Text)) + CSng(CheckEmptyStr(Me.BlackCPool.Text)) + CSng(CheckEmptyStr(Me.BranchSnagPoolC_HW.Text)) + CSng(CheckEmptyStr(Me.BranchSnagPoolC_SW.Text)) + CSng(CheckEmptyStr(Me.StemSnagPoolC_HW.Text)) + CSng(CheckEmptyStr(Me.StemSnagPoolC_SW.Text))).ToString
+        Catch ex As InvalidCastException
+        End Try
     End Sub
 
     ''' <summary>
@@ -240,7 +244,10 @@ Partial Public Class frmStep7
         ' Sums the six softwood and six hardwood biomass components; empty boxes count as 0. For
         ' example, SW_FoliageBiomassCarbon = "4" and HW_FineRootBiomassCarbon = "1.25" with the
         ' rest empty gives "5.25".
-        Me.TotalBiomassCarbon.Text = (CSng(CheckEmptyStr(Me.SW_CoarseRootBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_FineRootBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_FoliageBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_OtherBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_MerchantableBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_SubMerchantableBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_CoarseRootBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_FineRootBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_FoliageBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_OtherBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_MerchantableBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_SubMerchantableBiomassCarbon.Text))).ToString()
+        Try
+            Me.TotalBiomassCarbon.Text = (CSng(CheckEmptyStr(Me.SW_CoarseRootBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_FineRootBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_FoliageBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_OtherBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_MerchantableBiomassCarbon.Text)) + CSng(CheckEmptyStr(Me.SW_SubMerchantableBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_CoarseRootBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_FineRootBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_FoliageBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_OtherBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_MerchantableBiomassCarbon.Text)) + CSng(Me.CheckEmptyStr(Me.HW_SubMerchantableBiomassCarbon.Text))).ToString()
+        Catch ex As InvalidCastException
+        End Try
     End Sub
 
     Private Function CheckEmptyStr(ByVal strContents As String) As String
