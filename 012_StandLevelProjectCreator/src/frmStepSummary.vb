@@ -309,6 +309,7 @@ Public Class frmStepSummary
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ProjectRecords.ResetDatabase()
+        MyBase.OnClosed(e)
 
     End Sub
 
