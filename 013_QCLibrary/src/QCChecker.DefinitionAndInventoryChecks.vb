@@ -251,10 +251,9 @@ Partial Public Class QCChecker
           "GROUP BY tblSPU.EcoBoundaryID " & _
           "ORDER BY tblSPU.EcoBoundaryID;")
 
-      ' Comparing counts is a shortcut: with 5 eco-boundaries and SPUs that use only 4, the counts
-      ' differ and the loop below finds the unused one. When the counts match, no names are
-      ' listed.
-      If _ds.Tables("qryEcoBoundaries").Rows.Count <> _ds.Tables("qrySPUEcoBoundaries").Rows.Count Then
+      ' The per-row scan runs whenever eco-boundaries exist. The warning is raised only when at
+      ' least one eco-boundary is not referenced by any SPU.
+      If _ds.Tables("qryEcoBoundaries").Rows.Count > 0 Then
         sbTemp.AppendFormat("{0}", StringUtilities.GetStringResource("QCUnusedEcoBoundary"))
 
         j = 0
@@ -278,7 +277,7 @@ Partial Public Class QCChecker
             End If
           End If
         Next
-        RaiseEvent QCCheckerMessage("WARNING", sbTemp.ToString, QCConstHelper.CBMTools.ECOBOUNDARY)
+        If j > 0 Then RaiseEvent QCCheckerMessage("WARNING", sbTemp.ToString, QCConstHelper.CBMTools.ECOBOUNDARY)
         sbTemp.Length = 0
       End If
 

@@ -182,7 +182,7 @@ Partial Public Class QCChecker
                 bVolToBioAssumptionsExists = False
             End If
 
-            Return True
+            Return bVolToBioAssumptionsExists
 
         Catch ex As Exception
             Log.WriteLine(GetStringResource("QCTaskErrorInCheckForBiomassConversionAssumptions"), LogIcons.Error_Renamed)
@@ -301,10 +301,9 @@ Partial Public Class QCChecker
                      "GROUP BY tblSPU.AdminBoundaryID " & _
                      "ORDER BY tblSPU.AdminBoundaryID")
 
-            ' The per-row scan runs only when the number of boundaries differs from the number of
-            ' distinct IDs used by SPUs. Equal counts raise no warning, even if the two ID lists
-            ' differ.
-            If _ds.Tables("qryAdminBoundaries").Rows.Count <> _ds.Tables("qrySPUAdminBoundaries").Rows.Count Then
+            ' The per-row scan runs whenever boundaries exist. The warning is raised only when at
+            ' least one boundary is not referenced by any SPU.
+            If _ds.Tables("qryAdminBoundaries").Rows.Count > 0 Then
                 sbTemp.AppendFormat("{0}", GetStringResource("QCUnusedAdminBoundary"))
                 Dim iCount As Integer = 0
                 For Each row In _ds.Tables("qryAdminBoundaries").Rows
@@ -327,7 +326,7 @@ Partial Public Class QCChecker
                         End If
                     End If
                 Next
-                RaiseEvent QCCheckerMessage("WARNING", sbTemp.ToString, QCLibrary.QCConstHelper.CBMTools.ADMINBOUNDARY)
+                If iCount > 0 Then RaiseEvent QCCheckerMessage("WARNING", sbTemp.ToString, QCLibrary.QCConstHelper.CBMTools.ADMINBOUNDARY)
                 sbTemp.Length = 0
             End If
 
