@@ -289,6 +289,11 @@ Partial Public Class QCChecker
       Call CollectGarbage()
 
     Catch e As Exception
+      Log.WriteLine(String.Format(StringUtilities.GetStringResource("QCErrorOccurredInQualityControl"), StringUtilities.GetStringResource("QC_EcoBoundaries")), EnumModule.LogIcons.Error)
+      Log.WriteLine(e.ToString, EnumModule.LogIcons.Error)
+      sbTemp.Length = 0
+      If _ds.Tables.Contains("qryEcoBoundaries") Then _ds.Tables.Remove("qryEcoBoundaries")
+      If _ds.Tables.Contains("qrySPUEcoBoundaries") Then _ds.Tables.Remove("qrySPUEcoBoundaries")
     End Try
   End Sub
 
