@@ -114,6 +114,7 @@ Partial Public Class QCChecker
                 CheckTransitionRuleAssumptionsByID(DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID(row.DisturbanceGroupScenarioID).SPUGroupTRScenarioID)
             Next
         Catch ex As Exception
+            Logger.Log.WriteLine(ex.ToString)
         End Try
     End Sub
 
@@ -330,8 +331,6 @@ Partial Public Class QCChecker
         Try
             For Each standInitAssumption As StandInitializationData.tblStandInitializationRow In StandInitializationForm.Table.Rows
                 CheckStandInitAssumptionsByID(standInitAssumption.StandInitID)
-                ' CheckStandInitAssumptionsByID also runs this coverage check for the same ID.
-                CheckForStandInitDistTypeAssociationWithAllForestRecords(standInitAssumption.StandInitID)
                 CheckForStandInitNonForestPoolMappingWithAllNonForestRecords(standInitAssumption.StandInitID)
             Next
         Catch ex As Exception
