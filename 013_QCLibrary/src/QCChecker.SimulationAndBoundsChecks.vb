@@ -286,8 +286,8 @@ Partial Public Class QCChecker
 
                 'check mean annual precipitation
                 vFloat = foundRow.MeanAnnualPrecip
-                ' Precipitation below 0 is an error, but above 10000 it is raised as a
-                ' warning. Exactly 0 and 10000 pass.
+                ' Precipitation below 0 or above 10000 is an error. Exactly 0 and 10000
+                ' pass.
                 Select Case True
                     Case vFloat < 0.0F
                         sbTemp.AppendFormat("{0}", String.Format(GetStringResource("QCValueBelowMAPErrorMinThreshold"), SPUGroupClimateScenarioForm.Table.FindBySPUGroupClimateScenarioID(foundRow.SPUGroupClimateScenarioID).Name, foundRow.TimeStep, 0.0F))
@@ -295,7 +295,7 @@ Partial Public Class QCChecker
                         sbTemp.Length = 0
                     Case vFloat > 10000.0F
                         sbTemp.AppendFormat("{0}", String.Format(GetStringResource("QCValueAboveMAPErrorMaxThreshold"), SPUGroupClimateScenarioForm.Table.FindBySPUGroupClimateScenarioID(foundRow.SPUGroupClimateScenarioID).Name, foundRow.TimeStep, 10000.0F))
-                        RaiseEvent QCCheckerMessage("WARNING", sbTemp.ToString, QCConstHelper.CBMTools.CLIMATEEDITOR)
+                        RaiseEvent QCCheckerMessage("ERROR", sbTemp.ToString, QCConstHelper.CBMTools.CLIMATEEDITOR)
                         sbTemp.Length = 0
                 End Select
 
