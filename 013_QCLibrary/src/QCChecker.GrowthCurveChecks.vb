@@ -46,15 +46,15 @@ Partial Public Class QCChecker
                 For Each row In _ds.Tables("qryNegativeNonForestBiomassPoolValues").Rows
                     ' Column 1 is the classifier set Name and column 2 is the Area, as ordered in
                     ' the SELECT lists above.
-                    sbTemp.AppendFormat("{0} : {1}", CStr(row(1)), CStr(row(2)))
+                    sbTemp.AppendFormat("{0} : {1}" & vbCrLf, CStr(row(1)), CStr(row(2)))
                 Next
 
                 For Each row In _ds.Tables("qryNegativeNonForestDOMPoolValues").Rows
-                    sbTemp.AppendFormat("{0} : {1}", CStr(row(1)), CStr(row(2)))
+                    sbTemp.AppendFormat("{0} : {1}" & vbCrLf, CStr(row(1)), CStr(row(2)))
                 Next
 
                 For Each row In _ds.Tables("qryNegativeNonForestSnagPoolValues").Rows
-                    sbTemp.AppendFormat("{0} : {1}", CStr(row(1)), CStr(row(2)))
+                    sbTemp.AppendFormat("{0} : {1}" & vbCrLf, CStr(row(1)), CStr(row(2)))
                 Next
 
                 RaiseEvent QCCheckerMessage("ERROR", sbTemp.ToString, CBMTools.INVENTORYEDITOR)
