@@ -88,7 +88,7 @@ Partial Public Class QCChecker
         sbTemp.Length = 0
         Try
             'make sure at least one gc is associated with given spu group assumption
-            getTable("qryGCsForGivenSPUGroupID", "SELECT [tblSPUGroupGrowthScenario].[Name], [tblGCAssociation].[GCID] FROM tblGCAssociation, tblSPUGroupGrowthScenario WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]=" & spuGroupGrowthAssumptionID & ";")
+            getTable("qryGCsForGivenSPUGroupID", "SELECT [tblSPUGroupGrowthScenario].[Name], [tblGCAssociation].[GCID] FROM tblGCAssociation, tblSPUGroupGrowthScenario WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]=[tblSPUGroupGrowthScenario].[SPUGroupGrowthScenarioID] AND [tblGCAssociation].[SPUGroupGrowthScenarioID]=" & spuGroupGrowthAssumptionID & ";")
 
             ' Stays True when there are two or more rows, even if one of them is GCID -1.
             Dim foundAtLeastOneGCForGivenSPUGroupID As Boolean = True
@@ -130,7 +130,7 @@ Partial Public Class QCChecker
             Dim gcid As Object
             Try
                 'make sure at least one gc is associated with given spu group assumption
-                getTable("qryGCsForGivenSPUGroupID", "SELECT [tblSPUGroupGrowthScenario].[Name], [tblGCAssociation].[GCID] FROM tblGCAssociation, tblSPUGroupGrowthScenario WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]=" & spuGroupAssumptionId & ";")
+                getTable("qryGCsForGivenSPUGroupID", "SELECT [tblSPUGroupGrowthScenario].[Name], [tblGCAssociation].[GCID] FROM tblGCAssociation, tblSPUGroupGrowthScenario WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]=[tblSPUGroupGrowthScenario].[SPUGroupGrowthScenarioID] AND [tblGCAssociation].[SPUGroupGrowthScenarioID]=" & spuGroupAssumptionId & ";")
 
                 If _ds.Tables("qryGCsforGivenSPUGroupID").Rows.Count = 1 Then
                     If _ds.Tables("qryGCsforGivenSPUGroupID").Rows(0).Item(1) = -1 Then ' only 1 row, could be only [--ALL--] selection (i.e. GCID=-1)
@@ -199,9 +199,9 @@ Partial Public Class QCChecker
 
             getTable("qryTransitionRuleProportions", "SELECT [tblSPUGroupTRScenarioLookup].[SPUGroupTRScenarioID], [tblSPUGroupTRScenarioLookup].[OptionID], Sum([tblTransitionRuleOptionsLookup].[Proportion]) AS SumOfProportion, [tblSPUGroupTRScenarioLookup].[ClassifierSetID], [tblSPUGroupTRScenarioLookup].[BeginSWAge], [tblSPUGroupTRScenarioLookup].[EndSWAge], [tblSPUGroupTRScenarioLookup].[BeginHWAge], [tblSPUGroupTRScenarioLookup].[EndHWAge] FROM (tblTransitionRuleOptions INNER JOIN tblSPUGroupTRScenarioLookup ON [tblTransitionRuleOptions].[OptionID]=[tblSPUGroupTRScenarioLookup].[OptionID]) INNER JOIN tblTransitionRuleOptionsLookup ON [tblTransitionRuleOptions].[OptionID]=[tblTransitionRuleOptionsLookup].[OptionID] GROUP BY [tblSPUGroupTRScenarioLookup].[SPUGroupTRScenarioID], [tblSPUGroupTRScenarioLookup].[OptionID], [tblSPUGroupTRScenarioLookup].[ClassifierSetID], [tblSPUGroupTRScenarioLookup].[BeginSWAge], [tblSPUGroupTRScenarioLookup].[EndSWAge], [tblSPUGroupTRScenarioLookup].[BeginHWAge], [tblSPUGroupTRScenarioLookup].[EndHWAge];")
             For Each row In _ds.Tables("qryTransitionRuleProportions").Rows
-                ' CInt rounds to the nearest whole number before comparing. A sum of 1.2
-                ' becomes 1 and is not reported, while 1.5 becomes 2 and is.
-                If CInt(row.Item(2)) > 1 Then
+                ' The sum is compared unrounded, so a sum such as 1.2 is reported. The 0.001
+                ' band absorbs floating-point rounding, as in the matrix row-sum check.
+                If CDbl(row.Item(2)) > 1.001 Then
                     spuGroupTRText = ""
                     disturbanceText = ""
                     forestStandType = "" : beginIntervalSWA = "" : endIntervalSWA = "" : beginIntervalHWA = "" : endIntervalHWA = ""
@@ -239,7 +239,7 @@ Partial Public Class QCChecker
                       spuGroupTRText, disturbanceText, forestStandType, beginIntervalSWA, _
                       endIntervalSWA, beginIntervalHWA, endIntervalHWA))
 
-                    MsgBox("Raising Event: " & sbTemp.ToString)
+                    Log.WriteLine("Raising Event: " & sbTemp.ToString, Logger.EnumModule.LogIcons.Normal)
 
 
                     RaiseEvent QCCheckerMessage("ERROR", sbTemp.ToString(), QCConstHelper.CBMTools.TRANSITIONRULESEDITOR)
