@@ -13,14 +13,15 @@ Public Class SQLHelper
             ' The path is joined straight into a Jet 4.0 connection string, and the statement
             ' runs exactly as given.
             Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + path + ";"
-            Dim conn As OleDbConnection = New OleDbConnection(strConn)
-            Dim command As OleDbCommand = New OleDbCommand(Statement, conn)
-            command.Connection.Open()
-            o = command.ExecuteScalar()
-            command.Connection.Close()
-            ' If the query or the conversion fails, the error is logged and the function
-            ' returns Nothing.
-            Return CStr(o)
+            Using conn As OleDbConnection = New OleDbConnection(strConn)
+                Dim command As OleDbCommand = New OleDbCommand(Statement, conn)
+                command.Connection.Open()
+                o = command.ExecuteScalar()
+                command.Connection.Close()
+                ' If the query or the conversion fails, the error is logged and the function
+                ' returns Nothing.
+                Return CStr(o)
+            End Using
         Catch ex As Exception
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCErrorInReturnSQLScalar"), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
@@ -31,15 +32,16 @@ Public Class SQLHelper
     Public Function ReturnSQLDataTable(ByVal Statement As String, ByVal path As String) As DataTable
         Try
             Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + path + ";"
-            Dim conn As OleDbConnection = New OleDbConnection(strConn)
-            Dim myadapter As OleDbDataAdapter = New OleDbDataAdapter(Statement, conn)
-            Dim dt As New DataTable
-            conn.Open()
-            myadapter.Fill(dt)
-            conn.Close()
-            ' If the query fails, the error is logged and Nothing is returned instead of a
-            ' table.
-            Return dt
+            Using conn As OleDbConnection = New OleDbConnection(strConn)
+                Dim myadapter As OleDbDataAdapter = New OleDbDataAdapter(Statement, conn)
+                Dim dt As New DataTable
+                conn.Open()
+                myadapter.Fill(dt)
+                conn.Close()
+                ' If the query fails, the error is logged and Nothing is returned instead of a
+                ' table.
+                Return dt
+            End Using
         Catch ex As Exception
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCErrorInReturnSQLDataTable"), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
@@ -51,11 +53,12 @@ Public Class SQLHelper
     Public Sub ExecuteSQLNonQuery(ByVal Statement As String, ByVal path As String)
         Try
             Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + path + ";"
-            Dim conn As OleDbConnection = New OleDbConnection(strConn)
-            Dim command As OleDbCommand = New OleDbCommand(Statement, conn)
-            command.Connection.Open()
-            command.ExecuteNonQuery()
-            command.Connection.Close()
+            Using conn As OleDbConnection = New OleDbConnection(strConn)
+                Dim command As OleDbCommand = New OleDbCommand(Statement, conn)
+                command.Connection.Open()
+                command.ExecuteNonQuery()
+                command.Connection.Close()
+            End Using
         Catch ex As Exception
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCErrorInExecuteSQLNonQuery"), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
@@ -97,6 +100,9 @@ Public Class QC
 
     'function that determines whether a simulation ID is good based on its simulation id
     Public Function QCCheckCurrentSimulation(ByVal ai_simulationID As Integer) As Boolean
+        Dim gs_inputDbFilename As String = Nothing
+        Dim gs_inputdbpath As String = Nothing
+        Dim optionsSwitched As Boolean = False
         Try
             Dim intSimInputDatabase As Integer
             Dim a_dbsimulationID As Integer
@@ -107,12 +113,13 @@ Public Class QC
             intSimInputDatabase = ArchiveIndexDataset.SimulationController.Table.FindBySimulationID(ai_simulationID).InputDBID
             ' Keep the current input-database options so they can be put back after the
             ' checks.
-            Dim gs_inputDbFilename As String = [Global].Options.getInstance("", True).InputDbFileName
-            Dim gs_inputdbpath As String = [Global].Options.getInstance("", True).InputDbPath
+            gs_inputDbFilename = [Global].Options.getInstance("", True).InputDbFileName
+            gs_inputdbpath = [Global].Options.getInstance("", True).InputDbPath
             Dim strName As String = ArchiveIndexDataset.InputDBForm.Table.FindByInputDBID(intSimInputDatabase).Name
             Dim strDatabasePath As String = ArchiveIndexDataset.InputDBForm.Table.FindByInputDBID(intSimInputDatabase).Path
             ' Point the global input-database options at the simulation's own database so that
             ' the refresh below loads that file; these must be set before DoRefreshAll.
+            optionsSwitched = True
             [Global].Options.getInstance("", True).InputDbFileName = strName
             [Global].Options.getInstance("", True).InputDbPath = strDatabasePath
 
@@ -134,6 +141,7 @@ Public Class QC
             ' from the original database.
             [Global].Options.getInstance("", True).InputDbFileName = gs_inputDbFilename
             [Global].Options.getInstance("", True).InputDbPath = gs_inputdbpath
+            optionsSwitched = False
 
             'go back to original file
             GeneratedDataset.RefreshAll.DoRefreshAll()
@@ -149,6 +157,16 @@ Public Class QC
             Return Me.isSimulationGood
         Catch Exception As Exception
             Logger.Log.WriteLine(Exception.ToString, Logger.EnumModule.LogIcons.Error)
+            If optionsSwitched Then
+                Try
+                    [Global].Options.getInstance("", True).InputDbFileName = gs_inputDbFilename
+                    [Global].Options.getInstance("", True).InputDbPath = gs_inputdbpath
+                    GeneratedDataset.RefreshAll.DoRefreshAll()
+                    GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+                Catch restoreEx As Exception
+                    Logger.Log.WriteLine(restoreEx.ToString, Logger.EnumModule.LogIcons.Error)
+                End Try
+            End If
             ' Any exception makes the simulation count as failed.
             Return False
         End Try
