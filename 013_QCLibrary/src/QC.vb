@@ -18,13 +18,14 @@ Public Class SQLHelper
                 command.Connection.Open()
                 o = command.ExecuteScalar()
                 command.Connection.Close()
-                ' If the query or the conversion fails, the error is logged and the function
-                ' returns Nothing.
+                ' If the query or the conversion fails, the error is logged and passed on to
+                ' the caller.
                 Return CStr(o)
             End Using
         Catch ex As Exception
             Logger.Log.WriteLine([Global].StringUtilities.GetStringResource("QCErrorInReturnSQLScalar"), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
+            Throw
         End Try
     End Function
 

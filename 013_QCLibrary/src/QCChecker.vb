@@ -72,11 +72,12 @@ Partial Public Class QCChecker
     Public Function getScalar(ByVal selectQuery As String) As Integer
         Dim count As Integer
         Try
-            ' CInt throws on a DBNull or non-numeric scalar; that case goes to the Catch and the
-            ' function returns 0.
+            ' CInt throws on a DBNull or non-numeric scalar; that case goes to the Catch, is logged
+            ' and passed on to the caller.
             count = CInt(sqlHelper1.ReturnSQLScalar(selectQuery, System.IO.Path.Combine([Global].Options.getInstance("", True).InputDbPath, [Global].Options.getInstance("", True).InputDbFileName)))
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error_log)
+            Throw
         End Try
         Return count
     End Function
