@@ -264,8 +264,8 @@ Public Class QCConstHelper
     ''' The StandInitID goes between ...Values1 and this part. For example, 4 gives
     ''' "(((tblStandInitNonForest.StandInitID)=4)) AND ...".
     ''' </summary>
-    Public Const strNegativeNonForestBiomassPoolValues2 As String = ")) AND (((tblStandInitNonForest.MerchantableBiomassCarbon)<0)) OR (((tblStandInitNonForest.SubMerchantableBiomassCarbon)<0)) OR (((tblStandInitNonForest.OtherBiomassCarbon)<0)) OR (((tblStandInitNonForest.CoarseRootBiomassCarbon)<0)) OR " & _
-                                                                        "(((tblStandInitNonForest.FineRootBiomassCarbon)<0)) OR (((tblStandInitNonForest.FoliageBiomassCarbon)<0))"
+    Public Const strNegativeNonForestBiomassPoolValues2 As String = ")) AND ((((tblStandInitNonForest.MerchantableBiomassCarbon)<0)) OR (((tblStandInitNonForest.SubMerchantableBiomassCarbon)<0)) OR (((tblStandInitNonForest.OtherBiomassCarbon)<0)) OR (((tblStandInitNonForest.CoarseRootBiomassCarbon)<0)) OR " & _
+                                                                        "(((tblStandInitNonForest.FineRootBiomassCarbon)<0)) OR (((tblStandInitNonForest.FoliageBiomassCarbon)<0)))"
 
     Public Const strNegativeNonForestDOMPoolValues1 As String = "SELECT tblInventoryNonForest.NonForestInventoryID, tblClassifierSets.Name, tblInventoryNonForest.Area, tblStandInitNonForest.VFSoilPoolC_AG, tblStandInitNonForest.VFSoilPoolC_BG, " & _
                                                                     "tblStandInitNonForest.FSoilPoolC_AG, tblStandInitNonForest.FSoilPoolC_BG, tblStandInitNonForest.MSoilPoolC, tblStandInitNonForest.SSoilPoolC_AG, tblStandInitNonForest.SSoilPoolC_BG " & _
@@ -275,8 +275,8 @@ Public Class QCConstHelper
     ''' <summary>
     ''' The StandInitID goes between strNegativeNonForestDOMPoolValues1 and this part.
     ''' </summary>
-    Public Const strNegativeNonForestDOMPoolValues2 As String = ")) OR (((tblStandInitNonForest.VFSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.VFSoilPoolC_BG)<0)) OR (((tblStandInitNonForest.FSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.FSoilPoolC_BG)<0)) OR " & _
-                                                                    "(((tblStandInitNonForest.MSoilPoolC)<0)) OR (((tblStandInitNonForest.SSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.SSoilPoolC_BG)<0))"
+    Public Const strNegativeNonForestDOMPoolValues2 As String = ")) AND ((((tblStandInitNonForest.VFSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.VFSoilPoolC_BG)<0)) OR (((tblStandInitNonForest.FSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.FSoilPoolC_BG)<0)) OR " & _
+                                                                    "(((tblStandInitNonForest.MSoilPoolC)<0)) OR (((tblStandInitNonForest.SSoilPoolC_AG)<0)) OR (((tblStandInitNonForest.SSoilPoolC_BG)<0)))"
 
     Public Const strNegativeNonForestSnagPoolValues1 As String = "SELECT tblInventoryNonForest.NonForestInventoryID, tblClassifierSets.Name, tblInventoryNonForest.Area, tblStandInitNonForest.StemSnagPoolC_SW, tblStandInitNonForest.BranchSnagPoolC_SW, " & _
                                                                     "tblStandInitNonForest.StemSnagPoolC_HW, tblStandInitNonForest.BranchSnagPoolC_HW, tblStandInitNonForest.BlackCPool, tblStandInitNonForest.PSoilPoolC " & _
@@ -286,8 +286,8 @@ Public Class QCConstHelper
     ''' <summary>
     ''' The StandInitID goes between strNegativeNonForestSnagPoolValues1 and this part.
     ''' </summary>
-    Public Const strNegativeNonForestSnagPoolValues2 As String = ")) OR (((tblStandInitNonForest.StemSnagPoolC_SW)<0)) OR (((tblStandInitNonForest.BranchSnagPoolC_SW)<0)) OR (((tblStandInitNonForest.StemSnagPoolC_HW)<0)) OR (((tblStandInitNonForest.BranchSnagPoolC_HW)<0)) OR " & _
-                                                                    "(((tblStandInitNonForest.BlackCPool)<0)) OR (((tblStandInitNonForest.PSoilPoolC)<0))"
+    Public Const strNegativeNonForestSnagPoolValues2 As String = ")) AND ((((tblStandInitNonForest.StemSnagPoolC_SW)<0)) OR (((tblStandInitNonForest.BranchSnagPoolC_SW)<0)) OR (((tblStandInitNonForest.StemSnagPoolC_HW)<0)) OR (((tblStandInitNonForest.BranchSnagPoolC_HW)<0)) OR " & _
+                                                                    "(((tblStandInitNonForest.BlackCPool)<0)) OR (((tblStandInitNonForest.PSoilPoolC)<0)))"
 
 
     '***** VARIABLES TO BE USED IN SHARED FUNCTIONS *****'
@@ -381,7 +381,7 @@ Public Class QCConstHelper
 
     Public Const STR_GC_FOR_GIVEN_SPUGROUPID_1 As String = "SELECT [tblSPUGroupGrowthScenario].[Name], [tblGCAssociation].[GCID] " & _
                                                 "FROM tblGCAssociation, tblSPUGroupGrowthScenario " & _
-                                                "WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]="
+                                                "WHERE [tblGCAssociation].[SPUGroupGrowthScenarioID]=[tblSPUGroupGrowthScenario].[SPUGroupGrowthScenarioID] AND [tblGCAssociation].[SPUGroupGrowthScenarioID]="
     Public Const STR_GC_FOR_GIVEN_SPUGROUPID_2 As String = ";"
 
     Public Const STR_GC_SPECIES_COUNT_FOR_GIVEN_GCID_1 As String = "SELECT [tblGC].[name], count([tblGCSpecies].[GCID]) AS howManyOccurences " & _
@@ -418,7 +418,7 @@ Public Class QCConstHelper
 
     Public Const STR_NEGATIVE_AGES_PRESCAN1 As String = "SELECT tblYieldLookup.Age FROM ((tblGC INNER JOIN tblGCAssociation ON tblGC.GCID = tblGCAssociation.GCID) INNER JOIN tblGCSpecies ON tblGC.GCID = tblGCSpecies.GCID) INNER JOIN tblYieldLookup ON tblGCSpecies.GCSpeciesID = tblYieldLookup.GCSpeciesID " & _
                                                         "WHERE (((tblGCAssociation.SPUGroupGrowthScenarioID)="
-    Public Const STR_NEGATIVE_AGES_PRESCAN2 As String = "1) AND ((tblYieldLookup.Age)<0))"
+    Public Const STR_NEGATIVE_AGES_PRESCAN2 As String = ") AND ((tblYieldLookup.Age)<0))"
 
     ''' <summary>
     ''' The inserted value is matched against GCSpeciesID. A species with no negative volumes
