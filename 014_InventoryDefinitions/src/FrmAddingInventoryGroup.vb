@@ -81,6 +81,7 @@ Public Class FrmAddingInventoryGroup
     End Sub
 
     Private Sub ButtonUpdateMatches_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpdateMatches.Click
+        If WorkerBusy() Then Return
         Try
             InventoryRows = New Generic.Dictionary(Of String, DataRow)
 
@@ -142,6 +143,7 @@ Public Class FrmAddingInventoryGroup
 
     Private Sub ButtonRemoveMatch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRemoveMatch.Click
         'get the selected index from the listbox, get the match from that index, remove those values from the hashtable and listbox
+        If WorkerBusy() Then Return
         Dim removekeys() As String
         If ListBoxMatches.SelectedIndices.Count > 0 Then
 
@@ -164,6 +166,7 @@ Public Class FrmAddingInventoryGroup
     End Sub
 
     Private Sub ButtonWriteGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonWriteGroup.Click
+        If WorkerBusy() Then Return
         If ListBoxMatches.Items.Count > 0 Then
             If Not TextBoxGroupName.Text.Trim = "" Then
                 ' Disabling the form stops edits to the match list while the worker reads it;
@@ -246,7 +249,7 @@ Public Class FrmAddingInventoryGroup
 
             If Double.TryParse(Me.TextBoxAreaGreaterThan.Text, GreaterThan) And Double.TryParse(Me.TextBoxAreaLessThan.Text, LessThan) Then
                 ' Both bounds are exclusive.
-                clause = " (Area > " & GreaterThan & " AND Area < " & LessThan & ") "
+                clause = " (Area > " & GreaterThan.ToString(Globalization.CultureInfo.InvariantCulture) & " AND Area < " & LessThan.ToString(Globalization.CultureInfo.InvariantCulture) & ") "
             Else
                 Throw New ValidationException("Enter floating point values for area greater than and area less than")
             End If
@@ -296,6 +299,10 @@ Public Class FrmAddingInventoryGroup
         DialogResult = Windows.Forms.DialogResult.OK
         Close()
     End Sub
+
+    Private Function WorkerBusy() As Boolean
+        Return Not Worker Is Nothing AndAlso Worker.IsAlive
+    End Function
 
     Private Sub SelectMatchesThread()
         Progress = 0
