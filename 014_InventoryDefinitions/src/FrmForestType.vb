@@ -65,6 +65,10 @@ Public Class FrmForestType
     End Sub
     Private ftcControl As ucFTC.clucFTC
 
+    Private Sub FrmForestType_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        tblClassifierSets = Nothing
+    End Sub
+
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Try
 
@@ -88,6 +92,10 @@ Public Class FrmForestType
                 ' The new stand type is saved right away, so an add does not wait for the Save
                 ' button.
                 GeneratedDataset.ClassifierSetsForm.GetInstance.UpdateDataSet()
+                btnSave.BackColor = SystemColors.ActiveCaption
+                btnSave.ForeColor = SystemColors.ActiveCaptionText
+                btnSave.Enabled = False
+                btnCancel.Enabled = False
             Else
                 Dim message As String = String.Format(GetStringResource("StandTypeExists"), cs)
                 Dim caption As String = String.Format(GetStringResource("StandTypeExistsTitle"))

@@ -149,6 +149,10 @@ Public Class FrmGCGroup
         End Try
     End Sub
 
+    Private Sub FrmGCGroup_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        a_tblDisturbanceType = Nothing
+    End Sub
+
     Private Sub a_tblDisturbanceTypeRowChanged(ByVal sender As Object, ByVal e As GeneratedDataset.GCGroupData.tblGCGroupRowChangeEvent) Handles a_tblDisturbanceType.tblGCGroupRowChanged
         Try
             If AddDialogBusy = False Then

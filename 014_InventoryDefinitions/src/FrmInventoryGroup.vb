@@ -151,6 +151,10 @@ Partial Public Class FrmInventoryGroup
         End Try
     End Sub
 
+    Private Sub FrmInventoryGroup_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        InventoryGroupTable = Nothing
+    End Sub
+
     Private Sub tblDisturbanceTypeRowChanged(ByVal sender As System.Object, ByVal e As GeneratedDataset.InventoryGroupData.tblInventoryGroupRowChangeEvent) Handles InventoryGroupTable.tblInventoryGroupRowChanged
         Try
             If Not AddDialogBusy Then

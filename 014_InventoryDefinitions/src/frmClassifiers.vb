@@ -261,6 +261,11 @@ Public Class frmClassifiers
         End Try
     End Sub
 
+    Private Sub frmClassifiers_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        classifiersTable = Nothing
+        classifierValuesTable = Nothing
+    End Sub
+
     Private Sub classifiersTable_tblClassifiersRowChanged(ByVal sender As Object, ByVal e As GeneratedDataset.ClassifiersData.tblClassifiersRowChangeEvent) Handles classifiersTable.tblClassifiersRowChanged
         UpdateButtons()
     End Sub

@@ -176,6 +176,10 @@ Public Class frmDType
     ''' </summary>
     Private WithEvents distTypeTable As GeneratedDataset.DisturbanceTypeData.tblDisturbanceTypeDataTable = GeneratedDataset.DisturbanceTypeForm.Table
 
+    Private Sub frmDType_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        distTypeTable = Nothing
+    End Sub
+
     Private Sub distTypeTable_tblDisturbanceTypeRowChanged(ByVal sender As Object, ByVal e As GeneratedDataset.DisturbanceTypeData.tblDisturbanceTypeRowChangeEvent) Handles distTypeTable.tblDisturbanceTypeRowChanged
         Try
             btnSave.Enabled = True

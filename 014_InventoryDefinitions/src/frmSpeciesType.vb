@@ -160,6 +160,10 @@ Public Class frmSpeciesType
         End Try
     End Sub
 
+    Private Sub frmSpeciesType_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        m_SpeciesTypeTable = Nothing
+    End Sub
+
     Private Sub m_SpeciesTypeTable_tblSpeciesTypeRowDeleted(ByVal sender As Object, ByVal e As GeneratedDataset.SpeciesTypeData.tblSpeciesTypeRowChangeEvent) Handles m_SpeciesTypeTable.tblSpeciesTypeRowDeleted
         Try
             btnSave.Enabled = True
