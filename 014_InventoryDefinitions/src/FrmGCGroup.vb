@@ -73,6 +73,7 @@ Public Class FrmGCGroup
             If command.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             End If
+            command.Dispose()
             AddDialogBusy = False
             lbGCGroup.DataSource = New DataView(GeneratedDataset.GCGroupForm.Table)
             Me.lbGCGroup.DisplayMember = "GCGroupName"
@@ -183,13 +184,14 @@ Public Class FrmGCGroup
         If AddDialogBusy = False Then
             Dim GCGroupID As Short
             Dim index As Integer = dgGCGroupLookup.CurrentRowIndex
+            If index < 0 Then Exit Sub
             ' CurrentRowIndex counts rows in dvGCGroupLookup as shown, which is filtered to one
             ' group and sorted by GCGroupID, so it indexes that view, not the table.
             GCGroupID = dvGCGroupLookup.Item(index).Row.Item("GCGroupID")
             Dim message As String = String.Format(StringUtilities.GetStringResource("ConfirmToDeleteInventory"), StringUtilities.GetStringResource("DisturbanceType"))
             Dim Title As String = String.Format(StringUtilities.GetStringResource("DelteInventoryTitle"), StringUtilities.GetStringResource("frmIDDistTypes"))
             If MessageBox.Show(message, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-                GeneratedDataset.GCGroupForm.DeleteRow(GCGroupID)
+                GeneratedDataset.GCGroupLookupForm.DeleteRow(GCGroupID, dvGCGroupLookup.Item(index).Row.Item("GCID"))
             End If
         End If
     End Sub

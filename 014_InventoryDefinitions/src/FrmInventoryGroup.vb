@@ -201,7 +201,7 @@ Partial Public Class FrmInventoryGroup
                        MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                        MessageBoxDefaultButton.Button2)) _
                   = Windows.Forms.DialogResult.Yes Then
-            GeneratedDataset.InventoryGroupForm.DeleteRow(InventoryID)
+            GeneratedDataset.InventoryGroupLookupForm.DeleteRow(InventoryID, CInt(dvInventoryGroupLookup.Item(rowIdx).Row("InventoryID")))
         End If
 
     End Sub
