@@ -107,9 +107,11 @@ Public Class frmAddingClassifiers
                 ' Values are numbered from 101 in grid order, so three rows get 101, 102 and 103.
                 Dim CurClassifierValue As Int16 = 101
                 For Each NewClassifierDataRow In tblNewClassifiers.Rows
-                    ' Each pass overwrites blnSaveClassifier, so the message below follows only
-                    ' the last value row.
-                    blnSaveClassifier = ClassifierValuesForm.AddRow(NewClassifier, CurClassifierValue, NewClassifierDataRow("Name"), NewClassifierDataRow("Description"))
+                    ' Any value row that fails clears blnSaveClassifier, so the message below
+                    ' is shown only when every value row was saved.
+                    If Not ClassifierValuesForm.AddRow(NewClassifier, CurClassifierValue, NewClassifierDataRow("Name"), NewClassifierDataRow("Description")) Then
+                        blnSaveClassifier = False
+                    End If
                     CurClassifierValue += 1
                 Next
                 ' The count is per form instance and starts at zero, so the limit of five covers
@@ -121,6 +123,7 @@ Public Class frmAddingClassifiers
                 MessageBox.Show(GetStringResource("OptionalClassifierAdded"), sTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
