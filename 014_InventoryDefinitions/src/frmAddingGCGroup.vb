@@ -42,11 +42,11 @@ Public Class FrmAddingGCGroup
         Dim cvs As String() = ClassifierSelector.selFT.Split(",")
 
         'Create new dictionary
-        GCRows = New Dictionary(Of String, DataRow)
+        Dim matches As New Dictionary(Of String, DataRow)
 
         'count total rows for progress
         Dim Counter As Double
-        Dim TotalCount As Double = CType(GeneratedDataset.GCForm.Table, DataTable).Rows.Count
+        Dim TotalCount As Double = CType(GeneratedDataset.GCForm.Table, DataTable).Select("ClassifierSetID <> -1").Length
         Counter = 0
 
         'check classifier values
@@ -65,7 +65,7 @@ Public Class FrmAddingGCGroup
                     ' find the row from the shown string. Add throws on a duplicate key.
                     Dim key As String = "ID: " & dr("GCID") & ", '" & CVS2String & "'"
 
-                    GCRows.Add(key, dr)
+                    matches.Add(key, dr)
                 End If
 
                 Counter += 1
@@ -74,6 +74,8 @@ Public Class FrmAddingGCGroup
                 Progress = Convert.ToInt32((Counter / TotalCount) * 100)
             End If
         Next
+
+        GCRows = matches
 
         ' The list box may only be touched on the UI thread, so the update is marshalled there.
         Me.Invoke(New MethodInvoker(AddressOf UpdateMatchesListBox))
