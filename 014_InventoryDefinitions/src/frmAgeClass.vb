@@ -128,20 +128,20 @@ Public Class frmAgeClass
                     '0, 1
                     GeneratedDataset.AgeClassLookupForm.AddRow(0, 1)
 
-                    ' start / classSize is floating division and the Short conversion rounds, so
-                    ' IDs run consecutively only while start is a multiple of classSize.
+                    ' start \ classSize is integer division, so IDs run consecutively for any
+                    ' start.
                     endAge = start + classSize
                     desc = "Age " & (start + 1) & " - " & (start + classSize)
 
                     ''name the ageclass form entry
-                    GeneratedDataset.AgeClassForm.AddRowDirect(CType(start / classSize + 2, Short), CType(start / classSize + 1, Short), classSize, desc, start + 1, CType(start + classSize, Integer))
+                    GeneratedDataset.AgeClassForm.AddRowDirect(CType(start \ classSize + 2, Short), CType(start \ classSize + 1, Short), classSize, desc, start + 1, CType(start + classSize, Integer))
 
                     ''name the ageclass lookup form
                     Dim i1 As Integer
 
                     ' Age #, AgeClassRow
                     For i1 = start + 1 To endAge
-                        GeneratedDataset.AgeClassLookupForm.AddRow(CType(i1, Short), CType(start / classSize + 2, Short))
+                        GeneratedDataset.AgeClassLookupForm.AddRow(CType(i1, Short), CType(start \ classSize + 2, Short))
                     Next
 
                     start += classSize
@@ -150,13 +150,13 @@ Public Class frmAgeClass
                     desc = "Age " & (start + 1) & " - " & (start + classSize)
 
                     ''name the ageclass form entry
-                    GeneratedDataset.AgeClassForm.AddRowDirect(CType(start / classSize + 2, Short), CType(start / classSize + 1, Short), classSize, desc, start + 1, CType(start + classSize, Integer))
+                    GeneratedDataset.AgeClassForm.AddRowDirect(CType(start \ classSize + 2, Short), CType(start \ classSize + 1, Short), classSize, desc, start + 1, CType(start + classSize, Integer))
 
                     ''name the ageclass lookup form
                     Dim i2 As Integer
 
                     For i2 = CType(start + 1, Integer) To endAge
-                        GeneratedDataset.AgeClassLookupForm.AddRow(CType(i2, Short), CType(start / classSize + 2, Short))
+                        GeneratedDataset.AgeClassLookupForm.AddRow(CType(i2, Short), CType(start \ classSize + 2, Short))
                     Next
 
                     start += classSize
@@ -187,6 +187,10 @@ Public Class frmAgeClass
             dgAgeClass.Refresh()
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString(), LogIcons.AlertMessage)
+            lstExistingAgeClasses.DataSource = dvExistingAgeClasses
+            lstExistingAgeClasses.DisplayMember = "Description"
+            lstExistingAgeClasses.ValueMember = "AgeClassID"
+            dgAgeClass.DataSource = dvAgeClass
         End Try
 
     End Sub
