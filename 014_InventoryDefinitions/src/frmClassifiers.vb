@@ -327,11 +327,10 @@ Public Class frmClassifiers
 
     Private Sub lstClassifier_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstClassifier.GotFocus
         Try
-            ' Every time the list gets focus, the selection goes back to the first classifier.
-            ' With an empty list, setting the index throws, and the exception is logged.
+            ' Every time the list gets focus, the filter and the stored value follow the current
+            ' classifier. With an empty list nothing is selected and nothing changes.
             okToHandleIndexChanges = True
-            lstClassifier.SelectedIndex = 0
-            lstClassifier.SelectedIndex = 0
+            lstClassifier_SelectedIndexChanged(lstClassifier, EventArgs.Empty)
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.LogError)
         End Try
