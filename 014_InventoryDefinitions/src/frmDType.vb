@@ -97,8 +97,9 @@ Public Class frmDType
         Try
             ' With no list item selected, SelectedValue is Nothing and converts to 0; a value
             ' outside the Int16 range throws and is only logged.
-            Dim frm As FrmAddingDistType = New FrmAddingDistType(CType(lbDTDef.SelectedValue, Int16))
-            frm.ShowDialog()
+            Using frm As FrmAddingDistType = New FrmAddingDistType(CType(lbDTDef.SelectedValue, Int16))
+                frm.ShowDialog()
+            End Using
         Catch ex As Exception
             Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Exclamation)
         End Try
