@@ -98,6 +98,7 @@ Public Class frmSpeciesType
             ' and stop following clicks.
             dgSpecies.SetDataBinding(Nothing, "")
             fm.ShowDialog()
+            fm.Dispose()
             dgSpecies.SetDataBinding(dvFordgSpecies, "")
 
         Catch ex As Exception
@@ -157,6 +158,7 @@ Public Class frmSpeciesType
             btnEdit.Enabled = True
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Information)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
