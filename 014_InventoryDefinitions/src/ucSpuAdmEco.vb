@@ -191,11 +191,15 @@ Partial Public Class ucSpuAdmEco
             adminBoundaryRow = AdminBoundaryForm.Table.FindByAdminBoundaryID(CType(row("AdminBoundaryID"), Short))
             If Not IsNothing(adminBoundaryRow) Then
                 adminBoundaryName = adminBoundaryRow.AdminBoundaryName
+            Else
+                adminBoundaryName = ""
             End If
 
             ecoBoundaryRow = EcoBoundaryForm.Table.FindByEcoBoundaryID(CType(row("EcoBoundaryID"), Short))
             If Not IsNothing(ecoBoundaryRow) Then
                 ecoBoundaryName = ecoBoundaryRow.EcoBoundaryName
+            Else
+                ecoBoundaryName = ""
             End If
             ' The display text joins the two names, for example "A1" and "E3" give "A1 - E3".
             newRow("AdminEcoName") = adminBoundaryName + " - " + ecoBoundaryName
@@ -820,6 +824,7 @@ Partial Public Class ucSpuAdmEco
                 frmAddUpdate = New frmAddingAdminEco(True, True, admID, 1)
 
                 frmAddUpdate.ShowDialog()
+                frmAddUpdate.Dispose()
                 ' The newly added boundary is expected to be the last list entry.
                 lstDefinedAdims.SelectedIndex = lstDefinedAdims.Items.Count - 1
 
@@ -829,6 +834,7 @@ Partial Public Class ucSpuAdmEco
                 frmAddUpdate = New frmAddingAdminEco(True, False, ecoId, 1)
 
                 frmAddUpdate.ShowDialog()
+                frmAddUpdate.Dispose()
                 ' The newly added boundary is expected to be the last list entry.
                 lstDefinedEcos.SelectedIndex = lstDefinedEcos.Items.Count - 1
 
@@ -853,12 +859,14 @@ Partial Public Class ucSpuAdmEco
                 Dim defaultAdminBoundID As Short = AdminBoundaryForm.Table.FindByAdminBoundaryID(admBoundId).DefaultAdminBoundaryID
                 frmAddUpdate = New frmAddingAdminEco(False, True, defaultAdminBoundID, admBoundId)
                 frmAddUpdate.ShowDialog()
+                frmAddUpdate.Dispose()
             Case 3
                 'lstDefaultEcos
                 Dim ecoBoundId As Short = lstDefinedEcos.SelectedValue
                 Dim defaultEcoBoundaryID As Short = EcoBoundaryForm.Table.FindByEcoBoundaryID(ecoBoundId).DefaultEcoBoundaryID
                 frmAddUpdate = New frmAddingAdminEco(False, False, defaultEcoBoundaryID, ecoBoundId)
                 frmAddUpdate.ShowDialog()
+                frmAddUpdate.Dispose()
 
 
         End Select
@@ -929,6 +937,9 @@ Partial Public Class ucSpuAdmEco
     Private Sub btnAddDgs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddDgs.Click
         ' With no group in the tree there is nothing to attach SPUs to.
         If trvSPUGrp.Nodes.Count = 0 Then
+            Exit Sub
+        End If
+        If IsNothing(SPUGroupForm.Table.FindBySPUGroupID(selSpuGrpId)) Then
             Exit Sub
         End If
         'add spu id here
