@@ -49,8 +49,9 @@ Public Class DBConnector
                                                                 "Persist Security Info=False;" & _
                                                                 "Data Source="
 
-    Private Const consOLEDBExcellConnectionString As String = "Driver={Microsoft Excel Driver (*.xls)};" & _
-                                                         "DBQ="
+    Private Const consOLEDBExcellConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
+                                                         "Extended Properties=Excel 8.0;" & _
+                                                         "Data Source="
 
     Private Const consOLEDBSQLServerConnectionString As String = ""
 
@@ -191,8 +192,8 @@ Public Class DBConnector
     Private Sub createNewMSAccessDB()
         Dim catalog As New ADOX.Catalog
 
-        ' Engine Type=5 makes a Jet 4.0 format file. The Jet provider is fixed here, so any
-        ' missing path is created as an Access file whatever the database type.
+        ' Engine Type=5 makes a Jet 4.0 format file. The Jet provider is fixed here, so callers
+        ' only use it for a missing path whose connection info is not Excel or empty.
         catalog.Create("Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Engine Type=5;Data Source=" & _dbPath)
 
         catalog = Nothing
@@ -202,7 +203,8 @@ Public Class DBConnector
         Try
 
             ' The file must exist before opening, since the provider will not create it on open.
-            If IO.File.Exists(_dbPath) = False Then
+            If IO.File.Exists(_dbPath) = False AndAlso Not String.IsNullOrEmpty(_dbConnectionInfo) _
+                AndAlso _dbConnectionInfo.IndexOf("Excel", StringComparison.OrdinalIgnoreCase) < 0 Then
                 createNewMSAccessDB()
             End If
             Select Case cnType
@@ -218,9 +220,10 @@ Public Class DBConnector
             End Select
 
         Catch ex As Exception
-            ' Errors are shown and swallowed, so the constructor still returns, with the
-            ' connection Nothing or closed; later calls then fail on it.
+            ' Errors are shown and then passed on to the caller, so the constructor does not
+            ' return an instance without an open connection.
             MsgBox(ex.StackTrace & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical)
+            Throw
         End Try
 
     End Sub
