@@ -45,8 +45,11 @@ Public Class DBReader
 
         Dim sf As New SchemaFetcher(dbPath, dbConnectionInfo)
         ' GetTableNames returns Nothing after showing a message when it fails, and then
-        ' myTables.Length throws NullReferenceException.
+        ' an empty DataSet is returned.
         Dim myTables As String() = sf.GetTableNames
+        If myTables Is Nothing Then
+            Return ds
+        End If
 
 
         Dim tbltoGet As DataTable
