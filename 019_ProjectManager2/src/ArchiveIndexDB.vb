@@ -353,12 +353,11 @@ Public Class ArchiveIndexDB
                     FieldToInteger(dr, "YearsInTimestep"), _
                     Options.getInstance().InputDbPath, _
                     Options.getInstance().InputDbFileName)
-
+                    simList.Add(sim)
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
-                simList.Add(sim)
             Next
         Catch ex As Exception
             'ignore
@@ -406,6 +405,7 @@ Public Class ArchiveIndexDB
                 Next
                 Return False
             Catch ex As Exception
+                If ConLocal IsNot Nothing Then ConLocal.Dispose()
                 Return False
             End Try
         Else
