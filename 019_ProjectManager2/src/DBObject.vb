@@ -32,7 +32,11 @@ Public MustInherit Class DBObject
             If Me.ValidateFullDBLocation(pathOnly, nameonly, emptyPathnNameIsOk, signitureTableName, exMessage) Then
                 Me.PathWithoutFilename = pathOnly
                 Me.Filename = nameonly
-                Me.FullPath = System.IO.Path.Combine(pathOnly, nameonly)
+                Try
+                    Me.FullPath = System.IO.Path.Combine(pathOnly, nameonly)
+                Catch ex As Exception
+                    Me.FullPath = ""
+                End Try
             End If
         Else
             Me.PathWithoutFilename = pathOnly
