@@ -253,18 +253,19 @@ Public Class InputDB
                        FieldToString(row, "ResultsDBPath"), _
                        FieldToString(row, "ResultsDBName"), _
                        FieldToInteger(row, "RulesVersionID"), FieldToInteger(row, "NumberOfYearsInTimestep"))
+                    simList.Add(SimObject)
 
                 Catch e As Exception
                     'problem in the enumeration,maybe a new table
                     'most likely only happens during version updates..
                     MsgBox(e.Message)
                 End Try
-                simList.Add(SimObject)
             Next
         Catch e As Exception
+            Throw
         Finally
-            ' The outer Catch discards any error, so callers get whatever simulations were added
-            ' before the failure rather than an exception.
+            ' The outer Catch passes any error on to the caller; the option is still restored
+            ' here first.
             Options.getInstance(oldOption, True).save() 'reset the option to what it was before this function was called
             GeneratedDatasetReferesher()
         End Try
@@ -274,7 +275,7 @@ Public Class InputDB
     ''' <summary>
     ''' Deletes every simulation of this database, not of the current one: the input database option
     ''' points here during the deletion and is set back in the Finally block. Errors during deletion
-    ''' are discarded.
+    ''' are passed on to the caller.
     ''' </summary>
     Public Sub ClearSimulationTable()
         Dim oldOption As String = GetCurrentOption()
@@ -285,6 +286,7 @@ Public Class InputDB
                 GeneratedDataset.SimulationAssumptionForm.DeleteRow(simID, True, True)
             Next
         Catch ex2 As Exception
+            Throw
         Finally
             ' The saved option is one combined path, so it is split back into directory and file
             ' name for ChangeOptions.
