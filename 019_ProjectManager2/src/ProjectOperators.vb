@@ -45,7 +45,7 @@ Public Class ProjectOperators
          ' At most one archive index row may match the input database's directory and name.
          ' Exactly one row whose file exists gives the project its ProjectID. No row adds one,
          ' and several rows raise an error.
-         Dim InputDBexists As String = "Path = '" & proj.inputDBOwner.Path & "' AND name = '" & proj.inputDBOwner.name & "'"
+         Dim InputDBexists As String = "Path = '" & proj.inputDBOwner.Path.Replace("'", "''") & "' AND name = '" & proj.inputDBOwner.name.Replace("'", "''") & "'"
          Dim InputFoundRow() As DataRow = ArchiveIndexDataset.InputDBForm.Table.Select(InputDBexists)
          If InputFoundRow.Length = 1 Then
             'at this point we know there is a row in AI that has input db name and path
@@ -72,6 +72,8 @@ Public Class ProjectOperators
                If Not ArchiveIndexDataset.InputDBForm.AddRow(ProjectID, proj.inputDBOwner.name(), proj.description, Path.GetDirectoryName(proj.inputDBOwner.PathnName), 1) Then
                   Throw New Exception(StringUtilities.GetStringResource("ProjectManagerError25"))
                End If
+               [Global].Options.getInstance(proj.CBMProjFilePathnName).ProjectID = ProjectID
+               Call [Global].Options.getInstance(proj.CBMProjFilePathnName).Save()
             Else
                Throw New Exception(proj.inputDBOwner.PathnName() & StringUtilities.GetStringResource("ProjectManagerError26"))
             End If
@@ -146,7 +148,8 @@ Public Class ProjectOperators
             Dim aiCBMRunID As Integer
 
             Name = row.Item("name")
-            Description = row.Item("Description")
+            Description = " "
+            If Not IsDBNull(row.Item("Description")) Then Description = row.Item("Description").ToString
             InputRunID = row.Item("RunID")
 
             ' Runs are only added. A row that fails to add shows a message and the loop
@@ -186,7 +189,7 @@ Public Class ProjectOperators
             Dim RulesVersionID As Integer = row.Item("RulesVersionID")
             Dim aiResultDBName As String
             Dim aiResultDBPath As String
-            Dim iRRDB As ResultsDB
+            Dim iRRDB As ResultsDB = Nothing
             Dim aiSimulationStatus As Integer
 
 
@@ -333,11 +336,14 @@ Public Class ProjectOperators
       Dim InsertCmd As String = "INSERT INTO tblRunID(RunID) Values(" & aiSimID & ")"
       Dim cn As New Microsoft.Data.Odbc.OdbcConnection([Global].Options.getInstance.ConnectionStringWithoutPath() & rrdb.PathnName())
       cn.Open()
-      Dim cmd As New Microsoft.Data.Odbc.OdbcCommand(DeleteCmd, cn)
-      cmd.ExecuteNonQuery()
-      cmd.CommandText = InsertCmd
-      cmd.ExecuteNonQuery()
-      cn.Close()
+      Try
+         Dim cmd As New Microsoft.Data.Odbc.OdbcCommand(DeleteCmd, cn)
+         cmd.ExecuteNonQuery()
+         cmd.CommandText = InsertCmd
+         cmd.ExecuteNonQuery()
+      Finally
+         cn.Close()
+      End Try
    End Sub
 
    Private Shared Function GetSimulationStatus(rrdb As ResultsDB) As Integer
@@ -402,7 +408,7 @@ Public Class ProjectOperators
       Dim ID As Integer
       ' The source input database must have exactly one archive index row, matched by directory
       ' and file name. Zero or several rows abort the copy before any file is touched.
-      Dim FoundIDRows() As DataRow = ArchiveIndexDataset.InputDBForm.Table.Select("Path = '" & Path.GetDirectoryName(srcProj.inputDBOwner.PathnName) & "' AND Name = '" & Path.GetFileName(srcProj.inputDBOwner.PathnName) & "'")
+      Dim FoundIDRows() As DataRow = ArchiveIndexDataset.InputDBForm.Table.Select("Path = '" & Path.GetDirectoryName(srcProj.inputDBOwner.PathnName).Replace("'", "''") & "' AND Name = '" & Path.GetFileName(srcProj.inputDBOwner.PathnName).Replace("'", "''") & "'")
       Dim IDrow As DataRow
       If FoundIDRows.Length > 1 Then
          Throw New Exception(StringUtilities.GetStringResource("ProjectManagerError31"))
@@ -550,8 +556,8 @@ Public Class ProjectOperators
 
       ' Delete the input database.
       If File.Exists(proj.inputDBOwner.PathnName) Then
-         ' When the attributes are exactly ReadOnly, the file is kept and only logged.
-         If File.GetAttributes(proj.inputDBOwner.PathnName) <> IO.FileAttributes.ReadOnly Then
+         ' When the ReadOnly attribute is set, the file is kept and only logged.
+         If (File.GetAttributes(proj.inputDBOwner.PathnName) And IO.FileAttributes.ReadOnly) = 0 Then
             File.Delete(proj.inputDBOwner.PathnName)
             ' The input database folder is removed only when deleting the file left it with no
             ' files and no subfolders.
@@ -622,7 +628,7 @@ Public Class ProjectOperators
          Dim UserProject As String = [Global].Options.getInstance.ProjectFile
          ' The old project file is deleted before the rename. A new one is written under the
          ' new name at the end.
-         File.Delete(proj.CBMProjFilePathnName)
+         Dim oldProjFile As String = proj.CBMProjFilePathnName
 
          ' Any extension typed by the user is replaced by ".mdb". The directory stays the same.
          proj.inputDBOwner = New InputDB(proj.inputDBOwner.Path, Path.GetFileNameWithoutExtension(newName) + ".mdb", False)    ' only change the name; don't change projectpath name
@@ -630,7 +636,7 @@ Public Class ProjectOperators
          proj._projName = newName
 
          'change 'path\name' in AI
-         Dim strFindRowCriteria As String = "Path = '" & oldPath & "' AND Name = '" & oldName & "'"
+         Dim strFindRowCriteria As String = "Path = '" & oldPath.Replace("'", "''") & "' AND Name = '" & oldName.Replace("'", "''") & "'"
          Dim FoundRows() As DataRow = ArchiveIndexDataset.InputDBForm.Table.Select(strFindRowCriteria)
          If FoundRows.Length > 1 Then
             Throw New Exception(StringUtilities.GetStringResource("ProjectManagerError34"))
@@ -638,6 +644,7 @@ Public Class ProjectOperators
          If FoundRows.Length < 1 Then
             Throw New Exception(StringUtilities.GetStringResource("ProjectManagerError35") + proj.inputDBOwner.PathnName)
          End If
+         File.Delete(oldProjFile)
          Dim findRow As DataRow = FoundRows(0)
          Dim FoundID As Integer = findRow("InputDBID")
          Dim strDescription As String
@@ -648,13 +655,13 @@ Public Class ProjectOperators
          End If
          ' The archive index row is renamed before the file itself. It keeps its ID,
          ' description, path and archive flag.
-         ArchiveIndexDataset.InputDBForm.UpdateRow(FoundID, newName + ".mdb", strDescription, oldPath, FoundRows(0)("InputPermArchID"))
+         ArchiveIndexDataset.InputDBForm.UpdateRow(FoundID, Path.GetFileNameWithoutExtension(newName) + ".mdb", strDescription, oldPath, FoundRows(0)("InputPermArchID"))
 
          ' The input database connection is closed so that the file is not locked when it is
          ' renamed.
          GeneratedDataset.Utilities.EnsureConnectionIsClosed()
          ' this call rename the file but fails to cause a commit on the sql statement if the db is locked
-         Call FileSystem.Rename(Path.Combine(oldPath, oldName), Path.Combine(oldPath, newName + ".mdb"))
+         Call FileSystem.Rename(Path.Combine(oldPath, oldName), Path.Combine(oldPath, Path.GetFileNameWithoutExtension(newName) + ".mdb"))
 
          [Global].Options.getInstance(proj.cbmProjFullPathnName).InputDbFileName = Path.GetFileNameWithoutExtension(newName) + ".mdb"
 
