@@ -75,6 +75,8 @@ Public Class frmProjInfo
                 'Load the simulations from the project
                 LoadSimulations(proj)
 
+            Else
+                DisplayHowToConnectProjectPanel()
             End If
 
         Catch ex As Exception
