@@ -67,6 +67,7 @@ Public Class Simulation
     ByVal cbmOutputFilesPath As String, ByVal resultsDBName As String, ByVal resultsDBPath As String, ByVal resultsPermArchID As Integer, _
     ByVal rulesVersionID As Integer, ByVal allSPUsProcessed As Boolean, ByVal isArchived As Boolean, ByVal isInCombinedArch As Boolean, _
     ByVal yearsInTimestep As Integer, ByVal inputDBPath As String, ByVal inputDBName As String)
+        Me.simName = simName
         If Not inputDBPath Is Nothing AndAlso Not inputDBPath.Trim() = "" _
                 AndAlso Not inputDBName Is Nothing AndAlso Not inputDBName.Trim() = "" Then
             ' The setter runs here, so construction throws if the file is missing or cannot be
@@ -293,6 +294,7 @@ Public Class Simulation
                     End If
 
                 End With
+                Return True
             Catch ex As Exception
             End Try
         Finally
@@ -339,7 +341,10 @@ Public Class ProjectFetcher
         'Should allow a recursive navigation-------------
         For Each subDir As String In Directory.GetDirectories(rootDir)
 
-            GetFullPathnNameOfInputDBs(subDir, inputDBpathList, aiDB)
+            Try
+                GetFullPathnNameOfInputDBs(subDir, inputDBpathList, aiDB)
+            Catch ex As UnauthorizedAccessException
+            End Try
 
         Next
         '-------------------------------------------------
@@ -370,6 +375,7 @@ Public Class ProjectFetcher
 
         '=== Updating progress bar to reflect current activity
         frmProjMngr.grbPBar.Text = String.Format(GetStringResource("PM_LookingForInputDBsUnder"), rootDir)
+        frmProjMngr.pBar.Minimum = 0
         frmProjMngr.pBar.Value = 0
         frmProjMngr.pBar.Step = 1
         frmProjMngr.pBar.PerformStep()
