@@ -33,12 +33,12 @@ Public Class frmRename
                                        ByVal e As System.EventArgs) _
                                        Handles txtNewName.TextChanged
         ' Rename is allowed only for a non-blank name that does not already exist beside the
-        ' original. The trimmed text is checked as typed, with no extension added, so "plots" is
-        ' looked up as "plots", not "plots.mdb".
+        ' original. The trimmed text is checked with its extension replaced by the original's, as
+        ' Rename does, so "plots" and "plots.mdb" are both looked up as "plots.mdb".
         Me.btnRename.Enabled = txtNewName.Text IsNot Nothing AndAlso _
          Not txtNewName.Text.Trim = "" AndAlso _
            Not System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(_origPathnName), _
-                                       txtNewName.Text.Trim))
+                                       System.IO.Path.ChangeExtension(txtNewName.Text.Trim, System.IO.Path.GetExtension(_origPathnName))))
     End Sub
 
     Private Sub btnRename_Click(ByVal sender As Object, _
