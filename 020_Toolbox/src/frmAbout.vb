@@ -279,7 +279,10 @@ Public Class frmAbout
         Dim myFontB As Font = New Font("Verdana", 8, FontStyle.Bold)
 
         Dim myBmp As Bitmap = New Bitmap(lblCredits.Width, myFont.Height * myList.Count)
-        Dim myStrSize As System.Drawing.SizeF = Graphics.FromImage(myBmp).MeasureString(myList.Item(0), myFont)
+        Dim myMeasureG As Graphics = Graphics.FromImage(myBmp)
+        Dim myStrSize As System.Drawing.SizeF = myMeasureG.MeasureString(myList.Item(0), myFont)
+        myMeasureG.Dispose()
+        myBmp.Dispose()
         myBmp = New Bitmap(lblCredits.Width, CInt(myStrSize.Height * myList.Count))
         Dim myG As Graphics = Graphics.FromImage(myBmp)
         myG.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
@@ -294,16 +297,20 @@ Public Class frmAbout
             ' rest is drawn in bold.
             If myList.Item(i).StartsWith("<b>") = True Then
                 Dim temp As String = myList.Item(i).Substring(3)
-                myStrSize = myG.MeasureString(temp, myFont, New PointF(0, 0), myStrFormat)
+                myStrSize = myG.MeasureString(temp, myFontB, New PointF(0, 0), myStrFormat)
                 ' The text is centred in the label as (label width - text width) / 2. A 300-pixel
                 ' label and 180-pixel text gives x = 60.
                 myG.DrawString(temp, myFontB, Brushes.Black, ((lblCredits.Width - myStrSize.Width) / 2), y)
             Else
-                myStrSize = myG.MeasureString(myList.Item(i), myFont, New PointF(0, 0), myStrFormat)
+                myStrSize = myG.MeasureString(CStr(IIf(myList.Item(i).Length = 0, " ", myList.Item(i))), myFont, New PointF(0, 0), myStrFormat)
                 myG.DrawString(myList.Item(i), myFont, Brushes.Black, ((lblCredits.Width - myStrSize.Width) / 2), y)
             End If
             y += CInt(myStrSize.Height)
+            myStrFormat.Dispose()
         Next
+        myG.Dispose()
+        myFont.Dispose()
+        myFontB.Dispose()
 
         ' The local myBmp shadows the field, so the finished bitmap must be copied here or Paint
         ' and Tick would still see the old value or Nothing.
