@@ -60,8 +60,8 @@ Public Class frmAddNewData
                     If className = "CBM Standard Import Tool" Then
                         className = StringUtilities.GetStringResource("Universal_CBMstandardImportTool")
                         LVItem = LVItems.Add(New ListViewItem(className, imgIndex))
-                        imgIndex += 1
                     End If
+                    imgIndex += 1
                     ' if there is no image just add the item with out the image
                 Else
                     className = creator.Name
@@ -162,6 +162,7 @@ Public Class frmAddNewData
         Options.getInstance.setOption("ProjectID", projectId)
         ' The simulation row below refers to this id, so it must be taken after AddRow.
         standInitId = tmpIndex
+        Dim standInitAdded As Boolean = success
 
         cbmRunId = ArchiveIndexDataset.Utilities.GetNextIndex(ArchiveIndexDataset.CbmRunController.Table)
         ' With baseName "Forest" and a next index of 7 this gives "Forest Default Run Assumption
@@ -173,8 +174,8 @@ Public Class frmAddNewData
             name, description, optn.standardImportAuthorName, optn.inputCbmRunId + 1, projectId, _
             cpSR, optn.cbmVersionId, optn.clientId, defaultDate, defaultDate)
         ' The simulation refers to both standInitId and cbmRunId, so it is added only after the
-        ' run-assumption row succeeds.
-        If success Then
+        ' stand-init and run-assumption rows succeed.
+        If success AndAlso standInitAdded Then
             simulationId = ArchiveIndexDataset.Utilities.GetNextIndex(ArchiveIndexDataset.SimulationController.Table)
             name = baseName & " Default Simulation " & CStr(simulationId)
             description = "This is the " & baseName & " default simulation built on " &
@@ -203,7 +204,7 @@ Public Class frmAddNewData
             If lvProjectTemplates.Items(i).Selected Then
                 sItemText = lvProjectTemplates.Items(i).Text
                 Select Case sItemText
-                    Case "CBM Standard Import Tool"
+                    Case "CBM Standard Import Tool", StringUtilities.GetStringResource("Universal_CBMstandardImportTool")
                         Me.HelpProvider1.SetHelpKeyword(Me.lvProjectTemplates, "html\hs500.htm")
                         Exit For
                     Case "SFMM Import Tool"
