@@ -35,7 +35,7 @@ Public Class frmProjectSummary
     Private Sub BoldText(ByVal TextToBeInserted As String, Optional ByVal upSize As Boolean = False, Optional ByVal fontSize As Single = 14)
         ' Any failure is logged and swallowed, so the summary carries on with the next segment.
         Try
-            Dim newFont As New Font(txtProjectSummary.Font.FontFamily, fontSize, FontStyle.Bold)
+            Dim newFont As Font
 
             ' With upSize the given fontSize is used; otherwise the box's own font size is kept
             ' and fontSize has no effect.
@@ -273,10 +273,11 @@ Public Class frmProjectSummary
                 sb.Append("{")
                 ' The filter is built from the numeric SPUGroupID.
                 For Each SPUGroupLookupRow As SPUGroupLookupData.tblSPUGroupLookupRow In SPUGroupLookupForm.Table.Select("SPUGroupID =" & SPUGroupRow.SPUGroupID)
-                    ' Every SPUID is followed by a comma, so members 3 and 7 appear as "{3,7,}"
-                    ' and an empty group as "{}".
+                    ' Every SPUID is followed by a comma and the last one is dropped after the
+                    ' loop, so members 3 and 7 appear as "{3,7}" and an empty group as "{}".
                     sb.AppendFormat("{0},", SPUGroupLookupRow.SPUID)
                 Next
+                If sb(sb.Length - 1) = ","c Then sb.Length -= 1
                 sb.Append("}")
                 NormalText(sb.ToString & vbCrLf)
                 sb.Length = 0
