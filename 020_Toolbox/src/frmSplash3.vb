@@ -39,6 +39,8 @@ Public Class frmSplash3
     End Sub
 
     Private Sub frmSplash_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.Black, 6), 0, 0, Me.Width, Me.Height)
+        Using borderPen As New Pen(Color.Black, 6)
+            e.Graphics.DrawRectangle(borderPen, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 End Class
