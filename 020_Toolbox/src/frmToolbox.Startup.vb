@@ -240,6 +240,8 @@ Partial Public Class frmToolbox
                 If argument.Length > 0 Then
                     Trace.WriteLine("command line arg: " + argument)
                     frm = New frmToolbox(argument)
+                Else
+                    frm = New frmToolbox
                 End If
             Else
                 frm = New frmToolbox
