@@ -126,7 +126,7 @@ Partial Public Class frmToolbox
     ''' </summary>
     Private Sub Main2ndPartIsClosed(ByVal Main2ndPart As TD.SandDock.DockControl)
         Dim startIndex As Integer = 0
-        For x As Integer = startIndex To Main2ndPart.Controls.Count - 1
+        For x As Integer = Main2ndPart.Controls.Count - 1 To startIndex Step -1
             If TypeOf Main2ndPart.Controls(x) Is TD.SandDock.DocumentContainer Then
                 Try
                     Dim cp As TD.SandDock.DocumentContainer = CType(Main2ndPart.Controls(x), TD.SandDock.DocumentContainer)
@@ -316,6 +316,7 @@ Partial Public Class frmToolbox
 
 
                     EnableMenusOnOpenCloseProject(True)
+                    AnyProjectOpened = True
                     [Global].Options.getInstance("", True).writerecent(projectNameAndPath)
                     [Global].Options.getInstance("", True).save()
                     UpdateRecentProjectsMenuItems()
@@ -348,6 +349,7 @@ Partial Public Class frmToolbox
                 ElseIf MsgBox(StringUtilities.GetStringResource("TBaddProjectToListAndOpenPrompt"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     projClass.Connect()
                     EnableMenusOnOpenCloseProject(True)
+                    AnyProjectOpened = True
                     [Global].Options.getInstance("", True).writerecent(projectNameAndPath)
                     [Global].Options.getInstance("", True).save()
                     UpdateRecentProjectsMenuItems()
@@ -388,7 +390,6 @@ Partial Public Class frmToolbox
             Log.Show(Nothing)
         Finally
             Me.Cursor = Cursors.Default
-            AnyProjectOpened = True
         End Try
     End Sub
 
@@ -602,11 +603,12 @@ Partial Public Class frmToolbox
         Try
             _frmProjectSummary = New frmProjectSummary()
             _frmProjectSummary.Show()
-            Me.Cursor = Cursors.Default
         Catch ex As Exception
             Log.WriteLine(StringUtilities.GetStringResource("TBerrorLoadingProjectSummary"), EnumModule.LogIcons.Critical)
             Log.WriteLine(ex.ToString, EnumModule.LogIcons.Critical)
             Me.mnuProjectSummary.Checked = False
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
     End Sub
 
