@@ -671,8 +671,8 @@ Public Class Loader
                 sb.Append(String.Format("{0}", dr.Item(2)))
                 If Not htClassifierSets.Contains(Trim(sb.ToString)) Then
                     htClassifierSets.Add(Trim(sb.ToString), dr.Item(0))
-                    sb.Length = 0
                 End If
+                sb.Length = 0
             Else
                 sb.Append(String.Format("{0} ", dr.Item(2)))
                 numClassifiersSeen += 1
@@ -838,6 +838,7 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
 
         currentRow = 1
 
@@ -847,7 +848,7 @@ Public Class Loader
         Dim sepSpaceString As System.Text.StringBuilder
         Dim k As Integer
 
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
             'There's a \t in the last column...
             fields = sr.ReadLine.Split(sp, StringSplitOptions.RemoveEmptyEntries)
@@ -939,7 +940,9 @@ Public Class Loader
             currentRow += 1
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
 
         ' Set rows go first, then their value rows, then the indicator rows that carry the set ID.
@@ -1010,6 +1013,7 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
 
         currentRow = 1
         Dim drew, drew2, drew3 As DataRow
@@ -1017,7 +1021,7 @@ Public Class Loader
         Dim sb As System.Text.StringBuilder
         Dim sepSpaceString As System.Text.StringBuilder
         Dim k As Integer
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
             'There's a \t in the last column...
             fields = sr.ReadLine.Split(sp, StringSplitOptions.RemoveEmptyEntries)
@@ -1090,7 +1094,9 @@ Public Class Loader
             currentRow += 1
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Try
             daUserDefd.Update(dtUserDefd)
@@ -1160,11 +1166,12 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
         currentRow = 1
         Dim j As Integer
         Dim sb, sb2 As System.Text.StringBuilder
         Dim k As Integer
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
             fields = sr.ReadLine.Split(sp, StringSplitOptions.RemoveEmptyEntries)
 
@@ -1293,8 +1300,8 @@ Public Class Loader
                 Else
                     dr2 = outputTab.NewRow
                     dr2 = CType(htFlux.Item(nullableAttributes), DataRow)
-                    ' Only columns 5–39 and 46–51 are summed into the first row; the key columns
-                    ' and columns 52–53 keep the first row's values. Example: two lines with field
+                    ' Columns 5–39, 46–51 and 52–53 are summed into the first row; the key columns
+                    ' keep the first row's values. Example: two lines with field
                     ' 20 of 1.5 and 2.5 leave column 5 at 4.0.
                     dr2(5) += CDbl(fields(20))
                     dr2(6) += CDbl(fields(21))
@@ -1337,6 +1344,8 @@ Public Class Loader
                     dr2(49) += CDbl(fields(58))
                     dr2(50) += CDbl(fields(59))
                     dr2(51) += CDbl(fields(60))
+                    dr2(52) += dr(52)
+                    dr2(53) += dr(53)
 
                 End If
             End If
@@ -1348,7 +1357,9 @@ Public Class Loader
         For Each o As Object In htFlux.Values
             outputTab.Rows.Add(CType(o, DataRow))
         Next
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Try
             daUserDefd.Update(dtUserDefd)
@@ -1413,13 +1424,14 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
         currentRow = 1
         Dim drew, drew2, drew3 As DataRow
         Dim j As Integer
         Dim sb As System.Text.StringBuilder
         Dim sepSpaceString As System.Text.StringBuilder
         Dim k As Integer
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
 
             fields = sr.ReadLine.Split(sp, StringSplitOptions.RemoveEmptyEntries)
@@ -1518,7 +1530,9 @@ Public Class Loader
             currentRow += 1
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Try
             daUserDefd.Update(dtUserDefd)
@@ -1575,9 +1589,10 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
 
         Dim drew As DataRow
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
 
             'There's a \t in the last column...
@@ -1596,7 +1611,9 @@ Public Class Loader
             End If
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Try
             daInputInt.Update(outputTab)
@@ -1649,9 +1666,10 @@ Public Class Loader
 
         'Read the file
         sr = System.IO.File.OpenText(outputFilePath)
+        Try
 
         Dim drew As DataRow
-        Dim sp() As String = {" ", "\t"}
+        Dim sp() As String = {" ", vbTab}
         While sr.Peek <> -1
 
             'There's a \t in the last column...
@@ -1694,7 +1712,9 @@ Public Class Loader
             End If
         End While
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         Try
             daInputInt.Update(outputTab)
