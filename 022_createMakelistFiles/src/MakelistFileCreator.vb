@@ -30,6 +30,10 @@ Public Module MakelistFileCreator
 
 
         Dim simulationRow As tblSimulationRow = SimulationController.Table.FindBySimulationID(archiveIndexSimulationID)
+        If simulationRow Is Nothing Then
+            Console.WriteLine("Archive Index Simulation ID not found.")
+            Return 1
+        End If
         Dim cbmRunRow As tblCBMRunRow = CbmRunController.Table.FindByCBMRunID(simulationRow.CBMRunID)
         Dim inputDbRow As tblInputDBRow = InputDbController.Table.FindByInputDBID(cbmRunRow.InputDBID)
         Dim inputFileInfo As New IO.FileInfo(IO.Path.Combine(inputDbRow.Path, inputDbRow.Name))

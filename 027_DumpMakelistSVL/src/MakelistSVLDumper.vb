@@ -24,8 +24,11 @@ Public Module MakelistSVLDumper
         Dim currentInputDBRow As ArchiveIndexDataset.InputDBData.tblInputDBRow
         Dim currentInputDBFileInfo As FileInfo
 
-        ' An unknown ID makes FindBy return Nothing, and the next lookup then throws.
         currentSimRow = ArchiveIndexDataset.SimulationController.Table.FindBySimulationID(SimulationID)
+        If currentSimRow Is Nothing Then
+            Console.WriteLine("Archive Index Simulation ID not found.")
+            Return 1
+        End If
         currentRunRow = ArchiveIndexDataset.CbmRunController.Table.FindByCBMRunID(currentSimRow.CBMRunID)
         currentInputDBRow = ArchiveIndexDataset.InputDbController.Table.FindByInputDBID(currentRunRow.InputDBID)
 

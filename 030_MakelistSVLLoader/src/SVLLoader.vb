@@ -35,8 +35,11 @@ Public Module SVLLoader
         Dim simRow As SimulationData.tblSimulationRow
         Dim standInitRow As StandInitializationData.tblStandInitializationRow
         Dim inputRow As InputDBData.tblInputDBRow
-        ' A missing simulation ID gives Nothing, which fails on the next line.
         simRow = SimulationController.Table.FindBySimulationID(simID)
+        If simRow Is Nothing Then
+            Console.WriteLine("Archive Index Simulation ID not found.")
+            Return (1)
+        End If
         standInitRow = ArchiveIndexDataset.StandInitController.Table.FindByStandInitializationID(simRow.StandInitializationID)
         inputRow = ArchiveIndexDataset.InputDbController.Table.FindByInputDBID(standInitRow.InputDBID)
         Dim fi As FileInfo = New FileInfo(Path.Combine(inputRow.Path, inputRow.Name))
