@@ -78,7 +78,7 @@ Public Class Log
         ' The key is resolved to its localized text before either route is taken.
         Dim message As String = [Global].StringUtilities.GetStringResource(key)
 
-        If Me.IsInteractive Then
+        If Not Me.IsInteractive Then
             Log.WriteLine(message, LogIcons.Info)
             Return DialogResult.OK
         End If
@@ -91,7 +91,7 @@ Public Class Log
     ''' </summary>
     ''' <param name="message">The message to show</param>
     Public Function showMessage(ByVal message As String) As DialogResult Implements IShowMessage.showMessage
-        If Me.IsInteractive Then
+        If Not Me.IsInteractive Then
             Log.WriteLine(message, LogIcons.Info)
             Return DialogResult.OK
         End If
