@@ -175,6 +175,7 @@ Public Class LogJamCollection
         ' AppendText creates a missing file. Saving to the same file twice writes every entry
         ' twice.
         Dim sw As StreamWriter = File.AppendText(fileName)
+        Try
         For Each lj As LogJam In Me
             ' Entries from Log.WriteLine already start with a space, so a saved line reads
             ' "[WARNING] " plus a second space, then the timestamp and the text. A type
@@ -188,7 +189,9 @@ Public Class LogJamCollection
             sw.WriteLine(lj.Message)
         Next
         sw.Flush()
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         ' Set only after the writer is closed. An exception while writing leaves Saved False.
         _saved = True
     End Sub
