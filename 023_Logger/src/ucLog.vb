@@ -95,6 +95,13 @@ Public Class ucLog
     End Sub
 
     ''' <summary>
+    ''' Rebuilds the list and subscribes when the control becomes visible
+    ''' </summary>
+    Private Sub ucLog_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.VisibleChanged
+        If Visible Then frmLog_Load(sender, e)
+    End Sub
+
+    ''' <summary>
     ''' Provides handling for each new log
     ''' </summary>
     ''' <param name="lj"></param>
