@@ -174,6 +174,7 @@ Partial Public Class FrmExp
                     Exit For
                 End If
             Next
+            If xmlNodeValue <> trParText Then xmlNode = Nothing
 
             ' selected parent and child nodes
             selParXmlNode = xmlNode
