@@ -260,9 +260,12 @@ Public Class FrmSimuExplorer
                 editAsumEvent = Nothing
             End If
 
-            ' This runs for every level and every index. Levels 1 and 2, or an unmatched index,
-            ' reuse whatever tblName held from the last selection.
-            editAsumEvent = New EditEvent(tblName, 1)
+            ' This runs only for a level and index matched above. Levels 1 and 2, or an unmatched
+            ' index, leave the edit item empty.
+            If pathLevels = 3 OrElse (pathLevels = 4 AndAlso selNode.Index <= 1) OrElse _
+                (pathLevels = 5 AndAlso selNode.Index <= If(selNode.Parent.Index = 0, 5, 6)) Then
+                editAsumEvent = New EditEvent(tblName, 1)
+            End If
         Catch ex As Exception
             'This usually happens when the tree is being destroyed
             ' in this control.
