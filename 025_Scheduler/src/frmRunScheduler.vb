@@ -219,6 +219,7 @@ Partial Public Class frmRunScheduler
             AddHandler _cbmRun.DataSetNeedsUpdate, AddressOf cbmRun_DataSetNeedsUpdate
 
             'AddHandler DataSetUpdated
+            RemoveHandler SimulationControl1.DataSetUpdated, AddressOf simulation_DataSetUpdated
             AddHandler SimulationControl1.DataSetUpdated, AddressOf simulation_DataSetUpdated
         Catch ex As Exception
             ' With no queued rows known, a load failure is treated as an empty queue, and the user
@@ -512,7 +513,7 @@ Partial Public Class frmRunScheduler
         chosenSimulationListBox.ForeColor = Color.Black
         ' Each pass repositions the data sets, so the last chosen id stays current until index 0
         ' is selected below.
-        For Each chosenSimulationId In chosenSimulationIds
+        For Each chosenSimulationId In chosenSimulationIds.ToArray()
             SelectedSimulationId = chosenSimulationId
             PositionAllDataSets()
 
@@ -750,7 +751,7 @@ Partial Public Class frmRunScheduler
     ''' </summary>
     Private Function RerunPreviouslyCompletedSimulations() As Boolean
         Dim simulationId As Integer = 0
-        For Each simulationId In chosenSimulationIds
+        For Each simulationId In chosenSimulationIds.ToArray()
             SelectedSimulationId = simulationId
             PositionAllDataSets()
 
@@ -799,10 +800,9 @@ Partial Public Class frmRunScheduler
             'Event handler on start button
             RaiseEvent SimulationStarted()
 
-            ' Nothing inside this loop may add to or remove from chosenSimulationIds, because
-            ' changing an ArrayList during For Each makes the enumerator throw. Ids are removed
-            ' only in the Finally.
-            For Each simulationId In chosenSimulationIds 'ok not use the foreach loop, must have events.
+            ' The loop walks a copy of chosenSimulationIds, because an id can be removed from the
+            ' list inside it, and changing an ArrayList during For Each makes the enumerator throw.
+            For Each simulationId In chosenSimulationIds.ToArray() 'ok not use the foreach loop, must have events.
 
                 ' A simulation that fails the quality check goes into neither result list, so the
                 ' removal in the Finally leaves it in the chosen list.
@@ -955,11 +955,11 @@ Partial Public Class frmRunScheduler
 
     Private Sub removeAvaliableSimulationId(ByVal idToRemove As String)
 
-        Dim i As Integer = chosenSimulationIds.IndexOf(availableSimulationIds)
+        Dim i As Integer = availableSimulationIds.IndexOf(CInt(idToRemove))
 
         If i >= 0 Then
             availableSimulationIds.RemoveAt(i)
-            availableSimulationListBox.Items.RemoveAt(availableSimulationListBox.Items.IndexOf(idToRemove))
+            availableSimulationListBox.Items.RemoveAt(i)
         End If
     End Sub
 
@@ -987,7 +987,7 @@ Partial Public Class frmRunScheduler
             showErrorMessage(ex)
             'setval invalide simulation
             CurrentSimulation.SetInvalid(ex.ToString)
-            removeAvaliableSimulationId(_simulation.Name)
+            removeAvaliableSimulationId(_simulation.Id.ToString)
             removeChosenSimulationId(_simulation.Id)
             displayAllSimulationIds()
         Catch ex2 As Exception
@@ -1181,7 +1181,7 @@ Partial Public Class frmRunScheduler
 
     ''' <summary>
     ''' Status is reset in the archive first, then each simulation is positioned and its run status
-    ''' reset. Exceptions here go only to Trace, not to the log window, so callers see no error.
+    ''' reset. Exceptions here are written to Trace and then passed on to the caller.
     ''' </summary>
     Public Sub ResetStatus(ByVal simulationList As System.Collections.ArrayList)
 
@@ -1208,6 +1208,7 @@ Partial Public Class frmRunScheduler
 
         Catch ex As Exception
             Trace.WriteLine(ex.ToString)
+            Throw
         Finally
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End Try
