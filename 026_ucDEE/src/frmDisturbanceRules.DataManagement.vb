@@ -306,7 +306,7 @@ Partial Public Class frmDisturbanceRules
 
             ' The min and max SW ages are checked against originalTimeStepStart and
             ' originalTimeStepFinish. Convert.ToInt16 throws for ages above 32767, and then the
-            ' Catch makes the function return False.
+            ' Catch makes the function return True.
             If originalTimeStepStart <> Convert.ToInt16(Me.numMinSWAge.Value) Then
                 Return True
             End If
@@ -343,6 +343,7 @@ Partial Public Class frmDisturbanceRules
 
         Catch err As Exception
             Log.WriteLine(err.ToString)
+            Return True
         End Try
 
     End Function
@@ -398,9 +399,9 @@ Partial Public Class frmDisturbanceRules
 
         Try
 
-            ' This description is built before the SW and HW ages are matched below, so it can
-            ' show a different range from the age rows that are stored.
-            sb.AppendFormat("Age Range: {0} - {1}", Me.numMinSWAge.Value, Me.numMaxSWAge.Value)
+            ' This description is built before the SW and HW ages are matched below, so it uses
+            ' the same shared range that the matching produces.
+            sb.AppendFormat("Age Range: {0} - {1}", Math.Max(Me.numMinSWAge.Value, Me.numMinHWAge.Value), Math.Max(Me.numMaxSWAge.Value, Me.numMaxHWAge.Value))
             GeneratedDataset.DisturbanceEventCriteriaForm.AddRow(Me.criteriaID, sb.ToString)
 
 
@@ -470,6 +471,7 @@ Partial Public Class frmDisturbanceRules
 
             Dim iDEs As Integer
             Dim iUpdateDE As Boolean
+            Dim editEventID As Integer = Me.eventID
 
             targetClassifierSetID = FTIdentify(ucTargetFT.selFT, False)
             ' Text is converted implicitly. Non-numeric input throws, is logged, and the function
@@ -483,7 +485,7 @@ Partial Public Class frmDisturbanceRules
             ' steps 1, 6 and 11. Zero or fewer iterations writes nothing and the function returns
             ' False.
             While (distIterations > 0)
-                If eventID = -1 Then
+                If editEventID = -1 Then
                     ' The last argument is True only when a transition rule option has been set,
                     ' meaning optionID is not -1.
                     iDEs = GeneratedDataset.DisturbanceEventForm.AddRow(Me.disturbanceGroupScenarioID, Me.disturbanceAmount, Me.timeStepStart, Me.timeStepStart, -1, Me.efficiency, Me.disturbanceSortingCondition, Me.disturbanceTargetFormat, 0, 0, Me.targetClassifierSetID, Me.criteriaID, Me.optionID, IIf(Me.optionID = -1, False, True)) 'Create New maping Every time this method is called- only valid if Current Operation is New.
@@ -491,6 +493,8 @@ Partial Public Class frmDisturbanceRules
                 Else
                     ' EventID is set only if ruleset is being edited and User Clicks On Edit TR instead of Add TR. 
                     iUpdateDE = GeneratedDataset.DisturbanceEventForm.UpdateDisturbanceEventRow(Me.eventID, Me.disturbanceGroupScenarioID, Me.disturbanceAmount, Me.timeStepStart, Me.timeStepStart, -1, Me.efficiency, Me.disturbanceSortingCondition, Me.disturbanceTargetFormat, 0, 0, Me.targetClassifierSetID, Me.criteriaID, Me.optionID, IIf(Me.optionID = -1, False, True))
+                    ' Later iterations are added as new events.
+                    editEventID = -1
 
                 End If
 
