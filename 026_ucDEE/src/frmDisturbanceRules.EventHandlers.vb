@@ -174,8 +174,8 @@ Partial Public Class frmDisturbanceRules
             targetClassifierSetID = FTIdentify(ucTargetFT.selFT, False)
             minSWAge = CInt(numMinSWAge.Value)
             maxSWAge = CInt(numMaxSWAge.Value)
-            minHWAge = CInt(numMinSWAge.Value)
-            maxHWAge = CInt(numMaxSWAge.Value)
+            minHWAge = CInt(numMinHWAge.Value)
+            maxHWAge = CInt(numMaxHWAge.Value)
 
             'Look-up in SPUGroupTRScenario whether an TR already exists for Pu under given scenario group
             Dim trScenarioID As Short
@@ -308,10 +308,10 @@ Partial Public Class frmDisturbanceRules
 
                 'Get total proportion allocated
                 For k = 0 To lstTROptions.Items.Count - 1
-                    totalAllocatedProportion += tempTROptions(k).proportion
                     ' allocated holds the tempTROptions slot behind each listed item, found
                     ' through its display text.
                     allocated(k) = htTROptionLookup.Item(lstTROptions.Items(k).ToString)
+                    totalAllocatedProportion += tempTROptions(allocated(k)).proportion
                 Next
 
                 'Check whether new proportion exceeds 1, which violates:  tblTransitionRuleOptionsLookup unique proportion
@@ -355,15 +355,17 @@ Partial Public Class frmDisturbanceRules
                 keystring = stringToAdd.ToString
 
                 ' Hashtable.Add throws on a duplicate key, so a description identical to an
-                ' existing one is stored once more with "_" appended.
+                ' existing one is stored and listed with "_" appended until it is unique.
                 Try
                     htTROptionLookup.Add(keystring, optionIDToAssign)
                 Catch ex As Exception
-                    keystring = keystring & "_"
+                    Do While htTROptionLookup.ContainsKey(keystring)
+                        keystring = keystring & "_"
+                    Loop
                     htTROptionLookup.Add(keystring, optionIDToAssign)
                 End Try
 
-                lstTROptions.Items.Add(stringToAdd.ToString)
+                lstTROptions.Items.Add(keystring)
 
                 'Reset textboxes to original defaults
                 txtRegenDelay.Text = "0"
@@ -379,12 +381,12 @@ Partial Public Class frmDisturbanceRules
         Dim resultString As String = ""
         Dim createEventString As String = ""
         Dim i As Integer
-        i = CInt(txtIterations.Text)
 
         Me.Cursor = Cursors.WaitCursor
 
         Try
             If ValidateDisturbanceRuleDetails() Then
+                i = CInt(txtIterations.Text)
                 ' If this is the first time for this scenario to be run
                 ' or 'Update static transition rule' is ticked and the transition list contains more than 1 or more options
                 If (chkOverrideStaticTR.Checked And lstTROptions.Items.Count > 0) Then
