@@ -43,6 +43,8 @@ Public Class frmIndividualDistEventEditor
 
     Private originalTimeStepStart As Short
     Private originalTimeStepFinish As Short
+    Private originalMinHWAge As Integer
+    Private originalMaxHWAge As Integer
 
     Private originalMinTotalBiomass As Single
     Private originalMaxTotalBiomass As Single
@@ -315,23 +317,28 @@ Public Class frmIndividualDistEventEditor
     End Function
 
     ''' <summary>
-    ''' The function only checks for empty fields. After a logged exception it returns Nothing,
+    ''' The function checks that the fields hold numbers. After a logged exception it returns Nothing,
     ''' which If treats as False.
     ''' </summary>
     Private Function ValidateEventDetails()
         Try
-            If Me.txtDisturbanceAmount.Text = "" Then
+            If Not IsNumeric(Me.txtDisturbanceAmount.Text) Then
                 MsgBox(StringUtilities.GetStringResource("EnterDistAmount"), MsgBoxStyle.Information)
                 Return False
             End If
 
-            If Me.txtEfficiency.Text = "" Then
+            If Not IsNumeric(Me.txtEfficiency.Text) Then
                 MsgBox(StringUtilities.GetStringResource("EnterDistEffenciy"), MsgBoxStyle.Information)
                 Return False
             End If
 
-            If Me.txtTimeStepStart.Text = "" Then
+            If Not IsNumeric(Me.txtTimeStepStart.Text) Then
                 MsgBox(StringUtilities.GetStringResource("EnterTimeStep"), MsgBoxStyle.Information)
+                Return False
+            End If
+
+            If Me.setAmountRange AndAlso (CSng(Me.txtDisturbanceAmount.Text) > 1 Or CSng(Me.txtDisturbanceAmount.Text) < 0) Then
+                MsgBox(StringUtilities.GetStringResource("ucGVenteredProportionValueNotValid"), MsgBoxStyle.Information)
                 Return False
             End If
             Return True
@@ -341,6 +348,16 @@ Public Class frmIndividualDistEventEditor
     End Function
 
     Private Function ValidateEligibilityCriteria()
+        Dim value As Single
+        For Each ctl As Control In New Control() {Me.txtMinTotalBiomassCarbon, Me.txtMaxTotalBiomassCarbon, Me.txtMinMerchSWCarbon, Me.txtMaxMerchSWCarbon, Me.txtMinMerchHWCarbon, Me.txtMaxMerchHWCarbon}
+            Try
+                If ctl.Text <> "" Then value = CSng(ctl.Text)
+            Catch exc As Exception
+                MsgBox(exc.Message, MsgBoxStyle.Information)
+                ctl.Focus()
+                Return False
+            End Try
+        Next
         Return True
     End Function
 
@@ -371,13 +388,14 @@ Public Class frmIndividualDistEventEditor
             If Me.txtMaxMerchHWCarbon.Text = "" Then tempMaxMerchHWC = -1 Else tempMaxMerchHWC = CSng(Me.txtMaxMerchHWCarbon.Text)
 
             ' The originalTimeStep fields hold the SW age bounds captured from numMinSWAge and
-            ' numMaxSWAge, not time steps. The HW ages are not compared, so an edit to them alone
-            ' returns False.
+            ' numMaxSWAge, not time steps. The HW ages are compared with their own originals.
             tempTimeStepStart = Me.numMinSWAge.Value
             tempTimeStepFinish = Me.numMaxSWAge.Value
 
             If Me.originalTimeStepStart <> tempTimeStepStart Then Return True
             If Me.originalTimeStepFinish <> tempTimeStepFinish Then Return True
+            If Me.originalMinHWAge <> Me.numMinHWAge.Value Then Return True
+            If Me.originalMaxHWAge <> Me.numMaxHWAge.Value Then Return True
             If Me.originalMinTotalBiomass <> tempMinCBio Then Return True
             If Me.originalMaxTotalBiomass <> tempMaxCBio Then Return True
             If Me.originalMinMerchSWCarbon <> tempMinMerchSWC Then Return True
@@ -492,6 +510,8 @@ Public Class frmIndividualDistEventEditor
         'Used when needed
         Me.originalTimeStepStart = Me.numMinSWAge.Value
         Me.originalTimeStepFinish = Me.numMaxSWAge.Value
+        Me.originalMinHWAge = Me.numMinHWAge.Value
+        Me.originalMaxHWAge = Me.numMaxHWAge.Value
 
         If Me.txtMinTotalBiomassCarbon.Text = "" Then Me.originalMinTotalBiomass = -1 Else Me.originalMinTotalBiomass = CSng(Me.txtMinTotalBiomassCarbon.Text)
         If Me.txtMaxTotalBiomassCarbon.Text = "" Then Me.originalMaxTotalBiomass = -1 Else Me.originalMaxTotalBiomass = CSng(Me.txtMaxTotalBiomassCarbon.Text)
@@ -514,14 +534,17 @@ Public Class frmIndividualDistEventEditor
         dtTROptionsLookup = GeneratedDataset.TransitionRuleOptionsLookupForm.Table
 
         ' listItemIndex is both the list position and the tempTROptions slot, so an option can
-        ' have at most six rows here. Each summary must be distinct, because Hashtable.Add throws
-        ' on a repeated text; the constructor's Try logs that.
+        ' have at most six rows here. A repeated summary gets "_" appended, as in
+        ' btnAddTROption_Click, because Hashtable.Add throws on a repeated text.
         For Each row In dtTROptionsLookup.Select("OptionID = " & Me.optionID)
             sForestType = GeneratedDataset.ClassifierSetsForm.Table.FindByClassifierSetID(CInt(row("ClassifierSetID"))).Name
 
             ' Proportion is stored as a fraction and shown as a percentage, so 0.25 is shown as
             ' 25. The same format string is used in CreateTROptionItems and btnAddTROption_Click.
             sSummary.AppendFormat(StringUtilities.GetStringResource("DEETRDescriptionString1"), CSng(row("Proportion")) * 100, sForestType, CInt(row("RegenDelay")), CInt(row("ResetAge")))
+            While Me.htTROptionLookup.ContainsKey(sSummary.ToString)
+                sSummary.Append("_")
+            End While
             Me.lstTROptions.Items.Add(sSummary.ToString)
 
             Me.htTROptionLookup.Add(sSummary.ToString, listItemIndex)
@@ -633,8 +656,7 @@ Public Class frmIndividualDistEventEditor
 
         Me.targetClassifierSetID = Me.FTIdentify(Me.ucTargetFT.selFT)
 
-        ' ValidateEventDetails only checks for empty text, so non-numeric text throws here.
-        ' btnSave_Click has no handler for that.
+        ' ValidateEventDetails has already checked that these fields hold numbers.
         Me.disturbanceAmount = CSng(Me.txtDisturbanceAmount.Text)
         Me.efficiency = CSng(Me.txtEfficiency.Text)
         Me.timeStepStart = CShort(Me.txtTimeStepStart.Text)
@@ -659,17 +681,19 @@ Public Class frmIndividualDistEventEditor
         'set sage and hage attributes to be used below
         Me.minSWAge = Me.numMinSWAge.Value
         Me.maxSWAge = Me.numMaxSWAge.Value
+        Me.minHWAge = Me.numMinHWAge.Value
+        Me.maxHWAge = Me.numMaxHWAge.Value
 
         Dim trScenarioID As Short
         drow = GeneratedDataset.DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID(Me.disturbanceGroupScenarioID)
         trScenarioID = drow.SPUGroupTRScenarioID
 
         Try
-            ' The SW age range is passed for both the SW and the HW bounds. Any failure, including
+            ' The SW and HW age ranges are passed as their own bounds. Any failure, including
             ' no matching row, falls back to -1.
             transitionRuleOptionID = GeneratedDataset.SPUGroupTRScenarioLookupForm.Table. _
              FindBySPUGroupTRScenarioIDClassifierSetIDBeginSWAgeEndSWAgeBeginHWAgeEndHWAge( _
-              trScenarioID, Me.targetClassifierSetID, minSWAge, maxSWAge, minSWAge, maxSWAge).OptionID
+              trScenarioID, Me.targetClassifierSetID, minSWAge, maxSWAge, minHWAge, maxHWAge).OptionID
         Catch ex As Exception
             transitionRuleOptionID = -1
         End Try
@@ -782,8 +806,8 @@ Public Class frmIndividualDistEventEditor
             End If
 
             For i = 0 To Me.lstTROptions.Items.Count - 1
-                currentProportion += Me.tempTROptions(i).proportion
                 indexs(i) = Me.htTROptionLookup(Me.lstTROptions.Items(i).ToString)
+                currentProportion += Me.tempTROptions(indexs(i)).proportion
             Next
 
             ' The proportions of the listed options plus the new one must not exceed 1. For
@@ -848,7 +872,7 @@ Public Class frmIndividualDistEventEditor
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Me.Cursor = Cursors.WaitCursor
 
-        If ValidateEventDetails() Then
+        If ValidateEventDetails() AndAlso ValidateEligibilityCriteria() Then
 
             'if ovverride is checked with at list 1 template TR
             'else if override is checked but no template TR
@@ -860,7 +884,7 @@ Public Class frmIndividualDistEventEditor
             End If
 
             ' Criteria rows are written only when a loaded value changed.
-            ' ValidateEligibilityCriteria always returns True.
+            ' ValidateEligibilityCriteria has already passed above.
             If HaveEligibilityCriteriaBeenModified() Then
                 If ValidateEligibilityCriteria() Then
                     'if all critera have been inserted AND EC has been modified

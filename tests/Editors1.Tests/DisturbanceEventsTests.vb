@@ -111,7 +111,7 @@ Imports ucDEE
 
         Dim adder As New frmIndividualDistEventEditor(CShort(2))
         adder.Show()
-        Find(Of TextBox)(adder, "txtDisturbanceAmount").Text = "12"
+        Find(Of TextBox)(adder, "txtDisturbanceAmount").Text = "0.5"
         Find(Of TextBox)(adder, "txtTimeStepStart").Text = "9"
         Find(Of ComboBox)(adder, "cbDistTarget").SelectedIndex = 2
         Picker(adder, "pnlTargetForestTypeClassifiers").selFT = "Pine,Forest"
@@ -119,7 +119,7 @@ Imports ucDEE
         Click(adder, "btnSave")
         Dim added = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 2 AND TimeStepStart = 9")
         Assert.AreEqual(1, added.Rows.Count)
-        Assert.AreEqual(12.0, added.Rows(0)("DistArea"))
+        Assert.AreEqual(0.5, added.Rows(0)("DistArea"))
         Assert.AreEqual(3S, added.Rows(0)("DistFormat"))
         Assert.AreEqual(1S, added.Rows(0)("SortingCondition"))
         Assert.AreEqual(2, added.Rows(0)("ClassifierSetID"))
