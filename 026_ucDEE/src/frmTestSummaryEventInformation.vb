@@ -23,8 +23,10 @@ Public Class frmTestSummaryEventInformation
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         Dim dgRules As New frmDisturbanceRules(dgid)
+        dgRules.TopLevel = False
         dgRules.Dock = DockStyle.Fill
-        Me.Controls.Add(usCtrlGrapSumm)
+        Me.Controls.Add(dgRules)
+        dgRules.Show()
         'Add any initialization after the InitializeComponent() call
     End Sub
 
