@@ -227,6 +227,14 @@ Public Class ucDEventsSummary
 			' text box is filled.
 			Me.lblCriteriaID.Text = GetStringResource("ucDEECriteria") & " " + GeneratedDataset.DisturbanceEventCriteriaForm.Table.FindByCriteriaID(criteriaID).Description
 			'update values
+			Me.txtMinTotalBiomassCarbon.Text = String.Empty
+			Me.txtMaxTotalBiomassCarbon.Text = String.Empty
+			Me.txtMinMerchSWCarbon.Text = String.Empty
+			Me.txtMaxMerchSWCarbon.Text = String.Empty
+			Me.txtMinMerchHWCarbon.Text = String.Empty
+			Me.txtMaxMerchHWCarbon.Text = String.Empty
+			Me.txtMinAgeClass.Text = String.Empty
+			Me.txtMaxAgeClass.Text = String.Empty
 			Dim drv As DataRowView
 			For Each drv In dvDisturbanceEventsAndCriteria
 				' Only these criteria type IDs have a text box; rows of any other type are
