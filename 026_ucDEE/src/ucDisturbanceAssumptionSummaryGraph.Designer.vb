@@ -13,7 +13,7 @@ Partial Class ucDisturbanceAssumptionSummaryGraph
     End Sub
     Friend WithEvents pnlForGraph As System.Windows.Forms.Panel
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
-    Friend Shared WithEvents chartAreaToDisturb As SoftwareFX.ChartFX.Chart = New SoftwareFX.ChartFX.Chart
+    Friend WithEvents chartAreaToDisturb As SoftwareFX.ChartFX.Chart = New SoftwareFX.ChartFX.Chart
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

@@ -80,11 +80,11 @@ Public Class ucDisturbanceAssumptionSummaryGraph
     End Sub
 
     ''' <summary>
-    ''' This works on the Shared chart, which each new instance replaces. It reads column 0 of the
+    ''' This works on this control's own chart. It reads column 0 of the
     ''' first row, so xColIndex must be 0 and the table needs a row. An empty table is logged and
     ''' left as is.
     ''' </summary>
-    Private Shared Sub FormatXAxis(ByRef dtSource As DataTable, ByVal xColIndex As Integer)
+    Private Sub FormatXAxis(ByRef dtSource As DataTable, ByVal xColIndex As Integer)
         Try
             If TypeOf dtSource.Rows(0)(0) Is String Then
                 chartAreaToDisturb.DataType(xColIndex) = SoftwareFX.ChartFX.DataType.Text
