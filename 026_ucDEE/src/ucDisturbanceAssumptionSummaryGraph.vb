@@ -146,7 +146,7 @@ Public Class ucDisturbanceAssumptionSummaryGraph
                     .DataType = System.Type.GetType("System.Single")
                     dgsRow = GeneratedDataset.DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID(dgsid)
                     ' Scenarios that are not found get no column. Two scenarios with the same name
-                    ' make Columns.Add throw, which leaves dt partly built.
+                    ' make Columns.Add throw, which leaves dt as Nothing.
                     If Not IsNothing(dgsRow) Then
                         .ColumnName = dgsRow.Name
                         ' A default of 0 makes time steps with no planned area chart as zero.
@@ -171,6 +171,7 @@ Public Class ucDisturbanceAssumptionSummaryGraph
 
         Catch ex As Exception
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Exclamation)
+            dt = Nothing
         End Try
 
     End Sub
@@ -182,9 +183,8 @@ Public Class ucDisturbanceAssumptionSummaryGraph
     Private Shared Sub FillTransformedDataTable(ByRef dv As DataView, ByRef dt As DataTable)
         Try
             Dim timestep As Integer = 0
-            ' Column 0 is TimeStepStart, so the first scenario lands in column 1. Areas reach the
-            ' right column only when the IDs used to build dt are in ascending order and each one
-            ' has a column.
+            ' Column 0 is TimeStepStart, so scenario columns start at column 1. Each scenario's
+            ' column is found by its name.
             Dim colid As Int16 = 0
 
             ' -9 must differ from every real ID so that the first row opens a new column.
@@ -196,8 +196,8 @@ Public Class ucDisturbanceAssumptionSummaryGraph
                 Try
                     dgsid = CType(drV("DisturbanceGroupScenarioID"), Short)
                     If (dgsid <> tmpdgsid) Then
+                        colid = CShort(dt.Columns.IndexOf(GeneratedDataset.DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID(dgsid).Name))
                         tmpdgsid = dgsid
-                        colid = colid + 1
                     End If
                     timestep = CType(drV("TimeStepStart"), Integer)
                     ' A later row for the same scenario and time step overwrites the earlier one;
