@@ -60,6 +60,7 @@ Public Class ucClimate
                 newRow("TimeStep") = av("TimeStep")
                 dtClimate.Rows.Add(newRow)
             Next
+            dtClimate.AcceptChanges()
 
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Error)
@@ -124,6 +125,7 @@ Public Class ucClimate
                     GeneratedDataset.ClimateForm.AddRow(dtr("SPUGroupClimateScenarioID"), dtr("TimeStep"), dtr("MeanAnnualPrecip"), dtr("MeanAnnualTemp"))
                 End If
             Next
+            dtClimate.AcceptChanges()
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Error)
         End Try
@@ -139,7 +141,8 @@ Public Class ucClimate
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' Only locks the grid; edits already made stay in dtClimate.
+        ' Locks the grid and drops edits made since the last load or save.
+        dtClimate.RejectChanges()
         dgClimate.ReadOnly = True
         btnSave.Enabled = False
         btnDel.Enabled = True

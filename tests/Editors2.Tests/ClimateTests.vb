@@ -74,7 +74,7 @@ Public Class ClimateTests
         Click(editor, "btnDel")
         Dim saved As DataTable = Query(ProjectDb, "SELECT TimeStep, MeanAnnualPrecip FROM tblClimate WHERE SPUGroupClimateScenarioID = " & scenario)
         Assert.AreEqual(1, saved.Rows.Count)
-        Assert.AreEqual(New Object() {1S, 999.0F}, saved.Rows(0).ItemArray, "the delete saves the whole table, cancelled edits included")
+        Assert.AreEqual(New Object() {1S, 400.0F}, saved.Rows(0).ItemArray, "the delete saves no cancelled edit")
     End Sub
 
 End Class
