@@ -529,7 +529,7 @@ Public Class DisturbanceProcessor
             For Each value As DataRowView In dgsids
                 dgs_id = value.Row.Item("DisturbanceGroupScenarioID")
                 ' If the ID has no row, reading DistTypeID throws. That ends the whole loop, rows
-                ' already added stay, and ret keeps its current value.
+                ' already added stay, and the function returns False.
                 Dim lorow As GeneratedDataset.DisturbanceGroupScenarioData.tblDisturbanceGroupScenarioRow = GeneratedDataset.DisturbanceGroupScenarioForm.Table.FindByDisturbanceGroupScenarioID(dgs_id)
                 dt_id = lorow.DistTypeID
                 Dim spuids As ArrayList = GeneratedDataset.SPUGroupLookupForm.GetSpuIdsBySpuGrpId(lorow.SPUGroupID)
@@ -540,6 +540,7 @@ Public Class DisturbanceProcessor
                 Next
             Next
         Catch ex As Exception
+            ret = False
         End Try
         Return ret
     End Function
