@@ -261,6 +261,7 @@ Public Class FrmBioTurnoverComposer
                                                         fineRootTurnPropSlopeValue, hwoodDecayMultiplierValue, interceptRootToTotalValue, slopeRootToTotalValue)
         Catch ex As Exception
             Log.WriteLine(ex.ToString, EnumModule.LogIcons.Information)
+            Throw
         End Try
 
     End Sub
@@ -570,8 +571,8 @@ Public Class FrmBioTurnoverComposer
                 Dim result As DialogResult = MessageBox.Show(strText, strCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     addOrUpdateRunBioTurnRecord()
-                    doingEdit = False
                 End If
+                doingEdit = False
             End If
             disableEditBioTurn()
         Catch ex As Exception
@@ -627,7 +628,8 @@ Public Class FrmBioTurnoverComposer
             If MessageBox.Show(String.Format([Global].StringUtilities.GetStringResource("UpdateParameters"), [Global].StringUtilities.GetStringResource("ACbiomassTurnover")), String.Format([Global].StringUtilities.GetStringResource("UpdateParametersTitle"), [Global].StringUtilities.GetStringResource("ACbiomassTurnover")), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                 updateBioTurnParameters()
             End If
-            ' Editing is turned off whether or not the update was confirmed. Declined text stays
+            ' Editing is turned off whether or not the update was confirmed, but stays on when the
+            ' update fails. Declined text stays
             ' on screen until the set or species changes.
             disableEditParas()
         Catch ex As Exception
