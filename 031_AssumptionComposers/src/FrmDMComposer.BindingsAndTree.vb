@@ -516,7 +516,9 @@ Partial Public Class FrmDMComposer
 
                 ' The association row uses spuGroupDMId, so it must come after the scenario row is
                 ' added.
-                GeneratedDataset.DMAssociationForm.AddRow(CShort(cbDistMatrix.SelectedValue), distTypeId, spuGroupDMId, CShort(1), AssocName, AssocName, True, True)
+                If success Then
+                    GeneratedDataset.DMAssociationForm.AddRow(CShort(cbDistMatrix.SelectedValue), distTypeId, spuGroupDMId, CShort(1), AssocName, AssocName, True, True)
+                End If
             Else
                 spuGroupDMId = selSpuGrpDmId
                 success = GeneratedDataset.SPUGroupDMScenarioForm.UpdateRow(spuGroupDMId, spuGroupDmName, spuGroupDmDesc, distTypeId, spuGroupId, True, True)
