@@ -384,7 +384,7 @@ Partial Public Class FrmDMComposer
         addNewSpuGrpDm = True
         doingCopy = True
         updateSPUGrpDmRecord(addNewSpuGrpDm)
-
+        addNewSpuGrpDm = False
         doingCopy = False
     End Sub
 
