@@ -394,12 +394,13 @@ Partial Public Class FrmDistAssumptionComposer
     End Sub
 
     ''' <summary>
-    ''' An empty list returns early and leaves the previous label text in place. Example: ids {3, 7}
+    ''' An empty list clears the label text and returns early. Example: ids {3, 7}
     ''' build "3,  7,  ", and removing the last 3 characters gives "3,  7".
     ''' </summary>
     Private Sub fillSpuIds(ByVal spuIds As ArrayList)
         Try
             If spuIds.Count = 0 Then
+                lblSpuIds.Text = String.Empty
                 Exit Sub
             End If
 
