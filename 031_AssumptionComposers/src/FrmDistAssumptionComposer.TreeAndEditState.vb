@@ -104,10 +104,12 @@ Partial Public Class FrmDistAssumptionComposer
                 ' Every existing run disturbance multiplier scenario gets a lookup row to the
                 ' new group. Updates skip this, so links are made only when a group is
                 ' created.
-                For Each _rcd As DataRow In RunDistMultScenarioForm.Table.Rows
-                    'CreDate, ModDate,ModBy,CreBy, RunDisturbanceMultiplierScenarioId,DisturbanceGroupScenarioId,MultiplierMergeMethodId
-                    RunDistMultScenarioLookupForm.AddRow(_rcd.Item("RunDisturbanceMultiplierScenarioID"), _DsyDgsScenId, 1, True, True) 'default to MergeMethod =1 which is Override ( 1)
-                Next
+                If _success = True Then
+                    For Each _rcd As DataRow In RunDistMultScenarioForm.Table.Rows
+                        'CreDate, ModDate,ModBy,CreBy, RunDisturbanceMultiplierScenarioId,DisturbanceGroupScenarioId,MultiplierMergeMethodId
+                        RunDistMultScenarioLookupForm.AddRow(_rcd.Item("RunDisturbanceMultiplierScenarioID"), _DsyDgsScenId, 1, True, True) 'default to MergeMethod =1 which is Override ( 1)
+                    Next
+                End If
             Else
                 ' When editing, the record id comes from the current list selection, so lstDgs
                 ' must still point at the group being edited when Save runs.
@@ -280,6 +282,7 @@ Partial Public Class FrmDistAssumptionComposer
         Try
             txtDgsName.ReadOnly = False
             txtDgsDesc.ReadOnly = False
+            txtTssDgs.ReadOnly = False
             btnNewDgs.Enabled = False
             btnCopyDgs.Enabled = False
             btnEdtDgs.Enabled = False
