@@ -712,8 +712,8 @@ Public Class FrmClimateAssumptionComposer
 				If MessageBox.Show(message, caption, MessageBoxButtons.YesNo, _
 						MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 					updateRunClmRecord()
-					doingEdit = False
 				End If
+				doingEdit = False
 			End If
 			disableEditRunClm()
 		Catch ex As Exception
@@ -940,8 +940,8 @@ Public Class FrmClimateAssumptionComposer
 					       MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) _
 					= DialogResult.Yes Then
 					updateSPURcRecord()
-				    doingEdit = false
 				End If
+				doingEdit = false
 			End If
 			disableEditSpuClm()
 		Catch ex As Exception

@@ -255,8 +255,8 @@ Partial Public Class FrmDMComposer
                 msgBoxResult = MessageBox.Show(msg, title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If msgBoxResult = DialogResult.Yes Then
                     updateRunDmRecord(addNewRunDm)
-                    doingEdit = False
                 End If
+                doingEdit = False
             End If
 
             disableEditRunDm()
@@ -455,8 +455,8 @@ Partial Public Class FrmDMComposer
                     ' Only the update path refreshes the tree here, since the group's name or type
                     ' may have changed under a run node.
                     updateTrvDm(False)
-                    doingEdit = False
                 End If
+                doingEdit = False
 
             End If
 

@@ -234,8 +234,8 @@ Partial Public Class FrmDomTurnoverComposer
                     MessageBoxDefaultButton.Button2)
                 If updateMess = DialogResult.Yes Then
                     addOrUpdateRunDomTurnRecord()
-                    doingEdit = False
                 End If
+                doingEdit = False
             End If
             ' Edit mode is closed whatever the user answered.
             disableEditRunDom()
