@@ -171,11 +171,10 @@ Public Class FrmClimateAssumptionComposer
 	End Sub
 
 	private sub processTrvSelection()
-		' FullPath joins node texts with the tree's path separator. A top-level run scenario
-		' therefore has no separator, and any child node is a group scenario.
-		Dim index As Int32 = trvClm.SelectedNode.FullPath.IndexOf("\"c)
+		' Level is 0 for a top-level run scenario, and any child node is a group scenario.
+		Dim index As Int32 = trvClm.SelectedNode.Level
 		Try
-			If (index = -1) Then
+			If (index = 0) Then
 				selRunClmId = CShort(trvClm.SelectedNode.Tag)
 				txtRcName.Text = GeneratedDataset.RunClimateScenarioForm.Table.FindByRunClimateScenarioID(selRunClmId).Name
 				txtRcDesc.Text = GeneratedDataset.RunClimateScenarioForm.Table.FindByRunClimateScenarioID(selRunClmId).Description
@@ -725,9 +724,10 @@ Public Class FrmClimateAssumptionComposer
 			Handles btnCancel.Click
 		Try
 			' BinarySearch gives the node index only while runClmIds is sorted ascending,
-			' since nodes were added in that order. A miss returns a negative index, and the
-			' resulting exception is logged.
-			trvClm.SelectedNode = trvClm.Nodes(runClmIds.BinarySearch(selRunClmId))
+			' since nodes were added in that order. A miss returns a negative index, and no
+			' node is selected.
+			Dim idx As Integer = runClmIds.BinarySearch(selRunClmId)
+			If idx >= 0 Then trvClm.SelectedNode = trvClm.Nodes(idx)
                err.SetError(txtRcName, "")
 			disableEditRunClm()
 			' The same button cancels an add or edit, or closes the composer when neither is

@@ -315,7 +315,7 @@ Partial Public Class FrmDMComposer
         ' The depth numbers must match buildTreeDMByAllDistType. Depth 1 is a run DM, depths 2 and
         ' 3 are a disturbance type and an SPU group and do nothing, and depth 4 is a leaf whose
         ' Tag is an SPU group DM id.
-        Select Case AssumptionUtils.getNodePathSteps(TrvDm.SelectedNode.FullPath.Trim)
+        Select Case TrvDm.SelectedNode.Level + 1
             Case 1
                 Try
                     selRunDmId = CShort(TrvDm.SelectedNode.Tag)
@@ -342,7 +342,7 @@ Partial Public Class FrmDMComposer
     Private Sub processTrvSelectionWithOneDistType()
         ' The depth numbers must match buildTreeDMBySelectedDistType. Depth 1 is a run DM, depth 2
         ' is an SPU group and does nothing, and depth 3 is a leaf tagged with an SPU group DM id.
-        Select Case AssumptionUtils.getNodePathSteps(TrvDm.SelectedNode.FullPath.Trim)
+        Select Case TrvDm.SelectedNode.Level + 1
             Case 1
                 Try
                     selRunDmId = CShort(TrvDm.SelectedNode.Tag)

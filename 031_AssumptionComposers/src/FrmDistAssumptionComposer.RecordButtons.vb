@@ -148,7 +148,8 @@ Partial Public Class FrmDistAssumptionComposer
             tvDisturbance.SelectedNode = Nothing 'clear the selection.
 
             'select the node
-            tvDisturbance.SelectedNode = tvDisturbance.Nodes(rdsIDArray.BinarySearch(lastRdsId))
+            Dim idx As Integer = rdsIDArray.BinarySearch(lastRdsId)
+            If idx >= 0 Then tvDisturbance.SelectedNode = tvDisturbance.Nodes(idx)
 
             disableEditRA()
             'Reset the errorprovider

@@ -412,14 +412,10 @@ Partial Public Class FrmDistAssumptionComposer
                 ' With no selection the first root node is used.
                 sNode = tvDisturbance.Nodes.Item(0)
             End If
-            Dim pathStr As String = sNode.FullPath.Trim
-            Dim sep() As Char = {"\"c}
-            Dim pathArr() As String = pathStr.Split(sep)
-            ' Depth comes from splitting FullPath on the default backslash separator. Depth 1
+            ' Depth is the node's level plus one. Depth 1
             ' is a run disturbance, 3 a disturbance group and 4 a transition rule. Depth 2 and
-            ' anything deeper bind nothing. Node text that contains a backslash would shift
-            ' the depth count.
-            Select Case pathArr.Length
+            ' anything deeper bind nothing.
+            Select Case sNode.Level + 1
                 Case 1
                     bindRdsNode(sNode)
                     tbCtlDist.SelectedIndex = 0

@@ -542,11 +542,10 @@ Public Class FrmGCAssumptionComposer
     Private Sub trvGrowth_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvGrowth.AfterSelect
         Dim index As Integer
         Try
-            ' FullPath joins node texts with the tree's PathSeparator, a backslash by default.
-            ' Only child nodes contain one, so -1 means a run-level node.
-            index = trvGrowth.SelectedNode.FullPath.IndexOf(Chr(92)) '92 is ascii num for chr (\)
+            ' Level is 0 for top-level nodes, so 0 means a run-level node.
+            index = trvGrowth.SelectedNode.Level
 
-            If index = -1 Then
+            If index = 0 Then
                 displayRunGrowthAssumptionInfo()
                 ' Changing the tab also runs tbCtlGrowthScenario_SelectedIndexChanged, which
                 ' reloads the list selection for that tab.
@@ -614,8 +613,8 @@ Public Class FrmGCAssumptionComposer
                 ' Only edits ask for confirmation, and No is the default. An add saves directly.
                 If MessageBox.Show(confirmUpdateStr, msgBoxTitleStr, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                     updateOrSaveRgsRecord()
-                    doingEdit = False
                 End If
+                doingEdit = False
             End If
             ' This runs whichever answer is given, so No leaves edit mode without saving.
             disableEditRga()
@@ -806,7 +805,9 @@ Public Class FrmGCAssumptionComposer
             ' BinarySearch only works if rgsIDArray is sorted ascending. Its result is used as a
             ' tree index, which relies on the top-level nodes being added in rgsIDArray order.
             idx = rgsIDArray.BinarySearch(lastSelectedRgsId)
-            trvGrowth.SelectedNode = trvGrowth.Nodes.Item(idx)
+            If idx >= 0 Then
+                trvGrowth.SelectedNode = trvGrowth.Nodes.Item(idx)
+            End If
             ' Clears any name error left by validation during the cancelled edit.
             errPro.SetError(txtRgsNameGcTab_1, "")
 
@@ -850,8 +851,8 @@ Public Class FrmGCAssumptionComposer
                 If MessageBox.Show(confirmUpdateStr, msgBoxTitleStr, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                     updateOrSaveSgsRecord()
                     updateDatabaseAndTreeViewForRgs()
-                    doingEdit = False
                 End If
+                doingEdit = False
             End If
             disableEditSga()
            
