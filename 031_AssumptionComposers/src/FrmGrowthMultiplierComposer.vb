@@ -427,12 +427,12 @@ Public Class FrmGrowthMultiplierComposer
 
     ' A group is offered only when none of its curves is already covered. With groups A {1,2} and
     ' B {2,3}, assigning A hides both A and B, since B shares curve 2. A group with no curves is
-    ' always offered, even when already assigned.
+    ' offered unless it is already assigned.
     For Each GCGRow In GCGroupsRows
       GCGroupID = Convert.ToInt32(GCGRow("GCGroupID"))
       LookupRows = GCGroupLookupForm.Table.Select("GCGroupID = " & GCGroupID)
 
-      GCRows = False
+      GCRows = UsedGCGroupTable.Select("GCGroupID = " & GCGroupID).Length > 0
 
       For Each LookupRow In LookupRows
 
