@@ -183,8 +183,8 @@ Public Class FrmHistoricDistTypeComposer
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the grid's table from scratch for the current scenario. Select(...)(0) requires the
-    ''' scenario row to exist, or it throws IndexOutOfRangeException.
+    ''' Rebuilds the grid's table from scratch for the current scenario. When the scenario row does
+    ''' not exist, the table is left with its columns and no rows.
     ''' </summary>
     Private Sub BuildDisturbanceTable()
         ' build the new disturbance info table
@@ -203,8 +203,9 @@ Public Class FrmHistoricDistTypeComposer
                  distTypeIDCol, distTypeNameCol, lastPassDistTypeIDCol, lastPassDistTypeNameCol})
 
         ' get the current scenario name
-        Dim scenarioName As String = _
-        GeneratedDataset.StandInitDistScenarioForm.Table.Select("StandInitDistAssumptionID = " & Me.StandInitDistAssumptionID)(0).Item("Name").ToString
+        Dim scenarioRows() As DataRow = GeneratedDataset.StandInitDistScenarioForm.Table.Select("StandInitDistAssumptionID = " & Me.StandInitDistAssumptionID)
+        If scenarioRows.Length = 0 Then Return
+        Dim scenarioName As String = scenarioRows(0).Item("Name").ToString
 
         Dim row As DataRow
         For Each row In GeneratedDataset.StandInitDistScenarioLookupForm.Table.Select("StandInitDistAssumptionID = " & Me.StandInitDistAssumptionID)
@@ -303,6 +304,7 @@ Public Class FrmHistoricDistTypeComposer
         ' GetChanges returns Nothing when no row was edited. The name and description are still
         ' saved below.
         Dim changes As DataTable = Me.StandInitDistLookup.GetChanges
+        If GeneratedDataset.StandInitDistScenarioForm.Table.Select("StandInitDistAssumptionID = " & Me.StandInitDistAssumptionID).Length = 0 Then Return
 
         If changes Is Nothing = False Then
 

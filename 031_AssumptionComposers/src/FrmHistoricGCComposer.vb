@@ -274,7 +274,9 @@ Public Class FrmHistoricGCComposer
         Dim tmpDr As DataRow
         Dim groupIDDr As DataRow
 
-        Dim theScenarioName As String = GeneratedDataset.StandInitHistoricGCScenarioForm.Table.Select("StandInitGCAssumptionID = " & StandInitGCAssumptionID)(0)("Name").ToString
+        Dim scenarioRows() As DataRow = GeneratedDataset.StandInitHistoricGCScenarioForm.Table.Select("StandInitGCAssumptionID = " & StandInitGCAssumptionID)
+        If scenarioRows.Length = 0 Then Return
+        Dim theScenarioName As String = scenarioRows(0)("Name").ToString
 
         For Each groupIDDr In GeneratedDataset.StandInitHistoricGCLookupForm.Table.Select("StandInitGCAssumptionID = " & StandInitGCAssumptionID)
             tmpDr = StandInitGCLookup.NewRow
