@@ -280,7 +280,12 @@ Public Class FrmNonForestComposer
         ' selection events from reloading the form mid-save.
         updatingStandInitDistScenario = True
         ' Name and description are saved even when no inventory group is selected.
-        Dim row As DataRow = GeneratedDataset.StandInitNonForestScenarioForm.Table.Select("StandInitNonForestAssumptionID = " & StandInitNonForestAssumptionID)(0)
+        Dim scenarioRows() As DataRow = GeneratedDataset.StandInitNonForestScenarioForm.Table.Select("StandInitNonForestAssumptionID = " & StandInitNonForestAssumptionID)
+        If scenarioRows.Length = 0 Then
+            updatingStandInitDistScenario = False
+            Return
+        End If
+        Dim row As DataRow = scenarioRows(0)
         row.Item("Name") = TextBoxGroupName.Text
         row.Item("Description") = TextBoxGroupDescription.Text
         GeneratedDataset.StandInitNonForestScenarioForm.GetInstance.UpdateDataSet()
