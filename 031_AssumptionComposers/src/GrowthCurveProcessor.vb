@@ -134,10 +134,10 @@ Public Class GrowthCurveProcessor
                     dataRow = dataTable.NewRow
                     dataRow(0) = curgcid
                 End If
-                ' The ClassifierID is used as the column ordinal, so ClassifierID k must equal
-                ' the position of that classifier's column. For example, ClassifierID 2 fills
-                ' the second classifier column after GCID.
-                dataRow(classifierId) = name
+                ' The ClassifierID is mapped to the position of that classifier's column, in
+                ' tblClassifiers order after GCID.
+                Dim columnIndex As Integer = getClassifierColumnIndex(classifierId)
+                If columnIndex > 0 Then dataRow(columnIndex) = name
                 gcid = curgcid
             Next
 
@@ -149,6 +149,15 @@ Public Class GrowthCurveProcessor
         End Try
     End Sub
 
+
+    Private Function getClassifierColumnIndex(ByVal classifierId As Integer) As Integer
+        Dim index As Integer = 1
+        For Each classifierRow As GeneratedDataset.ClassifiersData.tblClassifiersRow In GeneratedDataset.ClassifiersForm.Table
+            If CInt(classifierRow("ClassifierID")) = classifierId Then Return index
+            index += 1
+        Next
+        Return -1
+    End Function
 
     Public Function updateRgsLookupForAddSgs(ByVal runGrowthAssumptionId As Short, ByVal spuGrpGrowthAssumptionId As Short) As Boolean
         ' An unknown id makes this throw before the Try.
