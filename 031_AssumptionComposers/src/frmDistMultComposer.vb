@@ -250,19 +250,22 @@ Public Class FrmDistMultComposer
             For Each spuRow In spuRows
                 SPUIDToCheckAgainst = CInt(spuRow("SPUID"))
                 ' The key joins type and unit with a space, e.g. type 3 and unit 12 give "3 12",
-                ' so "1 23" and "12 3" stay distinct. Pairs are recorded while checking, so a
-                ' second selected group that overlaps one added earlier in this loop is rejected.
-                If Not DistTypeSPUIDCombinations.ContainsKey(DistTypeID & " " & SPUIDToCheckAgainst) Then
-                    DistTypeSPUIDCombinations.Add(DistTypeID & " " & SPUIDToCheckAgainst, 0)
-                Else
-                    ' True here means an overlap was found. The row is then dropped, but the
-                    ' non-overlapping pairs of this group stay recorded until the next UpdateForm
-                    ' clears them.
+                ' so "1 23" and "12 3" stay distinct. Pairs are recorded once a group is accepted,
+                ' so a second selected group that overlaps one added earlier in this loop is rejected.
+                If DistTypeSPUIDCombinations.ContainsKey(DistTypeID & " " & SPUIDToCheckAgainst) Then
+                    ' True here means an overlap was found. The row is then dropped and none of
+                    ' this group's pairs are recorded.
                     DistTypeSPUCombIsValid = True
                 End If
             Next
             ' If new things can be added do it
             If DistTypeSPUCombIsValid = False Then
+                For Each spuRow In spuRows
+                    SPUIDToCheckAgainst = CInt(spuRow("SPUID"))
+                    If Not DistTypeSPUIDCombinations.ContainsKey(DistTypeID & " " & SPUIDToCheckAgainst) Then
+                        DistTypeSPUIDCombinations.Add(DistTypeID & " " & SPUIDToCheckAgainst, 0)
+                    End If
+                Next
                 GeneratedDataset.RunDistMultScenarioLookupForm.Table.Rows.Add(NewLookupRow)
 
                 'Update Database
@@ -361,25 +364,30 @@ Public Class FrmDistMultComposer
         For Each SelectedRowAvail As DataRow In AvailableRows
             DistGroupScenIDAvail = Convert.ToInt32(SelectedRowAvail("DisturbanceGroupScenarioID"))
             DistTypeIDAvail = Convert.ToInt32(SelectedRowAvail("DistTypeID"))
+            Dim AvailHasPair As Boolean = False
+            Dim AvailOverlaps As Boolean = False
             For Each TimeStepRow In GeneratedDataset.SPUGroupLookupForm.Table.Select("SPUGroupID = " & SelectedRowAvail("SPUGroupID"))
                 SPUIDAvail = Convert.ToInt32(TimeStepRow("SPUID"))
-                ' A group is offered when at least one of its type and unit pairs is not yet
+                AvailHasPair = True
+                ' A group is offered only when none of its type and unit pairs is already
                 ' covered. Groups already in the scenario are skipped, and a group with no unit
                 ' rows is never offered.
-                If (Not DistTypeSPUIDCombinations.ContainsKey(DistTypeIDAvail & " " & SPUIDAvail)) Then
-                    If (Not AvailableDistGroupHashTable.ContainsKey(DistGroupScenIDAvail)) Then
-                        ' New Line to ListBox
-                        SelectRowAvail = AvailableDistGroupTable.NewRow()
-                        SelectRowAvail("DisturbanceGroupScenarioID") = DistGroupScenIDAvail
-                        NameAvail = SelectedRowAvail("Name") & "," & SelectedRowAvail("Description")
-                        SelectRowAvail("Name") = NameAvail
-
-                        AvailableDistGroupTable.Rows.Add(SelectRowAvail)
-
-                        Exit For
-                    End If
+                If DistTypeSPUIDCombinations.ContainsKey(DistTypeIDAvail & " " & SPUIDAvail) Then
+                    AvailOverlaps = True
+                    Exit For
                 End If
             Next TimeStepRow
+            If AvailHasPair AndAlso Not AvailOverlaps Then
+                If (Not AvailableDistGroupHashTable.ContainsKey(DistGroupScenIDAvail)) Then
+                    ' New Line to ListBox
+                    SelectRowAvail = AvailableDistGroupTable.NewRow()
+                    SelectRowAvail("DisturbanceGroupScenarioID") = DistGroupScenIDAvail
+                    NameAvail = SelectedRowAvail("Name") & "," & SelectedRowAvail("Description")
+                    SelectRowAvail("Name") = NameAvail
+
+                    AvailableDistGroupTable.Rows.Add(SelectRowAvail)
+                End If
+            End If
         Next
         ListBoxAvailableDisturbanceGroups.DataSource = AvailableDistGroupTable
         ListBoxAvailableDisturbanceGroups.DisplayMember = "Name"
