@@ -95,7 +95,7 @@ Public Class MakelistResultsLoader
             End If
         Next
         For Each CS As GeneratedDataset.ClassifierSetsData.tblClassifierSetsRow In GeneratedDataset.ClassifierSetsForm.Table.Rows
-            If htClassifierSetNameLookup(CS.Name) Is Nothing Then
+            If htClassifierSetNameLookup(CS.Name.ToUpper) Is Nothing Then
                 ' Names are stored upper-cased, and GetClassifierSetID also upper-cases before
                 ' looking up, so matching ignores case.
                 htClassifierSetNameLookup.Add(CS.Name.ToUpper, CS.ClassifierSetID)
@@ -176,6 +176,7 @@ Public Class MakelistResultsLoader
         svolStream = System.IO.File.OpenRead(MapPath)
         ' Bytes above 127 decode as "?".
         sr = New System.IO.StreamReader(svolStream, System.Text.Encoding.ASCII)
+        Try
 
         'Make sure stream is at begining
         sr.BaseStream.Seek(0, IO.SeekOrigin.Begin)
@@ -317,7 +318,9 @@ Public Class MakelistResultsLoader
             headerCounter += 1
         Loop
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         commitTbl(_strSVLAttributes, "tblSVLAttributes")
         commitTbl(_strSVLbySpType, "tblSVLBySpeciesType")
@@ -342,16 +345,16 @@ Public Class MakelistResultsLoader
     End Sub
 
     ''' <summary>
-    ''' Decodes only "e+" notation. For "1.5e+03", "+" is at position 5, so the mantissa is Left 3 =
-    ''' "1.5" and the exponent is "03", giving 1500. Without "e" it returns -1. Text with "e" but no
-    ''' "+" gives location 0, and Left throws.
+    ''' Decodes "e" notation. For "1.5e+03", "e" is at position 4 and location is 5, so the mantissa
+    ''' is Left 3 = "1.5" and the exponent is "+03", giving 1500; "1.5e-03" gives 0.0015. Without "e"
+    ''' it returns -1.
     ''' </summary>
     Private Function getArea(ByVal Area As String) As Single
         If InStr(Area, "e", CompareMethod.Text) > 0 Then
 
-            Dim location As Integer = InStr(Area, "+", CompareMethod.Text)
+            Dim location As Integer = InStr(Area, "e", CompareMethod.Text) + 1
             Dim Mantissa As String = Left(Area, location - 2)
-            Dim exponant As String = Mid(Area, location + 1)
+            Dim exponant As String = Mid(Area, location)
 
             Dim m As Single = CSng(Mantissa)
             Dim e As Integer = CInt(exponant)
