@@ -68,15 +68,15 @@ Public Class SVL_Writer
                     newRow.Item(18) = rowDef.Item(25)
                     newRow.Item(19) = row.Item(2) 'pretype 
                     _br.ds.Tables("tblSVLAttr").Rows.Add(newRow)
-                    ' Committed before the species rows are built, so the getMaxSVOID calls below
-                    ' see this row.
+                    ' Committed before the species rows are built, which point at this row's
+                    ' SVOID.
                     _br.commitTbl(strSVLAttributes, "tblSVLAttr")
 
                     'Add SVLBySpeciesType for com and dec could have done this as a stored procedure
                     'but it would require input parameters
                     For i As Integer = 1 To 2
                         Dim newRowSP As DataRow = _br.ds.Tables("tblSVLBySp").NewRow
-                        newRowSP.Item(0) = getMaxSVOID()
+                        newRowSP.Item(0) = newRow.Item(0)
                         newRowSP.Item(1) = i
                         newRowSP.Item(2) = 1
                         newRowSP.Item(3) = rowDef.Item(3)  'SVOT for com and dec
