@@ -222,9 +222,11 @@ Public Class clsInventoryEditor
                 End If
             Next
             MyCombo.Visible = True
-            ' Setting the index fires TextChanged, so entering a classifier cell writes the first
-            ' listed value into it. With no items this throws and the catch logs it.
-            MyCombo.SelectedIndex = 0
+            ' Setting the index fires TextChanged, so only the cell's own value is selected, and
+            ' only when it is listed. An unlisted value is left as it is.
+            If MyCombo.Items.IndexOf(_ucIE.Item(_ucIE.CurrentCell) & "") >= 0 Then
+                MyCombo.SelectedIndex = MyCombo.Items.IndexOf(_ucIE.Item(_ucIE.CurrentCell) & "")
+            End If
 
             MyCombo.AllowDrop = True
             MyCombo.BringToFront()
@@ -570,10 +572,10 @@ Public Class clsInventoryEditor
                 rCSet1(1) = Trim(myStr)
                 _tr.getTable("tblHasGC", clsStrFTIdentify.strHasGC & iMaxCSet & "))")
                 If _tr.ds.Tables("tblHasGC").Rows.Count <= 0 Then
-                    ' HasGrowthCurve is True when tblGC has no row for the new set ID.
-                    rCSet1(2) = True
-                Else
+                    ' HasGrowthCurve is False when tblGC has no row for the new set ID.
                     rCSet1(2) = False
+                Else
+                    rCSet1(2) = True
                 End If
                 _tr.ds.Tables("tblCSet1").Rows.Add(rCSet1)
 
@@ -624,6 +626,7 @@ Public Class clsInventoryEditor
             End If
         Catch ex As Exception
             Log.WriteLine(ex.ToString)
+            Throw
         End Try
 
     End Function
