@@ -130,8 +130,8 @@ Partial Public Class ucInventoryEditor
             '
             'OleDbUpdateCommand1
             '
-            Me.OleDbUpdateCommand1.CommandText = "UPDATE tblAgeClass SET Age= ?, AgeClassNo = ?, AgeClassSize = ?, Description = ? " & _
-            "WHERE (Age= ?) AND (AgeClassNo = ?) AND (AgeClassSize = ?) AND (Description = ?)"
+            Me.OleDbUpdateCommand1.CommandText = "UPDATE tblAgeClass SET AgeClassID = ?, AgeClassNo = ?, AgeClassSize = ?, Description = ? " & _
+            "WHERE (AgeClassID = ?) AND (AgeClassNo = ?) AND (AgeClassSize = ?) AND (Description = ?)"
             Me.OleDbUpdateCommand1.Connection = Me.cn
             Me.OleDbUpdateCommand1.Parameters.Add(New System.Data.OleDb.OleDbParameter("AgeClassID", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "AgeClassID", System.Data.DataRowVersion.Current, Nothing))
             Me.OleDbUpdateCommand1.Parameters.Add(New System.Data.OleDb.OleDbParameter("AgeClassNo", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "AgeClassNo", System.Data.DataRowVersion.Current, Nothing))
@@ -144,7 +144,7 @@ Partial Public Class ucInventoryEditor
             '
             'OleDbDeleteCommand1
             '
-            Me.OleDbDeleteCommand1.CommandText = "DELETE FROM tblAgeClass WHERE (Age= ?) AND (AgeClassNo = ?) AND (AgeClassSize = ?" & _
+            Me.OleDbDeleteCommand1.CommandText = "DELETE FROM tblAgeClass WHERE (AgeClassID = ?) AND (AgeClassNo = ?) AND (AgeClassSize = ?" & _
             ") AND (Description = ?)"
             Me.OleDbDeleteCommand1.Connection = Me.cn
             Me.OleDbDeleteCommand1.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_AgeClassID", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "AgeClassID", System.Data.DataRowVersion.Original, Nothing))
@@ -450,7 +450,7 @@ Partial Public Class ucInventoryEditor
             " ?, SPUOnOffSwitch = ?, DefaultSPUID = ? WHERE (SPUID = ?) AND (AdminBoundaryID " & _
             "= ? OR ? IS NULL AND AdminBoundaryID IS NULL) AND (EcoBoundaryID = ? OR ? IS NUL" & _
             "L AND EcoBoundaryID IS NULL) AND (SPUOnOffSwitch = ?) AND (DefaultSPUID = ? OR ?" & _
-            " IS NULL)"
+            " IS NULL AND DefaultSPUID IS NULL)"
             Me.OleDbUpdateCommand7.Connection = Me.cn
             Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("AdminBoundaryID", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "AdminBoundaryID", System.Data.DataRowVersion.Current, Nothing))
             Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("EcoBoundaryID", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "EcoBoundaryID", System.Data.DataRowVersion.Current, Nothing))
@@ -464,6 +464,8 @@ Partial Public Class ucInventoryEditor
             Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_EcoBoundaryID", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "EcoBoundaryID", System.Data.DataRowVersion.Original, Nothing))
             Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_EcoBoundaryID1", System.Data.OleDb.OleDbType.SmallInt, 0, System.Data.ParameterDirection.Input, False, CType(5, Byte), CType(0, Byte), "EcoBoundaryID", System.Data.DataRowVersion.Original, Nothing))
             Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_SPUOnOffSwitch", System.Data.OleDb.OleDbType.Boolean, 2, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SPUOnOffSwitch", System.Data.DataRowVersion.Original, Nothing))
+            Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_DefaultSPUID", System.Data.OleDb.OleDbType.[Integer], 0, System.Data.ParameterDirection.Input, False, CType(10, Byte), CType(0, Byte), "DefaultSPUID", System.Data.DataRowVersion.Original, Nothing))
+            Me.OleDbUpdateCommand7.Parameters.Add(New System.Data.OleDb.OleDbParameter("Original_DefaultSPUID1", System.Data.OleDb.OleDbType.[Integer], 0, System.Data.ParameterDirection.Input, False, CType(10, Byte), CType(0, Byte), "DefaultSPUID", System.Data.DataRowVersion.Original, Nothing))
             '
             'OleDbDeleteCommand7
             '
