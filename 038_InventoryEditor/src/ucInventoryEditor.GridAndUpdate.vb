@@ -35,10 +35,10 @@ Partial Public Class ucInventoryEditor
         Catch eFill As Exception
             MsgBox(eFill.Message)
         Finally
+            cn.Close()
             ' Turning constraints back on checks every loaded row and throws if any row violates
             ' them.
             dataSet.EnforceConstraints = True
-            cn.Close()
         End Try
     End Sub
 
@@ -404,6 +404,7 @@ Partial Public Class ucInventoryEditor
 
         Catch ex As Exception
             Log.WriteLine(ex.ToString, EnumModule.LogIcons.Information)
+            isInputsOK = False
         End Try
     End Function
     ''' <summary>
