@@ -86,13 +86,14 @@ Partial Public Class ucInventoryEditor
                             ' Update the existing record with info from the current row as per user's choice.
                             If Not updateInventoryRecord(blnNewRecordCreated, intCurrSPUID, intExistingCSetID, Age, intPolygonID, Area) Then
                                 MsgBox(GetStringResource("ucIEfailedToUpdateTblInventory"), MsgBoxStyle.Information, GetStringResource("clasIEinventoryEditor"))
-                            End If
-                            ' Get the current row again and delete it from tblInventory.
-                            rowsTblInventory = ds.Tables("tblInventory").Select("InventoryID = " & rowModified("InventoryID"))
-                            If rowsTblInventory.Length = 1 Then
-                                rowsTblInventory(0).Delete()
                             Else
-                                MsgBox(GetStringResource("ucIEerrorTryingToDeleteRow"), MsgBoxStyle.Information, GetStringResource("clasIEinventoryEditor"))
+                                ' Get the current row again and delete it from tblInventory.
+                                rowsTblInventory = ds.Tables("tblInventory").Select("InventoryID = " & rowModified("InventoryID"))
+                                If rowsTblInventory.Length = 1 Then
+                                    rowsTblInventory(0).Delete()
+                                Else
+                                    MsgBox(GetStringResource("ucIEerrorTryingToDeleteRow"), MsgBoxStyle.Information, GetStringResource("clasIEinventoryEditor"))
+                                End If
                             End If
                         End If
                     End If
@@ -159,7 +160,7 @@ Partial Public Class ucInventoryEditor
 
     ''' <summary>
     ''' Sets only one of the two ByRef outputs: the existing ID on a match, otherwise a proposed new
-    ''' ID. On an exception it returns False with neither set.
+    ''' ID. An exception is logged and passed on to the caller.
     ''' </summary>
     Private Function thisClassifierSetExists(ByRef intExistingCSetID As Integer, ByRef intNewCSetID As Integer, _
                                 ByVal strClassifierSet As String) As Boolean
@@ -179,6 +180,7 @@ Partial Public Class ucInventoryEditor
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.LOGFILE_ERROR)
             ' There was a problem.
+            Throw
         End Try
     End Function
 
@@ -328,10 +330,10 @@ Partial Public Class ucInventoryEditor
                                 Handles btnCancelCurrentRow.Click
         Dim intCurrentRow As Integer
         Try
-            ' The grid's row number is used directly as the index into qryInventoryEditor.Rows.
+            ' The row is taken from the grid's binding position, which follows sorting and deletions.
             intCurrentRow = DataGridInventory.CurrentCell.RowNumber
             ' Undo changes for current row only.
-            ds.Tables("qryInventoryEditor").Rows(intCurrentRow).RejectChanges()
+            CType(DataGridInventory.BindingContext(DataGridInventory.DataSource, DataGridInventory.DataMember).Current, DataRowView).Row.RejectChanges()
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.LOGFILE_ERROR)
         End Try
@@ -568,7 +570,7 @@ Partial Public Class ucInventoryEditor
         ' Drop the combo down and select the first item in the list.
         mycombo.DroppedDown = True
         ' Each click on the combo resets the choice to the first item in the list.
-        mycombo.SelectedIndex = 0
+        If mycombo.Items.Count > 0 Then mycombo.SelectedIndex = 0
     End Sub
 
 #Region " Variable declarations "
