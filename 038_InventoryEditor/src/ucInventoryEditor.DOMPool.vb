@@ -37,8 +37,8 @@ Partial Public Class ucInventoryEditor
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, StringUtilities.GetStringResource("clasIEinventoryEditor"))
         Finally
-            dataSet.EnforceConstraints = True
             cn.Close()
+            dataSet.EnforceConstraints = True
         End Try
     End Sub
 
@@ -174,7 +174,7 @@ Partial Public Class ucInventoryEditor
                 oneTblSVLAttributesRow.Item("CreationDisturbance") = CreationDisturbance
                 oneTblSVLAttributesRow.Item("TotalSoilPoolCarbon") = rows2(0).Item("TotalSoilPoolCarbon")
                 oneTblSVLAttributesRow.Item("VFSoilPoolC_AG") = rows2(0).Item("VFSoilPoolC_AG")
-                oneTblSVLAttributesRow.Item("VFSoilPoolC_BG") = rows2(0).Item("VFSoilPoolC_AG")
+                oneTblSVLAttributesRow.Item("VFSoilPoolC_BG") = rows2(0).Item("VFSoilPoolC_BG")
                 oneTblSVLAttributesRow.Item("FSoilPoolC_AG") = rows2(0).Item("FSoilPoolC_AG")
                 oneTblSVLAttributesRow.Item("FSoilPoolC_BG") = rows2(0).Item("FSoilPoolC_BG")
                 oneTblSVLAttributesRow.Item("MSoilPoolC") = rows2(0).Item("MSoilPoolC")
