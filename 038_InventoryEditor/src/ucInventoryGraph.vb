@@ -112,8 +112,11 @@ Public Class ucInventoryGraph
             Dim da As New Odbc.OdbcDataAdapter(sql, cnInventory)
             Dim dt As New DataTable
             cnInventory.Open()
-            da.Fill(dt)
-            cnInventory.Close()
+            Try
+                da.Fill(dt)
+            Finally
+                cnInventory.Close()
+            End Try
             Return dt
         Catch ex As Exception
             ' The error is rethrown with a localized prefix for GraphIt to display.
