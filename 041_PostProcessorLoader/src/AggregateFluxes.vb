@@ -290,8 +290,8 @@ Public Class AggregateFluxes
             'every thing up this point is good then......
             Me.ClearTempData(dtDest.TableName, cn)
 
-            ' ClearTempData shows and swallows its own errors, so dtDest is returned even when the
-            ' delete fails.
+            ' ClearTempData shows its own errors and passes them on, so a failed delete ends in the
+            ' catch below.
             Return dtDest
         Catch ex As Exception
             ' On failure the message is shown and Nothing is returned; callers must check for

@@ -165,8 +165,8 @@ Public MustInherit Class Aggregator
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
             End If
-            ' Removes every row of the named table; errors are shown and swallowed, so the caller
-            ' continues.
+            ' Removes every row of the named table; errors are shown and then passed on to the
+            ' caller.
             Dim sSQLdelete As String = "Delete * From " & tblName
             Dim da As OleDbCommand = New OleDbCommand(sSQLdelete, cn)
             da.ExecuteNonQuery()
@@ -174,6 +174,7 @@ Public MustInherit Class Aggregator
         Catch ex As Exception
             MsgBox("Could not clear temp data in " & tblName & ControlChars.NewLine _
                     & ControlChars.NewLine & ex.Message)
+            Throw
         End Try
     End Sub
 
