@@ -297,6 +297,7 @@ Public Class ArchiveIndexDB
 
                 cmd = New OleDbCommand(strQuery, cn)
                 ada = New OleDbDataAdapter(cmd)
+                _colMappingRules.Clear()
                 ada.Fill(_colMappingRules)
 
                 If cn.State <> ConnectionState.Closed Then
@@ -306,6 +307,9 @@ Public Class ArchiveIndexDB
                 Return _colMappingRules
 
             Catch ex As Exception
+                If cn.State <> ConnectionState.Closed Then
+                    cn.Close()
+                End If
                 ' Errors are shown in a message box and Nothing is returned instead of
                 ' throwing, so callers must handle Nothing.
                 MsgBox(ex.StackTrace & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical)
@@ -323,6 +327,7 @@ Public Class ArchiveIndexDB
 
             Dim rows As DataRow() = _tblRecSourceRules.Select(strExpression)
             If rows.Length > 1 Then Throw New Exception(String.Format(StringUtilities.GetStringResource("PostLoaderError6"), fileName))
+            If rows.Length = 0 Then Throw New Exception(String.Format("No rule row matches file name {0} for rules version {1}.", fileName, _rulesVersionID))
 
             If rows(0)("FirstIndexOfClassifierValueID").ToString <> "" Then
 
@@ -358,9 +363,9 @@ Public Class ArchiveIndexDB
         Catch ex As OleDbException
             ' Only OleDbException is wrapped; other exceptions pass through unchanged.
             Throw New PreProcessorDBException(StringUtilities.GetStringResource("PostLoaderError7"))
+        Finally
+            MyBase.DisConnectDB()
         End Try
-
-        MyBase.DisConnectDB()
 
     End Function
     ''' <summary>Returns the instance of ArchiveIndexDB.</summary>
