@@ -136,9 +136,15 @@ Public MustInherit Class DBBase
             Return strConn
         End Get
         Set(ByVal Value As String)
-            ' Only the field changes; cn keeps the string it was built with. ConnectDB() opens cn,
-            ' so connecting with a new string goes through ConnectDB(String).
+            ' The field and cn both take the new string; an open connection is closed first, and
+            ' the next ConnectDB() opens cn against the new string.
             strConn = Value
+            If Not cn Is Nothing Then
+                If cn.State <> ConnectionState.Closed Then
+                    cn.Close()
+                End If
+                cn.ConnectionString = Value
+            End If
         End Set
     End Property
 
@@ -226,10 +232,10 @@ Public MustInherit Class DBBase
             ' An unchanged string skips this block, so an already open connection is reused.
             If cn.ConnectionString <> strConn Then
                 Me.strConn = strConn
-                cn.ConnectionString = strConn
                 If cn.State <> ConnectionState.Closed Then
                     cn.Close()
                 End If
+                cn.ConnectionString = strConn
             End If
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
@@ -306,11 +312,13 @@ Public MustInherit Class DBBase
                     Next
                 End If
                 'Write the table to the database.
-                da.Update(ds, tableName)
-
-                ' Detached so that a later save through the same adapter does not raise
-                ' DataSetRowUpdated twice per row.
-                RemoveHandler da.RowUpdated, AddressOf OnRowUpdated
+                Try
+                    da.Update(ds, tableName)
+                Finally
+                    ' Detached so that a later save through the same adapter does not raise
+                    ' DataSetRowUpdated twice per row.
+                    RemoveHandler da.RowUpdated, AddressOf OnRowUpdated
+                End Try
             End If
             dt = Nothing
         Catch ex As PostProcessorException
