@@ -635,12 +635,14 @@ Partial Public Class DestDB
 
         Catch ex As Exception
             If cn.State <> ConnectionState.Closed Then cn.Close()
-            ' Errors are shown in a message box and not rethrown, so SetYearsInTimeStep still
-            ' finishes.
+            ' Errors are shown in a message box and then rethrown, so SetYearsInTimeStep
+            ' fails too.
             MsgBox(ex.StackTrace & vbCrLf & vbCrLf & ex.Message)
+            Exceptions.ExceptionState.State = Exceptions.ExceptionState.ExceptionStateValues.Fatal
+            Throw New DestDBException(ex.Message, ex)
         End Try
-        ' Closes the connection on both paths, so the disconnect that follows in
-        ' SetYearsInTimeStep finds it closed.
+        ' Closes the connection after success (the catch closes it on failure), so the
+        ' disconnect that follows in SetYearsInTimeStep finds it closed.
         If cn.State <> ConnectionState.Closed Then cn.Close()
 
 
