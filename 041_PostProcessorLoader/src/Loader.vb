@@ -241,8 +241,8 @@ Public Class Loader
         ' This form is created but never shown. Its Visible property stays False, so
         ' validation errors are thrown to the caller.
         _loaderGui = New frmLoader(_cbmOutputDirectory, _runResultsNameAndPath)
-        OnOutputDirValidateRequested(cbmOutputDir, simID)
-        OnDatabaseValidateRequested(rrdbPathAndName)
+        OnOutputDirValidateRequested(_cbmOutputDirectory, simID)
+        OnDatabaseValidateRequested(_runResultsNameAndPath)
         doLoad()
     End Sub
 
@@ -421,7 +421,7 @@ Public Class Loader
                             errorDescription = errorDescription & " " & CStr(flValues(colInReport)).Trim
                         Next
                         If errorDescription IsNot Nothing AndAlso errorDescription.Trim <> "" Then
-                            tmpStr = [Global].StringUtilities.GetStringResource("PostLoader_CBMErrorOccured") & ControlChars.NewLine & [Global].StringUtilities.GetStringResource("errorMsg")
+                            tmpStr = [Global].StringUtilities.GetStringResource("PostLoader_CBMErrorOccured") & ControlChars.NewLine & [Global].StringUtilities.GetStringResource("errorMsg") & errorDescription
                         Else
                             tmpStr = [Global].StringUtilities.GetStringResource("PosTLoader_CBMErrorStopsLoader")
                         End If
@@ -487,7 +487,11 @@ Public Class Loader
 
 
                 Dim inputDB As PreProcessorDB = New PreProcessorDB(PostOptions.ConnectionStringWithoutPath & _inputDBNameAndPath)
-                _allSPUs = inputDB.GetAllSPUsForThisRun()
+                Try
+                    _allSPUs = inputDB.GetAllSPUsForThisRun()
+                Finally
+                    inputDB.Dispose()
+                End Try
 
                 'frmLoader.cmbBoxOutputDir_Validating can be canceled, meaning report.fil may or may not exist.  If not, _runID and InputDBNameAndPath
                 'may not be set in the code above.
@@ -586,7 +590,7 @@ Public Class Loader
                                 End If
                                 reader.SetRecordAttributes(1, 0)
                                 flValues = reader.ReadRecord(0)
-                                If flValues Is Nothing OrElse flValues.Length < 0 Then
+                                If flValues Is Nothing OrElse flValues.Length < 1 Then
                                     Throw New Exception(fileNameKey.ToString & " contains no data. Please verify this!" & ControlChars.NewLine)
                                 End If
                                 Dim inputSimID As Integer = CInt(_archInd("InputSimulationID"))
