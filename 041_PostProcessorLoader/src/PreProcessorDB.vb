@@ -296,8 +296,8 @@ Public Class PreProcessorDB
             Dim idxLaRuleG20 As Integer = 0
             ' Rows sharing the ID in column 0 must be contiguous in the view, since each run
             ' of equal IDs becomes one INSERT; a group split by sorting turns into separate
-            ' INSERTs. The loop ends once the next index reaches the last row of the view.
-            Do While idxLaRuleG20 < dvColMappingRules.Count - 1
+            ' INSERTs. The loop ends once the next index passes the last row of the view.
+            Do While idxLaRuleG20 < dvColMappingRules.Count
                 ' Column 0 holds the mapping ID and must convert with CInt.
                 irulesID = CInt(dvColMappingRules(idxLaRuleG20)(0)) 'the value of PrimaryKeyCol
                 alSourceColNames = GetSrcColsToBeCopied(irulesID, dvColMappingRules, idxLaRuleG20)
@@ -370,15 +370,15 @@ Public Class PreProcessorDB
     ''' <param name="currentIndex">Index of next mappingID will be returned in relation to the index of current mappingID</param>
     ''' <param name="dtRules">A datatable containing the rules for mapping parts of a table in one database to another; The columns of this rule Datatable is expected to have the following columns: mappingID, sourceColName, DestinationColName, mappingID2, RulesVersionID, TableNameInPreDB, TableNameInPostDB</param>
     Private Function GetNextMappingID(ByVal currentIndex As Integer, ByVal dvRules As DataView) As Integer
-        ' Returns the first index whose ID differs from the row at currentIndex, or Count - 1
-        ' once the scan reaches the last row. With IDs 5,5,7,7,7, starting at 0 gives 2 and
-        ' starting at 2 gives 4. currentIndex must be below Count - 1, because the first
-        ' compare reads the row after it.
+        ' Returns the first index whose ID differs from the row at currentIndex, or Count
+        ' once the scan passes the last row. With IDs 5,5,7,7,7, starting at 0 gives 2 and
+        ' starting at 2 gives 5. currentIndex must be below Count, because the compare
+        ' reads the row at currentIndex.
         Dim idx As Integer
         idx = currentIndex
         Do
             idx += 1
-        Loop While (CInt(dvRules(idx)(0)) = CInt(dvRules(currentIndex)(0))) AndAlso idx < (dvRules.Count - 1) 'keep incrementing idx until you find a mappingID that's different from the id of current mappingID, OR idx has exceeded the total number of rows in dtRules Datatable --- idx not tested for max value before use when encountered.
+        Loop While idx < dvRules.Count AndAlso (CInt(dvRules(idx)(0)) = CInt(dvRules(currentIndex)(0))) 'keep incrementing idx until you find a mappingID that's different from the id of current mappingID, OR idx has reached the total number of rows in dtRules Datatable
 
         Return idx
     End Function
