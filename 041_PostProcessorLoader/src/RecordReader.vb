@@ -82,6 +82,7 @@ Public Class RecordReader
     Friend Sub CloseFile()
         If Not (_file Is Nothing) Then
             _file.Close()
+            _file = Nothing
             Trace.WriteLine("closing file: " & _fileName)
         End If
     End Sub
