@@ -446,7 +446,7 @@ Public Class RulesProvider
             RulesProvider.rulesVersionID = rulesVersionID
 
             ' If the data set has already been created...
-            If Not (allRules Is Nothing) Then
+            If Not (allRules Is Nothing) AndAlso rulesLoaded Then
                 ' ...and contains data, the rules have already been
                 ' loaded and we are calling this method just to reload
                 ' the newest rules for the next file to be processed.
@@ -633,7 +633,7 @@ Public Class RulesProvider
         ' and delete the related source rules, column rules and fields rules.
         Dim irrelevantSources As DataRow() = _
             rulesSubset.Tables("tblRecSourceRule").Select( _
-          "FileNamePattern <> '" & fileNamePattern & "'")
+          "FileNamePattern <> '" & fileNamePattern.Replace("'", "''") & "'")
 
         ' Loop through each irrelevant source.
         Dim j As Integer
@@ -708,8 +708,8 @@ Public Class RulesProvider
             cTable = allRules.Tables("tblRecSourceRule")
 
             ' Indexing (0) throws when no source rule matches the pattern and version.
-            sourceRule = cTable.Select("RulesVersionID = " & rulesVersionID & _
-            " AND FileNamePattern = '" & fileNamePattern & "'")(0)
+            sourceRule = cTable.Select("RuleVersionID = " & rulesVersionID & _
+            " AND FileNamePattern = '" & fileNamePattern.Replace("'", "''") & "'")(0)
 
             ' A null AltFileNamePattern is returned as String.Empty.
             If Not Convert.IsDBNull(sourceRule("AltFileNamePattern")) Then
