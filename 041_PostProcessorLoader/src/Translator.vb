@@ -81,7 +81,7 @@ Public Class Translator
                 ' The Rules object passed to setTextFileRules is disposed here. A caller that
                 ' shares it with other objects must not use it after this translator is
                 ' disposed.
-                Me._fileRules.Dispose()
+                If Not Me._fileRules Is Nothing Then Me._fileRules.Dispose()
                 Me._rrList = Nothing
                 Me._rrcList = Nothing
                 Me._parentTable = Nothing
@@ -270,11 +270,13 @@ Public Class Translator
                         Me._numReps = Me._repKeyValues.Count
                     End If 'Not _repKeyValuesSQL Is Nothing
 
+                ElseIf Me._repKeyDataImplied AndAlso Me._repKeyValuesSQL <> String.Empty Then
+                    Me._repKeyValues = Me._destDB.GetRepKeyValueHashtable(Me._repKeyValuesSQL, Me._repKeyFieldIDs.Length)
                 End If
 
             Else
                 'no repeaters in the rule record set.
-                Me._foreignKeyFieldIDs = Nothing
+                If Not Me._writesToMultTables Then Me._foreignKeyFieldIDs = Nothing
                 Me._repKeyFieldIDs = Nothing
 
             End If ' Me._hasRepeatingColumns
@@ -615,12 +617,12 @@ Public Class Translator
                     'is based on the classifier's key field that gives it a value to the position that it needs to have
                     'in the child table - by adding its ordinal position to the list returned to the number 1 [one],
                     'and multiplying this value by Me._colsPerRepeat.
-                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 1, not 0,
-                    'so to be able to divide these values by the _colsPerRepeat value and get an accurate number.
-                    RepeatItem = (((CtArrayItem + 1) - Me._firstRepArrItem) \ Me._colsPerRepeat)
-                    'The above whole-number calculation ALWAYS gets the value at the next-lowest multiple of _colsPerRepeat.
-                    'Therefore we have to add 1 to the current value, subtract _firstRepArrItem from it, then divide the
-                    'number by _colsPerRepeat and take the integer equivalent (which VB does by default).
+                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 0, as
+                    'GetRepKeyValueHashtable numbers them) by dividing by the _colsPerRepeat value.
+                    RepeatItem = (CtArrayItem - Me._firstRepArrItem) \ Me._colsPerRepeat
+                    'The above whole-number calculation gives the group number counted from 0 (VB takes the integer
+                    'equivalent by default), so we subtract _firstRepArrItem from the current value and divide the
+                    'number by _colsPerRepeat.
                     childRec(Me._repKeyFieldIDs(PKItemNum)) = CType(Me._repKeyValues(RepeatItem), DataRecord)(PKItemNum)
                 Next
 
@@ -1029,8 +1031,8 @@ Public Class Translator
             ' Implied keys are looked up in _repKeyValues instead of being read from the
             ' array. The lookup key is an integer quotient, because \ truncates. With
             ' _firstRepArrItem 5 and _colsPerRepeat 3, groups starting at 5, 8 and 11 give
-            ' (6-5)\3 = 0, (9-5)\3 = 1 and (12-5)\3 = 2. With _colsPerRepeat 1, groups at 5, 6
-            ' and 7 give 1, 2 and 3. A classifier skip above that moved CtArrayItem moves the
+            ' (5-5)\3 = 0, (8-5)\3 = 1 and (11-5)\3 = 2. With _colsPerRepeat 1, groups at 5, 6
+            ' and 7 also give 0, 1 and 2. A classifier skip above that moved CtArrayItem moves the
             ' quotient too. Each stored value is cast to DataRecord and read by position, so
             ' its fields must come in the same order as _repKeyFieldIDs.
             If Me._repKeyDataImplied Then
@@ -1041,12 +1043,12 @@ Public Class Translator
                     'is based on the classifier's key field that gives it a value to the position that it needs to have
                     'in the child table - by adding its ordinal position to the list returned to the number 1 [one],
                     'and multiplying this value by Me._colsPerRepeat.
-                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 1, not 0,
-                    'so to be able to divide these values by the _colsPerRepeat value and get an accurate number.
-                    RepeatItem = (((CtArrayItem + 1) - Me._firstRepArrItem) \ Me._colsPerRepeat)
-                    'The above whole-number calculation ALWAYS gets the value at the next-lowest multiple of _colsPerRepeat.
-                    'Therefore we have to add 1 to the current value, subtract _firstRepArrItem from it, then divide the
-                    'number by _colsPerRepeat and take the integer equivalent (which VB does by default).
+                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 0, as
+                    'GetRepKeyValueHashtable numbers them) by dividing by the _colsPerRepeat value.
+                    RepeatItem = (CtArrayItem - Me._firstRepArrItem) \ Me._colsPerRepeat
+                    'The above whole-number calculation gives the group number counted from 0 (VB takes the integer
+                    'equivalent by default), so we subtract _firstRepArrItem from the current value and divide the
+                    'number by _colsPerRepeat.
                     childRec(Me._repKeyFieldIDs(PKItemNum)) = CType(Me._repKeyValues(RepeatItem), DataRecord)(PKItemNum)
                 Next
 
@@ -1082,10 +1084,9 @@ Public Class Translator
 
             RepeatItem = Me._colsPerRepeat * (Me._numReps - 1)
             CtArrayItem = Me._firstRepArrItem + Me._colsPerRepeat
-            ' Unlike the overload without classifiers, this loop runs to UBound(DataArray) and
-            ' reads each value at ArrayElementID itself. RepeatItem is used here only to find
-            ' and read the classifier group.
-            For Ct1 = CtArrayItem To UBound(DataArray)
+            ' As in the overload without classifiers, RepeatItem shifts each trailing value
+            ' past the other groups, and is also used to find and read the classifier group.
+            For Ct1 = CtArrayItem To UBound(DataArray) - (RepeatItem)
 
                 'Check if the current array position is the start of a classifier group.  If so, get the
                 'UserDefdClassSetID and write it to the table, then jump over the classifiers that follow.
@@ -1097,7 +1098,7 @@ Public Class Translator
                 rr = CType(Me._rrList(Ct1), RuleRecord)
                 If Not rr Is Nothing Then
                     parentRec.Item(CType(rr("DestinationFieldID"), Integer)) = _
-                        DataArray(CType(rr("ArrayElementID"), Integer))
+                        DataArray(CType(rr("ArrayElementID"), Integer) + RepeatItem)
                 End If
 
             Next 'Ct as integer
