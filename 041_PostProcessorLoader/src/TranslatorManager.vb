@@ -88,7 +88,7 @@ Public Class TranslatorManager
     End Sub
 
     ''' <summary>
-    ''' This expects a translation run to have set _fileRules. Later calls return at once because of
+    ''' _fileRules is disposed only when a translation run has set it. Later calls return at once because of
     ''' _disposed.
     ''' </summary>
     Public Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
@@ -97,8 +97,10 @@ Public Class TranslatorManager
         End If
         If (disposing) Then
             'NOTE:  YOU SHOULD ABIDE BY A STRICT ORDER WHEN DISPOSING
-            _reader.TextFileName = ""
-            _fileRules.Dispose()
+            _reader.CloseFile()
+            If Not _fileRules Is Nothing Then
+                _fileRules.Dispose()
+            End If
             _reader.Dispose()
             _translator.Dispose()
         End If
