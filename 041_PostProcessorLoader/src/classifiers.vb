@@ -204,7 +204,8 @@ Public Class classifiers
 
         ReDim tempRow(_pre_tblClassifierSets.Columns.Count - 1)
         tempRow.SetValue(newIDValue, 0)
-        tempRow.SetValue(classifierSet, 1)
+        ' Kept with single quotes, as the input DB's names are, so GetClassifierSetID finds it.
+        tempRow.SetValue(classifierSet.Replace("''", "'"), 1)
         ' The set is added to the source image too, so later records with the same combination
         ' in this run find it and reuse the ID instead of creating another.
         _pre_tblClassifierSets.Rows.Add(tempRow)
@@ -296,12 +297,13 @@ Public Class classifiers
         ' Without new sets nothing is opened or written.
         If _newClassifiersFound = True Then
             _postDB.ConnectDB(_postDB.ConnectionString)
-
-            ' Sets go in before the set-value rows, which refer to them by UserDefdClassSetID.
-            UpdateTBLClassifiersets(_postDB.getConnection)
-            UpdateTBLClassifierSetValues(_postDB.getConnection)
-
-            _postDB.DisConnectDB()
+            Try
+                ' Sets go in before the set-value rows, which refer to them by UserDefdClassSetID.
+                UpdateTBLClassifiersets(_postDB.getConnection)
+                UpdateTBLClassifierSetValues(_postDB.getConnection)
+            Finally
+                _postDB.DisConnectDB()
+            End Try
 
             ' The images are emptied after writing so the next commit inserts only sets found
             ' since then; the source image keeps them so IDs keep increasing.
@@ -344,7 +346,7 @@ Public Class classifiers
             'another way of doing this is to flag an exception; I choose the query way.
             If dr.Length <= 0 Then
                 ' A missing value still produces a set, named with "?" in that position.
-                WriteNewClassifierValueIDToPostDB(i, listOfClassifierValueIDs(i).ToString, "?")
+                WriteNewClassifierValueIDToPostDB(i + 1, listOfClassifierValueIDs(i).ToString, "?")
                 tempSet = "?"
             Else
                 tempSet = CType(dr.GetValue(0), DataRow)("Name").ToString
