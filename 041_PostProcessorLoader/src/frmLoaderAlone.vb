@@ -38,28 +38,30 @@ Public Class frmLoaderAlone
     End Sub
 
     Private Sub btnDBPathAndName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDBPathAndName.Click
-        Dim fldrBrowserDialog As FolderBrowserDialog = New FolderBrowserDialog
+        Dim fldrBrowserDialog As OpenFileDialog = New OpenFileDialog
+        ' The results DB may be a new one, which the loader creates from the template.
+        fldrBrowserDialog.CheckFileExists = False
         Dim eResult As DialogResult = fldrBrowserDialog.ShowDialog
 
         If eResult = DialogResult.OK Then
-            If Not fldrBrowserDialog.SelectedPath Is Nothing Then
-                If fldrBrowserDialog.SelectedPath.Trim <> "" Then
-                    ' This box takes a folder chosen here. CallLoader still splits its text into a
+            If Not fldrBrowserDialog.FileName Is Nothing Then
+                If fldrBrowserDialog.FileName.Trim <> "" Then
+                    ' This box takes a file chosen here. CallLoader still splits its text into a
                     ' directory and a last segment.
-                    txtDBPathAndName.Text = fldrBrowserDialog.SelectedPath.Trim
+                    txtDBPathAndName.Text = fldrBrowserDialog.FileName.Trim
                 End If
             End If
         End If
     End Sub
 
     Private Sub btnRRDBTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRRDBTemplate.Click
-        Dim fldrBrowserDialog As FolderBrowserDialog = New FolderBrowserDialog
+        Dim fldrBrowserDialog As OpenFileDialog = New OpenFileDialog
         Dim eResult As DialogResult = fldrBrowserDialog.ShowDialog
 
         If eResult = DialogResult.OK Then
-            If Not fldrBrowserDialog.SelectedPath Is Nothing Then
-                If fldrBrowserDialog.SelectedPath.Trim <> "" Then
-                    txtRRDBTemplate.Text = fldrBrowserDialog.SelectedPath.Trim
+            If Not fldrBrowserDialog.FileName Is Nothing Then
+                If fldrBrowserDialog.FileName.Trim <> "" Then
+                    txtRRDBTemplate.Text = fldrBrowserDialog.FileName.Trim
                 End If
             End If
         End If
@@ -67,26 +69,26 @@ Public Class frmLoaderAlone
 
 
     Private Sub btnInputDBPathAndName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputDBPathAndName.Click
-        Dim fldrBrowserDialog As FolderBrowserDialog = New FolderBrowserDialog
+        Dim fldrBrowserDialog As OpenFileDialog = New OpenFileDialog
         Dim eResult As DialogResult = fldrBrowserDialog.ShowDialog
 
         If eResult = DialogResult.OK Then
-            If Not fldrBrowserDialog.SelectedPath Is Nothing Then
-                If fldrBrowserDialog.SelectedPath.Trim <> "" Then
-                    txtInputDBPathAndName.Text = fldrBrowserDialog.SelectedPath.Trim
+            If Not fldrBrowserDialog.FileName Is Nothing Then
+                If fldrBrowserDialog.FileName.Trim <> "" Then
+                    txtInputDBPathAndName.Text = fldrBrowserDialog.FileName.Trim
                 End If
             End If
         End If
     End Sub
 
     Private Sub btnAiDBPathandName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAiDBPathandName.Click
-        Dim fldrBrowserDialog As FolderBrowserDialog = New FolderBrowserDialog
+        Dim fldrBrowserDialog As OpenFileDialog = New OpenFileDialog
         Dim eResult As DialogResult = fldrBrowserDialog.ShowDialog
 
         If eResult = DialogResult.OK Then
-            If Not fldrBrowserDialog.SelectedPath Is Nothing Then
-                If fldrBrowserDialog.SelectedPath.Trim <> "" Then
-                    txtAiDBPathandName.Text = fldrBrowserDialog.SelectedPath.Trim
+            If Not fldrBrowserDialog.FileName Is Nothing Then
+                If fldrBrowserDialog.FileName.Trim <> "" Then
+                    txtAiDBPathandName.Text = fldrBrowserDialog.FileName.Trim
                 End If
             End If
         End If
