@@ -79,9 +79,11 @@ Public Class AppliedFilter
                ret &= String.Format("{0} ", GetStringResource("PostVisAnyOf"))
 		End If
 		ret &= "{"
-		For Each curItem In Me._appliedFilterValues
-			curItemStr &= curItem.ToString.Trim & ", "
-		Next
+		If Not Me._appliedFilterValues Is Nothing Then
+			For Each curItem In Me._appliedFilterValues
+				curItemStr &= curItem.ToString.Trim & ", "
+			Next
+		End If
 		If Not (curItemStr Is Nothing) AndAlso curItemStr.Trim <> "" Then
 			' Only the last comma is removed, since ", ".Length - 1 is 1, and Trim drops the
 			' space after it, so "A, B, " becomes "A, B".
