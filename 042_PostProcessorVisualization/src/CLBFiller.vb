@@ -82,6 +82,10 @@ Public Class CLBFiller
         rulesTableDRS = SelectFromRulesTable(selectString:="", versionID:=versionID)
         Dim clb As New CheckedListBox
 
+        For Each existingCLB As CheckedListBox In _clbIDtoCLB.Values
+            existingCLB.Items.Clear()
+        Next
+
         For i As Integer = 0 To rulesTableDRS.Length - 1
             containerNameID = rulesTableDRS(i).Item("ContainerNameID")
             If Not TypeOf containerNameID Is DBNull Then
