@@ -393,8 +393,8 @@ Public Class ResultsCache
             Dim filterExpression As String
             Dim foundRows() As DataRow
             Dim newRow As DataRow
-            ' The else branch reads dt.Rows(k) by position, so it relies on row k carrying
-            ' timestep k. Example: a last timestep of 3 makes sure timesteps 0, 1, 2 and 3 each
+            ' The else branch works on the row found for timestep k, wherever it sits in the
+            ' table. Example: a last timestep of 3 makes sure timesteps 0, 1, 2 and 3 each
             ' have a row.
             While k <= availableTimeSteps
                 filterExpression = "[" & dt.Columns(0).ColumnName & "] = " & k.ToString
@@ -413,11 +413,11 @@ Public Class ResultsCache
                         ' DataRow cells read DBNull.Value rather than Nothing, so this loop sets
                         ' every DBNull cell to 0, the key column included, and leaves the other
                         ' cells alone.
-                        If Not j = 0 AndAlso dt.Rows(k)(j) Is Nothing Then
-                        ElseIf Not Convert.IsDBNull(dt.Rows(k)(j)) Then
+                        If Not j = 0 AndAlso foundRows(0)(j) Is Nothing Then
+                        ElseIf Not Convert.IsDBNull(foundRows(0)(j)) Then
                             Continue For
                         End If
-                        dt.Rows(k)(j) = 0
+                        foundRows(0)(j) = 0
                     Next
                 End If
 
@@ -495,11 +495,11 @@ Public Class SeriesCombiner
                             ' Keys are cast to Integer, so the join column must convert to
                             ' Integer; fractional values are rounded to the nearest integer first.
                             If joinedValues.Item(CType(arrayOfDTs(i).Rows(k).Item(joinColIndex), Integer)) Is Nothing Then
-                                myDT = copyARowToMyDT(arrayOfDTs(i), myDT, newRowIndex)
+                                myDT = copyARowToMyDT(arrayOfDTs(i), myDT, newRowIndex, k)
                                 joinedValues.Add(CType(arrayOfDTs(i).Rows(k).Item(joinColIndex), Integer), newRowIndex)
                                 newRowIndex += 1
                             Else
-                                myDT = copyARowToMyDT(arrayOfDTs(i), myDT, CType(joinedValues.Item(CType(arrayOfDTs(i).Rows(k).Item(joinColIndex), Integer)), Integer))
+                                myDT = copyARowToMyDT(arrayOfDTs(i), myDT, CType(joinedValues.Item(CType(arrayOfDTs(i).Rows(k).Item(joinColIndex), Integer)), Integer), k)
                             End If
                         End If
                     Next
@@ -562,7 +562,7 @@ Public Class SeriesCombiner
                             ' put the values of the source row into dr
                             For Each col In arrayOfDTs(i).Columns
                                 Try
-                                    dr(col.ColumnName) = arrayOfDTs(i).Rows(newRowIndex).Item(col.ColumnName)
+                                    dr(col.ColumnName) = arrayOfDTs(i).Rows(k).Item(col.ColumnName)
                                 Catch ex As Exception
                                 End Try
                             Next
@@ -578,12 +578,12 @@ Public Class SeriesCombiner
 
                             For Each col In arrayOfDTs(i).Columns
                                 Try
-                                    correspondingDR.Item(col.ColumnName) = arrayOfDTs(i).Rows(newRowIndex).Item(col.ColumnName)
+                                    correspondingDR.Item(col.ColumnName) = arrayOfDTs(i).Rows(k).Item(col.ColumnName)
                                 Catch ex As Exception
                                 End Try
                             Next
                             For cIndex As Integer = 0 To newDT.Columns.Count - 1
-                                newDT.Rows(newRowIndex).Item(cIndex) = correspondingDR(cIndex)
+                                newDT.Rows(newDT.Rows.IndexOf(correspondingDR)).Item(cIndex) = correspondingDR(cIndex)
                             Next
 
                         End If
@@ -672,13 +672,13 @@ Public Class SeriesCombiner
     ''' Returns toDT with one more row appended...
     ''' </summary>
     ''' -----------------------------------------------------------------------------
-    Private Shared Function copyARowToMyDT(ByRef fromDT As DataTable, ByRef toDT As DataTable, ByVal rowIndexToCopy As Integer) As DataTable
+    Private Shared Function copyARowToMyDT(ByRef fromDT As DataTable, ByRef toDT As DataTable, ByVal rowIndexToCopy As Integer, ByVal srcRowIndex As Integer) As DataTable
         Dim dr As DataRow
         Try
             dr = toDT.Rows(rowIndexToCopy)
             For Each col As DataColumn In fromDT.Columns
                 Try
-                    dr(col.ColumnName) = fromDT.Rows(rowIndexToCopy)(col.ColumnName)
+                    dr(col.ColumnName) = fromDT.Rows(srcRowIndex)(col.ColumnName)
                 Catch ex As Exception
                     'this column should not be copied!
                 End Try
@@ -688,7 +688,7 @@ Public Class SeriesCombiner
             Next
         Catch ex As Exception
             toDT.Rows.Add(toDT.NewRow)
-            toDT = copyARowToMyDT(fromDT, toDT, rowIndexToCopy)
+            toDT = copyARowToMyDT(fromDT, toDT, rowIndexToCopy, srcRowIndex)
         End Try
         Return toDT
     End Function
