@@ -95,7 +95,7 @@ Public Class ClassifierQuerier
 
         'lets give the column name and value for filtering the datatable
         Dim filterString As String
-        filterString = _imageOf_tblUserDefdClassifiers.Columns(_COLUMNINDEX_CLASSNAME).ToString & " = '" & classifierName & "'"
+        filterString = _imageOf_tblUserDefdClassifiers.Columns(_COLUMNINDEX_CLASSNAME).ToString & " = '" & classifierName.Replace("'", "''") & "'"
 
         'lets filter records into a datarowcollection
         Dim dr As DataRow() = _imageOf_tblUserDefdClassifiers.Select(filterString)
@@ -132,7 +132,7 @@ Public Class ClassifierQuerier
 
         'lets give the column name and value for filtering the datatable
         Dim filterString As String
-        filterString = _imageOf_tblUserDefdSubClassifiers.Columns(_COLUMNINDEX_SUBCLASS_ClassID).ToString & " = " & classifierID & " AND " & _imageOf_tblUserDefdSubClassifiers.Columns(_COLUMNINDEX_SUBCLASS_NAME).ToString & " = '" & subClassifierName & "'"
+        filterString = _imageOf_tblUserDefdSubClassifiers.Columns(_COLUMNINDEX_SUBCLASS_ClassID).ToString & " = " & classifierID & " AND " & _imageOf_tblUserDefdSubClassifiers.Columns(_COLUMNINDEX_SUBCLASS_NAME).ToString & " = '" & subClassifierName.Replace("'", "''") & "'"
 
         'lets filter records into a datarowcollection
         Dim dr As DataRow() = _imageOf_tblUserDefdSubClassifiers.Select(filterString)
@@ -196,10 +196,13 @@ Public Class ClassifierQuerier
 
 
         For i = 0 To dr.Length - 1
-            setList.Add(dr(0))
+            setList.Add(dr(i))
         Next i
 
-        Return Nothing
+        If setList.Count = 0 Then
+            Return Nothing
+        End If
+        Return setList
     End Function
 
     '   /// <summary>
@@ -342,10 +345,12 @@ Public Class ClassifierQuerier
         ' if filter1 and filter2 are the same, then anything, set either to the retFilter
         For i = 0 To filterA.Length - 1
             If (filterA(i) Is Nothing) OrElse (filterA(i).Trim() = "") Then
+                retFilter &= ("" & filterB(i)).Trim() & ","
                 Continue For
             End If
 
             If filterB(i) Is Nothing OrElse filterB(i).Trim() = "" Then
+                retFilter &= filterA(i).Trim() & ","
                 Continue For
             End If
 
@@ -359,6 +364,9 @@ Public Class ClassifierQuerier
             ElseIf filterA(i).Trim() <> "%" AndAlso filterB(i).Trim() = "%" Then
                 ' one is % and other is not
                 retFilter &= filterA(i).Trim() & ","
+            ElseIf filterA(i).Trim() = filterB(i).Trim() Then
+                ' both hold the same value, keep it
+                retFilter &= filterA(i).Trim() & ","
             Else
                 ' both are not blank and both are not %, create an "OR" filter condition
                 Return filter1 & " OR " & filter2
@@ -368,7 +376,7 @@ Public Class ClassifierQuerier
 
         ' strip last falseDelim
         If (Not (retFilter Is Nothing)) AndAlso retFilter.Trim <> "" Then
-            retFilter = retFilter.Trim().Trim(filterDelim).Trim()
+            retFilter = retFilter.Remove(retFilter.Length - 1)
         End If
         Return retFilter
 
