@@ -81,7 +81,7 @@ Public Class ExcelExporter
 
     ''' <summary>
     ''' Example: columns Id (Int32) and Name (String) give "CREATE TABLE [sheet1] ([Id] Long, [Name]
-    ''' Text)". Decimal maps to Single, and unlisted types become Text.
+    ''' Text)". Int64 and Decimal map to Double, and unlisted types become Text.
     ''' </summary>
     <VBXmlCommentAttribute("Creates a command that inserts _srcDT column headers into excell sheet1")>
     Private Function CmdCreateHeaders() As String
@@ -106,11 +106,11 @@ Public Class ExcelExporter
                     dataType = "Byte"
                 Case "System.Int16"
                     dataType = "Short"
-                Case "System.Int32", "System.Int64"
+                Case "System.Int32"
                     dataType = "Long"
-                Case "System.Single", "System.Decimal"
+                Case "System.Single"
                     dataType = "Single"
-                Case "System.Double"
+                Case "System.Double", "System.Int64", "System.Decimal"
                     dataType = "Double"
                 Case "System.Boolean"
                     dataType = "Boolean"
@@ -131,8 +131,8 @@ Public Class ExcelExporter
 
     <VBXmlCommentAttribute("Creates the followig command: INSERT INTO [sheet1$](_srcDT(col0), _srcDT(col1), ..., _srcDT(colN)")>
     Private Function GetColHeaders() As String
-        ' Static keeps the text across calls; it is rebuilt only while still empty.
-        Static colHeaders As String = String.Empty
+        ' Built on each call from the current sheet and columns.
+        Dim colHeaders As String = String.Empty
 
         If (String.Empty.Equals(colHeaders)) Then
             Dim strColComponents As String
@@ -225,6 +225,7 @@ Public Class ExcelExporter
             connxion.Open()
 
             ' 1 - Command is to be used to CREATE TABLE [Sheet1]....
+            createHeadersCmd.Dispose()
             createHeadersCmd = New Microsoft.Data.Odbc.OdbcCommand(CmdCreateHeaders(), connxion)
 
             ' The sheet must exist before any INSERT, so this runs first on the open connection.
@@ -254,6 +255,8 @@ Public Class ExcelExporter
             Console.WriteLine(excelException.Message.ToString())
             MessageBox.Show(excelException.Message, "Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            command.Dispose()
+            createHeadersCmd.Dispose()
             connxion.Close()
         End Try
 
