@@ -26,6 +26,7 @@ Public Class Exporter
     Private _fWriter As StreamWriter
     Private _colSpacing As Integer = 40  'used for default constructor and setups default value
     Private _colHeadersReq As Boolean    'if true column headers should be written to the destination output file
+    Private _writeSucceeded As Boolean   'true when the last WriteToFile call wrote all rows and closed the file
 
     ''' <summary>
     ''' Raised once after each data row is passed to the writer, never for the header line. It
@@ -159,6 +160,8 @@ Public Class Exporter
         Dim row As DataRow
         Dim i As Integer
 
+        _writeSucceeded = False
+
         Try
 
             ' The header is written and closed before the rows are appended, so it lands first
@@ -198,6 +201,7 @@ Public Class Exporter
 
                 .Flush()
                 .Close()
+                _writeSucceeded = True
 
             End With
 
@@ -232,6 +236,7 @@ Public Class Exporter
         _desFilePath = desFile
         _delimiter = delim
         WriteToFile()
+        Return _writeSucceeded
     End Function
 
     '''<summary>
@@ -251,6 +256,7 @@ Public Class Exporter
         ' copy after the write.
         Padd(decimalDigitCount)
         WriteToFile()
+        Return _writeSucceeded
     End Function
 
     '''<summary>
@@ -271,6 +277,9 @@ Public Class Exporter
         ' The value must be between 0 and 99, or this setter throws
         ' ArgumentOutOfRangeException.
         nfi.NumberDecimalDigits = decimalDigitCount
+        If InStr(_delimiter, nfi.NumberGroupSeparator) > 0 Then
+            nfi.NumberGroupSeparator = ""
+        End If
 
         For Each column In _srcDataTable.Columns
             tempdtColumn = New DataColumn
@@ -286,7 +295,9 @@ Public Class Exporter
 
             For Each column In _srcDataTable.Columns
                 outputValue = (row(column).ToString)
-                row1(column.ColumnName) = String.Format(nfi, "{0:N}", Convert.ToDouble(outputValue))
+                If outputValue.Length > 0 Then
+                    row1(column.ColumnName) = String.Format(nfi, "{0:N}", Convert.ToDouble(outputValue))
+                End If
             Next
 
             tempdt.Rows.Add(row1)
@@ -351,6 +362,7 @@ Public Class Exporter
         Dim frmGUInstance As Form = New frmGUI(frmMDI, dt)
 
         If dt Is Nothing Then
+            frmGUInstance.Dispose()
             System.Windows.Forms.MessageBox.Show("There was no data found to be exported!", "Empty data", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         Else
@@ -359,6 +371,7 @@ Public Class Exporter
             ' returns at once.
             If frmMDI Is Nothing Then
                 frmGUInstance.ShowDialog()
+                frmGUInstance.Dispose()
             Else
                 frmGUInstance.Show()
             End If
