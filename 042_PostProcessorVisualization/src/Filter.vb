@@ -69,14 +69,18 @@ Public Class Filter
                     Dim connection As New OdbcConnection(Options.getInstance("", True).ConnectionStringWithoutPath & rrdbFullPathnName)
                     Dim command As New Odbc.OdbcCommand(_sqlToGetFilterValues, connection)
                     connection.Open()
-                    Dim reader As Odbc.OdbcDataReader = command.ExecuteReader()
-                    Dim temp As New ArrayList
-                    Do While reader.Read() = True
-                        ' Only the first column of each row is kept.
-                        temp.Add(reader.Item(0))
-                    Loop
-                    connection.Close()
-                    _values = temp
+                    Try
+                        Dim reader As Odbc.OdbcDataReader = command.ExecuteReader()
+                        Dim temp As New ArrayList
+                        Do While reader.Read() = True
+                            ' Only the first column of each row is kept.
+                            temp.Add(reader.Item(0))
+                        Loop
+                        reader.Close()
+                        _values = temp
+                    Finally
+                        connection.Close()
+                    End Try
                 Else
                     Dim message As String = String.Format(StringUtilities.GetStringResource("UnreachableResultsDB"), rrdbFullPathnName)
                     Throw New Exception(message)
@@ -283,7 +287,7 @@ Public Class Filter
             ' Text results are quoted so they can be compared as literals, and numbers are used as
             ' they are.
             If typeChecker.isText(val) Then
-                val = "'" & val.ToString & "'"
+                val = "'" & val.ToString.Replace("'", "''") & "'"
             End If
             tempAl.Add(val)
         Next i
