@@ -371,7 +371,7 @@ Public Class filterCreater
             Dim tmpDT As New DataTable
             Dim tmphst As New Hashtable
 
-            tmpDT = tmpDBConnector.connectToDB("tblFiltersForEachTable")
+            tmpDT = tmpDBConnector.connectToDB(listOfRulesForThisVersion, "tblFiltersForEachTable", "filter Id")
             Dim myDTMaker As New dtMaker
             Dim tmpAL As New ArrayList
             Dim tmpResultDT As New DataTable
