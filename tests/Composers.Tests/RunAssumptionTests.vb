@@ -79,4 +79,18 @@ Imports AssumptionComposers
         Click(bc, "btnUpdateBc")
         Assert.AreEqual(0.52F, CSng(Query(dbFile, "SELECT Multiplier FROM tblBiomassToCarbon WHERE Softwood = 1 AND BiomassID = " & CInt(grid.Rows(0)("BiomassID")) & " AND RunBiomassConversionScenarioID = " & id).Rows(0)(0)), 0.0001F)
     End Sub
+
+    <Test()> Public Sub DecliningToSaveAnEditLeavesCloseWorking()
+        Dim bt As FrmBioTurnoverComposer = FrmBioTurnoverComposer.getInstance()
+        Dim closed As Boolean = False
+        AddHandler bt.CloseBioTurnoverAssumptionComposer, Sub() closed = True
+        Host(bt)
+        Click(bt, "btnEdit")
+        Find(Of TextBox)(bt, "txtName").Text = "Not kept"
+        AnswerMessageBox(DialogResult.No)
+        Click(bt, "btnSave")
+        Click(bt, "btnCancel")
+        Assert.IsTrue(closed)
+        Assert.AreEqual("Default biomass turnover", Query(dbFile, "SELECT Name FROM tblRunBiomassTurnoverScenario WHERE RunBiomassTurnoverScenarioID = 1").Rows(0)(0))
+    End Sub
 End Class
