@@ -89,4 +89,20 @@ Imports AssumptionComposers
         Click(dm, "btnLaunchDm")
         Assert.AreEqual(matrix, opened)
     End Sub
+
+    <Test()> Public Sub EditingACopiedSpuGroupMatrixAssumptionUpdatesTheCopy()
+        Dim dm As FrmDMComposer = FrmDMComposer.getInstance()
+        Host(dm)
+        Dim groups As ListBox = Find(Of ListBox)(dm, "lstSpuGrpDm")
+        ShowTabOf(groups)
+        groups.SelectedValue = CShort(1)
+        Click(dm, "btnCopyGrpDm")
+        Click(dm, "btnEditGrpDm")
+        Find(Of TextBox)(dm, "txtSpuGrpDmName").Text = "Copied matrices"
+        AnswerMessageBox(DialogResult.Yes)
+        Click(dm, "btnSaveGrpDm")
+        Dim saved As DataTable = Query(dbFile, "SELECT Name FROM tblSPUGroupDMScenario ORDER BY SPUGroupDMScenarioID")
+        Assert.AreEqual(2, saved.Rows.Count)
+        Assert.AreEqual("Copied matrices", saved.Rows(1)(0))
+    End Sub
 End Class
