@@ -80,4 +80,12 @@ Imports AssumptionComposers
         Dim lookup As DataTable = Query(dbFile, "SELECT InventoryGroupID, HistoricDistTypeID FROM tblStandInitDistScenarioLookup WHERE StandInitDistAssumptionID = " & CInt(scenario.Rows(0)(0)))
         Assert.AreEqual(groups.Rows(0)("InventoryGroupID"), lookup.Rows(0)("InventoryGroupID"))
     End Sub
+
+    <Test()> Public Sub SavingAfterTheLastHistoricDisturbanceScenarioIsRemoved()
+        Dim dt As FrmHistoricDistTypeComposer = FrmHistoricDistTypeComposer.getInstance()
+        Host(dt)
+        Click(dt, "ButtonRemoveScenario")
+        Assert.DoesNotThrow(Sub() Click(dt, "ButtonSaveDisturbances"))
+        Assert.AreEqual(0, Query(dbFile, "SELECT * FROM tblStandInitDistScenario").Rows.Count)
+    End Sub
 End Class
