@@ -92,4 +92,21 @@ Imports AssumptionComposers
         Assert.AreEqual(2, CInt(assoc.Rows(1)("ClassifierSetID")))
         Assert.IsTrue(ucGCE.ucGcAss.commited)
     End Sub
+
+    <Test()> Public Sub GrowthCurveClassifierValuesStandUnderTheirClassifier()
+        Execute(dbFile, "INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Region', 2, 2, 2)", _
+                "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 1, 'North', 'North')", _
+                "INSERT INTO tblClassifierSetValues (ClassifierID, ClassifierSetID, ClassifierValueID) VALUES (3, 1, 1)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
+        Host(gc)
+        Dim groups As ListBox = Find(Of ListBox)(gc, "lstSpuGa")
+        ShowTabOf(groups)
+        groups.SelectedIndex = -1
+        groups.SelectedValue = CShort(1)
+        Application.DoEvents()
+        Dim rows As DataTable = CType(Find(Of DataGrid)(gc, "dgGcTab_2").DataSource, DataTable)
+        Assert.AreEqual("Spruce", rows.Rows(0)("Species"))
+        Assert.AreEqual("North", rows.Rows(0)("Region"))
+    End Sub
 End Class
