@@ -74,6 +74,17 @@ Public Class DrawTests
         Assert.That(table.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Total Ecosystem"))).ToArray, [Is].EqualTo(New Double() {122, 125, 130}))
     End Sub
 
+    ' A time step missing from the results gets a row of zeros, and a later time step's empty result reads 0.
+    <Test>
+    Public Sub EmptyResultsReadZeroAfterAMissingTimeStep()
+        AnswerMessageBoxes()
+        Execute(ResultsDb, "DELETE FROM tblPoolIndicators WHERE TimeStep = 1", "UPDATE tblPoolIndicators SET SW_Merch = NULL WHERE TimeStep = 2")
+        Dim manager As frmViewManager = ExplorerWithViews({"Merchantable", "Softwood Merchantable"})
+        SelectView(manager)
+        Dim table As DataTable = Grid(Draw(manager)(0), "dgrNormal")
+        Assert.That(table.Select("", "[" & table.Columns(0).ColumnName & "]").Select(Function(r) r("Softwood Merchantable")).ToArray, [Is].EqualTo(New Object() {10, 0, 0}))
+    End Sub
+
     Private Function ChartOfAView() As Form
         Dim manager As frmViewManager = ExplorerWithViews({"Merchantable", "Softwood Merchantable"})
         SelectView(manager)
