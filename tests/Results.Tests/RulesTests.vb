@@ -41,6 +41,19 @@ Public Class RulesTests
         Assert.That(table.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Hardwood Merchantable")) + CDbl(r("Softwood Merchantable"))).ToArray, [Is].EqualTo(New Double() {5, 6, 7}))
     End Sub
 
+    ' A classifier whose name holds an apostrophe filters like any other.
+    <Test>
+    Public Sub ClassifierNamedWithApostropheFilters()
+        AnswerMessageBoxes()
+        Execute(ResultsDb, "UPDATE tblUserDefdClasses SET ClassDesc = 'Owner''s Species' WHERE UserDefdClassID = 1")
+        Dim sql As String = SqlOfNewView(Sub(editor)
+                                             DefineView(editor, "llblStocks", "Softwood", False, "Softwood Merchantable")
+                                             ApplyFilter(editor, "Owner's Species", "Softwood", False)
+                                         End Sub)
+        Dim table As DataTable = Query(ResultsDb, String.Format(sql, "FALSE"))
+        Assert.That(table.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Softwood Merchantable"))).ToArray, [Is].EqualTo(New Double() {10, 12, 14}))
+    End Sub
+
     ' A disturbance-type filter looks the chosen names up in the results DB and keeps the rows of their type IDs;
     ' flux views per hectare divide by the simulation's area.
     <Test>
