@@ -59,6 +59,15 @@ Imports NUnit.Framework
         Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblSVLAttributes WHERE SVOArea = 100").Rows.Count)
     End Sub
 
+    <Test()> Public Sub MakelistOutputWithANegativeExponentArea_LoadsBesideSetNamesDifferingInCase()
+        Execute(dbFile, "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (3, 0, 'spruce,good')")
+        WriteMakelistOutput()
+        Dim svl As String = Path.Combine(workDir, "Makelist", "output", "svl001.dat")
+        File.WriteAllText(svl, File.ReadAllText(svl).Replace("1 100.0 ", "1 2.5e-01 "))
+        Assert.AreEqual(0, MakelistSVLLoader.SVLLoader.Main(New String() {"1"}))
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblSVLAttributes WHERE SVOArea = 0.25").Rows.Count)
+    End Sub
+
     <Test()> Public Sub MissingGrowthCurveIDs_GetFlatCurves()
         Execute(dbFile, "INSERT INTO tblGCAssociation (SPUGroupGrowthScenarioID, ClassifierSetID, GCID) VALUES (1, 2, 3)")
         Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
