@@ -107,14 +107,15 @@ Imports InventoryEditor
         Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Pre-type', 3, 3, 3)",
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 4, 'Grassland', 'Grassland')",
                 "INSERT INTO tblClassifierSetValues (ClassifierID, ClassifierSetID, ClassifierValueID) VALUES (3, 1, 4)",
-                "INSERT INTO tblSVLAttributesDefaultAfforestation (AdminBoundaryID, EcoBoundaryID, PreTypeID, TotalSoilPoolCarbon, MSoilPoolC, MerchantableBiomassCarbon) VALUES (1, 1, 4, 80, 30, 2)")
+                "INSERT INTO tblSVLAttributesDefaultAfforestation (AdminBoundaryID, EcoBoundaryID, PreTypeID, TotalSoilPoolCarbon, VFSoilPoolC_AG, VFSoilPoolC_BG, MSoilPoolC, MerchantableBiomassCarbon) VALUES (1, 1, 4, 80, 5, 7, 30, 2)")
         Dim summary As New ucInventoryEditor
         Host(summary)
         Click(summary, "Button1")
-        Dim attributes = Query("SELECT SVOID, SVOArea, TotalSoilPoolCarbon FROM tblSVLAttributes ORDER BY SVOID")
+        Dim attributes = Query("SELECT SVOID, SVOArea, TotalSoilPoolCarbon, VFSoilPoolC_BG FROM tblSVLAttributes ORDER BY SVOID")
         Assert.AreEqual(2, attributes.Rows.Count)
         Assert.AreEqual(50.0, CDbl(attributes.Rows(1)("SVOArea")))
         Assert.AreEqual(80.0, CDbl(attributes.Rows(0)("TotalSoilPoolCarbon")))
+        Assert.AreEqual(7.0, CDbl(attributes.Rows(0)("VFSoilPoolC_BG")))
         Dim bySpecies = Query("SELECT SpeciesTypeID, MerchantableBiomassCarbon FROM tblSVLBySpeciesType WHERE SVOID = 1 ORDER BY SpeciesTypeID")
         Assert.AreEqual(2, bySpecies.Rows.Count)
         Assert.AreEqual(2.0, CDbl(bySpecies.Rows(1)("MerchantableBiomassCarbon")))
