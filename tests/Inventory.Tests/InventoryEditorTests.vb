@@ -60,6 +60,26 @@ Imports InventoryEditor
         Assert.AreEqual(7.0, CDbl(byAge.Select("Age = 30")(0)(1)))
     End Sub
 
+    <Test()> Public Sub AModifiedRowWhoseMergeFailsIsKept()
+        Execute("INSERT INTO tblInventory (InventoryID, SPUID, ClassifierSetID, Age, Area, LandClass, PolygonID) VALUES (3, 1, 1, 60, 5, 0, 1)")
+        Dim summary As New ucInventoryEditor
+        Host(summary)
+        summary.ds.Tables("qryInventoryEditor").Select("InventoryID = 1")(0)("Age") = 60
+        WhenModalOpens(Sub(box)
+                           WhenModalOpens(Sub(f)
+                                              WhenModalOpens(Sub(m)
+                                                                 WhenModalOpens(Sub(m2) Answer(m2, DialogResult.OK))
+                                                                 Answer(m, DialogResult.OK)
+                                                             End Sub)
+                                              Find(Of RadioButton)(f, "RadioReplace").Checked = True
+                                              Click(f, "btnOK")
+                                          End Sub)
+                           Answer(box, DialogResult.Yes)
+                       End Sub)
+        Click(summary, "btnUpdate")
+        Assert.AreEqual(1, Query("SELECT * FROM tblInventory WHERE InventoryID = 1").Rows.Count)
+    End Sub
+
     <Test()> Public Sub RecordsAddedHereAreForestLandThatInventoryGroupsMatchByAge()
         Dim editor As New ctrInventoyEditor
         Host(editor)
