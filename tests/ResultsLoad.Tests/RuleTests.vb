@@ -64,6 +64,14 @@ Imports PostProcessorLoader
         Assert.AreEqual(1, Scalar(resultsFile, "SELECT UserDefdClassSetID FROM tblAgeIndicators WHERE SPUID = 1 AND TimeStep = 0"), "the project's own set")
     End Sub
 
+    <Test()> Public Sub AClassifierValueWithAnApostropheKeepsOneSetPerCombination()
+        Execute(inputFile, "UPDATE tblClassifierValues SET Name = 'O''Brien Creek' WHERE ClassifierID = 2", "UPDATE tblClassifierSets SET Name = 'Spruce,O''Brien Creek' WHERE ClassifierSetID = 1")
+        Assert.IsNull(Load())
+        Assert.AreEqual(1, Scalar(resultsFile, "SELECT UserDefdClassSetID FROM tblAgeIndicators WHERE SPUID = 1 AND TimeStep = 0"), "the project's own set")
+        Assert.AreEqual(1, Query(resultsFile, "SELECT DISTINCT UserDefdClassSetID FROM tblAgeIndicators WHERE SPUID = 2").Rows.Count, "one set for all time steps of the aspen stand")
+        Assert.AreEqual(1, Query(resultsFile, "SELECT * FROM tblUserDefdClassSets WHERE Name LIKE 'Aspen,%'").Rows.Count)
+    End Sub
+
     <Test()> Public Sub EveryPairOfSPUAndDisturbanceTypeOutsideTheRunsScenarioFallsInTheSPUsOwnGroup()
         Assert.IsNull(Load())
         Dim groups As DataTable = Query(resultsFile, "SELECT SPUID, DistTypeID, DistGroupID FROM tblDisturbanceGroup ORDER BY SPUID, DistTypeID")
