@@ -44,6 +44,15 @@ Imports ucDEE
         Assert.AreEqual(0.0F, DirectCast(chart.DataSource, DataTable).Rows(1)("Fire events"))
     End Sub
 
+    <Test()> Public Sub EachGroupsAreaIsChartedUnderItsOwnName()
+        Execute("DELETE FROM tblDisturbanceEvents WHERE DisturbanceGroupScenarioID = 1")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim summary = OpenSummary("Fire events", "Harvest events")
+        Dim area = DirectCast(Find(Of SoftwareFX.ChartFX.Chart)(summary, "chartAreaToDisturb").DataSource, DataTable)
+        Assert.AreEqual(30.0F, area.Rows(2)("Harvest events"))
+        Assert.AreEqual(0.0F, area.Rows(2)("Fire events"))
+    End Sub
+
     <Test()> Public Sub GenerateRepeatsEventsWithOverridingTransitionOptions()
         Dim summary = OpenSummary("Empty group")
         Dim grid = Find(Of DataGrid)(summary, "dgDisturbanceEventsSummary")
