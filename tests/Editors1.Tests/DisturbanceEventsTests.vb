@@ -163,6 +163,25 @@ Imports ucDEE
         Assert.AreEqual(1, Find(Of ListBox)(rules, "lstTROptions").Items.Count)
     End Sub
 
+    <Test()> Public Sub ADeletedOptionLeavesTheOthersInTheTotal()
+        Dim rules As New frmDisturbanceRules(1)
+        rules.Show()
+        Find(Of CheckBox)(rules, "chkOverrideStaticTR").Checked = True
+        PickForestType(Picker(rules, "pnlTransitionalForestTypeClassifiers"), "Pine", "Forest")
+        Dim options = Find(Of ListBox)(rules, "lstTROptions")
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.5"
+        Click(rules, "btnAddTROption")
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.3"
+        Click(rules, "btnAddTROption")
+        options.SelectedIndex = 0
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(options, New Object() {New KeyEventArgs(Keys.Delete)})
+        Find(Of TextBox)(rules, "txtProportion").Text = "0.8"
+        AnswerMessageBox(DialogResult.OK)
+        Click(rules, "btnAddTROption")
+        Assert.AreEqual(1, options.Items.Count)
+        Assert.AreEqual(GetStringResource("DEEproportionEnteredExceeds100percent"), Messages(Messages.Count - 1))
+    End Sub
+
     <Test()> Public Sub ZeroIterationsGenerateNoEvent()
         Dim rules As New frmDisturbanceRules(2)
         rules.Show()
