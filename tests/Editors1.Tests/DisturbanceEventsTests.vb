@@ -182,6 +182,15 @@ Imports ucDEE
         Assert.AreEqual(GetStringResource("DEEproportionEnteredExceeds100percent"), Messages(Messages.Count - 1))
     End Sub
 
+    <Test()> Public Sub AHardwoodAgeEditAloneIsSaved()
+        Dim editor As New frmIndividualDistEventEditor(2)
+        editor.Show()
+        Find(Of NumericUpDown)(editor, "numMaxHWAge").Value = 90
+        Click(editor, "btnSave")
+        Dim criteria = CInt(Query("SELECT CriteriaID FROM tblDisturbanceEvents WHERE DisturbanceEventID = 2").Rows(0)(0))
+        Assert.AreEqual(90.0, CDbl(Query("SELECT CRValue FROM tblDisturbanceEventCriteriaLookup WHERE CriteriaTypeID = 30 AND CriteriaID = " & criteria).Rows(0)(0)))
+    End Sub
+
     <Test()> Public Sub ZeroIterationsGenerateNoEvent()
         Dim rules As New frmDisturbanceRules(2)
         rules.Show()
