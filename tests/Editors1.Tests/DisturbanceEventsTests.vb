@@ -213,6 +213,9 @@ Imports ucDEE
         amount.Text = "1.5"
         GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(amount, New Object() {New ComponentModel.CancelEventArgs()})
         Assert.AreEqual(GetStringResource("ucGVenteredProportionValueNotValid"), errors.GetError(amount))
+        AnswerMessageBox(DialogResult.OK)
+        Click(editor, "btnSave")
+        Assert.AreEqual(30.0, Query("SELECT DistArea FROM tblDisturbanceEvents WHERE DisturbanceEventID = 3").Rows(0)(0))
         amount.Text = "0.25"
         Click(editor, "btnSave")
         Dim row = Query("SELECT * FROM tblDisturbanceEvents WHERE DisturbanceEventID = 3").Rows(0)
