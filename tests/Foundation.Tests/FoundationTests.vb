@@ -148,6 +148,30 @@ Public Class FoundationTests
     End Sub
 
     <Test>
+    Public Sub AMessageOutsideAnInteractiveRunIsLoggedWithNoDialog()
+        Dim message As String = "fnd message " & Guid.NewGuid.ToString("N")
+        Dim dialogs As Integer = 0
+        Dim closer As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                        dialogs += 1
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Log.getInstance().IsInteractive = False
+        Try
+            Assert.That(Log.getInstance().showMessage(message), [Is].EqualTo(DialogResult.OK))
+        Finally
+            Log.getInstance().IsInteractive = True
+            closer.Dispose()
+        End Try
+        Assert.That(dialogs, [Is].EqualTo(0))
+        Assert.That(LogJamCollection.GetInstance.Cast(Of LogJam)().Any(Function(lj) lj.Message.EndsWith(message)), [Is].True)
+        Log.getInstance().Clear()
+    End Sub
+
+    <Test>
     Public Sub StringTablesOfEachLanguageBecomeResx()
         File.WriteAllText(Path.Combine(_dir, "StringTableA.en.txt"), "Greeting=Hello {0}" & vbLf & "Unused=" & vbLf)
         File.WriteAllText(Path.Combine(_dir, "StringTableA.fr.txt"), "Greeting=Bonjour {0}" & vbLf)
