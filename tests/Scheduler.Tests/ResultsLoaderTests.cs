@@ -44,6 +44,20 @@ namespace Scheduler.Tests
 		}
 
 		[Test]
+		public void ASetAfterOneThatRepeatsAnotherSetsValuesIsStillFoundByItsValues()
+		{
+			Execute(projectDb, "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (3, 0, 'Spruce,Good again')");
+			Execute(projectDb, "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (4, 0, 'Spruce,?')");
+			foreach (int[] v in new[] { new[] { 3, 1, 2 }, new[] { 3, 2, 2 }, new[] { 4, 1, 2 }, new[] { 4, 2, 1 } })
+				Execute(projectDb, "INSERT INTO tblClassifierSetValues (ClassifierSetID, ClassifierID, ClassifierValueID) VALUES (?, ?, ?)", v[0], v[1], v[2]);
+			RunEngine();
+			string results = Path.Combine(dir, "loaded", "Simulation A.mdb");
+			Assert.AreEqual(0, LoaderCL.Loader.Main(new[] { "1", results }));
+
+			Assert.AreEqual(4, Query(results, "SELECT UserDefdClassSetID FROM tblAgeIndicators WHERE TimeStep = 0 AND Area = 100").Rows[0][0], "the stand of Spruce and value 1 is in set 4");
+		}
+
+		[Test]
 		public void LoaderRefusesAnOutputPathItCannotWrite()
 		{
 			File.WriteAllText(Path.Combine(dir, "blocked"), "");
