@@ -84,6 +84,19 @@ Public Class MainWindowTests
     End Sub
 
     <Test>
+    Public Sub AProjectInAFolderNamedWithAnApostropheGetsItsArchiveRecordAndOpens()
+        Dim db As String = TestBed.NewInputDb("O'Neil")
+        Dim tb As frmToolbox = Start(db)
+        Try
+            ArchiveIndexDataset.Utilities.DoRefreshAll()
+            Assert.That(ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'O''Neil.mdb'").Length, [Is].EqualTo(1))
+            Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
+        Finally
+            Quit(tb)
+        End Try
+    End Sub
+
+    <Test>
     Public Sub DisplayLanguageIsSavedForTheNextStart()
         Dim tb As frmToolbox = Start()
         Try
