@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values and reviews its stands.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values, reviews its stands and writes each stand once.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -178,5 +178,35 @@ Imports NUnit.Framework
                        End Sub)
         Assert.IsFalse(RunTemplate())
         Assert.AreEqual(1, listed)
+    End Sub
+
+    ''' <summary>Step 3, reached with Spruce chosen in step 1 and the given number of stands.</summary>
+    Private Shared Function ToStep3WithSpruce(ByVal main As Form, ByVal stands As Integer) As Form
+        Click(main, "btnNext")
+        Dim s1 As Form = WizardStep("frmStep1")
+        Pick(Find(Of ListBox)(s1, "lbDefaultSpecies"), "Spruce")
+        Click(s1, "btnSelectSpecies")
+        Click(s1, "btnNextStep1")
+        Dim s2 As Form = WizardStep("frmStep2")
+        Find(Of NumericUpDown)(s2, "udNumberOfStands").Value = stands
+        Click(s2, "btnNextStep2")
+        Return WizardStep("frmStep3")
+    End Function
+
+    <Test()> Public Sub AStandRefusedAtNextIsWrittenOnceWhenNextThenSucceeds()
+        Dim written As Integer
+        WhenModalOpens(Sub(main)
+                           Dim s3 As Form = ToStep3WithSpruce(main, 2)
+                           SetStand(s3, 0, "?,Spruce," & ForestOnly, 20, 100)
+                           SetStand(s3, 1, "?,?," & ForestOnly, 30, 50)
+                           Answer(DialogResult.OK)
+                           Click(s3, "btnNextStep3")
+                           SetStand(s3, 1, "?,Spruce," & ForestOnly, 30, 50)
+                           Click(s3, "btnNextStep3")
+                           written = Query("SELECT * FROM tblInventory").Rows.Count
+                           CancelWizard(WizardStep("frmStep4"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual(2, written)
     End Sub
 End Class
