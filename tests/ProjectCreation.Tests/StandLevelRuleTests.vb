@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values, reviews its stands and writes each stand once.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values, reviews its stands and writes each stand once, step 4's copies of a type get that type's matrices.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -208,5 +208,27 @@ Imports NUnit.Framework
                        End Sub)
         Assert.IsFalse(RunTemplate())
         Assert.AreEqual(2, written)
+    End Sub
+
+    <Test()> Public Sub ASecondCopyOfADisturbanceTypeGetsTheMatricesOfItsType()
+        Dim byType As New Dictionary(Of String, String)
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Dim s4 As Form = WizardStep("frmStep4")
+                           Pick(Find(Of ComboBox)(s4, "cbHistoricDistType"), "Wildfire")
+                           Pick(Find(Of ComboBox)(s4, "cbLastPassDistType"), "Wildfire")
+                           Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Clearcut harvesting")
+                           Click(s4, "btnSelect")
+                           Pick(Find(Of ListBox)(s4, "lbDefaultDisturbanceTypes"), "Wildfire")
+                           Click(s4, "btnSelect")
+                           Click(s4, "btnNextStep4")
+                           For Each r As DataRow In Query("SELECT t.DistTypeName, a.DMID FROM tblDMAssociation a INNER JOIN tblDisturbanceType t ON a.DistTypeID = t.DistTypeID ORDER BY a.AnnualOrder, a.DMID").Rows
+                               byType(CStr(r(0))) = If(byType.ContainsKey(CStr(r(0))), byType(CStr(r(0))) & ",", "") & CStr(r(1))
+                           Next
+                           CancelWizard(WizardStep("frmStep5"))
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.IsTrue(byType.ContainsKey("Wildfire(1)"))
+        Assert.AreEqual(byType("Wildfire"), byType("Wildfire(1)"))
     End Sub
 End Class
