@@ -1,4 +1,4 @@
-' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values, reviews its stands and writes each stand once, step 4's copies of a type get that type's matrices.
+' Rules of the wizard's steps: Back takes back what the step before wrote (undo per step through 036, the data layer's own adds too), optional classifiers reach the stands' forest types, a species added to a curve gets its age-volume table, step 7 keeps its totals and its updates undoable, step 3 refuses undefined values, reviews its stands and writes each stand once, step 4's copies of a type get that type's matrices, step 5 deletes a scheduled event from any of its repetitions.
 Imports NUnit.Framework
 
 <TestFixture()> Public Class StandLevelRuleTests
@@ -230,5 +230,21 @@ Imports NUnit.Framework
         Assert.IsFalse(RunTemplate())
         Assert.IsTrue(byType.ContainsKey("Wildfire(1)"))
         Assert.AreEqual(byType("Wildfire"), byType("Wildfire(1)"))
+    End Sub
+
+    <Test()> Public Sub DeletingTheLastRepetitionOfAScheduledEventDeletesTheEvent()
+        Dim left As Integer = -1
+        WhenModalOpens(Sub(main)
+                           Steps1To3(main)
+                           Step4(WizardStep("frmStep4"))
+                           Dim s5 As Form = WizardStep("frmStep5")
+                           AddClearcutEvents(s5, 2)
+                           Answer(DialogResult.Yes)
+                           Click(s5, "btnDeleteEvent")
+                           left = Query("SELECT * FROM tblDisturbanceEvents").Rows.Count
+                           CancelWizard(s5)
+                       End Sub)
+        Assert.IsFalse(RunTemplate())
+        Assert.AreEqual(0, left)
     End Sub
 End Class
