@@ -189,6 +189,22 @@ Public Class MatrixTests
     End Sub
 
     <Test>
+    Public Sub TheAssociationShowsItsOwnMatrixWhenAnotherNameBeginsWithIt()
+        Dim harvest As Short = DisturbanceTypeForm.GetIDFromName("Harvest")
+        Dim shorter As Short
+        DMForm.AddRow(shorter, "Stand-replacing", "", 2, True, True)
+        DMAssociationForm.AddRow(shorter, harvest, SPUGroupDMScenarioForm.Table(0).SPUGroupDMScenarioID, 1, "Harvest", "", True, True)
+        Dim association As New DMEditor.frmDMAssociation(shorter, harvest)
+        association.Show()
+        Dim locations As ListBox = CType(Field(association, "lstLocations"), ListBox)
+        locations.SelectedIndex = -1
+        locations.SelectedIndex = 0
+        CType(Field(association, "lstOrder"), ListBox).SelectedIndex = 0
+        Assert.AreEqual("Stand-replacing", CType(Field(association, "lstDms"), ListBox).Text)
+        association.Close()
+    End Sub
+
+    <Test>
     Public Sub FindAndEditADefaultMatrixFromTheDefaultsEditor()
         Dim defaults As New DefaultInputEditor.FrmDefaultInputEditor()
         Dim search As DMEditor.frmDMSearch = Nothing
