@@ -59,4 +59,25 @@ Imports QCLibrary.QCConstHelper
         Dim rows = RunQC()
         Assert.AreEqual("ERROR|INVENTORYEDITOR|Some spatial units have no inventory area.2", rows(0).TrimEnd())
     End Sub
+
+    <Test()> Public Sub TransitionRuleOptionsOverOneAreAnErrorAndRoundedSumsOfOneAreNot()
+        AddDisturbanceType()
+        Execute("INSERT INTO tblDM (DMID, DMStructureID, Name, Description) VALUES (1, 1, 'Fire matrix', 'Fire matrix')",
+                "INSERT INTO tblSPUGroupTRScenario (SPUGroupTRScenarioID, Name, Description, DistTypeID, SPUGroupID) VALUES (1, 'After fire', 'After fire', 1, 1)",
+                "INSERT INTO tblTransitionRuleOptions (OptionID, Description, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge) VALUES (1, 'Young', 0, 50, 0, 50)",
+                "INSERT INTO tblTransitionRuleOptions (OptionID, Description, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge) VALUES (2, 'Old', 51, 100, 51, 100)",
+                "INSERT INTO tblSPUGroupTRScenarioLookup (SPUGroupTRScenarioID, OptionID, ClassifierSetID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge) VALUES (1, 1, 1, 0, 50, 0, 50)",
+                "INSERT INTO tblSPUGroupTRScenarioLookup (SPUGroupTRScenarioID, OptionID, ClassifierSetID, BeginSWAge, EndSWAge, BeginHWAge, EndHWAge) VALUES (1, 2, 1, 51, 100, 51, 100)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (1, 1, 1, 0.5, 0, 0)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (1, 2, 1, 0.7, 0, 0)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (2, 1, 1, 0.2, 0, 0)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (2, 2, 1, 0.4, 0, 0)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (2, 3, 1, 0.3, 0, 0)",
+                "INSERT INTO tblTransitionRuleOptionsLookup (OptionID, OptionNumber, ClassifierSetID, Proportion, RegenDelay, ResetAge) VALUES (2, 4, 1, 0.1, 0, 0)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim errors = RunQC().FindAll(Function(r) r.StartsWith("ERROR|TRANSITIONRULESEDITOR|"))
+        Assert.AreEqual(1, errors.Count, String.Join(vbLf, errors))
+        StringAssert.Contains("After fire", errors(0))
+        StringAssert.Contains("Wildfire", errors(0))
+    End Sub
 End Class
