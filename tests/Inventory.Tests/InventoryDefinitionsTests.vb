@@ -302,6 +302,25 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblGCGroupLookup").Rows.Count)
     End Sub
 
+    <Test()> Public Sub DeleteInTheMembersGridRemovesOnlyTheChosenCurve()
+        Execute("INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (1, 1, 'Spruce curve')",
+                "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (2, 1, 'Spruce curve 2')",
+                "INSERT INTO tblGCGroup (GCGroupID, GCGroupName) VALUES (1, 'Spruce curves')",
+                "INSERT INTO tblGCGroupLookup (GCGroupID, GCID) VALUES (1, 1)",
+                "INSERT INTO tblGCGroupLookup (GCGroupID, GCID) VALUES (1, 2)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim editor As New FrmGCGroup
+        Host(editor)
+        Find(Of ListBox)(editor, "lbGCGroup").SelectedIndex = 0
+        Find(Of DataGrid)(editor, "dgGCGroupLookup").CurrentRowIndex = 1
+        AnswerMessageBox(DialogResult.Yes)
+        Click(editor, "btnDelete")
+        Assert.AreEqual(1, Query("SELECT * FROM tblGCGroup").Rows.Count)
+        Dim members = Query("SELECT GCID FROM tblGCGroupLookup")
+        Assert.AreEqual(1, members.Rows.Count)
+        Assert.AreEqual(1, CInt(members.Rows(0)(0)))
+    End Sub
+
     <Test()> Public Sub ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
         Dim editors As Control() = {New frmAgeClass, New frmClassifiers, New frmSpeciesType, New frmDType, New ucSpuAdmEco, New FrmForestType, New FrmInventoryGroup, New FrmGCGroup}
         For Each editor As Control In editors
