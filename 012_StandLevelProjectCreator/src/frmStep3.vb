@@ -129,15 +129,6 @@ Public Class frmStep3
 
     Private Sub BindControls()
 
-        If ucForestType IsNot Nothing Then
-            pnlFTC.Controls.Remove(ucForestType)
-            ucForestType.Dispose()
-        End If
-        ucForestType = New clucFTC()
-        Me.ucForestType.SetGridCaptionText(StringUtilities.GetStringResource("StandForestType"))
-        pnlFTC.Controls.Add(ucForestType)
-        ucForestType.Dock = DockStyle.Fill
-
         lstStands.Items.Clear()
 
         Dim i As Integer
@@ -147,9 +138,8 @@ Public Class frmStep3
             lstStands.Items.Add(StringUtilities.GetStringResource("SLPCStandClassifierValue") & " " & i)
         Next
 
-        If lstStands.Items.Count > 0 Then
-            lstStands.SelectedIndex = 0
-        End If
+        ' A new forest type control, and the first stand selected.
+        UpdateUCFTC()
 
     End Sub
     Public Sub UpdateUCFTC()
