@@ -655,13 +655,13 @@ Public Class ProjectOperators
          End If
          ' The archive index row is renamed before the file itself. It keeps its ID,
          ' description, path and archive flag.
-         ArchiveIndexDataset.InputDBForm.UpdateRow(FoundID, Path.GetFileNameWithoutExtension(newName) + ".mdb", strDescription, oldPath, FoundRows(0)("InputPermArchID"))
+         ArchiveIndexDataset.InputDBForm.UpdateRow(FoundID, proj.inputDBOwner.name(), strDescription, oldPath, FoundRows(0)("InputPermArchID"))
 
          ' The input database connection is closed so that the file is not locked when it is
          ' renamed.
          GeneratedDataset.Utilities.EnsureConnectionIsClosed()
          ' this call rename the file but fails to cause a commit on the sql statement if the db is locked
-         Call FileSystem.Rename(Path.Combine(oldPath, oldName), Path.Combine(oldPath, Path.GetFileNameWithoutExtension(newName) + ".mdb"))
+         Call FileSystem.Rename(Path.Combine(oldPath, oldName), Path.Combine(oldPath, proj.inputDBOwner.name()))
 
          [Global].Options.getInstance(proj.cbmProjFullPathnName).InputDbFileName = Path.GetFileNameWithoutExtension(newName) + ".mdb"
 
