@@ -886,11 +886,9 @@ Public Class frmIndividualDistEventEditor
             ' Criteria rows are written only when a loaded value changed.
             ' ValidateEligibilityCriteria has already passed above.
             If HaveEligibilityCriteriaBeenModified() Then
-                If ValidateEligibilityCriteria() Then
-                    'if all critera have been inserted AND EC has been modified
-                    ' if ec has been edited thne insert, else do nothing
-                    CreateNewEligibilityCriteria()
-                End If
+                'if all critera have been inserted AND EC has been modified
+                ' if ec has been edited thne insert, else do nothing
+                CreateNewEligibilityCriteria()
             End If
 
             UpdateOrCreateSingleDisturbanceEvent()
