@@ -224,9 +224,8 @@ Public Class clsInventoryEditor
             MyCombo.Visible = True
             ' Setting the index fires TextChanged, so only the cell's own value is selected, and
             ' only when it is listed. An unlisted value is left as it is.
-            If MyCombo.Items.IndexOf(_ucIE.Item(_ucIE.CurrentCell) & "") >= 0 Then
-                MyCombo.SelectedIndex = MyCombo.Items.IndexOf(_ucIE.Item(_ucIE.CurrentCell) & "")
-            End If
+            Dim cellValueIndex As Integer = MyCombo.Items.IndexOf(_ucIE.Item(_ucIE.CurrentCell) & "")
+            If cellValueIndex >= 0 Then MyCombo.SelectedIndex = cellValueIndex
 
             MyCombo.AllowDrop = True
             MyCombo.BringToFront()
