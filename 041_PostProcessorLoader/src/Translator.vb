@@ -521,6 +521,15 @@ Public Class Translator
     End Function
 
     ''' <summary>
+    ''' The group of repeating columns that array element ctArrayItem lies in, counted from 0 as
+    ''' GetRepKeyValueHashtable numbers its keys: _firstRepArrItem is subtracted and the rest divided
+    ''' by _colsPerRepeat, a whole-number division.
+    ''' </summary>
+    Private Function RepeatGroup(ByVal ctArrayItem As Integer) As Integer
+        Return (ctArrayItem - Me._firstRepArrItem) \ Me._colsPerRepeat
+    End Function
+
+    ''' <summary>
     ''' This writes exactly one parent row per array plus one child row per column group. Child
     ''' rules come from _rrcList, while prefix and trailing rules come from _rrList.
     ''' </summary>
@@ -617,12 +626,7 @@ Public Class Translator
                     'is based on the classifier's key field that gives it a value to the position that it needs to have
                     'in the child table - by adding its ordinal position to the list returned to the number 1 [one],
                     'and multiplying this value by Me._colsPerRepeat.
-                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 0, as
-                    'GetRepKeyValueHashtable numbers them) by dividing by the _colsPerRepeat value.
-                    RepeatItem = (CtArrayItem - Me._firstRepArrItem) \ Me._colsPerRepeat
-                    'The above whole-number calculation gives the group number counted from 0 (VB takes the integer
-                    'equivalent by default), so we subtract _firstRepArrItem from the current value and divide the
-                    'number by _colsPerRepeat.
+                    RepeatItem = RepeatGroup(CtArrayItem)
                     childRec(Me._repKeyFieldIDs(PKItemNum)) = CType(Me._repKeyValues(RepeatItem), DataRecord)(PKItemNum)
                 Next
 
@@ -1043,12 +1047,7 @@ Public Class Translator
                     'is based on the classifier's key field that gives it a value to the position that it needs to have
                     'in the child table - by adding its ordinal position to the list returned to the number 1 [one],
                     'and multiplying this value by Me._colsPerRepeat.
-                    'Take the ordinal position number of the element in the repkeyValues hashtable (starting from 0, as
-                    'GetRepKeyValueHashtable numbers them) by dividing by the _colsPerRepeat value.
-                    RepeatItem = (CtArrayItem - Me._firstRepArrItem) \ Me._colsPerRepeat
-                    'The above whole-number calculation gives the group number counted from 0 (VB takes the integer
-                    'equivalent by default), so we subtract _firstRepArrItem from the current value and divide the
-                    'number by _colsPerRepeat.
+                    RepeatItem = RepeatGroup(CtArrayItem)
                     childRec(Me._repKeyFieldIDs(PKItemNum)) = CType(Me._repKeyValues(RepeatItem), DataRecord)(PKItemNum)
                 Next
 
