@@ -582,9 +582,6 @@ Public Class SeriesCombiner
                                 Catch ex As Exception
                                 End Try
                             Next
-                            For cIndex As Integer = 0 To newDT.Columns.Count - 1
-                                newDT.Rows(newDT.Rows.IndexOf(correspondingDR)).Item(cIndex) = correspondingDR(cIndex)
-                            Next
 
                         End If
                     End If

@@ -134,23 +134,21 @@ Public Class ExcelExporter
         ' Built on each call from the current sheet and columns.
         Dim colHeaders As String = String.Empty
 
-        If (String.Empty.Equals(colHeaders)) Then
-            Dim strColComponents As String
-            Dim rowCount As Integer = 0
-            Dim colTxtComponents(_srcDT.Columns.Count - 1) As String
-            Dim i As Integer = 0
-            Dim colTxt As String
+        Dim strColComponents As String
+        Dim rowCount As Integer = 0
+        Dim colTxtComponents(_srcDT.Columns.Count - 1) As String
+        Dim i As Integer = 0
+        Dim colTxt As String
 
-            ' Inserts address the sheet as [name$], while CREATE TABLE uses [name] without the
-            ' "$".
-            strColComponents = "INSERT INTO [" & _sheet & "$]("
-            For i = 0 To colTxtComponents.Length - 1
-                colTxt = ExcelClean(_srcDT.Columns(i).ColumnName)
-                colTxtComponents(i) = colTxt
-            Next
-            'return header info
-            colHeaders = strColComponents & String.Join(", ", colTxtComponents) & ") "
-        End If
+        ' Inserts address the sheet as [name$], while CREATE TABLE uses [name] without the
+        ' "$".
+        strColComponents = "INSERT INTO [" & _sheet & "$]("
+        For i = 0 To colTxtComponents.Length - 1
+            colTxt = ExcelClean(_srcDT.Columns(i).ColumnName)
+            colTxtComponents(i) = colTxt
+        Next
+        'return header info
+        colHeaders = strColComponents & String.Join(", ", colTxtComponents) & ") "
 
         Return colHeaders
 

@@ -206,8 +206,8 @@ Public Class Exporter
             End With
 
         Catch ex1 As DirectoryNotFoundException
-            ' Failures are shown in a message box and not rethrown, so callers aren't told
-            ' that the export failed.
+            ' Failures are shown in a message box and not rethrown; the overloads that take a
+            ' table tell their callers by returning False.
             MsgBox(GetStringResource("invalidDir"))
         Catch ex2 As FileNotFoundException
             ' This is reached from ColHeaderNeeded's reader. The empty file is created before
