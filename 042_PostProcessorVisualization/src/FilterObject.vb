@@ -113,9 +113,13 @@ Public Class FilterObject
                 ' Expects "Name = ..." with one character before "=", so "Mode = Any of {a, b}
                 ' filterID = 1" yields "Mode".
                 Dim filterName As String = filterStyleString.Substring(0, filterStyleString.IndexOf("=") - 1).Trim
-                Me.sWhere &= "("
                 Dim filterType As String = getFilterType(filterName)
                 filterStyleString = filterStyleString.Substring(filterStyleString.IndexOf("=") + 1).Trim
+                If filterStyleString.StartsWith("NOT ") Then
+                    filterStyleString = filterStyleString.Substring(4).Trim
+                    Me.sWhere &= "NOT "
+                End If
+                Me.sWhere &= "("
                 Dim andOrOr As String = ""
                 ' The first three characters, "All" or "Any", choose whether this filter's values
                 ' are joined with And or Or.
@@ -126,7 +130,7 @@ Public Class FilterObject
                         andOrOr = "Or"
                 End Select
                 If filterStyleString.IndexOf("{") >= 0 Then
-                    Dim filterValues() As String = filterStyleString.Substring(filterStyleString.IndexOf("{") + 1).Split(","c)
+                    Dim filterValues() As String = filterStyleString.Substring(filterStyleString.IndexOf("{") + 1, filterStyleString.LastIndexOf("}") - filterStyleString.IndexOf("{") - 1).Split(","c)
                     ' Filter types other than "string" and "int" add no conditions for this
                     ' filter.
                     If filterType = "string" Then
@@ -140,7 +144,7 @@ Public Class FilterObject
                     End If
                 End If
                 'get rid of last OR/AND
-                If Me.sWhere <> "" Then
+                If Me.sWhere.EndsWith(" " & andOrOr & " ") Then
                     Me.sWhere = Me.sWhere.Remove(Me.sWhere.LastIndexOf(andOrOr), andOrOr.Length)
                 End If
                 ' Each filter becomes its own parenthesized group, and the groups are joined by
@@ -184,6 +188,9 @@ Public Class FilterObject
     Public Function createWhere(ByVal filterName As String, ByVal listOfFilterValues As ArrayList, ByVal delim As String) As String
         Dim filterColumn As String = getTableNameDotColumnName(filterName)
         Dim retStr As String = ""
+        If sWhere <> "" AndAlso sWhere.StartsWith(" Where ") Then
+            sWhere = sWhere.Substring(" Where ".Length)
+        End If
         If sSelect <> "" Then
             For Each filterValue As String In listOfFilterValues
                 retStr &= createFilterEqualsValue(filterName, filterValue) & delim
@@ -199,8 +206,7 @@ Public Class FilterObject
                         ' new values.
                         sWhere = "(" & sWhere & ")  And (" & retStr & ")"
                     Else
-                        sWhere.Remove(sWhere.IndexOf(retStr), retStr.Length)
-                        sWhere = retStr
+                        ' The new values are already part of sWhere, which is kept as it is.
                     End If
                 Else
                     sWhere = retStr
@@ -241,9 +247,6 @@ Public Class FilterObject
             ElseIf .sWhere = "" Then
                 .sWhere = "(" & sWhere & ")"
             Else
-                ' Once sql already has a WHERE, it must contain "(" and ")", or Remove throws.
-                Dim tempWhereClause As String = .sWhere.Remove(.sWhere.IndexOf("("), 1)
-                tempWhereClause = tempWhereClause.Remove(tempWhereClause.IndexOf(")"), 1)
                 If .sWhere.IndexOf(sWhere) < 0 Then
                     'the filter's whereClause is not included yet
                     .sWhere = "(" & .sWhere & ") " & booleanSeparator & " (" & sWhere & ")"
