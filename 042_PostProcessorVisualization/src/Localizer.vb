@@ -85,21 +85,23 @@ Public Class Localizer
     End Sub
 
     Shared Function Deserialize(ByVal Path As String) As ViewsCollection
-        Dim fs As Stream = File.Open(Path, FileMode.Open)
+        Using fs As Stream = File.Open(Path, FileMode.Open)
         Dim formatter As New BinaryFormatter()
 
         Dim o As Object = formatter.Deserialize(fs)
 
         ' Throws InvalidCastException if the file holds anything other than a ViewsCollection.
         Return CType(o, ViewsCollection)
+        End Using
 
     End Function
 
     Shared Sub Serialize(ByVal Path As String, ByVal view As ViewsCollection)
         ' FileMode.Create replaces any existing file at Path.
-        Dim fs As Stream = File.Open(Path, FileMode.Create)
+        Using fs As Stream = File.Open(Path, FileMode.Create)
         Dim formatter As New BinaryFormatter
         formatter.Serialize(fs, view)
+        End Using
     End Sub
 
 End Class
