@@ -47,13 +47,20 @@ Public Class ProjSpecificValues
         ' file path belongs.
         Dim cn As New OdbcConnection(Options.getInstance("", True).ConnectionStringWithoutPath & rrdbPathnName)
         cn.Open()
-        Dim cmd As New OdbcCommand(strSQL, cn)
-        Dim r As OdbcDataReader = cmd.ExecuteReader
-        While r.Read
-            ' Hashtable.Add throws on a repeated ID.
-            Me._htValues.Add(r.Item(0), r.Item(1))
-        End While
-        cn.Close()
+        Try
+            Dim cmd As New OdbcCommand(strSQL, cn)
+            Dim r As OdbcDataReader = cmd.ExecuteReader
+            Try
+                While r.Read
+                    ' Hashtable.Add throws on a repeated ID.
+                    Me._htValues.Add(r.Item(0), r.Item(1))
+                End While
+            Finally
+                r.Close()
+            End Try
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Public Function Values() As Hashtable
