@@ -14,9 +14,11 @@ Public Class QueryCache
     <VBXC_Summary("Get the <i>only</i> QueryCache that exists.")> _
     Public Shared Function GetInstance() As QueryCache
 
-        If _instance Is Nothing Then
-            _instance = New QueryCache
-        End If
+        SyncLock _instanceLock
+            If _instance Is Nothing Then
+                _instance = New QueryCache
+            End If
+        End SyncLock
 
         Return _instance
     End Function
@@ -33,6 +35,9 @@ Public Class QueryCache
 
     ''' <summary>The <i>only</i> QueryCache.</summary>
     Private Shared _instance As QueryCache
+
+    ''' <summary>Guards creation of the <i>only</i> QueryCache.</summary>
+    Private Shared ReadOnly _instanceLock As New Object
 
 
 #End Region
