@@ -93,6 +93,7 @@ Public Class QueryNameValidifier
             Dim frmQueryName As New frmQueryName(qryName)
             AddHandler frmQueryName.eventValidifyRequested, AddressOf validifyRequested
             frmQueryName.ShowDialog()
+            frmQueryName.Dispose()
         End If
     End Sub
 
