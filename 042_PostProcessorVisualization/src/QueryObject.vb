@@ -89,10 +89,10 @@ Public Class QueryObject
                 theWhereStringForSelection += "qryID = " & qryID & " OR "
             Next
             If theWhereStringForSelection IsNot Nothing AndAlso theWhereStringForSelection.Trim <> "" Then
-                ' With IDs {3, 5} and version 2, the filter becomes "qryID = 3 OR qryID = 5 AND
+                ' With IDs {3, 5} and version 2, the filter becomes "(qryID = 3 OR qryID = 5) AND
                 ' VersionID = 2". With no IDs the filter stays empty, and Select then returns
                 ' every row.
-                theWhereStringForSelection = theWhereStringForSelection.Substring(0, theWhereStringForSelection.LastIndexOf("OR")).Trim & " AND VersionID = " & _versionID
+                theWhereStringForSelection = "(" & theWhereStringForSelection.Substring(0, theWhereStringForSelection.LastIndexOf("OR")).Trim & ") AND VersionID = " & _versionID
             End If
             Dim attendedRows As DataRow() = _qrySourceRuleTable.Select(theWhereStringForSelection)
             For Each arow In attendedRows
