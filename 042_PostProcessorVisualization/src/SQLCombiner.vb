@@ -31,8 +31,8 @@ Public Class SQLCombiner
 
 
     ''' <summary>
-    ''' Merges each clause of the two objects with ",", collapsing identical clauses. Both
-    ''' arguments must be non-Nothing.
+    ''' Merges each clause of the two objects with "," (WHERE and HAVING with "AND"), collapsing
+    ''' identical clauses. Both arguments must be non-Nothing.
     ''' </summary>
     Public Shared Function Combine(ByVal sql1 As SqlObject, ByVal sql2 As SqlObject, Optional ByRef combinedSQLString As String = "") As SqlObject
         ' Clean
@@ -42,9 +42,9 @@ Public Class SQLCombiner
         With sqlResult
             .sSelect = CombineSubClause(sql1.sSelect, sql2.sSelect, ",")
             .sFrom = CombineSubClause(sql1.sFrom, sql2.sFrom, ",")
-            .sWhere = CombineSubClause(sql1.sWhere, sql2.sWhere, ",")
+            .sWhere = CombineSubClause(sql1.sWhere, sql2.sWhere, "AND")
             .sGroupBy = CombineSubClause(sql1.sGroupBy, sql2.sGroupBy, ",")
-            .sHaving = CombineSubClause(sql1.sHaving, sql2.sHaving, ",")
+            .sHaving = CombineSubClause(sql1.sHaving, sql2.sHaving, "AND")
             .sOrderBy = CombineSubClause(sql1.sOrderBy, sql2.sOrderBy, ",")
         End With
 
