@@ -232,9 +232,9 @@ Public Class SQLGenerator
       For Each str In arr
         str = str.TrimStart(" ")
         If origStr <> vbNullString Then
-          If origStr.IndexOf(str) < 0 Then
+          If Not Me.isTokenIn(origStr, str, delim) Then
 
-            If origStr.IndexOf(str & delim) < 0 Then
+            If Not Me.isTokenIn(origStr, str, delim) Then
               res += str & delim & " "
             End If
           End If
@@ -244,6 +244,14 @@ Public Class SQLGenerator
 
       Next
       Return res
+    End Function
+
+    Private Function isTokenIn(ByVal origStr As String, ByVal str As String, ByVal delim As String) As Boolean
+      Dim tok As String
+      For Each tok In origStr.Split(delim)
+        If tok.Trim() = str.Trim() Then Return True
+      Next
+      Return False
     End Function
 
 
@@ -269,6 +277,7 @@ Public Class SQLGenerator
       Catch e As System.Exception
         MsgBox(e.Message)
       Finally
+        cnn.Close()
       End Try
       Return str
     End Function
@@ -344,8 +353,10 @@ Public Class SQLGenerator
       Dim da As New OdbcDataAdapter
       Dim ds As New DataSet
       Dim j As Integer = 0
-      Dim strQuery As String = "select * from tblFroms where id = " + getTableId(tblName)
+      Dim tblId As String = getTableId(tblName)
+      Dim strQuery As String = "select * from tblFroms where id = " + tblId
       Try
+        If String.IsNullOrEmpty(tblId) Then Throw New System.Exception(StringUtilities.GetStringResource("FromClauseCreationFailed"))
         cmd.CommandText = strQuery
         cmd.Connection = cnn
         da = New OdbcDataAdapter(cmd)
@@ -365,6 +376,7 @@ Public Class SQLGenerator
       Catch e As System.Exception
         MsgBox(e.Message)
       Finally
+        cnn.Close()
       End Try
     End Function
 
@@ -405,8 +417,9 @@ Public Class SQLGenerator
         End If
         Return Me._sqlFrom
       Catch e As System.Exception
-
+        MsgBox(e.Message)
       Finally
+        cnn.Close()
       End Try
     End Function
 
@@ -418,7 +431,7 @@ Public Class SQLGenerator
       While j < dt.Rows.Count
         If dt.Rows(j).Item(Me._sqlHashTable("sqlWhere")).ToString <> "" Then
 
-          If Me.notAlreadyInString(s, dt.Rows(j).Item(Me._sqlHashTable("sqlWhere"))) Then
+          If Me.notAlreadyInString(" or " & s, " or ( " & dt.Rows(j).Item(Me._sqlHashTable("sqlWhere")) & " ) or ") Then
             s += "( "
             s &= dt.Rows(j).Item(Me._sqlHashTable("sqlWhere"))
             s += " ) or "
@@ -539,12 +552,14 @@ Public Class SQLGenerator
       Try
         Dim objDBConnector As New dbConnector(Me._strCnn)
         dt = objDBConnector.connectToDB(qryID, tbl, "qryID", Me._strCnn)
-        Me._sqlStr = Me.createSQLSelect(dt) + " " + _
-                    Me.createSQLFrom(tbl) + " " + _
-                    Me.createSQLWhere(dt) + " " + _
-                    Me.createSQLGroupBy(dt) + _
-                    " " + Me.createSQLHaving(dt) + " " + _
-                    Me.createSQLOrderBy(dt)
+        Me.createSQLSelect(dt)
+        Me.createSQLFrom(tbl)
+        Me.createSQLWhere(dt)
+        Me.createSQLGroupBy(dt)
+        Me.createSQLHaving(dt)
+        Me.createSQLOrderBy(dt)
+        Me._sqlStr = ""
+        Me._sqlStr = Me.combineSQLComp()
         Return Me._sqlStr
       Catch e As System.Exception
         MsgBox(GetStringResource("CannotGenerateSQL") + _
@@ -580,9 +595,10 @@ Public Class SQLGenerator
 
     Public Function performQuery() As DataTable
 
+      Dim cnn As OdbcConnection = Nothing
       Try
 
-        Dim cnn As OdbcConnection = New OdbcConnection(Me._strCnn)
+        cnn = New OdbcConnection(Me._strCnn)
         Dim cmd As OdbcDataAdapter = New OdbcDataAdapter(Me._sqlStr, cnn)
         Dim dt As DataTable = New DataTable()
 
@@ -595,6 +611,8 @@ Public Class SQLGenerator
 
         MsgBox(e.Message, MsgBoxStyle.Critical, "SQLGenerator::performQuery()")
 
+      Finally
+        If cnn IsNot Nothing Then cnn.Close()
       End Try
     End Function
 
