@@ -224,7 +224,7 @@ Public Class SelectionManager
         Dim rulesForSelectedQuery As DataTable
         Dim dtMkr As New dtMaker
 
-        For i As Integer = 0 To qb.GetQryRuleTable.Rows.Count - 1
+        For i As Integer = 0 To qb.GetQryIDs.Count - 1
             rulesForSelectedQuery = dtMkr.selectRows(qb.GetQryRuleTable, "qryID", qb.GetQryIDs(i), False)
 
 
@@ -247,13 +247,12 @@ Public Class SelectionManager
                     ' something is wrong
                     Return False
                 End If
-
-                Return True
+            Else
+                Return False
             End If
-
-            Return False
         Next
 
+        Return True
     End Function
 
     ''' <summary>
