@@ -291,7 +291,9 @@ Public Class TreeViewOperations
         ' Matching is exact and case-sensitive. Example: A->G->E and allNodes {A,G,X} from 0 stop
         ' at E against X, so a lone node X is built from index 2 onward.
         If nodesInMainBranch IsNot Nothing Then
-            If nodesInMainBranch.Text = allNodes(index) AndAlso nodesInMainBranch.GetNodeCount(False) > 0 Then
+            If nodesInMainBranch.Text = allNodes(index) AndAlso index = allNodes.Length - 1 Then
+                Return Nothing
+            ElseIf nodesInMainBranch.Text = allNodes(index) AndAlso nodesInMainBranch.GetNodeCount(False) > 0 Then
                 Return CreateRestOfTheBranch(nodesInMainBranch.Nodes(0), allNodes, index + 1)
             ElseIf nodesInMainBranch.NextNode IsNot Nothing Then
                 Return CreateRestOfTheBranch(nodesInMainBranch.NextNode, allNodes, index)
@@ -390,7 +392,7 @@ Public Class TreeViewOperations
             End If
             Return GetNodeFromPath
         Catch ex As Exception
-            Throw New Exception(System.String.Format(StringUtilities.GetStringResource("CouldNotGetTreeNOde"), path, vbNewLine + ex.Message, ex))
+            Throw New Exception(System.String.Format(StringUtilities.GetStringResource("CouldNotGetTreeNOde"), path, vbNewLine + ex.Message, ex), ex)
         End Try
     End Function
     ''' <summary>
@@ -424,7 +426,7 @@ Public Class TreeViewOperations
                 combinedPaths = CombineSimilarPaths(arrayOfPaths, startingIndexOfRootNodes, pathSeparator, False)
                 ReDim node(combinedPaths.Length - 1)
                 For index = 0 To combinedPaths.Length - 1
-                    Dim matchingNodes As ArrayList = FindNode(TreeToBeDrawn, combinedPaths(index).Split(New Char() {"\"c}))
+                    Dim matchingNodes As ArrayList = FindNode(TreeToBeDrawn, combinedPaths(index).Split(New Char() {pathSeparator}))
                     ' matchingNodes(0) is the deepest node FindNode matched. The built remainder
                     ' of the path is added as its child.
                     If matchingNodes IsNot Nothing AndAlso matchingNodes.Count > 0 Then
@@ -432,9 +434,9 @@ Public Class TreeViewOperations
 
                         node.SetValue(CreateRestOfTheBranch(CType(matchingNodes(0), TreeNode), combinedPaths(index).Split(New Char() {pathSeparator}), nodeIndex), index)
 
-                        CType(matchingNodes(0), TreeNode).Nodes.Add(node(index))
+                        If node(index) IsNot Nothing Then CType(matchingNodes(0), TreeNode).Nodes.Add(node(index))
                     Else
-                        node.SetValue(DrawTreeSkelleton(combinedPaths(index).Split(New Char() {"\"c}), 0), index)
+                        node.SetValue(DrawTreeSkelleton(combinedPaths(index).Split(New Char() {pathSeparator}), 0), index)
 
                         TreeToBeDrawn.Nodes.Add(node(index))
                     End If
@@ -593,7 +595,7 @@ Public Class TreeViewOperations
                 Dim oldroot As String = arrayOfPaths(index).Substring(0, selectedNodeFullPathAndName.Length).Trim
                 ' A child path listed twice in arrayOfPaths makes Hashtable.Add throw on the
                 ' duplicate key.
-                retVal.Add(arrayOfPaths(index), arrayOfPaths(index).Replace(oldroot, newNameAndPath))
+                retVal.Add(arrayOfPaths(index), arrayOfPaths(index).Remove(arrayOfPaths(index).IndexOf(oldroot), oldroot.Length).Insert(arrayOfPaths(index).IndexOf(oldroot), newNameAndPath))
             End If
         Next
 
@@ -612,12 +614,13 @@ Public Class TreeViewOperations
     Public Shared Function GetAllCheckedNodesAsList(ByRef trv As TreeView) As ArrayList
         Dim allNodes As New ArrayList()
         Dim aNode As TreeNode
-        ' Only the subtree of the first top-level node is scanned. An empty tree makes Nodes(0)
-        ' throw.
-        For Each aNode In GetAllChildNodes(trv.Nodes(0))
-            If aNode.Checked = True Then
-                allNodes.Add(aNode)
-            End If
+        ' Every top-level subtree is scanned.
+        For Each root As TreeNode In trv.Nodes
+            For Each aNode In GetAllChildNodes(root)
+                If aNode.Checked = True Then
+                    allNodes.Add(aNode)
+                End If
+            Next
         Next
         Return allNodes
     End Function
@@ -642,7 +645,7 @@ Public Class TreeViewOperations
 			Dim index As Integer
 			Dim currentPath, nextPath As String
 			For index = 0 To nodes.Length - 2
-				If nodes(index).FullPath.LastIndexOf(pathSeparator) >= 0 Then
+				If nodes(index).FullPath.LastIndexOf(pathSeparator) >= 0 AndAlso nodes(index + 1).FullPath.LastIndexOf(pathSeparator) >= 0 Then
 					currentPath = nodes(index).FullPath.Substring(0, nodes(index).FullPath.LastIndexOf(pathSeparator))
 					nextPath = nodes(index + 1).FullPath.Substring(0, nodes(index + 1).FullPath.LastIndexOf(pathSeparator))
 					If currentPath <> nextPath Then
@@ -659,12 +662,14 @@ Public Class TreeViewOperations
 	End Function
 	Public Shared Function GetNode(ByVal trv As TreeView, ByVal fullPathofNodeToFind As String) As TreeNode
 		Dim aNode As TreeNode
-		' Only the first top-level subtree is searched, trimmed and case-insensitively. The first
+		' Every top-level subtree is searched, trimmed and case-insensitively. The first
 		' post-order match is returned.
-		For Each aNode In GetAllChildNodes(trv.Nodes(0))
-			If aNode.FullPath.Trim.ToUpper = fullPathofNodeToFind.Trim.ToUpper Then
-				Return aNode
-			End If
+		For Each root As TreeNode In trv.Nodes
+			For Each aNode In GetAllChildNodes(root)
+				If aNode.FullPath.Trim.ToUpper = fullPathofNodeToFind.Trim.ToUpper Then
+					Return aNode
+				End If
+			Next
 		Next
 
 		Return Nothing
