@@ -87,6 +87,7 @@ Public Class VersionManager
             MsgBox([Global].StringUtilities.GetStringResource("DidNotGetVersionIDForRunID") & vbNewLine & _
                     String.Format([Global].StringUtilities.GetStringResource("ExceptionCaughtBy"), "VersionManager.vb::GetVersionID(integer)") & vbNewLine & _
                     ex.Message)
+            Return 4
         End Try
     End Function
 End Class
