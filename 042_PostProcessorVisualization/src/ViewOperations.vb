@@ -39,13 +39,13 @@ Public Class ViewOperations
                 newView = New IviewMaker()
                 ' 20/9/05 :  changed condition as this dialog has to be shown modally 
                 If newView.EditGUI = Windows.Forms.DialogResult.OK Then
+                    ' When a view rather than a folder is selected, the new view goes
+                    ' beside it in the same folder.
+                    If ViewsCollection.GetInstance.ItemIsAView(fullPath) = True Then
+                        fullPath = TreeViewOperations.GetPathOnly(fullPath, pathSeparator)
+                    End If
                     '20/9/05 :   For Views, Titles were not being checked for duplicates.. added the following condition 
                     If ViewsCollection.GetInstance().ContainsView(fullPath.Trim + pathSeparator + newView.Title.Trim) = False Then
-                        ' When a view rather than a folder is selected, the new view goes
-                        ' beside it in the same folder.
-                        If ViewsCollection.GetInstance.ItemIsAView(fullPath) = True Then
-                            fullPath = TreeViewOperations.GetPathOnly(fullPath, pathSeparator)
-                        End If
                         ViewsCollection.GetInstance().Add(CType(newView, IView), fullPath + pathSeparator + newView.Title, pathSeparator)
                         ViewsCollection.GetInstance.Save()
                     Else
@@ -105,7 +105,7 @@ Public Class ViewOperations
                 ' Before the next number is appended, the previous numeric suffix is stripped.
                 ' "Copy Of A" taken gives "Copy Of A1", and if that is taken too, the 1 is
                 ' removed and "Copy Of A2" is tried.
-                If copyOfString.IndexOf(i.ToString) >= 0 Then copyOfString = copyOfString.Remove(copyOfString.LastIndexOf(i.ToString), i.ToString.Length)
+                If i > 0 AndAlso copyOfString.IndexOf(i.ToString) >= 0 Then copyOfString = copyOfString.Remove(copyOfString.LastIndexOf(i.ToString), i.ToString.Length)
                 i += 1
                 copyOfString &= i
             End While
@@ -141,6 +141,9 @@ Public Class ViewOperations
                         Array.Sort(allPaths)
                         pathOnly = TreeViewOperations.GetPathOnly(fullPathAndName, pathSeparator)
                         viewOldDisplayName = TreeViewOperations.GetLastNodeNameOnly(fullPathAndName, pathSeparator)
+                        ' The copy's name is chosen once, so every path below the folder goes into
+                        ' the same copy.
+                        Dim copyName As String = GetCopyOfString(viewOldDisplayName, pathOnly + pathSeparator)
                         For intCntr = 0 To allPaths.Length - 1
                             childPath = allPaths(intCntr).ToString().Trim
                             ' This is the part of the child path below the selected node. Path
@@ -151,11 +154,11 @@ Public Class ViewOperations
                                 Dim viewToBeCloned As IView = CType(myViewsCollection.Item(myViewsCollection.GetViewsGUID(childPath)), IView)
                                 Dim newView As IView = CType(viewToBeCloned.Clone(), IView)
                                 newView.Title = CType(viewToBeCloned.Title, String)
-                                Dim newPath As String = CType(pathOnly + pathSeparator + GetCopyOfString(viewOldDisplayName, pathOnly) + viewNewDisplayName, String)
+                                Dim newPath As String = CType(pathOnly + pathSeparator + copyName + viewNewDisplayName, String)
                                 myViewsCollection.Add(newView, newPath, pathSeparator)
                             Else
                                 'This block adds blank paths to the viewsCollection to be analysed sometime later...
-                                Dim newPath As String = CType(pathOnly + pathSeparator + GetCopyOfString(viewOldDisplayName, pathOnly + pathSeparator), String)
+                                Dim newPath As String = CType(pathOnly + pathSeparator + copyName, String)
                                 If childPath.Length > fullPathAndName.Length Then
                                     newPath = newPath + childPath.Remove(0, fullPathAndName.Length)
                                 End If
