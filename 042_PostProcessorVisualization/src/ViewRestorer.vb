@@ -40,10 +40,10 @@ Public Class ViewRestorer
             Dim viewStream As MemoryStream = New MemoryStream
             Dim viewsBinary As System.Runtime.Serialization.IFormatter = New BinaryFormatter
             viewsBinary.Serialize(viewStream, ViewsCollection.GetInstance)
-            buffer = viewStream.GetBuffer
+            buffer = viewStream.ToArray
 
             Dim viewsFile As FileStream = New FileStream(fi.FullName, FileMode.Create)
-            viewsFile.Write(buffer, 0, buffer.Length - 1)
+            viewsFile.Write(buffer, 0, buffer.Length)
             viewsFile.Close()
 
             MsgBox(String.Format(StringUtilities.GetStringResource("viewsAreSaved"), fi.FullName), MsgBoxStyle.Information, StringUtilities.GetStringResource("viewsAreSavedTitle"))
@@ -70,7 +70,12 @@ Public Class ViewRestorer
             Dim buffer() As Byte
             ReDim buffer(CInt(Fix(fs.Length - 1)))
             ReDim buffer(CInt(Fix(fs.Length - 1)))
-            fs.Read(buffer, 0, CInt(Fix(fs.Length - 1)))
+            Dim totalRead As Integer = 0
+            Do While totalRead < buffer.Length
+                Dim bytesRead As Integer = fs.Read(buffer, totalRead, buffer.Length - totalRead)
+                If bytesRead = 0 Then Exit Do
+                totalRead += bytesRead
+            Loop
 
             fs.Close()
 
