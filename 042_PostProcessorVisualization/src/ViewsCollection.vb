@@ -412,20 +412,20 @@ Public Class ViewsCollection
 
     Public Sub Relocate(ByVal srcNode As TreeNode, ByVal destNodeFullPath As String, ByVal pathSeparator As Char)
         Dim newPath = DestPath(destNodeFullPath)
-        ' The move is refused when the destination equals the source or contains the source
-        ' path text anywhere. For example, with source "Reports\Stocks", both
-        ' "Reports\Stocks\2020" and "Archive\Reports\Stocks" are refused.
-        If Not (newPath = srcNode.FullPath) AndAlso (newPath.IndexOf(srcNode.FullPath) < 0) Then
+        ' The move is refused when the destination equals the source or lies under the source
+        ' folder. For example, with source "Reports\Stocks", "Reports\Stocks\2020" is
+        ' refused.
+        If Not (newPath = srcNode.FullPath) AndAlso Not newPath.StartsWith(srcNode.FullPath & pathSeparator) Then
             Dim arrofLeafs() As String
             arrofLeafs = TreeViewOperations.GetAllChildNodePaths(srcNode)
             Dim path As String
             Dim shortPath As String
             For Each path In arrofLeafs
-                ' The kept part starts at the first occurrence of the node's text. For
+                ' The kept part starts where the node's own segment begins in the path. For
                 ' example, "Reports\Stocks\Totals" with node "Stocks" keeps "Stocks\Totals",
                 ' which becomes "Archive\Stocks\Totals" when moved to "Archive". Expansion
                 ' state keyed by the old paths is not moved.
-                shortPath = path.Remove(0, path.IndexOf(srcNode.Text))
+                shortPath = path.Remove(0, srcNode.FullPath.Length - srcNode.Text.Length)
                 _viewsFullTreePath.Item(GetViewsGUID(path)) = newPath & pathSeparator & shortPath
             Next
             RaiseEvent ViewsCollectionModifiedEvent()
@@ -515,7 +515,7 @@ Public Class ViewsCollection
     ''' <remarks>This method does not tell you if the collection contains 0 views, it checks across the nodes in the
     ''' HashTable for a particular view.</remarks>
     <VBXC_Summary("Check ViewsCollection if a particular IView exists."), VBXC_Param("searchGUID", "the GUID of the IView being searched for")> Public Function ContainsView(ByVal searchGUID As System.Guid) As Boolean
-        If Not _views.ContainsKey(searchGUID) OrElse Not _projects.Item(searchGUID) Is Nothing Then
+        If Not _views.ContainsKey(searchGUID) OrElse _projects.Item(searchGUID) Is Nothing Then
             Return False
         End If
         Return True
