@@ -81,6 +81,8 @@ Public Class dbConnector
             returnTable = oDs.Tables(0)
         Catch e As Exception
             Throw New Exception(e.Message + ControlChars.NewLine + GetStringResource("dbConnector(string)"))
+        Finally
+            oCon.Close()
         End Try
         Return returnTable
 
@@ -137,6 +139,8 @@ Public Class dbConnector
         Catch e As Exception
             MsgBox(e.Message, MsgBoxStyle.Critical, GetStringResource("dbConnector(ArrayList)"))
             Return Nothing
+        Finally
+            oCon.Close()
         End Try
 
 
@@ -150,7 +154,7 @@ Public Class dbConnector
     '   /// <param name="tblNames">Table names delimited by delim</param>
     '   /// <returns>Entire tables specified by "tblNames"</returns>
     Public Function connectToDB(ByVal tblNames As String, ByVal delim As String) As DataSet
-        Dim tableNames() As String = tblNames.Split(delim.ToCharArray())
+        Dim tableNames() As String = Microsoft.VisualBasic.Strings.Split(tblNames, delim)
         Dim tbls As New ArrayList
         Dim count As Integer
 
@@ -203,8 +207,9 @@ Public Class dbConnector
 
             returnTable = oDs.Tables(0)
         Catch e As Exception
-            MsgBox(e.Message, MsgBoxStyle.Critical, GetStringResource("dbConnector(arrylist,string,string)"))
-            Return Nothing
+            Throw New Exception(e.Message + ControlChars.NewLine + GetStringResource("dbConnector(arrylist,string,string)"), e)
+        Finally
+            oCon.Close()
         End Try
 
         Return returnTable
@@ -235,8 +240,9 @@ Public Class dbConnector
 
             returnTable = oDs.Tables(0)
         Catch e As Exception
-            MsgBox(e.Message, MsgBoxStyle.Critical, GetStringResource("dbConnector(arrylist,string,string)"))
-            Return Nothing
+            Throw New Exception(e.Message + ControlChars.NewLine + GetStringResource("dbConnector(arrylist,string,string)"), e)
+        Finally
+            oCon.Close()
         End Try
 
         Return returnTable
@@ -269,7 +275,9 @@ Public Class dbConnector
             Return oDs.Tables(0)
 
         Catch e As Exception
-            MsgBox(e.Message, MsgBoxStyle.Critical, GetStringResource("dbConnector(arraylist,string,string,string)"))
+            Throw New Exception(e.Message + ControlChars.NewLine + GetStringResource("dbConnector(arraylist,string,string,string)"), e)
+        Finally
+            oCon.Close()
         End Try
 
         Return Nothing
