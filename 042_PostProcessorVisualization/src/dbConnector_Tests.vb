@@ -76,6 +76,8 @@ Public Class dbConnector_Tests
             ' On any failure the error is shown in a message box and the function returns
             ' Nothing.
             MsgBox(ex.StackTrace & ControlChars.NewLine & ControlChars.NewLine & ex.Message)
+        Finally
+            If cnn IsNot Nothing Then cnn.Close()
         End Try
     End Function
 
@@ -129,13 +131,16 @@ Public Class dbConnector_Tests
 
 
         a_Cnn.Open()
+        Try
         For i As Integer = 0 To listOfTableNames.Count - 1
             data.Add(mda.createInsertClause(listOfTableNames(i).ToString, sSelect, sCondition, ", "))
         Next
 
         ' All insert clauses are written together in one call after the loop.
         mda.writeToAccess(data)
-        a_Cnn.Close()
+        Finally
+            a_Cnn.Close()
+        End Try
 
     End Sub
 
