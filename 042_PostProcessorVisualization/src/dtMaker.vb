@@ -183,7 +183,7 @@ Public Class dtMaker
             ' and in column order within each table.
             For colIndex As Integer = 0 To arrayOfDTs(dtIndex).Columns.Count - 1
                 If Not indexIsInListOfUnwanted(cSearchList, colIndex) Then _
-                    m_dt.Columns.Add(arrayOfDTs(dtIndex).Columns(colIndex))
+                    m_dt.Columns.Add(arrayOfDTs(dtIndex).Columns(colIndex).ColumnName, arrayOfDTs(dtIndex).Columns(colIndex).DataType, arrayOfDTs(dtIndex).Columns(colIndex).Expression)
             Next
         Next
         Return m_dt
@@ -507,9 +507,9 @@ Public Class dtMaker
                 Return toDt
             Else
                 'return a datatable with ONLY only those columns that should be copied and values of those columns
-                toDt = makeSameColumnFormatAs(fromDT, listOfColumnsToBeCopied, delimiter, True)
+                toDt = selectRows(fromDT, colNameToWhichConditionApplies, valueThatColumnShouldSatisfy, caseSensitive) 'the copying of rows occurs here.
                 ' caseSensitive takes effect only on this path.
-                Return selectRows(toDt, colNameToWhichConditionApplies, valueThatColumnShouldSatisfy, caseSensitive) 'the copying of rows occurs here.
+                Return makeSameColumnFormatAs(toDt, listOfColumnsToBeCopied, delimiter, True)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, vbCritical, "dtMaker::selectRows(datatable, string, string)")
@@ -725,7 +725,7 @@ Public Class dtMaker
             dtCopy.Columns.Add(col)
         Next
         'Copy the DataRows:
-        For i = 0 To dtSource.Rows.Count - 1
+        For i = 0 To dvSource.Count - 1
             Dim row As DataRow = dtCopy.NewRow
             For j As Integer = 0 To dtSource.Columns.Count - 1
                 ' Rows are read through the view, so the copy takes the view's sort order.
