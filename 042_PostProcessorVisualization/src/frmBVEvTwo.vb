@@ -349,8 +349,14 @@ Public Class frmBVEvTwo
         modGUIRelatedHashTables.createGUIHashTables(_version, False)
         Call enableEnableables()
 
-        ' Opens the restored category's tabs the same way a user click would.
+        ' Opens the restored category's tabs the same way a user click would, then puts back the
+        ' saved graph type and x-axis title that the editor defaults replaced.
+        Dim restoredGraphType As SoftwareFX.ChartFX.Gallery = _graphType
+        Dim restoredXAxisTitle As String = _xAxisTitle
         LaunchViewEditor(clickedLinkLabel)
+        _graphType = restoredGraphType
+        _propertyManager.graphType = restoredGraphType
+        _xAxisTitle = restoredXAxisTitle
     End Sub
 
     ''' <summary>
@@ -685,7 +691,9 @@ Public Class frmBVEvTwo
     Public Function setXAxisValue() As String
         ' Again, this is somewhat arbitrary. Just uses the first as default.
 
-        _xAxisValue = _gridColumns.Item(0).Name
+        If _gridColumns.Count > 0 Then
+            _xAxisValue = _gridColumns.Item(0).Name
+        End If
         Return xAxisValue
     End Function
 
@@ -1027,6 +1035,8 @@ Public Class frmBVEvTwo
         _appliedFitlters = New ArrayList
         _propertyManager = New ucPropertyTab
         _previewManager = New frmPreview
+        _unit = Nothing
+        _yAxisTitle = ""
 
         pnlQueryContainer.Controls.Clear()
         pnlFilterContainer.Controls.Clear()
