@@ -162,8 +162,6 @@ Public Class frmDatasource
 
         CmdAI = New OdbcCommand(SQLAI, ConnAI)
 
-        _dbc.Clear()
-
         Try
             ' If the open or the query fails, the error is shown and lstDB keeps its previous
             ' items.
@@ -178,11 +176,15 @@ Public Class frmDatasource
         Try
             ReaderAI = CmdAI.ExecuteReader()
         Catch e As OdbcException
+            ConnAI.Close()
             MessageBox.Show(e.ToString, GetStringResource("Error"), _
                 MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
         End Try
 
+        _dbc.Clear()
+
+        Try
         While (ReaderAI.Read())
             Dim dbd As New DBDesc
             ' Set values in the DBDesc
@@ -226,9 +228,10 @@ Public Class frmDatasource
             ' Runs whose file path could not be read are still listed.
             _dbc.Add(dbd)
         End While
-
-        ' done w/ connection to DB.
-        ConnAI.Close()
+        Finally
+            ' done w/ connection to DB.
+            ConnAI.Close()
+        End Try
 
         ' display
         lstDB.Items.Clear()
