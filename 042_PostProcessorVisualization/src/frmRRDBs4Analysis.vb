@@ -81,8 +81,9 @@ Public Class frmRRDBs4Analysis
     ''' displays a selector of RRDBs (frmRRDBSelector) to add a result in the collection of RRDBs
     ''' </summary>
     Private Sub btnAddToRRDBs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddToRRDBs.Click
-        Dim sel As New frmRRDBSelector(False, Nothing)
-        sel.ShowDialog()
+        Using sel As New frmRRDBSelector(False, Nothing)
+            sel.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
