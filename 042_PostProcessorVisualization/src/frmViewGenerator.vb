@@ -93,7 +93,7 @@ Public Class frmViewGenerator
                 Next
             Case 4
                 'compare ivu and rrdb
-                CompareIVUnDB()
+                If _graphs IsNot Nothing Then CompareIVUnDB()
         End Select
 
         Me.DialogResult = DialogResult.OK
@@ -149,6 +149,10 @@ Public Class frmViewGenerator
         ' Every Invoke advances one step. PerformStep stops at Maximum, so extra calls leave
         ' the bar full.
         pbar.PerformStep()
+    End Sub
+
+    Private Sub ApplyTitle()
+        Me.Text = Title
     End Sub
 
 #End Region
@@ -215,6 +219,7 @@ Public Class frmViewGenerator
         _startTime = Now
         Timer1.Start()
 
+        Dim hwnd As IntPtr = Me.Handle
         _thread = New Thread(AddressOf Run)
         _thread.Start()
 
@@ -306,7 +311,7 @@ Public Class frmViewGenerator
             PBarStep = 1
             Me.Invoke(updateProgress)
 
-            Me.Text = "Generating graphs..."
+            Me.Invoke(New UpdateProgressForm(AddressOf ApplyTitle))
             Select Case GetCompareMode()
 
                 Case 1
