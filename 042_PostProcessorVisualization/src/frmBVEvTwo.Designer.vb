@@ -3,6 +3,8 @@ Partial Class frmBVEvTwo
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            ' Hands back the shared results DB link borrowed in initialize, so it outlives this form.
+            pnlRRDB.Controls.Clear()
             If Not components Is Nothing Then
                 components.Dispose()
             End If

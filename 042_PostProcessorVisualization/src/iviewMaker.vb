@@ -117,7 +117,11 @@ Imports System.Reflection
         Dim TotAreaConn As dbConnector = New dbConnector(dbPath)
         Dim Result As System.Data.DataTable = TotAreaConn.ExecuteQuery(Query)
         ' The first cell of the first row holds the sum. It is also kept in simulationArea.
-        Me.simulationArea = Convert.ToDouble(Result.Rows(0)(0))
+        If Convert.IsDBNull(Result.Rows(0)(0)) Then
+            Me.simulationArea = 0
+        Else
+            Me.simulationArea = Convert.ToDouble(Result.Rows(0)(0))
+        End If
         Return Me.simulationArea
     End Function
     Public ReadOnly Property ViewCategory() As ViewType Implements IView.ViewCategory
@@ -324,6 +328,7 @@ Imports System.Reflection
 
         'now we want to send data into editGUI from clon since this function is also used when cloning  
         If _sql IsNot Nothing AndAlso _sql.ToString().Trim() <> "" Then
+            genForm.Dispose()
             genForm = New frmBVEvTwo(Me)
         End If
 
@@ -332,11 +337,13 @@ Imports System.Reflection
         Try
             If genForm.ShowDialog() <> DialogResult.OK Then
                 'gui cancelled
+                genForm.Dispose()
                 Return DialogResult.Cancel
             End If
         Catch ex As Exception
             Logger.Log.WriteLine(ex.Message, Logger.EnumModule.LogIcons.cross)
             Logger.Log.Show(Nothing)
+            genForm.Dispose()
             Return DialogResult.Cancel
         End Try
 
@@ -364,6 +371,7 @@ Imports System.Reflection
         categoryID = genForm.categoryID
         _divideByArea = genForm.DivideByArea
         _madeForThisProjectOnly = genForm.madeForThisProjectOnly
+        genForm.Dispose()
 
         Return DialogResult.OK
     End Function
