@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Module-wide lookup tables loaded from the rules database and shared by the whole process. They
-''' are filled once by createGUIHashTables and emptied only by ClearHashTables.
+''' are filled once by createGUIHashTables, which empties them before a rebuild, and emptied by ClearHashTables.
 ''' </summary>
 Module modGUIRelatedHashTables
 
@@ -260,6 +260,9 @@ Module modGUIRelatedHashTables
         Try
             If alreadyCalled = True Or reConnectToRRDB Then
 
+                _hstCatTables.Clear()
+                _hstFilterIdToFilterName.Clear()
+                _hstFilterNameToFilterId.Clear()
                 Dim dtRulesForThisVersion As DataTable = getRules(ruleVersion)
                 'a need to hash the requried tables for eacheach categoy for the sql
                 hashRequriedTablesForEachCategory()
