@@ -128,7 +128,7 @@ Public Class propertyTabCreator
 
 
     Private Sub drawTabPage()
-        labelDrawer("Grapgh Title", New Point(0, 0), 2, 2)
+        _tabProp.Controls.Add(labelDrawer("Grapgh Title", New Point(0, 0), 2, 2))
     End Sub
 
     Public Function addViewPropTabPageToMyTabControl(ByVal MainTab As TabControl) As TabControl
