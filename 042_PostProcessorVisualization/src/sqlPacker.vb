@@ -416,7 +416,7 @@ Public Class sqlPacker
 		Dim listDelimeter() As Char = New Char() {","c}
 
 		' Drops a trailing ", ". In "mm, mm, " the last comma sits at Length - 2.
-		If (str.LastIndexOf(",") = str.Length - 2) Then
+		If (str.LastIndexOf(",") >= 0 AndAlso str.LastIndexOf(",") = str.Length - 2) Then
 			str = str.Remove(str.LastIndexOf(","), ",".Length)
 		End If
 
@@ -439,6 +439,9 @@ Public Class sqlPacker
 		Dim dtArrayOfSelected() As DataTable
 		Dim myObj As New sqlPacker
 		dtArrayOfSelected = myObj.getDTforSelectedItems(lstbox.Items.Count - 1, lstbox, rulesTableName, sqlHash)
+		If (dtArrayOfSelected Is Nothing) Then
+			Return Nothing
+		End If
 		Return myObj.getUnits(dtArrayOfSelected, sqlHash, rulesTableName)
 	End Function
 End Class
