@@ -73,7 +73,7 @@ Partial Public Class ucAgeClasses
     'given that currently the default graph does not show all of the necessary information
     Private _colHeaders As New GridColumnCollection
     ''' <summary>
-    ''' isGraphable reads this value, and it stays Nothing until it is assigned.
+    ''' This stays Nothing until it is assigned.
     ''' </summary>
     Private _unit As String
     Private _isGraphable As Boolean
@@ -165,12 +165,11 @@ Partial Public Class ucAgeClasses
     End Property
 
     ''' <summary>
-    ''' The getter is worked out from unit through SQLPacker.validateQuery on every read. A value
-    ''' assigned through the setter does not change what the getter returns.
+    ''' The getter returns the flag last assigned through the setter.
     ''' </summary>
     Public Property isGraphable() As Boolean
         Get
-            Return SQLPacker.validateQuery(unit)
+            Return _isGraphable
         End Get
         Set(ByVal Value As Boolean)
             _isGraphable = Value

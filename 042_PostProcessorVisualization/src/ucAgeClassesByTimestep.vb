@@ -72,7 +72,7 @@ Partial Public Class ucAgeClassesByTimestep
     'given that currently the default graph does not show all of the necessary information
     Private _colHeaders As New GridColumnCollection
     ''' <summary>
-    ''' isGraphable depends on this value, and it is Nothing until assigned.
+    ''' This is Nothing until assigned.
     ''' </summary>
     Private _unit As String
     Private _isGraphable As Boolean
@@ -164,12 +164,11 @@ Partial Public Class ucAgeClassesByTimestep
     End Property
 
     ''' <summary>
-    ''' The getter recomputes its result from unit through SQLPacker.validateQuery. Assigning
-    ''' through the setter has no effect on what the getter returns.
+    ''' The getter returns the flag last assigned through the setter.
     ''' </summary>
     Public Property isGraphable() As Boolean
         Get
-            Return SQLPacker.validateQuery(unit)
+            Return _isGraphable
         End Get
         Set(ByVal Value As Boolean)
             _isGraphable = Value
