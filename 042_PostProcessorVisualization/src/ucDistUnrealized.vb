@@ -111,12 +111,11 @@ Public Class ucDistUnrealized
     End Set
   End Property
   ''' <summary>
-  ''' The getter ignores the stored value and returns sqlPacker.validateQuery(unit), so assigning
-  ''' this property does not change what it reads back.
+  ''' The getter returns the flag last assigned through the setter.
   ''' </summary>
   Public Property isGraphable() As Boolean
     Get
-      Return sqlPacker.validateQuery(unit)
+      Return _isGraphable
     End Get
     Set(ByVal Value As Boolean)
       _isGraphable = Value
