@@ -198,6 +198,7 @@ Public Class ucFilterTab
             Next
             Return listOfApplicableFilters
         End If
+        Return New ArrayList
     End Function
 
     ''' <summary>
@@ -410,7 +411,7 @@ Public Class ucFilterTab
                         filterValue = filterValue + dataTable.Rows(row)(col).ToString + MULTI_COL_FILTERVALUES_SEPARATOR
                     End If
                 Next
-                filterValue = filterValue.Remove(filterValue.LastIndexOf(MULTI_COL_FILTERVALUES_SEPARATOR), MULTI_COL_FILTERVALUES_SEPARATOR.Length - 1)
+                filterValue = filterValue.Remove(filterValue.LastIndexOf(MULTI_COL_FILTERVALUES_SEPARATOR), MULTI_COL_FILTERVALUES_SEPARATOR.Length)
                 Me.clbFilterValues.Items.Add(filterValue)
                 Dim descColValue As String
                 ' Columns(name) returns Nothing when the query has no description column, and the
