@@ -59,7 +59,7 @@ Public Class ucPropertyTab
             cmbGraphType.SelectedIndex = cmbGraphType.Items.IndexOf(value)
             'This is not sufficient. I checked the indexes (inspecting chartfx.Gallery) and they are different from those of the combobox cmbGraphType (0 a 5!!!)
             'If we just change cmbGraphType.SelectedItem= it will work if we added them in the same order. But better be safe.
-            cmbGraphType.Text = value.ToString
+            cmbGraphType.Text = StringUtilities.GetStringResource("PostVisChartfxGraphType" & value.ToString)
             _graphtype = value
             RaiseEvent eventPropertyModified()
         End Set
@@ -77,7 +77,7 @@ Public Class ucPropertyTab
         Me._xAxisTitle = ""
         Me._yAxisTitle = ""
         Me._description = ""
-        Me._graphTitle = 1
+        Me._graphTitle = ""
 
         Me.txtDescription.Text = Me._description
         Me.txtGraphTitle.Text = Me._graphTitle
@@ -91,7 +91,7 @@ Public Class ucPropertyTab
 
     Private Sub loadPrevSettings(ByVal prevIVUSettings As IViewMaker)
         Me._graphTitle = prevIVUSettings.title
-        Me._xAxisValue = prevIVUSettings.graphXAxisTitle
+        Me._xAxisValue = prevIVUSettings.graphXAxisValue
         Me._xAxisTitle = prevIVUSettings.graphXAxisTitle
         Me._yAxisTitle = prevIVUSettings.graphYAxisTitle
         Me._description = prevIVUSettings.description
@@ -141,13 +141,13 @@ Public Class ucPropertyTab
             Me.txtGraphTitle.Text = Me._graphTitle
 
             Me.txtXAxisTitle.Text = Me._xAxisTitle
-            Me.txtXAxisValue.Text = Me._xAxisTitle
+            Me.txtXAxisValue.Text = Me._xAxisValue
 
             Me.txtYAxisTitle.Text = Me._yAxisTitle
 
             Me.txtDescription.Text = Me._description
 
-            Me.cmbGraphType.Text = Me.graphType.ToString()
+            Me.cmbGraphType.Text = StringUtilities.GetStringResource("PostVisChartfxGraphType" & Me.graphType.ToString())
 
             Me.rdiAllProjectsNo.Checked = Me._madeForThisProjectOnly
             Me.rdiAllProjectsYes.Checked = Not Me._madeForThisProjectOnly
