@@ -48,6 +48,7 @@ Public Class ucSQLViewer
                 rtxtSQL.AppendText(sOrderBy)
 
                 Dim boldFont As Font = New Font(rtxtSQL.Font, FontStyle.Bold)
+                boldFont.Dispose()
 
             End With
         End If
