@@ -118,6 +118,10 @@ Public MustInherit Class DBBase
         End Get
         Set(ByVal Value As String)
             strConn = Value
+            If Not (cn Is Nothing) AndAlso cn.ConnectionString <> Value Then
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+                cn.ConnectionString = Value
+            End If
         End Set
     End Property
 
@@ -179,8 +183,8 @@ Public MustInherit Class DBBase
             If (cn Is Nothing) Then cn = New OdbcConnection
             If (cn.ConnectionString <> strConn) Then
                 Me.strConn = strConn
-                cn.ConnectionString = strConn
                 If (cn.State <> ConnectionState.Closed) Then cn.Close()
+                cn.ConnectionString = strConn
             End If
             If (cn.State <> ConnectionState.Open) Then cn.Open()
         Catch exception As System.Exception
@@ -227,6 +231,7 @@ Public MustInherit Class DBBase
 
         Catch exception As System.Exception
             Console.WriteLine("Error caught in DBBase.vb, SaveDataSet Method: " & vbCrLf & exception.Message)
+            Throw
         Finally
             ' The connection is closed even on success. When this runs from the loop in
             ' SaveDataSet(), each table opens the connection again through ConnectDB.
@@ -256,6 +261,7 @@ Public MustInherit Class DBBase
 
         Catch exception As System.Exception
             Console.WriteLine("Error caught in DBBase.vb, SaveDataSet Method: " & vbCrLf & exception.Message)
+            Throw
         Finally
             Disconnectdb()
         End Try
