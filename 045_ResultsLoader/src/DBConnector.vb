@@ -31,7 +31,8 @@ Public Class DBConnector
 
     Private Const consOLEDBMSAccessConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;" _
             & "Persist Security Info=False;Data Source="
-    Private Const consOLEDBExcellConnectionString As String = "Driver={Microsoft Excel Driver (*.xls)};DBQ="
+    Private Const consOLEDBExcellConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;" _
+            & "Extended Properties=Excel 8.0;Data Source="
     Private Const consOLEDBSQLServerConnectionString As String = ""
     Private Const consOLEDBCOracleConnectionString As String = ""
     Private Const consOLEDBMySQLConnectionString As String = ""
@@ -134,11 +135,12 @@ Public Class DBConnector
                     _openConnection = connectionType.oledb
             End Select
         Catch ex As Exception
-            ' An open failure is only written to the console and not rethrown, so the constructor
-            ' still returns. _openConnection then keeps its earlier value, which for a new object
+            ' An open failure is written to the console and then rethrown, so the constructor
+            ' fails. _openConnection then keeps its earlier value, which for a new object
             ' is oledb, the enum's zero value.
             Console.WriteLine(ex.StackTrace & vbNewLine & vbNewLine & ex.Message, _
                     MsgBoxStyle.Critical)
+            Throw
         End Try
     End Sub
 
