@@ -369,10 +369,10 @@ Partial Public Class DestDB : Inherits DBBase
                     ' is the name of the table (in the example below Table1):
                     ' Select * FROM tblTableIndex where BaseTableName = Table1
                     resultRows = ds.Tables("tblTableIndex").Select("BaseTableName = '" & dt.TableName & "'")
-                    ' Exit Sub leaves every remaining table without a key. Each table needs a
-                    ' tblTableIndex row for keys to be set on the tables that follow it. Only the
+                    ' A table with no tblTableIndex row is skipped and gets no key; the
+                    ' remaining tables are still processed. Only the
                     ' first matching row is used.
-                    If resultRows.Length < 1 Then Exit Sub
+                    If resultRows.Length < 1 Then Continue For
 
                     ' Based on the primary key info in tblTableindex, this if
                     ' condition will set the PK of each table to the number of 
@@ -434,6 +434,7 @@ Partial Public Class DestDB : Inherits DBBase
             ' An error stops key setting partway; ds keeps whatever tables and keys were set
             ' before it.
             Console.WriteLine("Error caught in DestDB.vb, CreateEmptyDataSet Method: " & vbNewLine & ex.Message)
+            Throw
         Finally
             ' Disconnect from the DB.
             DisConnectDB()
@@ -487,8 +488,8 @@ Partial Public Class DestDB : Inherits DBBase
             MyBase.DisConnectDB()
             Console.WriteLine("Error caught in DestDB.vb, SetYearsInTimeStep Method: " & vbNewLine & ex.Message)
         Finally
-            ' This runs even if the INSERT failed. It copies every row now in tblTimeStep into
-            ' tblNumOfYearsInTimeStep, not only the row just added.
+            ' This runs even if the INSERT failed. It copies each row in tblTimeStep whose value
+            ' is not yet in tblNumOfYearsInTimeStep.
             UpdateReferentialIntegrityForTimeStepTables()
             MyBase.DisConnectDB()
         End Try
@@ -497,7 +498,7 @@ Partial Public Class DestDB : Inherits DBBase
     Private Sub UpdateReferentialIntegrityForTimeStepTables()
         Try
             Dim cmd As OdbcCommand
-            Dim sql As String = "INSERT INTO tblNumOfYearsInTimeStep (NumOfYearsInTimeStep) SELECT tblTimeStep.YearsInTimeStep FROM tblTimeStep"
+            Dim sql As String = "INSERT INTO tblNumOfYearsInTimeStep (NumOfYearsInTimeStep) SELECT tblTimeStep.YearsInTimeStep FROM tblTimeStep WHERE tblTimeStep.YearsInTimeStep NOT IN (SELECT NumOfYearsInTimeStep FROM tblNumOfYearsInTimeStep)"
             cmd = New OdbcCommand(sql, cn)
             ' Opens cn itself when needed, so this also works after the caller's connection was
             ' closed by an error.
@@ -548,6 +549,7 @@ Partial Public Class DestDB : Inherits DBBase
             adapter.Update(dsSPU, "tblSPU")
         Catch ex As Exception
             Console.WriteLine("Error caught in DestDB.vb, SetSPUsProcessedThisTime Method: " & vbNewLine & ex.Message)
+            Throw
         Finally
             DisConnectDB()
             dsSPU = Nothing
