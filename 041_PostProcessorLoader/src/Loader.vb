@@ -617,11 +617,10 @@ Public Class Loader
                                 ' LastIndexOf is 5, so the length is 5 - (2 - 1) = 4. The
                                 ' pattern must contain a '#', or Substring throws.
                                 lenOfStringForSpuID = singlePatternFileName.Substring(singlePatternFileName.IndexOf("#"), singlePatternFileName.LastIndexOf("#") - (singlePatternFileName.IndexOf("#") - 1)).Length
-                                ' The SPU ID is zero-padded to that width, and the last four
-                                ' characters of the pattern are appended. With the pattern
-                                ' above, SPU 7 gives "X_0007.txt". Any text between the last
-                                ' '#' and the final four characters is dropped.
-                                fileName = singlePatternFileName.Substring(0, singlePatternFileName.IndexOf("#")) & CStr(spuIDInFileName).PadLeft(lenOfStringForSpuID, "0"c) & Right(singlePatternFileName, 4)
+                                ' The SPU ID is zero-padded to that width, and the rest of the
+                                ' pattern after the last '#' is appended. With the pattern
+                                ' above, SPU 7 gives "X_0007.txt".
+                                fileName = singlePatternFileName.Substring(0, singlePatternFileName.IndexOf("#")) & CStr(spuIDInFileName).PadLeft(lenOfStringForSpuID, "0"c) & singlePatternFileName.Substring(singlePatternFileName.LastIndexOf("#") + 1)
 
                                 If Not IO.File.Exists(IO.Path.Combine(_cbmOutputDirectory, fileName)) Then
                                     ExceptionState.State = ExceptionState.ExceptionStateValues.NeedsAClarification
@@ -963,8 +962,11 @@ Public Class Loader
         inputConnString.Open()
         'GP ticket #494
         Dim dtNewDistGroup As DataTable = New DataTable
-        outerAdapter.Fill(dtNewDistGroup)
-        inputConnString.Close()
+        Try
+            outerAdapter.Fill(dtNewDistGroup)
+        Finally
+            inputConnString.Close()
+        End Try
         Return dtNewDistGroup
     End Function
 
@@ -1058,10 +1060,11 @@ Public Class Loader
                 ' update is skipped.
                 adp.Update(changes)
             End If
-            _poDB.DisConnectDB()
             dtCurrent.AcceptChanges()
         Catch ex
             Throw New Exception([Global].StringUtilities.GetStringResource("PostLoaderError36") & ControlChars.NewLine & ex.Message)
+        Finally
+            _poDB.DisConnectDB()
         End Try
 
     End Sub

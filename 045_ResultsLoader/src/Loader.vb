@@ -96,7 +96,7 @@ Public Class Loader
                         rr.SetRecordAttributes(1, 0)
                         rec = rr.ReadRecord(0)
 
-                        If rec Is Nothing OrElse rec.Length < 0 Then
+                        If rec Is Nothing OrElse rec.Length = 0 Then
                             Throw New Exception(currFileName.ToString & " contains no data. Please verify this!" & Chr(13) & Chr(10))
                         End If
 
@@ -121,18 +121,18 @@ Public Class Loader
 
                         'now if we have RawCBM_Output/Run_#####_kt_gr.gcbm.csv
                         'the part before the first # is kept, the # run is replaced by the padded spu number
-                        'and the last 4 characters of the pattern are appended
+                        'and the rest of the pattern after the last # is appended
                         Dim thisFile As String = CStr(currFileName)
                         ' This is the count of characters from the first # through the last #.
                         ' For Run_#####_kt_gr.gcbm.csv, IndexOf gives 4 and LastIndexOf gives
                         ' 8, so the length is 8 - 3 = 5. A name without # makes Substring
                         ' throw.
                         Dim length As Integer = thisFile.Substring(thisFile.IndexOf("#"), thisFile.LastIndexOf("#") - (thisFile.IndexOf("#") - 1)).Length
-                        ' With SPU 17 this gives Run_ + 00017 + .csv, which is Run_00017.csv.
-                        ' Everything between the last # and the final four characters is left
-                        ' out. PadLeft never shortens, so an SPU number longer than the # run
+                        ' With SPU 17 this gives Run_ + 00017 + _kt_gr.gcbm.csv, which is
+                        ' Run_00017_kt_gr.gcbm.csv.
+                        ' PadLeft never shortens, so an SPU number longer than the # run
                         ' keeps all its digits.
-                        filePattern = thisFile.Substring(0, thisFile.IndexOf("#")) & CStr(currPattern).PadLeft(length, "0"c) & Right(thisFile, 4)
+                        filePattern = thisFile.Substring(0, thisFile.IndexOf("#")) & CStr(currPattern).PadLeft(length, "0"c) & thisFile.Substring(thisFile.LastIndexOf("#") + 1)
                         ' A missing file is only logged and is still added to the map.
                         If Not File.Exists(Path.Combine(Options.getInstance.outputFilesPath, filePattern)) Then
                             Console.WriteLine("File '" & filePattern & "' is missing from CBM output folder '" & Options.getInstance.outputFilesPath & "';" & vbCrLf & vbCrLf & "Choose another CBM output directory.")
@@ -217,11 +217,12 @@ Public Class Loader
             ' If every pair is already covered, GetChanges returns Nothing and Update throws.
             ' The Catch below only logs that.
             dataAdapter.Update(dtDistGroup.GetChanges)
-            _poDB.DisConnectDB()
             ' Changes are accepted only after Update succeeds.
             dtDistGroup.AcceptChanges()
         Catch ex As Exception
             Console.WriteLine("Error caught in Loader.vb, LoadDistGroup Method: " & vbCrLf & ex.Message)
+        Finally
+            _poDB.DisConnectDB()
         End Try
 
     End Sub
@@ -279,8 +280,11 @@ Public Class Loader
         conn.Open()
         Dim dtDistGrp As DataTable = New DataTable
 
-        adapter.Fill(dtDistGrp)
-        conn.Close()
+        Try
+            adapter.Fill(dtDistGrp)
+        Finally
+            conn.Close()
+        End Try
         Return dtDistGrp
 
     End Function
