@@ -246,7 +246,7 @@ Public Class PreProcessorDB
             If conn.State <> ConnectionState.Open Then
                 conn.Open()
             End If
-            Do While currIndex < dvColMappingRules.Count - 1
+            Do While currIndex < dvColMappingRules.Count
                 mappingID = CInt(dvColMappingRules(currIndex)(0))
                 srcCols = GetSrcColsToBeCopied(mappingID, dvColMappingRules, currIndex)
                 destCols = GetDestColsToWriteTo(mappingID, dvColMappingRules, currIndex)
@@ -292,14 +292,14 @@ Public Class PreProcessorDB
     End Function
 
     ''' <summary>
-    ''' Returns the first index whose mapping ID differs from the current one, or the last index
+    ''' Returns the first index whose mapping ID differs from the current one, or the row count
     ''' if it reaches the end.
     ''' </summary>
     Private Function GetNextMappingID(ByVal currentIndex As Integer, ByVal dvRules As DataView) As Integer
         Dim i As Integer = currentIndex
         Do
             i += 1
-        Loop While CInt(dvRules(i)(0)) = CInt(dvRules(currentIndex)(0)) AndAlso i < dvRules.Count - 1
+        Loop While i < dvRules.Count AndAlso CInt(dvRules(i)(0)) = CInt(dvRules(currentIndex)(0))
         Return i
     End Function
 
@@ -338,7 +338,7 @@ Public Class PreProcessorDB
     Public Function GetAllSPUsForThisRun() As ArrayList
         Dim spuIDs As ArrayList
         Dim cmd As OdbcCommand
-        Dim reader As OdbcDataReader
+        Dim reader As OdbcDataReader = Nothing
         Dim strSQL As String = "SELECT * FROM tblSPU;"
         cmd = New OdbcCommand(strSQL, cn)
         spuIDs = New ArrayList
@@ -352,6 +352,9 @@ Public Class PreProcessorDB
             DisConnectDB()
             Console.WriteLine("Error caught in PreProcessorDB.vb, GetAllSPUsForThisRun Method: " & vbCrLf & ex.Message)
         Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
             DisConnectDB()
         End Try
         Return spuIDs
