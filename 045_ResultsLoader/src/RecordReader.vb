@@ -110,6 +110,7 @@ Public Class RecordReader
 		If linesPerRecord < 1 And numCRLFsBetweenRecs < 1 Then
 
 			CloseFile()
+			Throw New ArgumentException("linesPerRecord and numCRLFsBetweenRecs cannot both be less than one.")
 
 		End If
 
@@ -203,6 +204,7 @@ Public Class RecordReader
 			Catch e As Exception
 
 				System.Console.WriteLine("Error caught in RecordReader.vb, ReadRecord Method: " + ControlChars.CrLf + e.Message)
+				Throw
 
 			End Try
 
