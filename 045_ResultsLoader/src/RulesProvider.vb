@@ -17,8 +17,9 @@ Public Class RulesProvider
 	''' <summary>
 	''' Only a nonzero ID overwrites the shared rulesVersionID that AltFileNamePattern uses. On
 	''' a reload, the three tables are cleared and refilled in place, so the relations and
-	''' adapters made on the first load are kept. rulesLoaded is set whether or not the fill
-	''' succeeded.
+	''' adapters made on the first load are kept. rulesLoaded is set only when the fill
+	''' succeeds; on failure the DataSet is dropped so the next call loads it afresh, and the
+	''' error is passed on.
 	''' </summary>
 	Public Shared Sub LoadAllRules(ByVal rulesVersionID As Integer)
 		Dim reloadRules As Boolean
@@ -131,7 +132,12 @@ Public Class RulesProvider
 
 			End If
 
+			rulesLoaded = True
+
 		Catch e As Exception
+
+			allRules = Nothing
+			rulesLoaded = False
 
 			If Not cn.State = ConnectionState.Closed Then
 
@@ -140,6 +146,7 @@ Public Class RulesProvider
 			End If
 
 			System.Console.WriteLine("Error caught in RulesProvider.vb, LoadAllRules Method: " + ControlChars.CrLf + e.Message)
+			Throw
 
 		Finally
 
@@ -150,8 +157,6 @@ Public Class RulesProvider
 			End If
 
 		End Try
-
-		rulesLoaded = True
 
 	End Sub
 
@@ -211,7 +216,7 @@ Public Class RulesProvider
 			Dim drRecSourceRule As DataRow
 			Dim dt As DataTable = allRules.Tables("tblRecSourceRule")
 
-			drRecSourceRule = dt.Select("RulesVersionID = " & rulesVersionID & _
+			drRecSourceRule = dt.Select("RuleVersionID = " & rulesVersionID & _
 			" AND FileNamePattern = '" & Replace(fileNamePattern, "'", "''") & "'")(0)
 
 			If Not Convert.IsDBNull(drRecSourceRule("AltFileNamePattern")) Then
