@@ -80,7 +80,9 @@ Public Class Translator
             If disposing Then
                 ' Release the managed resources you added in
                 ' this derived class here.
-                _fileRules.Dispose()
+                If _fileRules IsNot Nothing Then
+                    _fileRules.Dispose()
+                End If
 
                 _rrList = Nothing
                 _rrcList = Nothing
@@ -155,16 +157,16 @@ Public Class Translator
 
                 ' With a repeat count of 0 and a key SQL, the count becomes the number of rows the
                 ' query returns. With no SQL it stays 0, and the repeat loops run to the end of
-                ' the row.
-                If _numReps = 0 Then
-                    If _repKeyValuesSQL IsNot Nothing Then
-                        If _repKeyValuesSQL <> "" Then
-                            ' The second argument is the number of key fields in each returned
-                            ' row.
-                            _repKeyValues = _destDB.GetRepKeyValueHashtable(_repKeyValuesSQL, _repKeyFieldIDs.Length)
+                ' the row. A nonzero count loads the keys only for implied repeat key data.
+                If _repKeyValuesSQL IsNot Nothing Then
+                    If _repKeyValuesSQL <> "" AndAlso (_numReps = 0 OrElse _repKeyDataImplied) Then
+                        ' The second argument is the number of key fields in each returned
+                        ' row.
+                        _repKeyValues = _destDB.GetRepKeyValueHashtable(_repKeyValuesSQL, _repKeyFieldIDs.Length)
+                        If _numReps = 0 Then
                             _numReps = _repKeyValues.Count
-
                         End If
+
                     End If
                 End If
 
@@ -176,9 +178,10 @@ Public Class Translator
             End If
 
         Catch ex As Exception
-            ' The failure is printed and not rethrown. Fields assigned before the failing step
+            ' The failure is printed and then rethrown. Fields assigned before the failing step
             ' keep their new values, and the rest keep what they had.
             Console.WriteLine("Error caught in Translator.vb, setTextFileRules Method: " & ControlChars.CrLf & ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -278,7 +281,7 @@ Public Class Translator
 
                 For j = 0 To _repKeyFieldIDs.Length - 1
                     'Get the data in an array location for the key fields in a repeating key sequence
-                    datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item(delta), DataRecord).Item(j)
+                    datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item((delta - _firstRepArrItem) \ _colsPerRepeat), DataRecord).Item(j)
                 Next j
             End If
 
@@ -373,7 +376,7 @@ Public Class Translator
                     ' This turns the column index into a repeat number, which is the key into the
                     ' repeat key table. With FirstRepeatedArrayItem 3 and two columns per repeat,
                     ' columns 3, 5 and 7 give 0, 1 and 2.
-                    Dim k2 As Integer = (((i + 1) - _firstRepArrItem) \ _colsPerRepeat)
+                    Dim k2 As Integer = ((i - _firstRepArrItem) \ _colsPerRepeat)
                     datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item(k2), DataRecord).Item(j)
                 Next j
             End If
@@ -525,7 +528,7 @@ Public Class Translator
             If _repKeyDataImplied = True Then
                 For j = 0 To _repKeyFieldIDs.Length - 1
                     'Get the data in an array location for the key fields in a repeating key sequence
-                    datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item(delta), DataRecord).Item(j)
+                    datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item((delta - _firstRepArrItem) \ _colsPerRepeat), DataRecord).Item(j)
                 Next j
             End If
 
@@ -645,7 +648,7 @@ Public Class Translator
                 For j = 0 To _repKeyFieldIDs.Length - 1
                     ' This is the same repeat number as in the version without classifiers, but it
                     ' uses i after any classifier jump above.
-                    Dim k2 As Integer = (((i + 1) - _firstRepArrItem) \ _colsPerRepeat)
+                    Dim k2 As Integer = ((i - _firstRepArrItem) \ _colsPerRepeat)
                     datRec.Item(_repKeyFieldIDs(j)) = CType(_repKeyValues.Item(k2), DataRecord).Item(j)
                 Next j
             End If
@@ -674,7 +677,7 @@ Public Class Translator
             ' not contain a repeating value
             RepeatOffset = _colsPerRepeat * (_numReps - 1)
             c = _firstRepArrItem + _colsPerRepeat
-            For i = c To DataArray.Length - 1
+            For i = c To DataArray.Length - RepeatOffset - 1
                 ' Have we come to the first classifier element? If so then insert the Classifier set id which is needed during creation of the record
                 ' we do this so that duplicate data are not used when looking up a unique set id when seeking a unique classifier combination set id. 
                 If i + RepeatOffset = firstIndexOfClassifierValueID Then
@@ -689,10 +692,9 @@ Public Class Translator
                 ' map data values into destination record            
                 rr = CType(_rrList.Item(i), RuleRecord)
                 If rr Is Nothing = False Then
-                    ' This loop runs to the last column and reads the value at ArrayElementID with
-                    ' no RepeatOffset added. A rule used here therefore has to carry the absolute
-                    ' column position.
-                    datRecC.Item(CInt(rr("DestinationFieldID"))) = DataArray(CInt(rr("ArrayElementID")))
+                    ' This loop reads the value at ArrayElementID plus RepeatOffset, as in the
+                    ' version without classifiers.
+                    datRecC.Item(CInt(rr("DestinationFieldID"))) = DataArray(CInt(rr("ArrayElementID")) + RepeatOffset)
                 End If
             Next i
         End If
