@@ -65,8 +65,8 @@ Public Class TranslatorManager
         If Not _disposed Then
             If disposing Then
                 ' In disposing, we can use objects.
-                _reader.TextFileName = ""
-                _fileRules.Dispose()
+                _reader.CloseFile()
+                If Not _fileRules Is Nothing Then _fileRules.Dispose()
                 _reader.Dispose()
                 _translator.Dispose()
             End If
@@ -486,7 +486,7 @@ Public Class TranslatorManager
 
                             ' A missing or empty file is only logged. The classifier commit,
                             ' save and empty steps below still run for it.
-                            If System.IO.File.Exists(Path.Combine(_filePath, textFileName.Trim)) AndAlso System.IO.File.OpenRead(System.IO.Path.Combine(_filePath, textFileName.Trim)).Length > 0 Then
+                            If System.IO.File.Exists(Path.Combine(_filePath, textFileName.Trim)) AndAlso New System.IO.FileInfo(System.IO.Path.Combine(_filePath, textFileName.Trim)).Length > 0 Then
                                 ' IndexOf returns -1 when "SVL" is absent, so the start value
                                 ' is 0. It is 1 when the name starts with SVL, and 4 for
                                 ' "ABCSVL.OUT".
@@ -521,7 +521,7 @@ Public Class TranslatorManager
                                     subLayerIndex -= 1
                                 Loop
                             Else
-                                If Not System.IO.File.Exists(Path.Combine(_filePath, textFileName.Trim)) OrElse System.IO.File.OpenRead(System.IO.Path.Combine(_filePath, textFileName.Trim)).Length < 1 Then
+                                If Not System.IO.File.Exists(Path.Combine(_filePath, textFileName.Trim)) OrElse New System.IO.FileInfo(System.IO.Path.Combine(_filePath, textFileName.Trim)).Length < 1 Then
                                     Console.WriteLine(textFileName.Trim & " is either empty or does not exist... loader will try to ignore translating this file!!")
                                 End If
                             End If
