@@ -198,9 +198,9 @@ Public Class classifiers
         Dim tempRow() As Object
 
         ' A new ID is the current maximum plus one; if the largest ClassifierSetID is 41, the
-        ' new set gets 42. The table must already hold at least one set, because MAX over no
-        ' rows gives DBNull, which CInt cannot convert.
-        Dim newIDValue As Integer = CInt(_pre_tblClassifierSets.Compute("MAX(ClassifierSetID)", "")) + 1
+        ' new set gets 42. MAX over no rows gives DBNull, so the first set of an empty table gets 1.
+        Dim maxIDValue As Object = _pre_tblClassifierSets.Compute("MAX(ClassifierSetID)", "")
+        Dim newIDValue As Integer = If(IsDBNull(maxIDValue), 0, CInt(maxIDValue)) + 1
 
         ReDim tempRow(_pre_tblClassifierSets.Columns.Count - 1)
         tempRow.SetValue(newIDValue, 0)

@@ -180,7 +180,8 @@ Public Class classifiers
 
     Private Function updatePreClassifierAndGetNewSetID(ByVal classifierSet As String) As Integer
         'Private member function
-        Dim newClassifierSetID As Integer = CType(_pre_tblClassifierSets.Compute("MAX(ClassifierSetID)", ""), Integer) + 1
+        Dim maxClassifierSetID As Object = _pre_tblClassifierSets.Compute("MAX(ClassifierSetID)", "")
+        Dim newClassifierSetID As Integer = If(IsDBNull(maxClassifierSetID), 0, CType(maxClassifierSetID, Integer)) + 1
         Dim s(_pre_tblClassifierSets.Columns.Count - 1) As Object
         s.SetValue(newClassifierSetID, 0)      ' Just for clairity of code, the 0th col in tblClassifierSets
         s.SetValue(classifierSet, 1)    ' Just for clairity of code, the 1th col in tblClassifierSets
@@ -286,11 +287,13 @@ Public Class classifiers
             ' shows up as an exception from the first insert.
             _postDB.ConnectDB(_postDB.ConnectionString)
 
-            ' The set value rows carry the set ids inserted by the first call.
-            UpdateTBLClassifiersets(_postDB.getConnection)
-            UpdateTBLClassifierSetValues(_postDB.getConnection)
-
-            _postDB.DisConnectDB()
+            Try
+                ' The set value rows carry the set ids inserted by the first call.
+                UpdateTBLClassifiersets(_postDB.getConnection)
+                UpdateTBLClassifierSetValues(_postDB.getConnection)
+            Finally
+                _postDB.DisConnectDB()
+            End Try
 
             'clear the classifier tables after they are commited to DB...
             _imageOf_post_tblClassifierSets.Clear()
