@@ -142,12 +142,14 @@ Public Module BiomassToAgeVolConversion
                 _bp = _originalDt.Rows(0)
             Else
                 'Populationg the appropriate GCSpecies to _bp
+                _bp = Nothing
                 For Each row In _originalDt.Rows
                     If CInt(row.Item(0)) = _GCSpeciesID Then
                         _bp = row
                         Exit For
                     End If
                 Next
+                If _bp Is Nothing Then Throw New ArgumentException("No biomass parameters found for species " & _GCSpeciesID)
             End If
 
             'REGENERATION
@@ -242,8 +244,8 @@ Public Module BiomassToAgeVolConversion
                     End If
                     Return True
 
-                ' A matureMaxBioC below matureMinBioC gives a negative yearly step, which can
-                ' send the stand back to IMMATURE.
+                ' A matureMaxBioC below matureMinBioC gives a negative yearly step; the stand
+                ' then stays MATURE until matureDuration has elapsed.
                 Case EMaturityState.MATURE
                     'SEPARATED INTO MATURE AND OVERMATURE TO MATCH THE DOCUMENTATION
 
@@ -318,7 +320,7 @@ Public Module BiomassToAgeVolConversion
                 Case EMaturityState.MATURE
                     ' The fall-back threshold is checked before the duration, so a loss of
                     ' biomass takes precedence over elapsed years.
-                    If aboveBioC <= ImmatMaxBioC * ImmatMaxProp Then
+                    If matureMaxBioC >= matureMinBioC AndAlso aboveBioC <= ImmatMaxBioC * ImmatMaxProp Then
                         MaturityState = EMaturityState.IMMATURE
                         yearsInState = 0
                         'Change the maturity state to immature
