@@ -38,7 +38,7 @@ Public Class Bioratio_Below
             If Foresttypeid = 1 Then
                 sb.Append(CStr(intSPUID) & " " & 1 & " ")
                 Call strAppend(sb)
-                sb.AppendFormat("{0} {1} {2} {3} {4}", row("FineRootProportion_a"), row("FineRootProportion_b"), row("FineRootProportion_c"), row("RootBiomass_b"), row("RootBiomass_a"))
+                sb.AppendFormat("{0} {1} {2} {3} {4}", row("FineRootProportion_a"), row("FineRootProportion_b"), row("FineRootProportion_c"), row("RootBiomass_a"), row("RootBiomass_b"))
             Else
                 sb.Append(CStr(intSPUID) & " " & 2 & " ")
                 Call strAppend(sb)
