@@ -313,6 +313,8 @@ Public Class ClimateRetriever
             With _ds.Tables(tblRunClimateScenario)
                 .Rows.Add(newRecord)
             End With
+            _htClimateScenarioIDs.Add(newScenarioName, maxID)
+            _htClimateScenarioNames.Add(maxID, newScenarioName)
             ' The scenario row is saved before its climate rows.
             commitTblClimateScenario()
 
@@ -336,8 +338,8 @@ Public Class ClimateRetriever
     End Sub
 
     ''' <summary>
-    ''' Returns the largest saved scenario ID. On an empty table MAX is null, -1 is returned, and
-    ''' callers adding 1 get 0. A stored maximum of 0 is returned as 1.
+    ''' Returns the largest saved scenario ID. On an empty table MAX is null and 1 is returned, as
+    ''' is a stored maximum of 0.
     ''' </summary>
     Public Function maxClimateScenarioID() As Integer
         Dim val As Integer
@@ -355,7 +357,7 @@ Public Class ClimateRetriever
                     val = _dr.GetInt32(0) 'if max is null exception will be caught
                     Exit While
                 Catch ex As Exception
-                    val = -1
+                    val = 0
                     Exit While
                 End Try
             End While
@@ -483,6 +485,8 @@ Public Class ClimateRetriever
             With _ds.Tables(tblRunClimateScenario)
                 .Rows.Add(newRecord)
             End With
+            _htClimateScenarioIDs.Add(nScenarioName, maxID)
+            _htClimateScenarioNames.Add(maxID, nScenarioName)
 
             commitTblClimateScenario()
 
