@@ -22,8 +22,8 @@ Partial Public Class CommonInputFiles
             Throw ex
         End Try
         Try
-            Dim fProv As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "prov.txt"), False)
-            Dim fTsa001 As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "initTSA001.txt"), False)
+            Using fProv As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "prov.txt"), False)
+            Using fTsa001 As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "initTSA001.txt"), False)
             For Each row In ds.Tables("tblAdminIDndName").Rows
                 Dim idToChar As Integer = CType(row.Item(0), Integer)
                 ' The padding gives 7 -> "7 TSA007", 42 -> "42 TSA042" and 123 -> "123 TSA123".
@@ -49,6 +49,8 @@ Partial Public Class CommonInputFiles
             Else
                 Throw New IOException
             End If
+            End Using
+            End Using
         Catch ex As Exception
             Logger.Log.WriteLine(String.Format(StringUtilities.GetStringResource("TRERetrErrorCreatingFile"), StringUtilities.GetStringResource("TRERetrAdminBoundary")), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.Message, Logger.EnumModule.LogIcons.Error)
@@ -68,13 +70,14 @@ Partial Public Class CommonInputFiles
             ds.Tables.Add(New DataTable("temp"))
             _cm = New OleDbCommand(strQuery.AppendFormat("{0} WHERE RunBiomassConversionScenarioID ={1}", _qryBioToC, BiomassConversionID).ToString, _cn)
             _da = New OleDbDataAdapter(_cm)
-            Dim fBioToC As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "bioToC.dat"), False)
+            Using fBioToC As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "bioToC.dat"), False)
             _da.Fill(ds, "temp")
             For Each row In ds.Tables("temp").Rows
                 iBio = CType(row.Item(3), Double)
                 fBioToC.WriteLine(iBio.ToString("#.0"))
             Next
             fBioToC.Close()
+            End Using
             ds.Tables.Remove("temp")
 
         Catch ex As Exception
@@ -82,6 +85,8 @@ Partial Public Class CommonInputFiles
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
             Logger.Log.Show(Nothing)
             Throw ex
+        Finally
+            If ds.Tables.Contains("temp") Then ds.Tables.Remove("temp")
         End Try
     End Sub
 
@@ -92,7 +97,7 @@ Partial Public Class CommonInputFiles
     Private Sub createBioRatio(ByVal BiomassConversionScenarioID As Integer)
         Try
             getTable("tblRootRatio", "SELECT * FROM tblRootRatio WHERE RunBiomassConversionScenarioID = " & BiomassConversionScenarioID.ToString, -999)
-            Dim fBioRatio As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "bioratio.dat"), False)
+            Using fBioRatio As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "bioratio.dat"), False)
             getTable("tblSPUs", qryStrings.qryReclass.strSPUs, -999)
             If Not ds.Tables("tblRootRatio") Is Nothing AndAlso ds.Tables("tblRootRatio").Rows.Count > 0 Then
                 For Each row In ds.Tables("tblSPUs").Rows
@@ -130,6 +135,7 @@ Partial Public Class CommonInputFiles
             Else
                 Throw New IOException
             End If
+            End Using
         Catch ex As Exception
             Logger.Log.WriteLine(String.Format(StringUtilities.GetStringResource("TRERetrErrorCreatingFile"), StringUtilities.GetStringResource("TRERetrBiomassRatiosInfo")), Logger.EnumModule.LogIcons.Error)
             Logger.Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.Error)
@@ -297,6 +303,7 @@ Partial Public Class CommonInputFiles
         Dim BaldID As Integer = 1
         Dim InventoryFromID As Integer = 1
         Dim InventoryToID As Integer = 1
+        Dim f As StreamWriter
 
         Try
             getTable(DbXmlUtilities.DBName.TBL_AGE_CLASSES, qryStrings.qryGCStrings._qryAgeClassInt, -999)
@@ -314,7 +321,6 @@ Partial Public Class CommonInputFiles
                 dmIDByCd.Add(sbTsa00x.AppendFormat("{0}-{1}", row.Item(1), row.Item(2)).ToString, row.Item(0))
                 sbTsa00x.Length = 0
             Next
-            Dim f As StreamWriter
             prevTSAID = 0
 
             getTable("tblAgeClass", "select * from tblAgeClass", -999)
@@ -398,6 +404,8 @@ Partial Public Class CommonInputFiles
         Catch Ex As Exception
             Logger.Log.WriteLine(Ex.ToString, Logger.EnumModule.LogIcons.Error)
             Throw Ex
+        Finally
+            If Not f Is Nothing Then f.Close()
         End Try
     End Sub
 
@@ -410,7 +418,7 @@ Partial Public Class CommonInputFiles
 
         getTable("tblDistSens", qryStrings.qryDistSens.strDistSens & RunDistMultScenarioID & qryStrings.qryDistSens.strDistSens2 & RunDistScenarioID & qryStrings.qryDistSens.strDistSens3, -999)
         getTable("tblMaxDistGroupAndType", qryStrings.qryDistSens.strMaxDistGroupAndType1 & RunDistMultScenarioID & qryStrings.qryDistSens.strMaxDistGroupAndType2 & RunDistScenarioID & qryStrings.qryDistSens.strMaxDistGroupAndType3, -999)
-        Dim fdistsens As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "distsens.fil"), False)
+        Using fdistsens As StreamWriter = New System.IO.StreamWriter(Path.Combine(_workingDirectory, "distsens.fil"), False)
         fdistsens.Write(CType(maxDistGroupID, String) & " " & CType(ds.Tables("tblMaxDistGroupAndType").Rows(0).Item(1), Integer) & vbCrLf)
         For Each row In ds.Tables("tblDistSens").Rows
             ' Every group ID in tblDistSens must be an Integer key in
@@ -420,6 +428,7 @@ Partial Public Class CommonInputFiles
             & CType(row.Item(2), Double).ToString("#0.####") & vbCrLf)
         Next
         fdistsens.Close()
+        End Using
     End Sub
 
     ''' <summary>
