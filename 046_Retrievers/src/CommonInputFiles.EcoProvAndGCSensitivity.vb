@@ -128,7 +128,7 @@ Partial Public Class CommonInputFiles
         getTable("tblMaxGCIDSens", Retrievers.qryStrings.qryGCSens.strMaxGCID1 & RunGrowthMultiplierScenarioID & Retrievers.qryStrings.qryGCSens.strMaxGCID2, -999)
 
         'Write GCSens 
-        Dim sw As New StreamWriter(IO.Path.Combine(Me._workingDirectory, "gcsens.inf"), False)
+        Using sw As New StreamWriter(IO.Path.Combine(Me._workingDirectory, "gcsens.inf"), False)
 
         ' The first line is the maximum growth-curve ID; an empty result throws here.
         sw.Write(CType(Me.DS.Tables("tblMaxGCIDSens").Rows(0)(0), Integer).ToString + vbCrLf)
@@ -138,6 +138,7 @@ Partial Public Class CommonInputFiles
             sw.Write(CStr(CType(row(0), Integer)) + " " + CType(row(1), Double).ToString("#0.####") + " " + CType(row(2), Double).ToString("#0.####") + vbCrLf)
         Next
         sw.Close()
+        End Using
     End Sub
 
 #End Region
