@@ -32,6 +32,7 @@ Partial Public Class CommonInputFiles
 
     Dim swGrowthCurves As StreamWriter
     Dim swGrowthCurvesPAR As StreamWriter
+    Dim swGrowthCurvesFAC As StreamWriter
 
     '2009.02.26. Get the growth curves.  Note that we get a _GCForRetrievers,
     'which is a join based on the GC table.
@@ -269,6 +270,7 @@ Partial Public Class CommonInputFiles
                 sb.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, iUsedAgeClasses, iUsedAgeClasses, GCI.SoftwoodID)
                 sb.Append("0 0" & vbCrLf)
                 sb.AppendFormat("{0} 0" & vbCrLf, iUsedAgeClasses)
+                Dim iSwLen As Integer = sb.Length
                 Dim useValue As Single = 0.0
                 While iGCID1 = iGCIDTarget
                   If CSng(a.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
@@ -299,7 +301,7 @@ Partial Public Class CommonInputFiles
                 Dim sb1 As New StringBuilder
 
                 sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
-                sb.Insert(0, sb1.ToString)
+                sb.Insert(iSwLen, sb1.ToString)
 
                 If swGrowthCurves IsNot Nothing Then
                   swGrowthCurves.Write(sb.ToString)
@@ -363,6 +365,7 @@ Partial Public Class CommonInputFiles
                       End If
                       sb.Length = 0
                       prevRow = currRow
+                      useValue = 0.0
                       iDiff = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                       For j As Integer = 0 To iDiff Step iUsedAgeClasses
                         sb.AppendFormat("{0} 0" & vbCrLf, j)
@@ -376,6 +379,14 @@ Partial Public Class CommonInputFiles
                       useValue = a.Tables("tblGC").Rows(rowIx)(3)
                     Else
                       a.Tables("tblGC").Rows(rowIx)(2) = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                      Dim iNext As Integer = rowIx + 1
+                      While iNext <= tblSz AndAlso CInt(a.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget AndAlso CInt(a.Tables("tblGC").Rows(iNext)(1)) = currRow
+                        iNext += 1
+                      End While
+                      If iNext <= tblSz AndAlso CInt(a.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget Then
+                        rowIx = iNext
+                        Continue While
+                      End If
                       Exit While
                     End If
 
@@ -579,7 +590,7 @@ Partial Public Class CommonInputFiles
       ' Now create a listing of the growth curve factors gc.fac
 
       Dim fnGrowthCurvesFAC As String = Path.Combine(_workingDirectory, "gc.fac")
-      Dim swGrowthCurvesFAC As New StreamWriter(fnGrowthCurvesFAC, False)
+      swGrowthCurvesFAC = New StreamWriter(fnGrowthCurvesFAC, False)
       lngGCFACRecords = 0
 
       getTable("tblGCFAC", String.Format(qryStrings.qryGCFAC.strGCFAC, _
@@ -642,9 +653,15 @@ Partial Public Class CommonInputFiles
       ' original stack trace for the caller.
       Throw
     Finally
-      ' The gc.inf writer is closed on every path, including when an exception is thrown.
+      ' The gc.inf, gc.par and gc.fac writers are closed on every path, including when an exception is thrown.
       If swGrowthCurves IsNot Nothing Then
         swGrowthCurves.Close()
+      End If
+      If swGrowthCurvesPAR IsNot Nothing Then
+        swGrowthCurvesPAR.Close()
+      End If
+      If swGrowthCurvesFAC IsNot Nothing Then
+        swGrowthCurvesFAC.Close()
       End If
     End Try
   End Sub
