@@ -150,7 +150,8 @@ Partial Public Class CommonInputFiles
     Private Sub createSeedTxt()
         Dim sw As StreamWriter
         Dim CBMSeed As Integer
-        ' Any exception skips the commit and the form close and is only written to Trace.
+        ' Any exception skips the commit and the form close, is written to Trace, rolls the
+        ' transaction back and is passed on.
         Try
             Utilities.BeginInputDbTransaction()
             Dim form1 As New RandomSeedForm
@@ -183,6 +184,8 @@ Partial Public Class CommonInputFiles
             form1.Close()
         Catch e As Exception
             Trace.WriteLine(e.ToString)
+            Utilities.RollbackTransaction()
+            Throw
         End Try
     End Sub
 
@@ -469,9 +472,9 @@ Partial Public Class CommonInputFiles
             End If
 
         Catch e As Exception
-            ' Failures are only printed to the console; reclass.lst may be missing or stale
-            ' afterwards.
+            ' Failures are printed to the console and passed on to the caller.
             Console.WriteLine(e.ToString)
+            Throw
         End Try
     End Sub
     Private Sub createMakelistReclass()
@@ -577,6 +580,7 @@ Partial Public Class CommonInputFiles
 
         Catch e As Exception
             Console.WriteLine(e.ToString)
+            Throw
         End Try
 
     End Sub
