@@ -346,6 +346,7 @@ Partial Public Class CommonInputFiles
     If Not stwrSoilDef2 Is Nothing Then
       stwrSoilDef2.Write(soildef2.ToString)
       stwrSoilDef2.Flush()
+      stwrSoilDef2.Close()
 
     Else
       Throw New IOException()
@@ -557,6 +558,9 @@ Partial Public Class CommonInputFiles
       Logger.Log.WriteLine("An error occured while trying to create the disturbanceMatrixOrder.txt file", Logger.EnumModule.LogIcons.Error)
       Logger.Log.WriteLine(e.ToString(), Logger.EnumModule.LogIcons.Error)
       Console.WriteLine(e.ToString())
+      If Not stwrDMOrder Is Nothing Then
+        stwrDMOrder.Close()
+      End If
 
     End Try
   End Sub
