@@ -31,6 +31,7 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
 
 
         Dim fw As New StreamWriter(Path.Combine(_workingDirectory, "fireweather.txt"), False)
+        Try
         Dim intID As Integer
         Dim intYear As Integer
         Dim intMo As Integer
@@ -74,7 +75,9 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
             fw.WriteLine(String.Join(vbTab, New String() {intID, intYear, intMo, intD, intFFMC, intDMC, intDc, intIsi, intBUI, intFWI, intDsr, intTemp, intH, intWs, intRn}))
         Next
 
-        fw.Close()
+        Finally
+            fw.Close()
+        End Try
     End Sub
 
 #Region " Disturbance "
@@ -140,6 +143,8 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
             Log.WriteLine(String.Format(StringUtilities.GetStringResource("TRERetrErrorWritingInfo"), StringUtilities.GetStringResource("TRERetrClassifierLookup")), EnumModule.LogIcons.Error)
             Log.Show(Nothing)
             Throw ex
+        Finally
+            If swWriteClassifierLkp IsNot Nothing Then swWriteClassifierLkp.Close()
         End Try
     End Sub
 
@@ -278,6 +283,8 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
             Log.WriteLine(String.Format(StringUtilities.GetStringResource("TRERetrErrorWritingInfo"), StringUtilities.GetStringResource("TRERetrGrowthCurveToClassifierSetLookup")), EnumModule.LogIcons.Error)
             Log.Show(Nothing)
             Throw ex
+        Finally
+            If swWriteGCIDLookupByClassifierSet IsNot Nothing Then swWriteGCIDLookupByClassifierSet.Close()
         End Try
     End Sub
 
@@ -444,13 +451,13 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
                 End If
 
                 ' A new disturbance type or SPU group ends the current line. The previous line is
-                ' padded with 1 up to annual order 29 and the next line is opened.
+                ' padded with 1 up to annual order 30 and the next line is opened.
                 If int_GM_original_move_rowN <> int_old_distType Or int_spe_temporary_row <> int_old_SPUID Then
                     ' fill all of the rest time as their default equal to 1
                     If int_GM_original_move_rowN <> -1 And int_spe_temporary_row <> -1 And int_original_distTranTime <> -1 Then
                         If newForestType <> 0 Then
                             int_original_distTranTime += 1
-                            Do While int_original_distTranTime <= 29
+                            Do While int_original_distTranTime <= 30
                                 sbGrowthMult.AppendFormat(" {0}", 1)
                                 int_original_distTranTime += 1
                             Loop
@@ -474,7 +481,7 @@ Partial Public Class CommonInputFiles : Inherits BaseRetriever
             Next row
 
             ' The last line is padded with 1 up to annual order 30.
-            If int_GM_original_move_rowN <> -1 And int_spe_temporary_row <> -1 And int_original_distTranTime <> -1 Then
+            If int_GM_original_move_rowN <> -1 And int_spe_temporary_row <> -1 And int_original_distTranTime <> -1 And newForestType <> 0 Then
                 int_original_distTranTime += 1
                 Do While int_original_distTranTime <= 30
                     sbGrowthMult.AppendFormat(" {0}", 1)
