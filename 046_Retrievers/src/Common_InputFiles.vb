@@ -30,7 +30,7 @@ Partial Public Class CommonInputFiles
 
     Private Sub createDisturbanceMatrices(ByVal RunDMScenarioID As Integer)
         Try
-            Dim stream As New StreamWriter(Path.Combine(_workingDirectory, "disturbanceMatrices.txt"), False)
+            Using stream As New StreamWriter(Path.Combine(_workingDirectory, "disturbanceMatrices.txt"), False)
             Log.WriteLine("Creating disturbanceMatrices.txt ...", Logger.EnumModule.LogIcons.stepicon)
 
             'create array sized to number of rows and cols as defined by tblDMStructure widened by 1 for row/then col rowcounter to be same as the DMID
@@ -118,10 +118,12 @@ Partial Public Class CommonInputFiles
                 stbStreamBuffer.Length = 0
 
             Next
+            End Using
 
         Catch ex As Exception
-            ' Errors are only logged, so the caller carries on as if the file were complete.
+            ' Errors are logged and then passed on to the caller.
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.errormessageicon)
+            Throw
 
         End Try
 
@@ -157,7 +159,7 @@ Partial Public Class CommonInputFiles
             distListLoader = New DisturbListLoader(SPUs, runDisturbanceScenarioID, _db, _workingDirectory)
         Catch ex As Exception
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.errormessageicon)
-            ' Unlike the file writers in this class, this failure is passed on to the caller.
+            ' Like the file writers in this class, this failure is passed on to the caller.
             Throw (ex)
         Finally
             ' If the constructor throws, the variable is still Nothing and there is nothing to
@@ -179,8 +181,8 @@ Partial Public Class CommonInputFiles
         Try
             loader = New DefaultTRLoader(SPUs, runDisturbanceScenarioID, _db, _workingDirectory)
         Catch ex As Exception
-            ' createDefaultTRFile catches its own errors, so what reaches this Catch comes from
-            ' loading the tables or from the path setup in the constructor. It is logged and then
+            ' Failures from loading the tables, from the path setup in the constructor or from
+            ' writing the file reach this Catch. It is logged and then
             ' rethrown.
             Log.WriteLine([Global].StringUtilities.GetStringResource("TRERetrErrorPreparingDefTransRules"), Logger.EnumModule.LogIcons.errormessageicon)
 
@@ -199,7 +201,7 @@ Partial Public Class CommonInputFiles
     Private Sub createTransitionRules()
         Try
             Dim streamBuffer As New StringBuilder
-            Dim s As New StreamWriter(Path.Combine(_workingDirectory, "TransitionRules.txt"), False)
+            Using s As New StreamWriter(Path.Combine(_workingDirectory, "TransitionRules.txt"), False)
 
             getTable("tblTransitionRules", qryStrings.qryDefaultTR.qryTRs, -999)
             For Each dtRow As DataRow In _dsTables.Tables("tblTransitionRules").Rows
@@ -235,6 +237,7 @@ Partial Public Class CommonInputFiles
             Else
                 Throw (New IOException)
             End If
+            End Using
 
             ' The table is dropped from the shared DataSet before collecting, so its rows can be
             ' reclaimed. If writing throws, this line is skipped and the table stays.
@@ -243,6 +246,7 @@ Partial Public Class CommonInputFiles
 
         Catch ex As Exception
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.errormessageicon)
+            Throw
         End Try
     End Sub
 
@@ -250,7 +254,7 @@ Partial Public Class CommonInputFiles
         Try
             Dim streamBuffer As New StringBuilder
             Dim classifierSetID As Integer = 0
-            Dim s As New StreamWriter(Path.Combine(_workingDirectory, "ClassifierSet.txt"), False)
+            Using s As New StreamWriter(Path.Combine(_workingDirectory, "ClassifierSet.txt"), False)
 
             getTable("tblClassifierSetValues", qryStrings.qryClassifierSets.qryClassifierSetValues, -999)
             For Each dtRow As DataRow In _dsTables.Tables("tblClassifierSetValues").Rows
@@ -282,11 +286,13 @@ Partial Public Class CommonInputFiles
             Else
                 Throw (New IOException)
             End If
+            End Using
 
             _dsTables.Tables.Remove("tblClassifierSetValues")
             CollectGarbage()
         Catch ex As Exception
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.errormessageicon)
+            Throw
         End Try
     End Sub
 
@@ -499,7 +505,7 @@ Public Class DefaultTRLoader
 
         ' ensure we have access to (perform all error checking on) the input database
         If outputPath = "" Then
-            outputPath = [Global].Options.getInstance("", True).InputDbPath + [Global].Options.getInstance("", True).InputDbFileName
+            outputPath = [Global].Options.getInstance("", True).InputDbPath
         End If
 
         Try
@@ -556,8 +562,7 @@ Public Class DefaultTRLoader
             ' now start writing the defaultTRs.txt file 
 
             strDefaultTRFileName = Path.Combine(outputPath, "DefaultTransitionRules.txt")
-            Dim streamWriter As System.IO.StreamWriter
-            streamWriter = New System.IO.StreamWriter(strDefaultTRFileName, False)
+            Using streamWriter As New System.IO.StreamWriter(strDefaultTRFileName, False)
 
             For Each tblSPUGroupTRScenarioLookupRow In _dsTables.Tables("tblNewDefaultTRs").Rows()
 
@@ -588,13 +593,15 @@ Public Class DefaultTRLoader
             streamWriter.Write(defaultTRFileBuffer.ToString)
             streamWriter.Flush()
             streamWriter.Close()
+            End Using
 
             _dsTables.Tables.Remove("tblNewDefaultTRs")
 
         Catch ex As Exception
-            ' Errors are logged and swallowed, so the constructor still returns normally and the
-            ' caller's Catch never sees write failures.
+            ' Errors are logged and passed on, so the constructor throws and the
+            ' caller's Catch sees write failures.
             Log.WriteLine(ex.ToString, Logger.EnumModule.LogIcons.errormessageicon)
+            Throw
         End Try
     End Sub
 End Class
