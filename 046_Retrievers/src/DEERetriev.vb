@@ -184,8 +184,8 @@ Public Class DEERetriev
         Dim row As DataRow
         Try
             ' Only the default text triggers a load; any other scenario name leaves the tables and
-            ' maps as they are. The maps are never cleared, so a second full load meets keys
-            ' already present, Add throws, and rows after that point are not mapped.
+            ' maps as they are. The maps are cleared before each full load, so a second full load
+            ' rebuilds them from the newly loaded rows.
             If DGScen = "Get the entire table..." Then
                 getTable(tblDGScen, _qryDGScen, -999)
                 getTable(tblDT, _qryDT, -999)
@@ -198,6 +198,11 @@ Public Class DEERetriev
                 getTable(tblCSet, _qryCSet, -999)
                 getTable(tblAgeClass, _qryAgeClass, -999)
                 getTable(tblMaxDCID, _qryMaxDCID, -999)
+
+                _htDGScenNames.Clear()
+                _htDGScenIDs.Clear()
+                _htCSetIDs.Clear()
+                _htAgeClass.Clear()
 
                 For Each row In ds.Tables(tblDGScen).Rows
                     Try
