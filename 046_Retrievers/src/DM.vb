@@ -159,7 +159,7 @@ Public Class DM
             _dbDM.Tables(tbl.ToString).Clear()
             da.Fill(_dbDM, tbl.ToString)
             ' The key is set after Fill, so duplicate values across the first three columns make
-            ' it throw; like other errors here, that is only written to the console.
+            ' it throw; like other errors here, that is written to the console and rethrown.
             If tbl = DM.table.tblDMValuesLookup OrElse tbl = table.tblDMValuesLookUpDefault Then
                 'set primary key
                 With _dbDM.Tables(tbl.ToString)
@@ -170,6 +170,7 @@ Public Class DM
         Catch ex As Exception
             System.Console.WriteLine(getStringResource("RetrDMSomethingWrong") & CInt(tbl) & vbLf & ex.ToString & vbLf & _
             ex.StackTrace & vbLf & selectStr)
+            Throw
         Finally
             _dbConnected = False
         End Try
