@@ -15,7 +15,7 @@ Public MustInherit Class DbProcessor
     Protected _dbPath As String = Nothing
     Protected _dbConnection As OleDbConnection = Nothing
     Protected _dbConnected As Boolean = False
-    Protected _dbConnetionStr As String = "Driver={Microsoft Access Driver (*.mdb)}; DBQ="
+    Protected _dbConnetionStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
     Protected tblNames() As String
     Protected Const DoDebug As Boolean = False
     Protected _dbDs As DataSet = Nothing
@@ -75,7 +75,7 @@ Public MustInherit Class DbProcessor
             ' loading.
             _dbDs.Tables(tblName).AcceptChanges()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -95,7 +95,7 @@ Public MustInherit Class DbProcessor
         Finally
             ' The connection is closed and the flag reset after every call, so each call connects
             ' again.
-            _dbConnection.Close()
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
     End Sub
@@ -113,7 +113,7 @@ Public MustInherit Class DbProcessor
             Next
         Catch ex As Exception
         Finally
-            _dbConnection.Close()
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
 
         End Try
@@ -129,9 +129,10 @@ Public MustInherit Class DbProcessor
             _dbConnection.Open()
             dbCommand = New OleDbCommand(updateQry, _dbConnection)
             dbCommand.ExecuteNonQuery()
-            _dbConnection.Close()
         Catch ex As Exception
+            Throw
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
     End Sub
@@ -162,7 +163,7 @@ Public MustInherit Class DbProcessor
         Catch ex As Exception
             success = False
         Finally
-            _dbConnection.Close()
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
         End Try
         Return success
     End Function
@@ -181,7 +182,7 @@ Public MustInherit Class DbProcessor
             currMaxKeyId = CInt(dbCommand.ExecuteScalar)
         Catch ex As Exception
         Finally
-            _dbConnection.Close()
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
 
