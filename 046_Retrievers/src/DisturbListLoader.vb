@@ -52,7 +52,7 @@ Public Class DisturbListLoader
     Optional ByVal _OutPath As String = "")
         MyBase.New(_dbIn)
 
-        If _OutPath = "" Then _OutPath = [Global].Options.getInstance("", True).InputDbPath & [Global].Options.getInstance("", True).InputDbFileName
+        If _OutPath = "" Then _OutPath = [Global].Options.getInstance("", True).InputDbPath
         If System.IO.File.Exists(_dbIn) Then _db = _dbIn
         If _dbIn <> "" Then _db = _dbIn
         getDataTables(runDisturbanceScenarioID)
@@ -98,6 +98,7 @@ Public Class DisturbListLoader
         Dim strbuild As New StringBuilder
         ' Passing False overwrites any existing disturb.lst.
         Dim writer As New StreamWriter(System.IO.Path.Combine(_inputFilePath, "disturb.lst"), False)
+        Try
         Dim scen1 As String = "Line1"
         Dim scen2 As String = "Line2"
         If canfireEnabled Then
@@ -197,8 +198,10 @@ Public Class DisturbListLoader
         Next
 
         strbuild.Length = 0
+        Finally
         ' Close.
         writer.Close()
+        End Try
     End Sub
 
 
