@@ -519,6 +519,7 @@ Public Class DisturbanceProcessor
                 row(3) = oldFMUL
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
         Return isUpdated
     End Function
@@ -570,6 +571,7 @@ Public Class DisturbanceProcessor
                 row(6) = oldSPUTrID
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
         Return isUpdated
     End Function
@@ -611,6 +613,7 @@ Public Class DisturbanceProcessor
                 row(4) = oldDtId
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
         Return isUpdated
     End Function
@@ -644,6 +647,7 @@ Public Class DisturbanceProcessor
                 row.Delete()
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
         Return isUpdated
     End Function
@@ -671,6 +675,7 @@ Public Class DisturbanceProcessor
                 row.Delete()
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
         Return isUpdated
     End Function
@@ -696,6 +701,7 @@ Public Class DisturbanceProcessor
                 row.Delete()
             End If
         Catch ex As Exception
+            isUpdated = False
         End Try
 
         Return isUpdated
