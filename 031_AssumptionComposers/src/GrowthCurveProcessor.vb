@@ -124,7 +124,11 @@ Public Class GrowthCurveProcessor
             For Each row In rows
                 curgcid = row.GCID
                 classifierId = row.ClassifierID
-                name = row.Name
+                If row.IsNameNull() Then
+                    name = "???"
+                Else
+                    name = row.Name
+                End If
 
                 'this logic now work only when 1st column in the row is the group_id
                 If curgcid <> gcid Then

@@ -37,9 +37,8 @@ Public Class GrowthCurveProcessor
     '(tblClassiferSetValues, tblClassiferValues) which are related to tblGCAssociation table.        
     Private Sub addColumnHeader(ByRef table As DataTable, ByVal nameArray As ArrayList)
         ' Column 0 is GCID and the classifier columns follow in tblClassifiers row order.
-        ' fillRowValue writes each value at the column whose index equals its ClassifierID, so
-        ' the IDs must run 1..n in that same order. For example, ClassifierID 2 lands under
-        ' the second classifier name.
+        ' fillRowValue writes each value under the column of its classifier's position in
+        ' that order.
         Try
             Dim col As DataColumn
             col = New DataColumn()
@@ -90,7 +89,7 @@ Public Class GrowthCurveProcessor
                 cflId = CInt(queryRowData.Item(1))
 
                 Dim indexER As Object = queryRowData.Item(2)
-                If Not indexER Is Nothing Then
+                If Not indexER Is Nothing AndAlso Not IsDBNull(indexER) Then
                     cflValueName = CStr(indexER)
                 Else
                     cflValueName = "???"
@@ -105,9 +104,10 @@ Public Class GrowthCurveProcessor
                 End If
 
                 cflGcRowData.Item(0) = currentGcId
-                ' cflId is used directly as the column index. Column 0 is GCID, so classifier
-                ' IDs start at 1.
-                cflGcRowData.Item(cflId) = cflValueName
+                ' The ClassifierID is mapped to the position of that classifier's column, in
+                ' tblClassifiers order after GCID.
+                Dim columnIndex As Integer = getClassifierColumnIndex(cflId)
+                If columnIndex > 0 Then cflGcRowData.Item(columnIndex) = cflValueName
 
                 currentCflId = currentGcId
             Next
@@ -118,6 +118,16 @@ Public Class GrowthCurveProcessor
         Catch exp As Exception
         End Try
     End Sub
+
+    Private Function getClassifierColumnIndex(ByVal classifierId As Integer) As Integer
+        Dim index As Integer = 1
+        Dim curRow As DataRow = Nothing
+        For Each curRow In dataSet.Tables("tblclassifiers").Rows
+            If CInt(curRow.Item(0)) = classifierId Then Return index
+            index += 1
+        Next
+        Return -1
+    End Function
 
     Private Function getsAllClassifierNames() As ArrayList
         Dim result As New ArrayList()
@@ -159,6 +169,9 @@ Public Class GrowthCurveProcessor
             _dbConnection.Close()
         Catch exp As Exception
         Finally
+            If _dbConnection IsNot Nothing Then
+                _dbConnection.Close()
+            End If
             ' This is reset even on success, so every call reconnects through connectDatabase.
             _dbConnected = False
         End Try
@@ -258,6 +271,12 @@ Public Class GrowthCurveProcessor
         Catch exp As Exception
 
         Finally
+            If dbReader IsNot Nothing Then
+                dbReader.Close()
+            End If
+            If _dbConnection IsNot Nothing Then
+                _dbConnection.Close()
+            End If
             _dbConnected = False
         End Try
         Return result
@@ -269,6 +288,8 @@ Public Class GrowthCurveProcessor
         fillTblQueryResult(gcTableName, sgsId)
         If dataSet.Tables("tblQueryResult").Rows.Count > 0 Then
             fillRowValue(gcClassifier, gcTableName)
+        Else
+            gcClassifier.Clear()
         End If
     End Sub
 
@@ -298,6 +319,7 @@ Public Class GrowthCurveProcessor
                 End If
             Next
         Catch exp As Exception
+            success = False
         End Try
         Return success
     End Function
@@ -311,7 +333,7 @@ Public Class GrowthCurveProcessor
             Dim filterRows() As DataRow = dataSet.Tables(tbName).Select(rowFilter)
             ' No matching rows counts as success.
             If filterRows.Length = 0 Then
-                Exit Function
+                Return success
             End If
             Dim row As DataRow = Nothing
             For Each row In filterRows
@@ -372,7 +394,7 @@ Public Class GrowthCurveProcessor
                 result = False
             End If
         Catch exp As Exception
-
+            result = False
         End Try
         Return result
     End Function
