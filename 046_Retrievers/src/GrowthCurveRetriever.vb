@@ -744,6 +744,7 @@ Public Class GrowthCurveRetriever
             Dim dt As DataTable = New DataTable("tblSPUDetails")
             Dim SQL As String = "SELECT tblSPU.SPUID, tblAdminBoundary.AdminBoundaryName, tblEcoBoundary.EcoBoundaryName, tblSPU.SPUOnOffSwitch FROM tblEcoBoundary INNER JOIN (tblAdminBoundary INNER JOIN tblSPU ON tblAdminBoundary.AdminBoundaryID = tblSPU.AdminBoundaryID) ON tblEcoBoundary.EcoBoundaryID = tblSPU.EcoBoundaryID WHERE(((tblSPU.SPUID) = " & SPUID.ToString & "))"
             getTable("tblSPUDetails", SQL, -999)
+            Return ds.Tables("tblSPUDetails")
         Catch ex As Exception
             Trace.WriteLine("Error in the Function getSPUDetails of the growth curve retriever! ")
             Throw ex
@@ -763,17 +764,17 @@ Public Class GrowthCurveRetriever
             End If
             getTable("tblGCSpecies", _qryTblGCSpecies, -999)
             If gcid <> 0 Then
+                _htGCSpeciesAttributes.Clear()
+                _GCSpeciesIDLookUp.Clear()
+                _GCMerchIDLookUp.Clear()
                 For Each row In ds.Tables("tblGCSpecies").Rows
-                    ' This table is not cleared here, so loading a curve whose species IDs are
-                    ' already present throws ArgumentException. A gcid of 0 loads every row but
-                    ' updates none of the lookups.
+                    ' This table is cleared above, so it holds only this curve's species. A gcid
+                    ' of 0 loads every row but updates none of the lookups.
                     _htGCSpeciesAttributes.Add(row(0), row)
 
-                    ' Each call inserts from index 0, so this curve's species go to the front of
-                    ' both lists, ahead of entries kept from earlier calls. For example, [7]
-                    ' followed by species 3 and 4 gives [3, 4, 7]. The two lists stay aligned: the
-                    ' species ID at position i pairs with the merchantability value (column 4) at
-                    ' the same position.
+                    ' Both lists are cleared above and rebuilt in row order for this curve. The
+                    ' two lists stay aligned: the species ID at position i pairs with the
+                    ' merchantability value (column 4) at the same position.
                     _GCSpeciesIDLookUp.Insert(indexCounter, row(0))
                     _GCMerchIDLookUp.Insert(indexCounter, row(4))
 
@@ -950,7 +951,7 @@ Public Class GrowthCurveRetriever
             'Clear the HashTables
             _htGCFilterValueIDs.Clear()
             _htGCFilterValueNames.Clear()
-            query = "Select * From tblMerchantability"
+            query = _qryTblGCFilterValues
             getTable("tblGCFilterValues", query, -999)
             For Each row In ds.Tables("tblGCFilterValues").Rows
                 _htGCFilterValueNames.Add(row(0), row(1))
@@ -1151,7 +1152,7 @@ Public Class GrowthCurveRetriever
             For Each row In ds.Tables("tblGCAssociation").Rows
                 ' Only the first matching row is marked for deletion, and a duplicate association
                 ' stays.
-                If CInt(row(0)) = gcid AndAlso CInt(row(6)) = sgsid Then
+                If CInt(row(0)) = gcid AndAlso CInt(row(2)) = sgsid Then
                     row.Delete()
                     Exit For
                 End If
@@ -1193,7 +1194,7 @@ Public Class GrowthCurveRetriever
             Try
                 _htRunGrowthScenarioNames.Add(newID, runGrowthScenarioName)
             Catch ex As Exception
-                _htRunGrowthScenarioNames.Remove(runGrowthScenarioName)
+                _htRunGrowthScenarioIDs.Remove(runGrowthScenarioName)
                 Log.WriteLine(String.Format(StringUtilities.GetStringResource("TRERetrFailedToAddScenario"), StringUtilities.GetStringResource("TRERetrRunGrowth"), runGrowthScenarioName), EnumModule.LogIcons.Icon_Error)
                 Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Icon_Error)
                 MsgBox(String.Format(StringUtilities.GetStringResource("TRERetrFailedToAddScenario"), StringUtilities.GetStringResource("TRERetrRunGrowth"), runGrowthScenarioName))
@@ -1222,7 +1223,7 @@ Public Class GrowthCurveRetriever
             SQL = "SELECT * FROM(tblSPUGrowthScenario) WHERE(((tblSPUGrowthScenario.SPUID) = " & SPUID.ToString & "))"
             Dim dt As DataTable = New DataTable("dt")
             getTable("dt", SQL, -999)
-            For Each row In dt.Rows
+            For Each row In ds.Tables("dt").Rows
                 newSGSID = CInt(row(0))
                 Exit For
             Next
@@ -1294,7 +1295,10 @@ Public Class GrowthCurveRetriever
         Try
             Dim MaxID As Integer = 0
             Dim Query As String = "SELECT Max(tblSPUGrowthScenario.SPUGrowthScenarioID) AS Expr1 FROM tblSPUGrowthScenario"
-            getSingleValue(Query)
+            Dim result As Object = getSingleValue(Query)
+            If result IsNot Nothing AndAlso Not IsDBNull(result) Then
+                MaxID = CInt(result)
+            End If
             If MaxID = Nothing Then
                 MaxID = 0
             End If
@@ -1314,7 +1318,10 @@ Public Class GrowthCurveRetriever
         Try
             Dim MaxID As Integer
             Dim Query As String = "SELECT Max(tblRunGrowthScenario.RunGrowthScenarioID) AS Expr1 FROM tblRunGrowthScenario"
-            getSingleValue(Query)
+            Dim result As Object = getSingleValue(Query)
+            If result IsNot Nothing AndAlso Not IsDBNull(result) Then
+                MaxID = CInt(result)
+            End If
             If MaxID = Nothing Then
                 MaxID = 0
             End If
