@@ -181,13 +181,14 @@ Public Class HarvestRetriever
             ' and the name itself is not used.
             If RunHarvestScenarioName = "Get the entire table..." Then
                 getTable(tblRunDisturbanceScenario, _qryRunDisturbanceScenario, -999)
+                _htRunDisturbanceScenarioNames.Clear()
+                _htRunDisturbanceScenarioIDs.Clear()
                 For Each row In ds.Tables(tblRunDisturbanceScenario).Rows
                     Try
                         ' This table is keyed by name (column 1) and gives the ID (column 0);
                         ' the IDs table is the reverse. Hashtable.Add throws on a key already
-                        ' present, and these tables are not cleared here. A second full load
-                        ' on the same instance, or two rows with the same name, therefore ends
-                        ' in the catch and rethrows.
+                        ' present, so these tables are cleared before each load. Two rows with
+                        ' the same name therefore end in the catch and rethrow.
                         _htRunDisturbanceScenarioNames.Add(row(1), row(0))
                         _htRunDisturbanceScenarioIDs.Add(row(0), row(1))
                     Catch ex As Exception
@@ -197,6 +198,8 @@ Public Class HarvestRetriever
                 Next
 
                 getTable(tblDisturbanceTypeScenario_byDistTypeID, _qryDisturbanceTypeScenario_byDistTypeID, -999)
+                _htDisturbanceTypeScenario_byDistTypeNames.Clear()
+                _htDisturbanceTypeScenario_byDistTypeIDIDs.Clear()
                 For Each row In ds.Tables(tblDisturbanceTypeScenario_byDistTypeID).Rows
                     Try
                         _htDisturbanceTypeScenario_byDistTypeNames.Add(row(1), row(0))
@@ -255,6 +258,8 @@ Public Class HarvestRetriever
             ' scenario tables.
             _qryDisturbanceType = "SELECT tblDisturbanceType.DistTypeID, tblDisturbanceType.DistTypeName, tblDisturbanceType.OnOffSwitch FROM tblDisturbanceType  WHERE (((tblDisturbanceType.DistTypeID)=3 Or (tblDisturbanceType.DistTypeID)=4 Or (tblDisturbanceType.DistTypeID)=5 Or (tblDisturbanceType.DistTypeID)=6 Or (tblDisturbanceType.DistTypeID)=7 Or (tblDisturbanceType.DistTypeID)=10))"
             getTable(tblDisturbanceType, _qryDisturbanceType, -999)
+            _htDisturbanceTypeIDs.Clear()
+            _htDisturbanceTypeNames.Clear()
             For Each row In ds.Tables(tblDisturbanceType).Rows
                 Try
                     _htDisturbanceTypeIDs.Add(row(1), row(0))
@@ -427,21 +432,21 @@ Public Class HarvestRetriever
 
             getRunDisturbanceScenarioTable("Get the entire table...")
             Try
-                ' Here the name is the key of the IDs table and the new ID is the key of the
-                ' Names table. Add throwing is taken to mean the scenario already exists. The
+                ' Here the name is the key of the Names table and the new ID is the key of the
+                ' IDs table. Add throwing is taken to mean the scenario already exists. The
                 ' method then shows a message and leaves before any row is added, without
                 ' raising anything to the caller.
-                _htRunDisturbanceScenarioIDs.Add(runHarvestScenarioName, newID)
+                _htRunDisturbanceScenarioNames.Add(runHarvestScenarioName, newID)
             Catch ex As Exception
                 MsgBox(String.Format(GetStringResource("TRERetrScenarioAlreadyExists"), GetStringResource("TRERetrRunHarvest"), runHarvestScenarioName))
                 Exit Sub
             End Try
 
             Try
-                _htRunDisturbanceScenarioNames.Add(newID, runHarvestScenarioName)
+                _htRunDisturbanceScenarioIDs.Add(newID, runHarvestScenarioName)
             Catch ex As Exception
                 'remove the key added to the previous hashtable so the existence check does not fail next time
-                _htRunDisturbanceScenarioIDs.Remove(runHarvestScenarioName)
+                _htRunDisturbanceScenarioNames.Remove(runHarvestScenarioName)
                 Log.WriteLine(String.Format(GetStringResource("TRERetrFailedToAddScenario"), GetStringResource("TRERetrRunHarvest"), runHarvestScenarioName), EnumModule.LogIcons.Information)
                 Log.WriteLine(ex.ToString, EnumModule.LogIcons.Information)
                 Trace.WriteLine("Failed to add the run harvest scenario: " & runHarvestScenarioName)
@@ -550,6 +555,7 @@ Public Class HarvestRetriever
                 newDistTypeScenarioID = maxID_DistTypeScenarioID + 1
                 ' Values go in by position: new ID, DistTypeID taken from the first matching
                 ' row (0 if nothing matched), name, and no description.
+                getTable(tblSelDistTypeSc, _qrySelDistTypeSc, -999)
                 ds.Tables("SelDistTypeSc").Rows.Add(New Object() {newDistTypeScenarioID, TypeID, HarvestTypeName, Nothing})
 
                 ' The type scenario is committed before the lookup row, so the lookup row
@@ -582,7 +588,7 @@ Public Class HarvestRetriever
 
         Dim RunDistScenID, maxID As Integer
         Dim _selectQry As String
-        Dim newTc As Object()
+        Dim newTc As Object() = Nothing
         Dim newTc_2 As Object()
 
         Try
@@ -590,10 +596,10 @@ Public Class HarvestRetriever
             'get runscenarioID
             RunDistScenID = CInt(_htRunDisturbanceScenarioNames(runHarvestScenarioName))
 
-            ' Unlike _qryMaxDistTypeScenarioID, this takes the maximum from the lookup table
-            ' rather than from tblDisturbanceTypeScenario.
-            _selectQry = "SELECT Max(tblRunDisturbanceTypeScenarioLookUp.DisturbanceTypeScenarioID) AS MaxOfDisturbanceTypeScenarioID FROM tblRunDisturbanceTypeScenarioLookUp"
-            maxID = getMaxID(_selectQry)
+            ' This takes the maximum from tblDisturbanceTypeScenario, and the next ID above it
+            ' is used for the new type scenario.
+            _selectQry = _qryMaxDistTypeScenarioID
+            maxID = getMaxID(_selectQry) + 1
 
             ' A row is added only when the run scenario already has a lookup row. The rows
             ' added in this method stay in the dataset, because nothing here commits them.
@@ -606,13 +612,13 @@ Public Class HarvestRetriever
                 End If
             Next
 
-            _selectQry = "SELECT Max(tblRunDisturbanceTypeScenarioLookUp.DisturbanceTypeScenarioID) AS MaxOfDisturbanceTypeScenarioID FROM tblRunDisturbanceTypeScenarioLookUp"
+            _selectQry = _qryMaxDistTypeScenarioID
             ' The database is not written between the two queries, so this returns the same
             ' maximum as above.
-            maxID = getMaxID(_selectQry)
+            maxID = getMaxID(_selectQry) + 1
 
             For Each row In ds.Tables(tblDisturbanceTypeScenario_byDistTypeID).Rows
-                If CInt(row(0)) = RunDistScenID Then
+                If newTc IsNot Nothing Then
                     newTc_2 = New Object(3) {maxID, 4, HarvestTypeName, HarvestTypeName & "Description"}
                     ds.Tables("tblDisturbanceTypeScenario_byDistTypeID").Rows.Add(newTc_2)
                     Exit For
@@ -637,7 +643,7 @@ Public Class HarvestRetriever
 
             ' An unknown name converts to 0 and is handled by Case 0, which leaves without
             ' deleting anything.
-            x = CInt(_htDisturbanceTypeScenarioIDs(HarvestScenarioName))
+            x = CInt(_htRunDisturbanceScenarioNames(HarvestScenarioName))
 
             Dim ieData As IEnumerator = dgRawList.GetEnumerator
             Select Case x
@@ -655,7 +661,7 @@ Public Class HarvestRetriever
                             Log.Show(Nothing)
                         End Try
                     Else
-                        row.Delete()
+                        If row IsNot Nothing Then row.Delete()
 
                         deleteHarvestScenarioData(HarvestScenarioName)
 
@@ -685,6 +691,7 @@ Public Class HarvestRetriever
         Try
 
             Dim x, z As Integer
+            Dim typeScenarioIDs As New ArrayList
 
             ' An unknown name gives x = 0, so only rows whose ID column is 0 are touched
             ' below.
@@ -704,20 +711,19 @@ Public Class HarvestRetriever
                     ' z keeps the type scenario ID of the last matching lookup row, or stays 0
                     ' if none matched.
                     z = CInt(row(1))
+                    typeScenarioIDs.Add(z)
                     row.Delete()
                 End If
             Next
 
             For Each row In ds.Tables(tblDisturbanceEvents).Rows
-                If CInt(row(1)) = z Then
+                If typeScenarioIDs.Contains(CInt(row(1))) Then
                     row.Delete()
-                    ' The loop stops at the first match, so at most one event row is marked.
-                    Exit For
                 End If
             Next
 
-            ' tblDisturbanceEvents is not passed to commitTbl here, so the event row marked
-            ' above changes only the dataset.
+            ' The event rows marked above are committed with the other tables.
+            commitTbl(_qryDisturbanceEvents, tblDisturbanceEvents)
             commitTbl(_qryRunDisturbanceScenario, tblRunDisturbanceScenario)
             commitTbl(_qryRunDisturbanceTypeScenarioLookUp, tblRunDisturbanceTypeScenarioLookUp)
             commitTbl(_qryRunDisturbanceScenario, tblRunDisturbanceScenario)
