@@ -79,6 +79,7 @@ Public Class InventoryProcessor
             _dbConnection.Close()
         Catch ex As Exception
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             ' Resetting the flag makes the next call build a new connection from _dbPath.
             _dbConnected = False
         End Try
@@ -144,6 +145,7 @@ Public Class InventoryProcessor
             dataSet.Tables(updTblName).AcceptChanges()
         Catch ex As Exception
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
     End Sub
@@ -183,6 +185,7 @@ Public Class InventoryProcessor
             _dbConnection.Close()
         Catch ex As Exception
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
         Return maxID
