@@ -123,9 +123,10 @@ Public Class SoilPoolRetriever
         Dim row As DataRow
 
         Try
-            ' A failed fill is swallowed and leaves the table empty.
+            ' A failed fill leaves the table empty and is passed on to the caller.
             _da.Fill(_ds, "tblSoilPools")
         Catch ex As Exception
+            Throw
         End Try
 
         _htSoilPoolNames.Clear()
@@ -143,6 +144,7 @@ Public Class SoilPoolRetriever
         Try
             _da.Fill(_ds, "tblSoilDef2")
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
