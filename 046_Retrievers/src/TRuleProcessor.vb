@@ -64,7 +64,7 @@ Public Class TRuleProcessor
     End Function
 
     ''' <summary>
-    ''' Collects column 1 of each lookup row once, in first-seen order. Contains compares the boxed
+    ''' Collects column 0 of each lookup row once, in first-seen order. Contains compares the boxed
     ''' values with Equals.
     ''' </summary>
     Public Function getSpuGrpTrIDsForOneTrsID(ByVal trsId As Integer) As ArrayList
@@ -76,8 +76,8 @@ Public Class TRuleProcessor
             TrsRows = dataSet.Tables("tblRunGCTRScenarioLookup").Select(filterstring)
             Dim Trsrow As DataRow
             For Each Trsrow In TrsRows
-                If Not SpuGrpTrIDs.Contains(Trsrow(1)) Then
-                    SpuGrpTrIDs.Add(Trsrow(1))
+                If Not SpuGrpTrIDs.Contains(Trsrow(0)) Then
+                    SpuGrpTrIDs.Add(Trsrow(0))
                 End If
             Next
         Catch ex As System.Exception
@@ -138,8 +138,8 @@ Public Class TRuleProcessor
         Return SpuGrpTrIDs
     End Function
     ''' <summary>
-    ''' Reads the same column as getSpuGrpTrIDsForOneTrsID, but converts it to Integer and keeps
-    ''' duplicates.
+    ''' Reads column 1 of the same lookup rows as getSpuGrpTrIDsForOneTrsID, converts it to Integer
+    ''' and keeps duplicates.
     ''' </summary>
     Public Function getSpuIdsForOneTrsId(ByVal trsId As Integer) As ArrayList
         Dim spuIDArray As New ArrayList
@@ -226,7 +226,7 @@ Public Class TRuleProcessor
 
     ''' <summary>
     ''' OLE DB ignores parameter names and binds by position, so the AddWithValue order must follow
-    ''' the order of the "?" marks. Any error is swallowed.
+    ''' the order of the "?" marks. Any error is passed on to the caller.
     ''' </summary>
     Public Sub updateTrsLookupForRmvSpuGrpTr(ByVal trsId As Integer, ByVal spuGrpId As Integer)
         Dim tmprm As String = "DELETE FROM tblRunGCTRScenarioLookup WHERE RunGCTRScenarioID = ? AND SPUGroupTRScenarioID = ?"
@@ -237,10 +237,10 @@ Public Class TRuleProcessor
             cmdtmp.Parameters.AddWithValue("@RunGCTRScenarioID", trsId)
             cmdtmp.Parameters.AddWithValue("@SPUGroupTRScenarioID", spuGrpId)
             cmdtmp.ExecuteNonQuery()
-            _dbConnection.Close()
         Catch ex As Exception
-
+            Throw
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             ' The flag is reset even on failure, so the next call connects again.
             _dbConnected = False
         End Try
@@ -269,10 +269,10 @@ Public Class TRuleProcessor
                 cmdtmp.Parameters.AddWithValue("@RunGCTRScenarioID", trsId)
                 cmdtmp.ExecuteNonQuery()
             Next
-            _dbConnection.Close()
         Catch ex As Exception
-
+            Throw
         Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False
         End Try
 
@@ -411,8 +411,9 @@ Public Class TRuleProcessor
             ' Fill appends rows, so earlier results are cleared first.
             Me._dbDs.Tables("selectedOptionInfo").Clear()
             da.Fill(_dbDs, "selectedOptionInfo")
-            _dbConnection.Close()
         Catch ex As Exception
+        Finally
+            If _dbConnection IsNot Nothing Then _dbConnection.Close()
         End Try
     End Sub
 
