@@ -169,7 +169,8 @@ Public Class TreRetriev : Inherits BaseRetriever
             getTable(tblCValues, _qryCValues)
             getTable(tblMaxAgeClass, _qryMaxAgeClass)
             ' These checks run after all tables are fetched. The first missing table stops the
-            ' load, so every hashtable stays empty. tblCValues is not checked.
+            ' load, so every hashtable stays empty. tblCValues is not checked here; its
+            ' loop below is skipped when it is missing.
             If IsNothing(ds.Tables(tblDT)) Then     'Check to ensure we have some data to work with 
                 pDataAvailability = False
                 Logger.Log.getInstance.showMessage(ErrorMessages.clsTR_Errors.strDT_Errors)
@@ -241,6 +242,7 @@ Public Class TreRetriev : Inherits BaseRetriever
 
             'Get the custom values
             Dim Key As String
+            If Not IsNothing(ds.Tables(tblCValues)) Then
             For Each row In ds.Tables(tblCValues).Rows
                 Try
                     ' Only the second part is trimmed, e.g. row(0) = 12 and row(2) = " ab "
@@ -252,6 +254,7 @@ Public Class TreRetriev : Inherits BaseRetriever
                 Catch
                 End Try
             Next
+            End If
         End If
     End Sub
 End Class
