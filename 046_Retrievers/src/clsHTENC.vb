@@ -20,7 +20,7 @@ Public Class clsHtENC
         _htENC.Add(3, 9)
         _htENC.Add(4, 10)
         _htENC.Add(5, 11)
-        _htENC.Add(6, 22)
+        _htENC.Add(6, 12)
 
         _htENC.Add(7, 13)
         _htENC.Add(8, 14)
