@@ -43,7 +43,10 @@ Public Class qryDisturbList
                 "tblDisturbanceGroupScenario.DisturbanceGroupScenarioID = tblRunDisturbanceScenarioLookup.DisturbanceGroupScenarioID) ON tblTransitionRuleOptions.OptionID = tblDisturbanceEvents.OptionID) INNER JOIN ((tblClassifierSets INNER JOIN tblClassifierSetValues ON tblClassifierSets.ClassifierSetID = tblClassifierSetValues.ClassifierSetID) INNER JOIN tblTransitionRuleOptionsLookup ON " & _
                 "tblClassifierSets.ClassifierSetID = tblTransitionRuleOptionsLookup.ClassifierSetID) ON tblTransitionRuleOptions.OptionID = tblTransitionRuleOptionsLookup.OptionID WHERE (((tblDisturbanceEvents.TimeStepStart)="
     Public Shared strDistOptions2 As String = ") AND ((tblRunDisturbanceScenarioLookup.RunDisturbanceScenarioID)="
-    Public Shared strDistOptions3 As String = ")) ORDER BY tblDisturbanceEvents.TimeStepStart, tblDisturbanceGroupScenario.DisturbanceGroupScenarioID, tblDisturbanceEvents.DisturbanceEventID, tblTransitionRuleOptionsLookup.OptionID, " & _
+    Public Shared strDistOptions3 As String = ")) GROUP BY tblDisturbanceEvents.DisturbanceEventID, tblTransitionRuleOptionsLookup.OptionID, tblTransitionRuleOptionsLookup.OptionNumber, tblTransitionRuleOptionsLookup.Proportion, " & _
+                "tblTransitionRuleOptionsLookup.ManagementTypeID, tblClassifierSetValues.ClassifierID, tblClassifierSetValues.ClassifierValueID, tblTransitionRuleOptionsLookup.ResetAge, tblTransitionRuleOptionsLookup.RegenDelay, " & _
+                "tblTransitionRuleOptionsLookup.ClassifierSetID, tblDisturbanceEvents.TimeStepStart, tblDisturbanceGroupScenario.DisturbanceGroupScenarioID " & _
+                "ORDER BY tblDisturbanceEvents.TimeStepStart, tblDisturbanceGroupScenario.DisturbanceGroupScenarioID, tblDisturbanceEvents.DisturbanceEventID, tblTransitionRuleOptionsLookup.OptionID, " & _
                 "tblTransitionRuleOptionsLookup.OptionNumber, tblClassifierSetValues.ClassifierID"
     ''' <summary>
     ''' Non-classifier eligibility criteria per event. Unlike the options query, the scenario ID
