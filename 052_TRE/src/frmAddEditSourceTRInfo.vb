@@ -197,7 +197,7 @@ Public Class frmAddEditSourceTRInfo
         If fTId > 0 Or fTId = -1 Then
 
             ' Only a set already linked to this scenario gets the duplicate and conflict checks.
-            ' An unlinked set is added without age validation.
+            ' An unlinked set gets only the basic minimum and maximum check.
             If CheckAssociation(sourceSPUTrAssumptionID, fTId) Then
                 ' A lookup row matching all six keys means this exact range is already applied, so
                 ' nothing is added.
@@ -226,6 +226,20 @@ Public Class frmAddEditSourceTRInfo
 
                 iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             Else
+                If Not ValidateBasicAgeSetting(SwMin, SwMax) Then
+                    numSwMin.Select()
+                    numSwMax.Select()
+                    MessageBox.Show(errorAge, swAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Return False
+                End If
+
+                If Not ValidateBasicAgeSetting(HwMin, HwMax) Then
+                    numHwMin.Select()
+                    numHwMax.Select()
+                    MessageBox.Show(errorAge, hwAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Return False
+                End If
+
                 iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             End If
         Else
@@ -312,8 +326,8 @@ Public Class frmAddEditSourceTRInfo
                 Return False
             End If
 
-            'get the existing description
-            Dim description As String = GeneratedDataset.TransitionRuleOptionsForm.Table.FindByOptionID(trOptionID).Description
+            'get the edited description
+            Dim description As String = txtDescription.Text
 
             ' AndAlso skips the lookup update when the option update fails, so a False result can
             ' leave the tables out of step.
