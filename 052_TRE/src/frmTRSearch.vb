@@ -148,7 +148,7 @@ Public Class frmTRSearch
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         '-- Check to See if Something is Selected
-        If lstSpuGrpTr.SelectedIndex = -1 Then Exit Sub
+        If lstSpuGrpTr.SelectedIndex = -1 OrElse lstSpuGrpTr.DataSource Is Nothing Then Exit Sub
         '-- Get and Raise Event with Selected ID
         Dim id As Short = CShort(lstSpuGrpTr.SelectedValue)
         ' Edit hides the form so it can be shown again. Add closes it.
