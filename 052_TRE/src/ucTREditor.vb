@@ -298,8 +298,8 @@ Public Class ucTREditor
                 ''classifier set doesn't exist yet, in this case, create a new one
                 classifierSetID = ClassifierSetsForm.AddClassifierSet(ftName, False)
             End If
-            ' A parse failure in the text boxes jumps to the empty Catch, so no lookup row is
-            ' updated.
+            ' A parse failure in the text boxes jumps to the Catch, which shows the error, so no
+            ' lookup row is updated.
             propVal = Single.Parse(txtProp.Text)
             ageRange = Convert.ToInt32(numAgeAfter.Value)
             regenDelay = Integer.Parse(txtRegDelay.Text)
@@ -338,13 +338,13 @@ Public Class ucTREditor
 
             ListDetailedTransitionOptionInformation()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, GetStringResource("TRESetTranSitionOption"), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     Private Sub DeleteSelectedTrRule(ByVal ruleIndex As Integer)
         Dim strmsg As String = GetStringResource("TREDeleteTransition")
         Dim strTitle As String = GetStringResource("TREDeleteRec")
-        If MessageBox.Show(strmsg, strTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) = DialogResult.Yes Then
+        If MessageBox.Show(Me, strmsg, strTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             Dim toBeDeletedOptionNumber As Integer
             toBeDeletedOptionNumber = CInt(dvTROptionsLookupByOptionID(ruleIndex).Row("OptionNumber"))
             If TransitionRuleOptionsLookupForm.DeleteRow(selTROptionID, toBeDeletedOptionNumber) Then
@@ -481,8 +481,8 @@ Public Class ucTREditor
             MessageBox.Show(msg, GetStringResource("TRESetTranSitionOption"), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
-        ' The counter is raised before the insert and lowered again when the user declines the
-        ' proportion reset, so it stays equal to the number of rules shown.
+        ' The counter is raised before the insert and lowered again when the add is abandoned,
+        ' so it stays equal to the number of rules shown.
         max5rules = max5rules + 1
         ' Store the target forest type as a classifier
 
@@ -493,9 +493,14 @@ Public Class ucTREditor
             classifierSetID = ClassifierSetsForm.AddClassifierSet(ftName, False)
         End If
         ' Store the proportion and regeneration delay as lookups
-        Dim propVal As Single = Single.Parse(txtProp.Text)
+        Dim propVal As Single
+        Dim regenDelay As Integer
+        If Not Single.TryParse(txtProp.Text, propVal) OrElse Not Integer.TryParse(txtRegDelay.Text, regenDelay) Then
+            max5rules = max5rules - 1
+            MessageBox.Show(GetStringResource("NumericOnly"), msgTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            Exit Sub
+        End If
         ageRange = Convert.ToInt32(numAgeAfter.Value)
-        Dim regenDelay As Integer = Integer.Parse(txtRegDelay.Text)
         proportional = 1
         intialPropVal = 0
         If dvTROptionsLookupByOptionID.Count > 0 Then
@@ -532,6 +537,7 @@ Public Class ucTREditor
     Private Sub btnAddAgeRange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddAgeRange.Click
         Dim dlg As New frmAddEditSourceTRInfo(currentSpuGrpTRID, selClassifierSetID)
         dlg.ShowDialog()
+        dlg.Dispose()
         ' The ID is kept before refreshing, because rebinding changes the selection and, through
         ' the handler, selClassifierSetID.
         Dim index As Integer = selClassifierSetID
@@ -554,6 +560,7 @@ Public Class ucTREditor
             dlg.btnAdd.Text = "Update"
         End If
         dlg.ShowDialog()
+        dlg.Dispose()
         RefreshContents()
         lstForestTypes.SelectedIndex = -1
         lstForestTypes.SelectedValue = index
@@ -575,6 +582,7 @@ Public Class ucTREditor
     Private Sub btnAddForestType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddForestType.Click
         Dim dlg As New frmAddEditSourceTRInfo(currentSpuGrpTRID)
         dlg.ShowDialog()
+        dlg.Dispose()
         RefreshContents()
         lstForestTypes.SelectedIndex = -1
         lstForestTypes.SelectedIndex = lstForestTypes.Items.Count - 1
