@@ -35,6 +35,7 @@ Public Class frmGCSearch
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         Try
 
+            If lbGCNames.DataSource Is Nothing OrElse lbGCNames.SelectedIndex < 0 Then Exit Sub
             ' With several rows selected, SelectedValue is the value of the first selected row.
             Dim intGCID As Integer = CType(lbGCNames.SelectedValue, Integer)
 
@@ -86,8 +87,8 @@ Public Class frmGCSearch
             Else
                 'Add a classifier set first.
                 newClassifierSetID = ClassifierSetsForm.AddClassifierSet(forestType, True)
-                ' If no classifier set is added, intGCID stays 0 and is still passed to
-                ' GCDetail_Launch.
+                ' If no classifier set is added, intGCID stays 0 and no detail form is
+                ' launched; a positive ID or the -1 curve is opened.
                 If newClassifierSetID > 0 Then
                     intGCID = GCForm.AddGCWithoutSpecies(CInt(newClassifierSetID), spuGroupID)
                     MessageBox.Show(String.Format(GetStringResource("ucGCGrowthCurveID"), forestType, intGCID), _
@@ -99,8 +100,10 @@ Public Class frmGCSearch
             SearchByClassiferSetOnly()
 
             ' Hide runs after the event handlers return; any exception above leaves the form open.
-            RaiseEvent GCDetail_Launch(intGCID)
-            Me.Hide()
+            If intGCID > 0 Or intGCID = -1 Then
+                RaiseEvent GCDetail_Launch(intGCID)
+                Me.Hide()
+            End If
 
         Catch ex As Exception
 
@@ -418,7 +421,7 @@ Public Class frmGCSearch
     Private Sub btnDeleteGC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteGC.Click
 
         Dim lbindexCollection As ListBox.SelectedIndexCollection = lbGCNames.SelectedIndices
-        If lbindexCollection.Count > 0 Then
+        If lbindexCollection.Count > 0 AndAlso lbGCNames.DataSource IsNot Nothing Then
             Dim gciDs(lbindexCollection.Count - 1) As Short
             Dim i As Integer
 
