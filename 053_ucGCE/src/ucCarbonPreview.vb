@@ -558,21 +558,17 @@ Public Class ucCarbonPreview
 
         Try
             ' Each pass interpolates from row i to row i + 1, so a one-row table adds nothing.
-            ' When the first age is not 0, the first pass instead runs from age 0 and volume 0 up
+            ' When the first age is not 0, the first pass also runs from age 0 and volume 0 up
             ' to that first row.
             For i = 0 To rowCount - 2
                 tempAge = CType(dt.Rows(i)("Age"), Single)
 
                 If i = 0 And tempAge <> 0.0F Then
-                    endAge = tempAge
-                    endVol = CType(dt.Rows(i)("Total Volume"), Single)
-                    tempAge = 0.0F
-                    tempVol = 0.0F
-                Else
-                    tempVol = CType(dt.Rows(i)("Total Volume"), Single)
-                    endAge = CType(dt.Rows(i + 1)("Age"), Single)
-                    endVol = CType(dt.Rows(i + 1)("Total Volume"), Single)
+                    PopulateAgeVolArray(0.0F, 0.0F, tempAge, CType(dt.Rows(i)("Total Volume"), Single))
                 End If
+                tempVol = CType(dt.Rows(i)("Total Volume"), Single)
+                endAge = CType(dt.Rows(i + 1)("Age"), Single)
+                endVol = CType(dt.Rows(i + 1)("Total Volume"), Single)
                 'use age (x0 & x1) and volume(y0 & y1) to calculate the volume for each year
                 PopulateAgeVolArray(tempAge, tempVol, endAge, endVol)
             Next
