@@ -290,7 +290,7 @@ Public Class ucGCDetail
                 aryLstSpecies.Remove(GcSpeciesTypeID)
                 dvSpeciesType.RowFilter = GeneratedDataset.Utilities.SetDataviewRowFilterStr("SpeciesTypeID", aryLstSpecies)
 
-                hstblSpeciesVolume.Remove(GcSpeciesTypeID)
+                hstblSpeciesVolume.Remove(CInt(GcSpeciesTypeID))
             End If
 
             ' This runs after either answer, so the grid is rebuilt and GCAgeVolumeModified is
@@ -414,7 +414,8 @@ Public Class ucGCDetail
 
             RaiseEvent GCAgeVolumeModified(True)
         Catch edd As Exception
-            ' Supress errors for Taiga and Biological Diversity
+            ' Show the error so the user knows the volumes were not saved
+            MessageBox.Show(edd.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
