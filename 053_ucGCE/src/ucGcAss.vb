@@ -140,6 +140,7 @@ Public Class ucGcAss
 
         Dim gcTable As GeneratedDataset.GCData.tblGCDataTable = GeneratedDataset.GCForm.Table
         Dim gcID_int As Integer = CInt(lstGCs.SelectedValue)
+        If lstGCs.SelectedValue Is Nothing Then Return
         ' With no classifier set selected, the curve's own ClassifierSetID is selected, so the
         ' default pair is used.
         If lstCSets.SelectedItems.Count = 0 Then
@@ -294,6 +295,8 @@ Public Class ucGcAss
             gcId = CInt(dvGrowthCurve.Item(i).Item("GCID"))
             If gcId <> -1 Then GeneratedDataset.GCAssociationForm.DeleteRowsOnGCIDWithDelayUpdate(gcId, spuGaId)
         Next
+        'commit the removals before adding, as in AddAssociation
+        GeneratedDataset.GCAssociationForm.GetInstance.UpdateDataSet()
 
         'then create the default association 
         Dim dflag As Boolean
@@ -328,6 +331,7 @@ Public Class ucGcAss
         gcId = CInt(lstGCs.SelectedValue)
         ' A -1 curve ID is skipped, as in btnUseDefault_Click.
         If gcId <> -1 Then GeneratedDataset.GCAssociationForm.DeleteRowsOnGCIDWithDelayUpdate(gcId, spuGaId)
+        GeneratedDataset.GCAssociationForm.GetInstance.UpdateDataSet()
 
         UpdateGrowthCurves()
 
@@ -343,6 +347,7 @@ Public Class ucGcAss
         spuGaId = CType(cbGcSpuGa.SelectedValue, Int16)
 
         GeneratedDataset.GCAssociationForm.DeleteAllExceptDefaultWithDelayUpdate(spuGaId)
+        GeneratedDataset.GCAssociationForm.GetInstance.UpdateDataSet()
         UpdateGrowthCurves()
 
         commited = True
