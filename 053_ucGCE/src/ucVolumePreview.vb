@@ -120,6 +120,7 @@ Public Class ucVolumePreview
             chPreview.DataSource = dt
 
         Catch eX As Exception
+            MessageBox.Show(eX.Message, String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
