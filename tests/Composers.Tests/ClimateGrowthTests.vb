@@ -109,4 +109,21 @@ Imports AssumptionComposers
         Assert.AreEqual("Spruce", rows.Rows(0)("Species"))
         Assert.AreEqual("North", rows.Rows(0)("Region"))
     End Sub
+
+    <Test()> Public Sub AGrowthCurveClassifierValueWithNoName_ShowsAsUnknownAndTheNextCurvesStillShow()
+        Execute(dbFile, "UPDATE tblClassifierValues SET Name = NULL WHERE ClassifierID = 1 AND ClassifierValueID = 2", _
+                "INSERT INTO tblGCAssociation (ClassifierSetID, GCID, SPUGroupGrowthScenarioID) VALUES (2, 2, 1)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
+        Host(gc)
+        Dim groups As ListBox = Find(Of ListBox)(gc, "lstSpuGa")
+        ShowTabOf(groups)
+        groups.SelectedIndex = -1
+        groups.SelectedValue = CShort(1)
+        Application.DoEvents()
+        Dim rows As DataTable = CType(Find(Of DataGrid)(gc, "dgGcTab_2").DataSource, DataTable)
+        Assert.AreEqual(2, rows.Rows.Count)
+        Assert.AreEqual("???", rows.Rows(0)("Species"))
+        Assert.AreEqual("Aspen", rows.Rows(1)("Species"))
+    End Sub
 End Class
