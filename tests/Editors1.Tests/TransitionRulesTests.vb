@@ -131,4 +131,30 @@ Imports TRE
         Raise(prop, "OnValidating", New ComponentModel.CancelEventArgs())
         Assert.AreEqual("", errors.GetError(prop))
     End Sub
+
+    <Test()> Public Sub EditingAnAgeRangeSavesTheEditedDescription()
+        Dim editor = OpenEditor()
+        WhenModalOpens(Sub(dlg)
+                           Find(Of TextBox)(dlg, "txtDescription").Text = "Spruce stands"
+                           Click(dlg, "btnAdd")
+                       End Sub)
+        Click(editor, "btnEditAgeRange")
+        Assert.AreEqual("Spruce stands", Query("SELECT Description FROM tblTransitionRuleOptions WHERE OptionID = 1").Rows(0)(0))
+    End Sub
+
+    <Test()> Public Sub ATextProportionIsRefusedAndFiveRulesCanStillBeAdded()
+        Dim editor = OpenEditor()
+        Picker(editor, "pnlTransitionalForestTypeClassifiers").selFT = "Spruce,Forest"
+        Find(Of TextBox)(editor, "txtProp").Text = "half"
+        AnswerMessageBox(DialogResult.OK)
+        Click(editor, "btnAddTRRule")
+        Assert.AreEqual(GetStringResource("NumericOnly"), Messages(Messages.Count - 1))
+        Assert.AreEqual(1, Rules(1).Rows.Count)
+
+        Find(Of TextBox)(editor, "txtProp").Text = "0.0"
+        For i As Integer = 2 To 5
+            Click(editor, "btnAddTRRule")
+        Next
+        Assert.AreEqual(5, Rules(1).Rows.Count)
+    End Sub
 End Class
