@@ -262,4 +262,42 @@ Public Class GrowthCurveTests
         Assert.AreEqual(11, Query(ProjectDb, "SELECT Age FROM tblYieldLookup WHERE GCSpeciesID = " & curveSpecies).Rows.Count)
     End Sub
 
+    <Test>
+    Public Sub RemovingTheSelectedCurvesLinksIsSaved()
+        GCAssociationForm.AddRow(pineSet, curve, assumption)
+        AnswerMessageBoxes()
+        WhenOpen(Of ucGCE.frmGCAssignment)(Sub(dialog)
+                                              Dim assignment As ucGCE.ucGcAss = CType(dialog.Controls(0), ucGCE.ucGcAss)
+                                              Dim curves As ListBox = CType(Field(assignment, "lstGCs"), ListBox)
+                                              curves.SelectedIndex = curves.FindStringExact("Pine curve")
+                                              Click(assignment, "btnRemoveSelected")
+                                              dialog.Close()
+                                          End Sub)
+        Dim assign As New ucGCE.frmGCAssignment(assumption)
+        assign.ShowDialog()
+
+        Assert.IsTrue(ucGCE.ucGcAss.commited)
+        Assert.AreEqual(0, Query(ProjectDb, "SELECT * FROM tblGCAssociation WHERE GCID = " & curve).Rows.Count)
+    End Sub
+
+    <Test>
+    Public Sub DeletingTheLeadingSpeciesHandsTheLeadToTheSpeciesLeft()
+        AnswerMessageBoxes()
+        Dim spruceSpecies As Integer
+        GCSpeciesForm.AddRow(spruceSpecies, curve, 2, 1, -9, -1)
+        For i As Short = 0 To 10
+            YieldLookupForm.AddRow(spruceSpecies, 10 * i, 2 * Volumes(i))
+        Next
+        Dim detail As New ucGCE.ucGCDetail(curve)
+        Dim host As New Form
+        host.Controls.Add(detail)
+        host.Show()
+        Assert.AreEqual(2, ucGCE.ucGCDetail.LeadingSpeicesID)
+
+        CType(Field(detail, "lstGCSpecies"), ListBox).SelectedValue = 2S
+        Click(detail, "delItem")
+        Assert.AreEqual(0, Query(ProjectDb, "SELECT * FROM tblGCSpecies WHERE GCSpeciesID = " & spruceSpecies).Rows.Count)
+        Assert.AreEqual(1, ucGCE.ucGCDetail.LeadingSpeicesID)
+    End Sub
+
 End Class
