@@ -49,6 +49,33 @@ Public Class ViewTreeTests
         Assert.That(TreePaths(OpenExplorer()), [Is].EquivalentTo(expected))
     End Sub
 
+    ' A folder copied twice: each copy holds the folder's view, the second under the next free name.
+    <Test>
+    Public Sub CopiesAFolderWithItsViews()
+        AnswerMessageBoxes()
+        Dim manager As frmViewManager = OpenExplorer()
+        Dim shipped As List(Of String) = TreePaths(manager)
+        WhenOpen(Of frmViewRenameTV)(Sub(dialog)
+                                         CType(Field(dialog, "txtName"), TextBox).Text = "Carbon"
+                                         Click(dialog, "btnOk")
+                                     End Sub)
+        manager.NewFolderHandler(Nothing, EventArgs.Empty)
+        SelectNode(manager, "Views\Carbon")
+        WhenOpen(Of frmBVEvTwo)(Sub(editor)
+                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
+                                    Click(editor, "btnDone")
+                                End Sub)
+        manager.NewHandler(Nothing, EventArgs.Empty)
+        SelectNode(manager, "Views\Carbon")
+        manager.CopyHandler(Nothing, EventArgs.Empty)
+        SelectNode(manager, "Views\Carbon")
+        manager.CopyHandler(Nothing, EventArgs.Empty)
+
+        Dim expected As New List(Of String)(shipped)
+        expected.AddRange(New String() {"Views\Carbon", "Views\Carbon\Ecosystem Stocks", "Views\Copy Of Carbon", "Views\Copy Of Carbon\Ecosystem Stocks", "Views\Copy Of Carbon1", "Views\Copy Of Carbon1\Ecosystem Stocks"})
+        Assert.That(TreePaths(manager), [Is].EquivalentTo(expected))
+    End Sub
+
     Private Shared Sub SelectNode(ByVal manager As frmViewManager, ByVal path As String)
         CType(Field(manager, "trvViews"), TreeView).SelectedNode = Node(manager, path)
     End Sub
