@@ -76,6 +76,33 @@ Public Class ViewTreeTests
         Assert.That(TreePaths(manager), [Is].EquivalentTo(expected))
     End Sub
 
+    ' A folder dragged onto a sibling folder whose name starts with its own moves there with its view.
+    <Test>
+    Public Sub MovesAFolderIntoASiblingWithALongerName()
+        AnswerMessageBoxes()
+        Dim manager As frmViewManager = OpenExplorer()
+        Dim shipped As List(Of String) = TreePaths(manager)
+        For Each folder As String In New String() {"Carbon", "Carbon2"}
+            SelectNode(manager, "Views")
+            WhenOpen(Of frmViewRenameTV)(Sub(dialog)
+                                             CType(Field(dialog, "txtName"), TextBox).Text = folder
+                                             Click(dialog, "btnOk")
+                                         End Sub)
+            manager.NewFolderHandler(Nothing, EventArgs.Empty)
+        Next
+        SelectNode(manager, "Views\Carbon")
+        WhenOpen(Of frmBVEvTwo)(Sub(editor)
+                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
+                                    Click(editor, "btnDone")
+                                End Sub)
+        manager.NewHandler(Nothing, EventArgs.Empty)
+        DragOnto(manager, "Views\Carbon", "Views\Carbon2")
+
+        Dim expected As New List(Of String)(shipped)
+        expected.AddRange(New String() {"Views\Carbon2", "Views\Carbon2\Carbon", "Views\Carbon2\Carbon\Ecosystem Stocks"})
+        Assert.That(TreePaths(manager), [Is].EquivalentTo(expected))
+    End Sub
+
     Private Shared Sub SelectNode(ByVal manager As frmViewManager, ByVal path As String)
         CType(Field(manager, "trvViews"), TreeView).SelectedNode = Node(manager, path)
     End Sub
