@@ -192,6 +192,21 @@ Public Class frmAddEditSourceTRInfo
 
         description = txtDescription.Text
 
+        ' Every range, linked, unlinked or new, first gets the basic minimum and maximum check.
+        If Not ValidateBasicAgeSetting(SwMin, SwMax) Then
+            numSwMin.Select()
+            numSwMax.Select()
+            MessageBox.Show(errorAge, swAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+
+        If Not ValidateBasicAgeSetting(HwMin, HwMax) Then
+            numHwMin.Select()
+            numHwMax.Select()
+            MessageBox.Show(errorAge, hwAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End If
+
         ' A positive ID or -1 is treated as an existing classifier set. Any other value sends the
         ' name to the branch that creates a new set.
         If fTId > 0 Or fTId = -1 Then
@@ -226,38 +241,10 @@ Public Class frmAddEditSourceTRInfo
 
                 iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             Else
-                If Not ValidateBasicAgeSetting(SwMin, SwMax) Then
-                    numSwMin.Select()
-                    numSwMax.Select()
-                    MessageBox.Show(errorAge, swAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Return False
-                End If
-
-                If Not ValidateBasicAgeSetting(HwMin, HwMax) Then
-                    numHwMin.Select()
-                    numHwMax.Select()
-                    MessageBox.Show(errorAge, hwAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Return False
-                End If
-
                 iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             End If
         Else
             'classifier set is not used yet
-            If Not ValidateBasicAgeSetting(SwMin, SwMax) Then
-                numSwMin.Select()
-                numSwMax.Select()
-                MessageBox.Show(errorAge, swAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Return False
-            End If
-
-            If Not ValidateBasicAgeSetting(HwMin, HwMax) Then
-                numHwMin.Select()
-                numHwMax.Select()
-                MessageBox.Show(errorAge, hwAgeTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                Return False
-            End If
-
             ' If AddClassifierSet does not return a positive ID, no option is added and the
             ' function returns False.
             fTId = CShort(GeneratedDataset.ClassifierSetsForm.AddClassifierSet(ftText, False))
