@@ -233,10 +233,7 @@ Public Class SQLGenerator
         str = str.TrimStart(" ")
         If origStr <> vbNullString Then
           If Not Me.isTokenIn(origStr, str, delim) Then
-
-            If Not Me.isTokenIn(origStr, str, delim) Then
-              res += str & delim & " "
-            End If
+            res += str & delim & " "
           End If
         Else
           res += str & delim & " "
