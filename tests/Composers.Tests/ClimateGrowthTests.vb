@@ -97,15 +97,7 @@ Imports AssumptionComposers
         Execute(dbFile, "INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Region', 2, 2, 2)", _
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 1, 'North', 'North')", _
                 "INSERT INTO tblClassifierSetValues (ClassifierID, ClassifierSetID, ClassifierValueID) VALUES (3, 1, 1)")
-        GeneratedDataset.RefreshAll.DoRefreshAll()
-        Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
-        Host(gc)
-        Dim groups As ListBox = Find(Of ListBox)(gc, "lstSpuGa")
-        ShowTabOf(groups)
-        groups.SelectedIndex = -1
-        groups.SelectedValue = CShort(1)
-        Application.DoEvents()
-        Dim rows As DataTable = CType(Find(Of DataGrid)(gc, "dgGcTab_2").DataSource, DataTable)
+        Dim rows As DataTable = GrowthCurveGridOfFirstGroup()
         Assert.AreEqual("Spruce", rows.Rows(0)("Species"))
         Assert.AreEqual("North", rows.Rows(0)("Region"))
     End Sub
@@ -113,6 +105,14 @@ Imports AssumptionComposers
     <Test()> Public Sub AGrowthCurveClassifierValueWithNoName_ShowsAsUnknownAndTheNextCurvesStillShow()
         Execute(dbFile, "UPDATE tblClassifierValues SET Name = NULL WHERE ClassifierID = 1 AND ClassifierValueID = 2", _
                 "INSERT INTO tblGCAssociation (ClassifierSetID, GCID, SPUGroupGrowthScenarioID) VALUES (2, 2, 1)")
+        Dim rows As DataTable = GrowthCurveGridOfFirstGroup()
+        Assert.AreEqual(2, rows.Rows.Count)
+        Assert.AreEqual("???", rows.Rows(0)("Species"))
+        Assert.AreEqual("Aspen", rows.Rows(1)("Species"))
+    End Sub
+
+    ' The GC composer's growth-curve grid for SPU group 1, after the shared tables reload.
+    Private Function GrowthCurveGridOfFirstGroup() As DataTable
         GeneratedDataset.RefreshAll.DoRefreshAll()
         Dim gc As FrmGCAssumptionComposer = FrmGCAssumptionComposer.getInstance()
         Host(gc)
@@ -121,9 +121,6 @@ Imports AssumptionComposers
         groups.SelectedIndex = -1
         groups.SelectedValue = CShort(1)
         Application.DoEvents()
-        Dim rows As DataTable = CType(Find(Of DataGrid)(gc, "dgGcTab_2").DataSource, DataTable)
-        Assert.AreEqual(2, rows.Rows.Count)
-        Assert.AreEqual("???", rows.Rows(0)("Species"))
-        Assert.AreEqual("Aspen", rows.Rows(1)("Species"))
-    End Sub
+        Return CType(Find(Of DataGrid)(gc, "dgGcTab_2").DataSource, DataTable)
+    End Function
 End Class

@@ -12,17 +12,9 @@ Public Class ViewTreeTests
         Dim manager As frmViewManager = OpenExplorer()
         Dim shipped As List(Of String) = TreePaths(manager)
         Assert.That(shipped, Has.Member("Views\Total Ecosystem Stocks"))
-        WhenOpen(Of frmViewRenameTV)(Sub(dialog)
-                                         CType(Field(dialog, "txtName"), TextBox).Text = "Carbon"
-                                         Click(dialog, "btnOk")
-                                     End Sub)
-        manager.NewFolderHandler(Nothing, EventArgs.Empty)
+        NewFolder(manager, "Carbon")
         SelectNode(manager, "Views\Carbon")
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewStocksView(manager)
         SelectNode(manager, "Views\Carbon\Ecosystem Stocks")
         WhenOpen(Of frmBVEvTwo)(Sub(editor)
                                     CType(Field(Field(editor, "_propertyManager"), "txtGraphTitle"), TextBox).Text = "Carbon Stocks"
@@ -55,17 +47,9 @@ Public Class ViewTreeTests
         AnswerMessageBoxes()
         Dim manager As frmViewManager = OpenExplorer()
         Dim shipped As List(Of String) = TreePaths(manager)
-        WhenOpen(Of frmViewRenameTV)(Sub(dialog)
-                                         CType(Field(dialog, "txtName"), TextBox).Text = "Carbon"
-                                         Click(dialog, "btnOk")
-                                     End Sub)
-        manager.NewFolderHandler(Nothing, EventArgs.Empty)
+        NewFolder(manager, "Carbon")
         SelectNode(manager, "Views\Carbon")
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewStocksView(manager)
         SelectNode(manager, "Views\Carbon")
         manager.CopyHandler(Nothing, EventArgs.Empty)
         SelectNode(manager, "Views\Carbon")
@@ -84,23 +68,31 @@ Public Class ViewTreeTests
         Dim shipped As List(Of String) = TreePaths(manager)
         For Each folder As String In New String() {"Carbon", "Carbon2"}
             SelectNode(manager, "Views")
-            WhenOpen(Of frmViewRenameTV)(Sub(dialog)
-                                             CType(Field(dialog, "txtName"), TextBox).Text = folder
-                                             Click(dialog, "btnOk")
-                                         End Sub)
-            manager.NewFolderHandler(Nothing, EventArgs.Empty)
+            NewFolder(manager, folder)
         Next
         SelectNode(manager, "Views\Carbon")
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewStocksView(manager)
         DragOnto(manager, "Views\Carbon", "Views\Carbon2")
 
         Dim expected As New List(Of String)(shipped)
         expected.AddRange(New String() {"Views\Carbon2", "Views\Carbon2\Carbon", "Views\Carbon2\Carbon\Ecosystem Stocks"})
         Assert.That(TreePaths(manager), [Is].EquivalentTo(expected))
+    End Sub
+
+    Private Sub NewFolder(ByVal manager As frmViewManager, ByVal name As String)
+        WhenOpen(Of frmViewRenameTV)(Sub(dialog)
+                                         CType(Field(dialog, "txtName"), TextBox).Text = name
+                                         Click(dialog, "btnOk")
+                                     End Sub)
+        manager.NewFolderHandler(Nothing, EventArgs.Empty)
+    End Sub
+
+    Private Sub NewStocksView(ByVal manager As frmViewManager)
+        WhenOpen(Of frmBVEvTwo)(Sub(editor)
+                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
+                                    Click(editor, "btnDone")
+                                End Sub)
+        manager.NewHandler(Nothing, EventArgs.Empty)
     End Sub
 
     Private Shared Sub SelectNode(ByVal manager As frmViewManager, ByVal path As String)
