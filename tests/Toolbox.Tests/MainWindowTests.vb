@@ -177,7 +177,7 @@ Public Class MainWindowTests
             While File.ReadAllLines(record).Length < 3 AndAlso Now < deadline
                 Threading.Thread.Sleep(100)
             End While
-            Assert.That(File.ReadAllLines(record).Last(), [Is].EqualTo(File.ReadAllLines(record).First()), "F1 opens the page Help > Help opens")
+            Assert.That(File.ReadAllLines(record).Last(), [Is].EqualTo(File.ReadAllLines(record).First(Function(l) l.Contains("hs100.htm"))), "F1 opens the page Help > Help opens")
             Assert.That(File.Exists(Path.Combine(Application.StartupPath, "html/hs100.htm")) OrElse File.Exists(Path.Combine(Options.StartupPath, "html/hs100.htm")), [Is].True)
 
             TestBed.Click(tb, "mnuTutorials")
