@@ -66,7 +66,7 @@ namespace RunService.Tests
 		}
 
 		[Test]
-		public void J74_FileOperations()
+		public void FilesSentCopiedMeasuredAndDeletedOnTheServer()
 		{
 			string local = Directory.CreateDirectory(Path.Combine(folder, "client")).FullName;
 			string remote = Path.Combine(folder, "server", "project");
@@ -105,7 +105,7 @@ namespace RunService.Tests
 		}
 
 		[Test]
-		public void J76_Lock()
+		public void ALockIsSeenByOtherClientsUntilItsOwnerUnlocks()
 		{
 			CBMRunClient.ServiceReference1.Service1Client owner = Client(), other = Client();
 			Assert.AreEqual("", other.CheckLockStatus());

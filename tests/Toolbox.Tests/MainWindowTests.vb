@@ -69,14 +69,14 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub ProjectOnTheCommandLineGetsAnArchiveRecordAndOpens()
-        Dim db As String = TestBed.NewInputDb("J2")
+        Dim db As String = TestBed.NewInputDb("CommandLine")
         Dim tb As frmToolbox = Start(db)
         Try
             Dim projectFile As String = Path.ChangeExtension(db, ".cbmproj")
             Assert.That(File.Exists(projectFile), [Is].True)
             Assert.That(Options.getInstance("", True).ProjectFile, [Is].EqualTo(projectFile))
             ArchiveIndexDataset.Utilities.DoRefreshAll()
-            Assert.That(ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J2.mdb'").Length, [Is].EqualTo(1))
+            Assert.That(ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'CommandLine.mdb'").Length, [Is].EqualTo(1))
             Assert.That(CType(TestBed.Member(tb, "mnuClose"), TD.SandBar.MenuButtonItem).Enabled, [Is].True)
         Finally
             Quit(tb)
@@ -118,7 +118,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub ToolbarToggles_AndTheProjectLayoutComesBack()
-        Dim db As String = TestBed.NewInputDb("J4")
+        Dim db As String = TestBed.NewInputDb("Toolbars")
         Dim tb As frmToolbox = Start(db)
         Dim toolbar As TD.SandBar.ToolBar = CType(TestBed.Member(tb, "ToolBar"), TD.SandBar.ToolBar)
         TestBed.Click(tb, "mnuToolbar")
@@ -140,12 +140,12 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub LogLinesReachTheMessageWindow_AndCloseClearsIt()
-        Dim tb As frmToolbox = OpenNewProject("J6")
+        Dim tb As frmToolbox = OpenNewProject("MessageWindow")
         Try
             Dim output As TextBox = CType(TestBed.Member(tb, "txtOutput"), TextBox)
-            Logger.Log.WriteLine("J6 message window line")
+            Logger.Log.WriteLine("A message window line")
             Application.DoEvents()
-            Assert.That(output.Text, Does.Contain("J6 message window line"))
+            Assert.That(output.Text, Does.Contain("A message window line"))
             Assert.That(CType(TestBed.Member(tb, "dcOutput"), TD.SandDock.DockControl).IsOpen, [Is].True)
             TestBed.Click(tb, "mnuClose")
             Assert.That(output.Text, [Is].Empty)
@@ -211,7 +211,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub RecentProjectReopensWithExplorersAndTaskList()
-        Dim db As String = TestBed.NewInputDb("J10")
+        Dim db As String = TestBed.NewInputDb("Recent")
         Quit(Start(db))
         Dim tb As frmToolbox = Start()
         Try
@@ -229,7 +229,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub AProjectWhoseSimulationHasAResultsDbReopensValid()
-        Dim db As String = TestBed.NewInputDb("J10results")
+        Dim db As String = TestBed.NewInputDb("RecentResults")
         Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "run", "")
         Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "stand init", "")
         Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "simulation", "", 1, 1, 1, 4, "", "")
@@ -241,7 +241,7 @@ Public Class MainWindowTests
             Directory.CreateDirectory(results)
             File.Copy(Options.getInstance("", True).RunResultsTemplateDbPath, Path.Combine(results, "Simulation.mdb"))
             ArchiveIndexDataset.Utilities.DoRefreshAll()
-            Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J10results.mdb'").Single()("InputDBID")
+            Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'RecentResults.mdb'").Single()("InputDBID")
             For Each target As String() In {New String() {db, "SimulationID = 1"}, New String() {Path.Combine(TestBed.Work, "ArchiveIndex_Beta_Install.mdb"), "InputDBID = " & id.ToString}}
                 Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & target(0)), cmd As New OleDbCommand("UPDATE tblSimulation SET ResultsDBPath = ?, ResultsDBName = ? WHERE " & target(1), cn)
                     cmd.Parameters.AddWithValue("p0", results)
@@ -258,7 +258,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub AddDataWithTheStandardImportToolKeepsItsDefaultSimulationAcrossAReopen()
-        Dim db As String = TestBed.NewInputDb("J20")
+        Dim db As String = TestBed.NewInputDb("StandardImport")
         Dim answer As String = "OK"
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmAddNewData Then
@@ -289,13 +289,13 @@ Public Class MainWindowTests
             ReopenTheRecentProject()
         End Using
         ArchiveIndexDataset.Utilities.DoRefreshAll()
-        Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'J20.mdb'").Single()("InputDBID")
-        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString & " AND Name LIKE 'J20 Default Simulation*'").Length, [Is].EqualTo(1))
+        Dim id As Object = ArchiveIndexDataset.InputDBForm.Table.Select("Name = 'StandardImport.mdb'").Single()("InputDBID")
+        Assert.That(ArchiveIndexDataset.SimulationController.Table.Select("InputDBID = " & id.ToString & " AND Name LIKE 'StandardImport Default Simulation*'").Length, [Is].EqualTo(1))
     End Sub
 
     <Test>
     Public Sub CloseSavesLayoutResetsOptions_ExitAsksFirst()
-        Dim db As String = TestBed.NewInputDb("J11")
+        Dim db As String = TestBed.NewInputDb("CloseAndExit")
         Dim tb As frmToolbox = Start(db)
         TestBed.Click(tb, "mnuClose")
         Assert.That(File.Exists(Path.ChangeExtension(db, ".cbmproj") & ".layout"), [Is].True)
@@ -314,7 +314,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub ProjectSummaryReportsTheOpenProject()
-        Dim tb As frmToolbox = OpenNewProject("J17")
+        Dim tb As frmToolbox = OpenNewProject("Summary")
         Try
             TestBed.Click(tb, "mnuProjectSummary")
             Dim summary As Form = Application.OpenForms.OfType(Of frmProjectSummary)().Single()
@@ -327,7 +327,7 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub PropertiesShowTheProjectOptions()
-        Dim tb As frmToolbox = OpenNewProject("J18")
+        Dim tb As frmToolbox = OpenNewProject("Properties")
         Try
             TestBed.Click(tb, "mnuProp")
             Dim dock As TD.SandDock.DockControl = CType(TestBed.Member(tb, "dcProp"), TD.SandDock.DockControl)
@@ -360,11 +360,11 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub ExplorersShowTheOpenProject()
-        Dim tb As frmToolbox = OpenNewProject("J19")
+        Dim tb As frmToolbox = OpenNewProject("Explorers")
         Try
             Dim projectTree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcProjExp"), Control), "trvPro")
             Dim simulationTree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcSimExp"), Control), "trvSim")
-            Assert.That(projectTree.Nodes(0).Text, Does.Contain("J19"))
+            Assert.That(projectTree.Nodes(0).Text, Does.Contain("Explorers"))
             Assert.That(simulationTree.Nodes.Count, [Is].GreaterThan(0))
         Finally
             Quit(tb)
@@ -401,28 +401,28 @@ Public Class MainWindowTests
     ' After an add or delete inside a folder the Results Explorer draws its tree again; the toolbar then reads a node of that tree and follows the next selection.
     <Test>
     Public Sub ResultsExplorerToolbarFollowsTheSelectionAfterARedrawInAFolder()
-        Dim tb As frmToolbox = OpenNewProject("J79")
+        Dim tb As frmToolbox = OpenNewProject("ResultsToolbar")
         Dim viewsKey As String = Options.getInstance("", True).GetViewsRegistryPath
         Try
             TestBed.Click(tb, "mnuResExp")
             Dim tree As TreeView = TestBed.Find(Of TreeView)(CType(TestBed.Member(tb, "dcResExp"), Control), "trvViews")
             Dim edit As TD.SandBar.ButtonItem = CType(TestBed.Member(tb, "mbtnEdit"), TD.SandBar.ButtonItem)
             Dim nodeAt As Func(Of String, TreeNode) = Function(p) tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).FirstOrDefault(Function(n) n.FullPath = p)
-            Dim name As String = "J79"
+            Dim name As String = "ResultsToolbar"
             Using New TestBed.DialogDriver(Sub(f As Form)
                                                If TypeOf f Is PostProcessorVisualization.frmViewRenameTV Then TestBed.Find(Of TextBox)(f, "txtName").Text = name
                                                TestBed.Press(f, "OK", "Yes")
                                            End Sub, tb)
                 TestBed.Click(tb, "mbtnNewFolder")
-                tree.SelectedNode = nodeAt("Views\J79")
+                tree.SelectedNode = nodeAt("Views\ResultsToolbar")
                 name = "Sub"
                 TestBed.Click(tb, "mbtnNewFolder")
                 Assert.That(tree.SelectedNode, [Is].Null)
                 Assert.That(edit.Enabled, [Is].False)
-                tree.SelectedNode = nodeAt("Views\J79\Sub")
+                tree.SelectedNode = nodeAt("Views\ResultsToolbar\Sub")
                 Assert.That(edit.Enabled, [Is].True)
                 TestBed.Click(tb, "mbtnRemove")
-                Assert.That(nodeAt("Views\J79\Sub"), [Is].Null)
+                Assert.That(nodeAt("Views\ResultsToolbar\Sub"), [Is].Null)
                 Assert.That(edit.Enabled, [Is].False)
             End Using
         Finally

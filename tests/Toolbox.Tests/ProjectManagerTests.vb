@@ -40,20 +40,20 @@ Public Class ProjectManagerTests
     Public Sub NewProjectWizardCreatesAndOpensTheProject()
         _tb = New frmToolbox("")
         _tb.Show()
-        Dim location As String = Path.Combine(TestBed.Work, "J9new")
+        Dim location As String = Path.Combine(TestBed.Work, "WizardNew")
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmNewProject Then
-                                               TestBed.Find(Of TextBox)(f, "txtName").Text = "J9"
+                                               TestBed.Find(Of TextBox)(f, "txtName").Text = "Wizard"
                                                TestBed.Find(Of TextBox)(f, "txtLocation").Text = location
                                                TestBed.Find(Of Button)(f, "btnOK").PerformClick()
                                            End If
                                        End Sub, _tb)
             TestBed.Click(_tb, "mnuNewProj")
         End Using
-        Assert.That(File.Exists(Path.Combine(location, "J9/J9.mdb")), [Is].True)
-        Assert.That(File.Exists(Path.Combine(location, "J9/J9.cbmproj")), [Is].True)
-        Assert.That(InArchive("J9.mdb"), [Is].EqualTo(1))
-        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("J9.cbmproj"))
+        Assert.That(File.Exists(Path.Combine(location, "Wizard/Wizard.mdb")), [Is].True)
+        Assert.That(File.Exists(Path.Combine(location, "Wizard/Wizard.cbmproj")), [Is].True)
+        Assert.That(InArchive("Wizard.mdb"), [Is].EqualTo(1))
+        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("Wizard.cbmproj"))
     End Sub
 
     <Test>
@@ -63,8 +63,8 @@ Public Class ProjectManagerTests
         Messages.Clear()
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmNewProject Then
-                                               Find(Of TextBox)(f, "txtName").Text = "J22"
-                                               Find(Of TextBox)(f, "txtLocation").Text = Path.Combine(TestBed.Work, "J22new")
+                                               Find(Of TextBox)(f, "txtName").Text = "StandLevel"
+                                               Find(Of TextBox)(f, "txtLocation").Text = Path.Combine(TestBed.Work, "StandLevelNew")
                                                ' The window lists the templates beside the running executable; under the test runner, those of bin/.
                                                Dim template = Interfaces.PluginServices.FindPlugins(Options.StartupPath, "Interfaces.IDBCreate").Single(Function(p) p.Name = "Stand Level Project Creator")
                                                With Find(Of ListView)(f, "lvProjectTemplates").Items.Add(template.Name)
@@ -82,7 +82,7 @@ Public Class ProjectManagerTests
                                        End Sub, _tb)
             TestBed.Click(_tb, "mnuNewProj")
         End Using
-        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("J22.cbmproj"))
+        Assert.That(Path.GetFileName(Options.getInstance("", True).ProjectFile), [Is].EqualTo("StandLevel.cbmproj"))
         Assert.That(Messages, Has.No.Member(StringUtilities.GetStringResource("TBaddProjectToListAndOpenPrompt")))
     End Sub
 
@@ -108,80 +108,80 @@ Public Class ProjectManagerTests
 
     <Test>
     Public Sub ProjectManagerListsConnectedProjectsAndFindsOthersOnDisk()
-        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J12"))
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("Listed"))
         Assert.That(CType(TestBed.Member(_tb, "dcProjectManager"), TD.SandDock.DockControl).IsOpen, [Is].True)
-        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstConnecteds"), "J12"), [Is].Not.Null)
+        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstConnecteds"), "Listed"), [Is].Not.Null)
 
-        Dim other As String = TestBed.NewInputDb("J12other")
+        Dim other As String = TestBed.NewInputDb("OnDisk")
         Dim folders As ComboBox = TestBed.Find(Of ComboBox)(pm, "cmbProjPath")
         folders.Items.Add(Path.GetDirectoryName(other))
         folders.SelectedItem = Path.GetDirectoryName(other)
-        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstDisconnecteds"), "J12other"), [Is].Not.Null)
+        Assert.That(Listed(TestBed.Find(Of ListBox)(pm, "lstDisconnecteds"), "OnDisk"), [Is].Not.Null)
     End Sub
 
     <Test>
     Public Sub CopyRenameAndDeleteKeepFilesAndArchiveInStep()
-        Dim db As String = TestBed.NewInputDb("J13")
+        Dim db As String = TestBed.NewInputDb("CopyRenameDelete")
         Dim pm As frmProjectManager = StartWith(db, True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
-        Dim copyTo As String = Path.Combine(TestBed.Work, "J13copy")
+        Dim copyTo As String = Path.Combine(TestBed.Work, "Copies")
         Directory.CreateDirectory(copyTo)
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmCopy Then
                                                TestBed.Find(Of TextBox)(f, "txtTo").Text = copyTo
                                                TestBed.Find(Of Button)(f, "btnOK").PerformClick()
                                            ElseIf TypeOf f Is frmRename Then
-                                               TestBed.Find(Of TextBox)(f, "txtNewName").Text = "J13renamed"
+                                               TestBed.Find(Of TextBox)(f, "txtNewName").Text = "Renamed"
                                                TestBed.Find(Of Button)(f, "btnRename").PerformClick()
                                            Else
                                                TestBed.Press(f, "Yes", "OK")
                                            End If
                                        End Sub, _tb, pm.FindForm())
-            connected.SelectedItem = Listed(connected, "J13")
+            connected.SelectedItem = Listed(connected, "CopyRenameDelete")
             TestBed.Find(Of Button)(pm, "btnCopy").PerformClick()
-            Dim copies() As String = Directory.GetFiles(copyTo, "*J13.mdb")
+            Dim copies() As String = Directory.GetFiles(copyTo, "*CopyRenameDelete.mdb")
             Assert.That(copies.Length, [Is].EqualTo(1))
             Assert.That(File.Exists(Path.ChangeExtension(copies(0), ".cbmproj")), [Is].True)
             Assert.That(InArchive(Path.GetFileName(copies(0))), [Is].EqualTo(1))
 
             connected.ClearSelected()
-            connected.SelectedItem = Listed(connected, "J13")
+            connected.SelectedItem = Listed(connected, "CopyRenameDelete")
             TestBed.Find(Of Button)(pm, "btnRename").PerformClick()
-            Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "J13renamed.mdb")), [Is].True)
+            Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "Renamed.mdb")), [Is].True)
             Assert.That(File.Exists(db), [Is].False)
-            Assert.That(InArchive("J13renamed.mdb"), [Is].EqualTo(1))
+            Assert.That(InArchive("Renamed.mdb"), [Is].EqualTo(1))
 
             connected.ClearSelected()
-            connected.SelectedItem = Listed(connected, "J13renamed")
+            connected.SelectedItem = Listed(connected, "Renamed")
             connected.Focus()
             TestBed.Find(Of Button)(pm, "btnDelete").PerformClick()
         End Using
-        Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "J13renamed.mdb")), [Is].False)
-        Assert.That(InArchive("J13renamed.mdb"), [Is].EqualTo(0))
+        Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(db), "Renamed.mdb")), [Is].False)
+        Assert.That(InArchive("Renamed.mdb"), [Is].EqualTo(0))
     End Sub
 
     <Test>
     Public Sub DisconnectAndConnectMoveTheProjectBetweenLists()
-        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("J14"), True)
+        Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("MovedBetweenLists"), True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
         Dim disconnected As ListBox = TestBed.Find(Of ListBox)(pm, "lstDisconnecteds")
-        connected.SelectedItem = Listed(connected, "J14")
+        connected.SelectedItem = Listed(connected, "MovedBetweenLists")
         TestBed.Find(Of Button)(pm, "btnDisconnect").PerformClick()
-        Assert.That(Listed(disconnected, "J14"), [Is].Not.Null)
-        Assert.That(InArchive("J14.mdb"), [Is].EqualTo(0))
+        Assert.That(Listed(disconnected, "MovedBetweenLists"), [Is].Not.Null)
+        Assert.That(InArchive("MovedBetweenLists.mdb"), [Is].EqualTo(0))
 
-        disconnected.SelectedItem = Listed(disconnected, "J14")
+        disconnected.SelectedItem = Listed(disconnected, "MovedBetweenLists")
         TestBed.Find(Of Button)(pm, "btnConnect").PerformClick()
-        Assert.That(Listed(connected, "J14"), [Is].Not.Null)
-        Assert.That(InArchive("J14.mdb"), [Is].EqualTo(1))
+        Assert.That(Listed(connected, "MovedBetweenLists"), [Is].Not.Null)
+        Assert.That(InArchive("MovedBetweenLists.mdb"), [Is].EqualTo(1))
     End Sub
 
     <Test>
     Public Sub ProjectInfoShowsPathsSimulationStandInitAndRun()
-        Dim db As String = TestBed.NewInputDb("J16")
-        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "J16 run", "")
-        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "J16 stand init", "")
-        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "J16 simulation", "", 1, 1, 1, 1, "", "")
+        Dim db As String = TestBed.NewInputDb("ProjectInfo")
+        Insert(db, "tblRunTable", {"RunID", "Name", "Description"}, 1, "ProjectInfo run", "")
+        Insert(db, "tblStandInitialization", {"StandInitID", "Name", "Description"}, 1, "ProjectInfo stand init", "")
+        Insert(db, "tblSimulation", {"SimulationID", "Name", "Description", "RunID", "StandInitID", "NumberOfYearsInTimestep", "RulesVersionID", "ResultsDBName", "ResultsDBPath"}, 1, "ProjectInfo simulation", "", 1, 1, 1, 1, "", "")
         Dim shown As New Dictionary(Of String, String)
         Using New TestBed.DialogDriver(Sub(f As Form)
                                            If TypeOf f Is frmProjInfo Then
@@ -196,20 +196,20 @@ Public Class ProjectManagerTests
                                        End Sub)
             Dim pm As frmProjectManager = StartWith(db, True)
             Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
-            connected.SelectedItem = Listed(connected, "J16")
+            connected.SelectedItem = Listed(connected, "ProjectInfo")
             connected.Focus()
             Application.DoEvents()
             CType(TestBed.Member(TestBed.Member(pm, "cmuProjectInfo"), "Strip"), ToolStripItem).PerformClick()
         End Using
         Assert.That(shown("path").Replace("\", "/"), [Is].EqualTo(db))
-        Assert.That(shown("simulation"), [Is].EqualTo("J16 simulation"))
-        Assert.That(shown("stand"), [Is].EqualTo("J16 stand init"))
-        Assert.That(shown("run"), [Is].EqualTo("J16 run"))
+        Assert.That(shown("simulation"), [Is].EqualTo("ProjectInfo simulation"))
+        Assert.That(shown("stand"), [Is].EqualTo("ProjectInfo stand init"))
+        Assert.That(shown("run"), [Is].EqualTo("ProjectInfo run"))
     End Sub
 
     <Test>
     Public Sub ProjectStatus_RecordsUsedByACompletedRunBecomeNonEditable()
-        Dim db As String = TestBed.NewInputDb("J43")
+        Dim db As String = TestBed.NewInputDb("StatusLock")
         Insert(db, "tblRunTable", {"RunID", "Name", "RunGrowthScenarioID", "RunClimateScenarioID", "RunBiomassConversionScenarioID", "RunBiomassTurnoverScenarioID", "RunDOMTurnoverScenarioID", "RunDMScenarioID", "RunDisturbanceScenarioID"}, 1, "run", 3, 1, 1, 1, 1, 2, 1)
         Insert(db, "tblRunGrowthScenarioLookup", {"RunGrowthScenarioID", "SPUGroupGrowthScenarioID", "SPUID"}, 3, 5, 1)
         Insert(db, "tblRunDMScenarioLookup", {"RunDMScenarioID", "SPUGroupDMScenarioID", "SPUID", "DistTypeID"}, 2, 6, 1, 1)
