@@ -254,7 +254,7 @@ namespace CBMRunClient
                 executeIP = Mapping[item];
             }
 
-            if ((executeIP != "") && (listBoxHosts.Items.Contains((object) executeIP)))
+            if ((executeIP != "") && (listBoxHosts.Items.Contains(executeIP)))
             {
                 executedAtSelectedHost = true;
             }
