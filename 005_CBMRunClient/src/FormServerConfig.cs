@@ -138,8 +138,7 @@ namespace CBMRunClient
                 }
 
                 ConnectionCheck check = CheckConnection;
-                string str = System.Environment.MachineName;
-                check.BeginInvoke(toCheck, str, SearchFinished, null);   
+                check.BeginInvoke(toCheck, System.Environment.MachineName, SearchFinished, null);   
             }
             else
             {
