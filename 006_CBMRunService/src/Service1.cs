@@ -126,7 +126,7 @@ namespace CBMRunService
                 stream.Seek(StartIndex, SeekOrigin.Begin);
                 read = stream.Read(data, 0, Length);
             }
-            if (read < (long)Length)
+            if (read < Length)
             {
                 byte[] d = new byte[read];
                 for (int i = 0; i < read; i++)
