@@ -61,7 +61,7 @@ namespace CarbonCurveProject
             // Single quotes are doubled so that a path or name containing an apostrophe stays a
             // valid DataTable.Select literal.
             string condition = "Path = '" + projFolderAsCC.Replace("'", "''") + "' AND name = '" + inputDBFileName.Replace("'", "''") + "'";
-            DataRow[] rows = ((DataTable)ArchiveIndexDataset.InputDBForm.Table).Select(condition);
+            DataRow[] rows = ArchiveIndexDataset.InputDBForm.Table.Select(condition);
             // An archive index entry for the copy already exists. If the copy's folder and file
             // are still on disk, the user chooses between deleting that project and aborting.
             // Otherwise only the stale index rows are dropped.
@@ -288,7 +288,7 @@ namespace CarbonCurveProject
 
             // Only disturbance types whose DefaultDistTypeID is 1 are linked. This selection is
             // taken before the lookup table is cleared.
-            DataRow[] allDists = ((DataTable)GeneratedDataset.DisturbanceTypeForm.Table).Select("[DefaultDistTypeID] = 1");
+            DataRow[] allDists = GeneratedDataset.DisturbanceTypeForm.Table.Select("[DefaultDistTypeID] = 1");
 
             strInventory = "DELETE FROM tblStandInitDistScenarioLookup";
             cmdInventory = new OleDbCommand(strInventory, dataConnection);
@@ -401,7 +401,7 @@ namespace CarbonCurveProject
                 int inputStandInitBatchStatus = op.status;
                 int inputSimBatchStatus = op.status;
 
-                int cbmRunID = ArchiveIndexDataset.Utilities.GetNextIndex((System.Data.DataTable)ArchiveIndexDataset.CbmRunController.Table);
+                int cbmRunID = ArchiveIndexDataset.Utilities.GetNextIndex(ArchiveIndexDataset.CbmRunController.Table);
                 aName = string.Format(StringUtilities.GetStringResource("CC_CBMRunName"), name, cbmRunID);
                 aDescription = string.Format(StringUtilities.GetStringResource("CC_CBMRunDesc"), name, DateTime.Now.ToShortDateString());
                 isSuccessful = ArchiveIndexDataset.CbmRunController.AddRow(ref cbmRunID, aName, aDescription, op.standardImportAuthorName,
@@ -411,7 +411,7 @@ namespace CarbonCurveProject
                 {
                 
 
-                    int standInitID = ArchiveIndexDataset.Utilities.GetNextIndex((System.Data.DataTable)ArchiveIndexDataset.StandInitController.Table);
+                    int standInitID = ArchiveIndexDataset.Utilities.GetNextIndex(ArchiveIndexDataset.StandInitController.Table);
                     aName = string.Format(StringUtilities.GetStringResource("CC_MakelistRunName"), name, standInitID);
                     aDescription = string.Format(StringUtilities.GetStringResource("CC_MakelistDesc"), name, DateTime.Now.ToShortDateString());
                     isSuccessful = ArchiveIndexDataset.StandInitController.AddRow(ref standInitID, aName, aDescription,
@@ -422,7 +422,7 @@ namespace CarbonCurveProject
                     {
                         
 
-                        int simulationID = ArchiveIndexDataset.Utilities.GetNextIndex((System.Data.DataTable)ArchiveIndexDataset.SimulationController.Table);
+                        int simulationID = ArchiveIndexDataset.Utilities.GetNextIndex(ArchiveIndexDataset.SimulationController.Table);
                         aName = string.Format(StringUtilities.GetStringResource("CC_SimulationName"), name, simulationID);
                         aDescription = string.Format(StringUtilities.GetStringResource("CC_SimulationDesc"), name, DateTime.Now.ToShortDateString());
                         isSuccessful = ArchiveIndexDataset.SimulationController.AddRow(ref simulationID, aName, aDescription,
@@ -445,11 +445,11 @@ namespace CarbonCurveProject
 
         private void ConvertZeroDateTimesToNull()
         {
-            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull((System.Data.DataTable)ArchiveIndexDataset.SimulationController.Table);
+            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull(ArchiveIndexDataset.SimulationController.Table);
 
-            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull((System.Data.DataTable)ArchiveIndexDataset.StandInitController.Table);
+            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull(ArchiveIndexDataset.StandInitController.Table);
 
-            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull((System.Data.DataTable)ArchiveIndexDataset.CbmRunController.Table);
+            ArchiveIndexDataset.Utilities.ConvertZeroDateTimesToNull(ArchiveIndexDataset.CbmRunController.Table);
 
         }
 
