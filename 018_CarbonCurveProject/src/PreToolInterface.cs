@@ -386,7 +386,7 @@ namespace CarbonCurveProject
             string inputDBDefFileName = op.InputDbFileName;
             // Drops the four-character ".mdb" extension. Example: "Forest_cc.mdb" gives
             // "Forest_cc". A shorter name throws.
-            string name = inputDBDefFileName.Substring(0, inputDBDefFileName.Length - 4);
+            string name = inputDBDefFileName.Substring(0, inputDBDefFileName.Length - MDB_EXTENSION);
 
 
             int inputDbID = 0;
