@@ -14,7 +14,7 @@ namespace CarbonCurveProject
     {
         private const int MDB_EXTENSION = 4;
 
-        List<string> fSingle1 = new List<string>();
+        List<string> openProjectRequest = new List<string>();
 
         List<List<string>> fList = new List<List<string>>();
 
@@ -168,9 +168,9 @@ namespace CarbonCurveProject
             op2.writerecent(thePath);
             op2.save();
 
-            fSingle1.Add("OpenProject");
-            fSingle1.Add(thePath);
-            fList.Add(fSingle1);
+            openProjectRequest.Add("OpenProject");
+            openProjectRequest.Add(thePath);
+            fList.Add(openProjectRequest);
 
             MessageBox.Show(StringUtilities.GetStringResource("CC_MomImDone"));
      
