@@ -384,7 +384,7 @@ namespace VolumeToBioLib
 
             foreach (var d in Doubles)
             {
-                sum+= (double)d;
+                sum+= d;
             }
 
             return sum;
@@ -396,7 +396,7 @@ namespace VolumeToBioLib
 
             foreach (var d in Doubles)
             {
-                doubleList.Add((double)d);
+                doubleList.Add(d);
             }
 
             return doubleList;
