@@ -374,8 +374,7 @@ namespace VolumeToBioLib
             }
 
             // The interval is always 1, because the interpolated curves have one point per year.
-            var ret = ConvertBoudewynToCBM(1, hwBoudewyn, hwSustPoint, swBoudewyn, swSustPoint, Smooth);
-            return ret;
+            return ConvertBoudewynToCBM(1, hwBoudewyn, hwSustPoint, swBoudewyn, swSustPoint, Smooth);
         }
 
         private double GetSum(IEnumerable<double> Doubles)
