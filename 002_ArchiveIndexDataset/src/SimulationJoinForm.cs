@@ -666,7 +666,7 @@ public class SimulationJoinForm : System.Windows.Forms.Form {
 		// constraint.
 		dataSet.EnforceConstraints = false;
 		try {
-			oleDbDataAdapter1.Fill((DataSet)dataSet);
+			oleDbDataAdapter1.Fill(dataSet);
 		} catch (Exception e) {
 			Utilities.ReportError(e);
 			throw e;
@@ -679,7 +679,7 @@ public class SimulationJoinForm : System.Windows.Forms.Form {
 	public void UpdateDataSource(SimulationJoinData ChangedRows) {
 		try {
 			if (ChangedRows != null){
-					oleDbDataAdapter1.Update((DataSet)ChangedRows);
+					oleDbDataAdapter1.Update(ChangedRows);
 			       }
 		} catch (Exception e) {
 			Utilities.ReportError(e);
@@ -702,7 +702,7 @@ public class SimulationJoinForm : System.Windows.Forms.Form {
 			// bindings keep pointing at it. A failed fill throws above and leaves the current rows
 			// untouched.
 			objSimulationJoinData.Clear();
-			objSimulationJoinData.Merge((DataSet)dataSet);
+			objSimulationJoinData.Merge(dataSet);
 		}
 		catch (Exception ex) {
 			Utilities.ReportError(ex);
@@ -725,7 +725,7 @@ public class SimulationJoinForm : System.Windows.Forms.Form {
 				UpdateDataSource(ChangedRows);
 				// The changed rows are merged back into the bound dataset, and only then is every
 				// row marked unchanged, so the next Update does not send them again.
-				objSimulationJoinData.Merge((DataSet)ChangedRows);
+				objSimulationJoinData.Merge(ChangedRows);
 				objSimulationJoinData.AcceptChanges();
 			}
 			catch (Exception ex) {
