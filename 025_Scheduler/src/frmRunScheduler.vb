@@ -850,10 +850,10 @@ Partial Public Class frmRunScheduler
                         ' The Finally below still records this id as incomplete.
                         Throw ioex
 
-                    Catch exception1 As Exception
+                    Catch ex As Exception
                         'mark simulation invalid 
-                        showErrorMessage(exception1)
-                        CurrentSimulation.SetInvalid(exception1.ToString)
+                        showErrorMessage(ex)
+                        CurrentSimulation.SetInvalid(ex.ToString)
 
                     Finally
                         ' Every id that reaches here without success counts as incomplete,
@@ -866,11 +866,11 @@ Partial Public Class frmRunScheduler
                 End If
             Next
 
-        Catch exception2 As Data.DBConcurrencyException
+        Catch ex As Data.DBConcurrencyException
             ' A concurrency error also ends the whole batch.
-            ShowConcurrencyException(exception2)
-        Catch exception3 As Exception
-            showErrorMessage(New ApplicationException(getFatalSimulationExceptionMessage(exception3), exception3))
+            ShowConcurrencyException(ex)
+        Catch ex As Exception
+            showErrorMessage(New ApplicationException(getFatalSimulationExceptionMessage(ex), ex))
         Finally
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -1153,8 +1153,8 @@ Partial Public Class frmRunScheduler
             'Remove all tyhe data set
             Reload()
 
-        Catch exception1 As Exception
-            showErrorMessage(exception1)
+        Catch ex As Exception
+            showErrorMessage(ex)
 
         Finally
             _isLoading = False
@@ -1248,10 +1248,10 @@ Partial Public Class frmRunScheduler
 
             DisplayOnlyQueuedSimulations = True
 
-        Catch exception1 As Data.DBConcurrencyException
-            ShowConcurrencyException(exception1)
-        Catch exception2 As Exception
-            showErrorMessage(exception2)
+        Catch ex As Data.DBConcurrencyException
+            ShowConcurrencyException(ex)
+        Catch ex As Exception
+            showErrorMessage(ex)
         Finally
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End Try
