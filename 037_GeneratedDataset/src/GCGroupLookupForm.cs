@@ -262,10 +262,10 @@ namespace GeneratedDataset
                 this.objGCGroupLookupData.Clear();
                 this.objGCGroupLookupData.Merge(dataSet);
             }
-            catch (Exception exception2)
+            catch (Exception exception)
             {
-                Utilities.ReportError(exception2);
-                throw exception2;
+                Utilities.ReportError(exception);
+                throw exception;
             }
         }
 
