@@ -32,7 +32,7 @@ namespace GeneratedDataSetWrapper
 			case ActionType.AddRow:
 			  // Convert.ToInt16 throws OverflowException if the stored value falls outside the
 			  // short range.
-			  GeneratedDataset.AgeClassForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]));
+			  GeneratedDataset.AgeClassForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]));
 			  break;
 		  }
 		}

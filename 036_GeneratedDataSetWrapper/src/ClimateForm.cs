@@ -31,7 +31,7 @@ namespace GeneratedDataSetWrapper
 				case ActionType.AddRow:
 					// The scenario ID is stored as an int but is converted to Int16 for DeleteRow,
 					// so it must fit in the Int16 range.
-					GeneratedDataset.ClimateForm.DeleteRow((Int16)Convert.ToInt16(Action.Parameters[0]), Convert.ToInt16(Action.Parameters[1]));
+					GeneratedDataset.ClimateForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt16(Action.Parameters[1]));
 					break;
 			}
 		}

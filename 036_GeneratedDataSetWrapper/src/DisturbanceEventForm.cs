@@ -51,7 +51,7 @@ namespace GeneratedDataSetWrapper
         case ActionType.AddRow:
           // Undoes an add by deleting with DoUpdate true through the generated base, so the
           // wrapper's DeleteRow does not push another undo entry.
-          GeneratedDataset.DisturbanceEventForm.DeleteRow((int)Convert.ToInt32(Action.Parameters[0]), true);
+          GeneratedDataset.DisturbanceEventForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]), true);
           break;
 
         case ActionType.DeleteRow:

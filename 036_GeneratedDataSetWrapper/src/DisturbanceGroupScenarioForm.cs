@@ -30,7 +30,7 @@ namespace GeneratedDataSetWrapper
       switch(Action.Actiontype)
       {
         case ActionType.AddRow:
-          GeneratedDataset.DisturbanceGroupScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), true, true);
+          GeneratedDataset.DisturbanceGroupScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), true, true);
           break;
 
         case ActionType.DeleteRow:

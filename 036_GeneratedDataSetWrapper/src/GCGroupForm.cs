@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes the group by its recorded ID.
-          GeneratedDataset.GCGroupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]));
+          GeneratedDataset.GCGroupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]));
           break;
       }
     }

@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Group as short and GCID as int, the same order as recorded.
-          GeneratedDataset.GCGroupLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (int)Convert.ToInt32(Action.Parameters[1]));
+          GeneratedDataset.GCGroupLookupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt32(Action.Parameters[1]));
           break;
 			}
 		}

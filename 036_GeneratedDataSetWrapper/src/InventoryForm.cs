@@ -26,7 +26,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes by InventoryID. No update flag is passed at this level.
-          GeneratedDataset.InventoryForm.DeleteRow((int)Convert.ToInt32(Action.Parameters[0]));
+          GeneratedDataset.InventoryForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]));
           break;
 
         case ActionType.DeleteRow:

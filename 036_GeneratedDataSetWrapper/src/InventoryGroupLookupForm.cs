@@ -29,7 +29,7 @@ namespace GeneratedDataSetWrapper
 				case ActionType.AddRow:
 					// Group as short and inventory as int, matching the types they were recorded
 					// with.
-					GeneratedDataset.InventoryGroupLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (int)Convert.ToInt32(Action.Parameters[1]));
+					GeneratedDataset.InventoryGroupLookupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt32(Action.Parameters[1]));
 					break;
 			}
 		}

@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
 			{
 				case ActionType.AddRow:
 					// Deletes the seed row for the run with update and commit on.
-					GeneratedDataset.RandomSeedForm.DeleteRow((int)Convert.ToInt32(Action.Parameters[0]), true, true);
+					GeneratedDataset.RandomSeedForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]), true, true);
 					break;
 			}
 		}

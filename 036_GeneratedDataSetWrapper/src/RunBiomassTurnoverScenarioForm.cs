@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Undo passes only the ID. The name and description are not used.
-          GeneratedDataset.RunBiomassTurnoverScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]));
+          GeneratedDataset.RunBiomassTurnoverScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]));
           break;
       }
     }

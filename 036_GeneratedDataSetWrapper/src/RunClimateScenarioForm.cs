@@ -26,7 +26,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes by ID with no update or commit flags passed.
-          GeneratedDataset.RunClimateScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]));
+          GeneratedDataset.RunClimateScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]));
           break;
       }
 		}

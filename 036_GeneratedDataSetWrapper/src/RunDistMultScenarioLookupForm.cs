@@ -28,7 +28,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Both key parts are converted to short to match the signature of the base DeleteRow.
-          GeneratedDataset.RunDistMultScenarioLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (short)Convert.ToInt16(Action.Parameters[1]));
+          GeneratedDataset.RunDistMultScenarioLookupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt16(Action.Parameters[1]));
           break;
       }
     }

@@ -28,7 +28,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes with both the update and commit flags set to true.
-          GeneratedDataset.RunGrowthMultScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), true, true);
+          GeneratedDataset.RunGrowthMultScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), true, true);
           break;
       }
     }

@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Both parts of the key are converted to short to match the base DeleteRow.
-          GeneratedDataset.RunGrowthMultScenarioLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (short)Convert.ToInt16(Action.Parameters[1]));
+          GeneratedDataset.RunGrowthMultScenarioLookupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt16(Action.Parameters[1]));
           break;
       }
     }

@@ -28,7 +28,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Calls DeleteLookupRow with the first two parameters. SPUID is not passed.
-          GeneratedDataset.RunGrowthScenarioLookupForm.DeleteLookupRow((short)Convert.ToInt16(Action.Parameters[0]), (short)Convert.ToInt16(Action.Parameters[1]));
+          GeneratedDataset.RunGrowthScenarioLookupForm.DeleteLookupRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt16(Action.Parameters[1]));
           break;
       }
     }

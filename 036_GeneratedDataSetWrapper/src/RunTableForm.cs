@@ -28,7 +28,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes the run by its ID with update and commit both on.
-          GeneratedDataset.RunTableForm.DeleteRow((int)Convert.ToInt32(Action.Parameters[0]), true, true);
+          GeneratedDataset.RunTableForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]), true, true);
           break;
       }
 		}

@@ -29,7 +29,7 @@ namespace GeneratedDataSetWrapper
         case ActionType.AddRow:
           // The conversions must match how the row was recorded: short for the group and int for
           // the SPU.
-          GeneratedDataset.SPUGroupLookupForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), (int)Convert.ToInt32(Action.Parameters[1]), true, true);
+          GeneratedDataset.SPUGroupLookupForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), Convert.ToInt32(Action.Parameters[1]), true, true);
           break;
       }
 		}

@@ -27,7 +27,7 @@ namespace GeneratedDataSetWrapper
 		case ActionType.AddRow:
 		  // Parameters[0] is the scenario ID. The two true flags make the delete update and
 		  // commit.
-		  GeneratedDataset.StandInitDistScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), true, true);
+		  GeneratedDataset.StandInitDistScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), true, true);
 		  break;
 	  }
     }

@@ -26,7 +26,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Deletes by the recorded ID, with update and commit both on.
-          GeneratedDataset.StandInitNonForestScenarioForm.DeleteRow((short)Convert.ToInt16(Action.Parameters[0]), true, true);
+          GeneratedDataset.StandInitNonForestScenarioForm.DeleteRow(Convert.ToInt16(Action.Parameters[0]), true, true);
           break;
       }
     }

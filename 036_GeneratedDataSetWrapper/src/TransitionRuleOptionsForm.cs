@@ -31,7 +31,7 @@ namespace GeneratedDataSetWrapper
       {
         case ActionType.AddRow:
           // Only AddRow is reversed. Any other action type is ignored.
-          GeneratedDataset.TransitionRuleOptionsForm.DeleteRow((int)Convert.ToInt32(Action.Parameters[0]));
+          GeneratedDataset.TransitionRuleOptionsForm.DeleteRow(Convert.ToInt32(Action.Parameters[0]));
           break;
       }
     }
