@@ -1338,7 +1338,7 @@ namespace GeneratedDataset {
             try 
             {
                 // Find the desired row.
-                RunBiomassTurnoverScenarioLookupData.tblRunBiomassTurnoverScenarioLookupRow r = Table.FindByRunBiomassTurnoverScenarioIDSpeciesID((short)RunBiomassTurnoverScenarioID, (short)SpeciesID);
+                RunBiomassTurnoverScenarioLookupData.tblRunBiomassTurnoverScenarioLookupRow r = Table.FindByRunBiomassTurnoverScenarioIDSpeciesID(RunBiomassTurnoverScenarioID, SpeciesID);
                 // A key that matches no row returns false and changes nothing.
                 if (r != null) 
 				{
