@@ -54,7 +54,7 @@ namespace Scheduler
             String WorkingOutputDir = Path.Combine(WorkingDirectory, CommonInputFiles.OutputSubDirectory);
             // Reads options with the arguments shown, which may load a fresh instance rather than
             // the one other stages use.
-            int chunkSize = (int)Options.getInstance("", true).GPUChunkSize;
+            int chunkSize = Options.getInstance("", true).GPUChunkSize;
             int AllOrFew = 0;
             // The mode argument is 2 when a positive chunk size is set and 0 otherwise; the chunk
             // size is passed either way.
