@@ -674,7 +674,7 @@ namespace GeneratedDataset {
                     theForm.LoadDataSet();
                 }
                 else if (Utilities.ConnectionChangedRequiresReload(theForm.oleDbConnection1,
-                    theForm.oleDbDataAdapter1, (OleDbTransaction)null)) {
+                    theForm.oleDbDataAdapter1, null)) {
                         theForm.LoadDataSet();
                 }
                 return theForm;
