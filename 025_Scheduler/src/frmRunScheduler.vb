@@ -908,11 +908,10 @@ Partial Public Class frmRunScheduler
     ''' exception came.
     ''' </summary>
     Private Function getFatalSimulationExceptionMessage(ByVal ex As Exception) As String
-        Dim str As String = GetStringResource("FatalError") & _
+        Return GetStringResource("FatalError") & _
                             GetStringResource("SimulationName") & _
                             " Id: " & SelectedSimulationId.ToString & _
                             ControlChars.NewLine & ex.ToString
-        Return str
     End Function
 
     Private Sub ShowConcurrencyException(ByVal e As Data.DBConcurrencyException)
