@@ -460,7 +460,7 @@ namespace GeneratedDataset
 
         public static bool AddRow(short GCGroupID, int GCID)
         {
-            bool flag = false;
+            bool added = false;
             try
             {
                 // A pair that already exists is not added again, and the call returns false.
@@ -470,7 +470,7 @@ namespace GeneratedDataset
                 }
                 Table.AddtblGCGroupLookupRow(GCGroupID, GCID);
                 GetInstance.UpdateDataSet();
-                flag = true;
+                added = true;
             }
             catch (Exception exception)
             {
@@ -480,12 +480,12 @@ namespace GeneratedDataset
                 Table.RejectChanges();
                 Trace.WriteLine(exception.ToString());
             }
-            return flag;
+            return added;
         }
 
         public static bool DeleteRow(short GCGroupID, int GCID)
         {
-            bool flag = false;
+            bool deleted = false;
             try
             {
                 // Returns null when the pair is absent, so the call returns false without saving.
@@ -494,9 +494,9 @@ namespace GeneratedDataset
                 {
                     row.Delete();
                     GetInstance.UpdateDataSet();
-                    flag = true;
+                    deleted = true;
                 }
-                return flag;
+                return deleted;
             }
             catch (Exception exception)
             {
@@ -505,7 +505,7 @@ namespace GeneratedDataset
                 Table.RejectChanges();
                 Trace.WriteLine(exception.ToString());
             }
-            return flag;
+            return deleted;
         }
     }
 }
