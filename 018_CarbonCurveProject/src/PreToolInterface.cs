@@ -144,29 +144,29 @@ namespace CarbonCurveProject
 
             // From here on the "_cc" project is the active options instance. Later calls to
             // getInstance("", true), including those in updateDatabase, read these settings.
-            Options op2 = Options.getInstance(projPathAndNameAsCC, true);
-            op2.InputDbPath = newPath + Path.DirectorySeparatorChar;
+            Options opAsCC = Options.getInstance(projPathAndNameAsCC, true);
+            opAsCC.InputDbPath = newPath + Path.DirectorySeparatorChar;
             // The trailing separator on InputDbPath is needed. updateDatabase concatenates the
             // path and file name with no separator.
-            op2.InputDbFileName = inputDBFileName;
-            string aip = Path.Combine(op2.AiDbPath, op2.AiDbFileName);
-            op2.save();
+            opAsCC.InputDbFileName = inputDBFileName;
+            string aip = Path.Combine(opAsCC.AiDbPath, opAsCC.AiDbFileName);
+            opAsCC.save();
 
             GeneratedDataset.RefreshAll.DoRefreshAll();
             
-            // This must follow op2.save() and the dataset refresh, because updateDatabase opens
+            // This must follow opAsCC.save() and the dataset refresh, because updateDatabase opens
             // the database named by the current options. It must also precede registration, which
             // reads the new file name.
             updateDatabase();
             AddOneDefaultRecordInArchiveIndexDb(newPath);
 
-            op2.fillAssumptions();
-            op2.fillSimRunStandScection();
+            opAsCC.fillAssumptions();
+            opAsCC.fillSimRunStandScection();
 
             string thePath = newPath + Path.DirectorySeparatorChar + newName + ".cbmproj";
           
-            op2.writerecent(thePath);
-            op2.save();
+            opAsCC.writerecent(thePath);
+            opAsCC.save();
 
             openProjectRequest.Add("OpenProject");
             openProjectRequest.Add(thePath);
