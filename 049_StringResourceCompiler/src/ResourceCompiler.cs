@@ -161,25 +161,25 @@ namespace StringResourceCompiler
 			p.StartInfo.RedirectStandardOutput = true;
 			p.StartInfo.RedirectStandardError = true;
 			p.Start();
-			string y = "";
-			System.Threading.Thread outReader = new System.Threading.Thread(delegate() { y = p.StandardOutput.ReadToEnd(); });
+			string standardOutput = "";
+			System.Threading.Thread outReader = new System.Threading.Thread(delegate() { standardOutput = p.StandardOutput.ReadToEnd(); });
 			outReader.Start();
-			string x = p.StandardError.ReadToEnd();
+			string standardError = p.StandardError.ReadToEnd();
 			outReader.Join();
 			p.WaitForExit();
 			// Failure is judged only by text on standard error, and the exit code is not checked.
-			if (x.Length>0)
+			if (standardError.Length>0)
 			{
-				Trace.WriteLine(y);
-				Trace.WriteLine(x);
+				Trace.WriteLine(standardOutput);
+				Trace.WriteLine(standardError);
 				// For example, StringTable.ru.txt gives StringTable.ru.txt_errors, which sits
 				// beside the table.
 				string szErrorFilename = szStringTableName+"_errors";
 
-				Console.WriteLine(y + "\n\n"+x+"\n\nError file: "+szErrorFilename);
+				Console.WriteLine(standardOutput + "\n\n"+standardError+"\n\nError file: "+szErrorFilename);
 
 				StreamWriter fErrorsFile = new StreamWriter(szErrorFilename);
-				fErrorsFile.Write(x);
+				fErrorsFile.Write(standardError);
 				fErrorsFile.Close();
 
 			}
