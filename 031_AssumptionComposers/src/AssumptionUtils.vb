@@ -143,6 +143,6 @@ Public Class AssumptionUtils
         Dim delimStr As String = "\"
         Dim delimiter() As Char = delimStr.ToCharArray()
         steps = fullPath.Split(delimiter)
-        Return CType(steps.Length, Integer)
+        Return steps.Length
     End Function
 End Class

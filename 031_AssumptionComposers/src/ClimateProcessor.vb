@@ -133,7 +133,7 @@ Public Class ClimateProcessor
             ' catch then returns False and shows a message.
             spuGrpId = SPUGroupClimateScenarioForm.Table.FindBySPUGroupClimateScenarioID(spuGrpRcId).SPUGroupID
             Dim spuGrpClmSpuGrps() As DataRow = _
-                SPUGroupLookupForm.Table.Select("SPUGroupID = " & CType(spuGrpId, Integer))
+                SPUGroupLookupForm.Table.Select("SPUGroupID = " & spuGrpId)
             For Each spuGrpClmSpu In spuGrpClmSpuGrps
                 ' VB And does not short-circuit, so AddRow still runs for every later SPU
                 ' after a failure. The result is False if any add failed. Rows added before an
@@ -160,7 +160,7 @@ Public Class ClimateProcessor
             ' Same lookup as addRunClmLookup, but errors here are only logged and no message
             ' is shown.
             spuGrpId = SPUGroupClimateScenarioForm.Table.FindBySPUGroupClimateScenarioID(spuGrpRcId).SPUGroupID
-            Dim spuGrpClmSpuGrps() As DataRow = SPUGroupLookupForm.Table.Select("SPUGroupID = " & CType(spuGrpId, Integer))
+            Dim spuGrpClmSpuGrps() As DataRow = SPUGroupLookupForm.Table.Select("SPUGroupID = " & spuGrpId)
             For Each spuGrpClmSpu In spuGrpClmSpuGrps
                 ' Rows are deleted by run id and SPU id, so any row for that SPU is removed,
                 ' whichever group climate id it holds.
