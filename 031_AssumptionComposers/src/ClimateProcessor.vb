@@ -125,7 +125,7 @@ Public Class ClimateProcessor
     'multiple spus, then multiple spu ids and its associated splids need to be added
     '********************************************************************************************
     Public Function addRunClmLookup(ByVal selRunRcId As Int16, ByVal spuGrpRcId As Int32) As Boolean
-        Dim flag As Boolean = True
+        Dim allSucceeded As Boolean = True
         Dim spuGrpClmSpu As GeneratedDataset.SPUGroupLookupData.tblSPUGroupLookupRow
         Dim spuGrpId As Integer
         Try
@@ -138,14 +138,14 @@ Public Class ClimateProcessor
                 ' VB And does not short-circuit, so AddRow still runs for every later SPU
                 ' after a failure. The result is False if any add failed. Rows added before an
                 ' exception stay in the table.
-                flag = flag And RunClimateScenarioLookupForm.AddRow(selRunRcId, spuGrpRcId, spuGrpClmSpu.SPUID)
+                allSucceeded = allSucceeded And RunClimateScenarioLookupForm.AddRow(selRunRcId, spuGrpRcId, spuGrpClmSpu.SPUID)
             Next
         Catch ex As Exception
-            flag = False
+            allSucceeded = False
             Log.WriteLine(ex.ToString(), EnumModule.LogIcons.ERROR_MESSAGE)
             Log.getInstance().showMessage(ex.Message, GetStringResource("ACunableToUpdateDB"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
         End Try
-        Return flag
+        Return allSucceeded
     End Function
     '********************************************************************************************
     'this function remove a spuclimate group run climateId assumption from a runclimateid/splid lookup table
@@ -153,7 +153,7 @@ Public Class ClimateProcessor
     'multiple spus, then multiple spu ids and its associated splids need to be deleted
     '********************************************************************************************
     Public Function removeClmLookup(ByVal selRunRcId As Int16, ByVal spuGrpRcId As Int16) As Boolean
-        Dim flag As Boolean = True
+        Dim allSucceeded As Boolean = True
         Dim spuGrpClmSpu As GeneratedDataset.SPUGroupLookupData.tblSPUGroupLookupRow
         Dim spuGrpId As Integer
         Try
@@ -164,13 +164,13 @@ Public Class ClimateProcessor
             For Each spuGrpClmSpu In spuGrpClmSpuGrps
                 ' Rows are deleted by run id and SPU id, so any row for that SPU is removed,
                 ' whichever group climate id it holds.
-                flag = flag And RunClimateScenarioLookupForm.DeleteRow(selRunRcId, spuGrpClmSpu.SPUID)
+                allSucceeded = allSucceeded And RunClimateScenarioLookupForm.DeleteRow(selRunRcId, spuGrpClmSpu.SPUID)
             Next
         Catch ex As Exception
-            flag = False
+            allSucceeded = False
             Log.WriteLine(ex.ToString(), EnumModule.LogIcons.ERROR_MESSAGE)
         End Try
-        Return flag
+        Return allSucceeded
     End Function
 
 End Class
