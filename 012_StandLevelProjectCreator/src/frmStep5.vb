@@ -786,7 +786,7 @@ Public Class frmStep5
 	End Sub
 
 	Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-		RaiseEvent EventCancelClicked(CType(sender, Object), CType(e, System.EventArgs))
+		RaiseEvent EventCancelClicked(sender, e)
 
 	End Sub
 
@@ -804,7 +804,7 @@ Public Class frmStep5
 		' review tab is opened.
 		dgReview.DataSource = Nothing
 
-		RaiseEvent EventBackClicked(CType(sender, Object), CType(e, System.EventArgs))
+		RaiseEvent EventBackClicked(sender, e)
 
 	End Sub
 
@@ -824,7 +824,7 @@ Public Class frmStep5
 		step5Done = True
 		Me.Visible = False
 
-		RaiseEvent EventNextClicked(CType(sender, Object), CType(e, System.EventArgs))
+		RaiseEvent EventNextClicked(sender, e)
 	End Sub
 
 #End Region
