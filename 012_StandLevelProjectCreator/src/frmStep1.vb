@@ -284,7 +284,7 @@ Friend Class frmStep1
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectSpecies.Click
         Dim selList As System.Windows.Forms.ListBox.SelectedObjectCollection = _
-           DirectCast(lbDefaultSpecies.SelectedItems, ListBox.SelectedObjectCollection)
+           lbDefaultSpecies.SelectedItems
         Dim item As DataRowView
 
         If selList.Count = 0 Then
@@ -319,7 +319,7 @@ Friend Class frmStep1
                                       ByVal e As System.EventArgs) Handles btnRemoveSpecies.Click
 
         Dim selList As System.Windows.Forms.ListBox.SelectedObjectCollection = _
-           DirectCast(lbSelectedSpecies.SelectedItems, ListBox.SelectedObjectCollection)
+           lbSelectedSpecies.SelectedItems
         Dim item As DataRowView
 
         If selList.Count = 0 Then
@@ -347,7 +347,7 @@ Friend Class frmStep1
     Private Sub btnSelectPreType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectPreType.Click
 
         Dim selList As System.Windows.Forms.ListBox.SelectedObjectCollection = _
-           DirectCast(lbDefaultPreTypes.SelectedItems, ListBox.SelectedObjectCollection)
+           lbDefaultPreTypes.SelectedItems
         Dim item As DataRowView
         If selList.Count = 0 Then
             MessageBox.Show(GetStringResource("SelectDefaultAfforestionTypeForAdding"), GetStringResource("AddAfforestaionType"), _
@@ -374,7 +374,7 @@ Friend Class frmStep1
 
     Private Sub btnRemovePreType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemovePreType.Click
         Dim selList As System.Windows.Forms.ListBox.SelectedObjectCollection = _
-           DirectCast(lbSelectedPreTypes.SelectedItems, ListBox.SelectedObjectCollection)
+           lbSelectedPreTypes.SelectedItems
         Dim item As DataRowView
         If selList.Count = 0 Then
             MessageBox.Show(GetStringResource("SelectDefaultAfforestionTypeForRemoving"), GetStringResource("RemoveAfforestionType"), _
