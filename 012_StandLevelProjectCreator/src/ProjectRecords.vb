@@ -555,7 +555,7 @@ Public Class ProjectRecords
                                                         CType(.Item("Description"), String), False, False)
 
                             If firstTimeThrough Then
-                                retVal = GeneratedDataSetWrapper.RunDMScenarioLookupForm.AddRow(CType(DEFAULT_RECORD_KEY, Short), highestSPUGroupDMAssumptionID, newSPUID, newDistTypeID, False, False)
+                                retVal = GeneratedDataSetWrapper.RunDMScenarioLookupForm.AddRow(DEFAULT_RECORD_KEY, highestSPUGroupDMAssumptionID, newSPUID, newDistTypeID, False, False)
                             End If
                             firstTimeThrough = False
 
