@@ -658,7 +658,7 @@ Public Class ProjectRecords
 
     Public Shared Function AddDefaultStandClassifierset()
 
-        Dim bandretVal As Boolean = True
+        Dim allStandsAdded As Boolean = True
 
         Dim numCols As Integer = GeneratedDataset.ClassifiersForm.Table.Rows.Count
         Dim tmpdr As GeneratedDataset.ClassifiersData.tblClassifiersRow
@@ -692,10 +692,10 @@ Public Class ProjectRecords
             classifierSetString = String.Join(",", quoted)
             ' And keeps adding the remaining stands after a failure, and the result is False if
             ' any stand failed.
-            bandretVal = (GeneratedDataSetWrapper.ClassifierSetsForm.AddClassifierSet(classifierSetString, False) And bandretVal)
+            allStandsAdded = (GeneratedDataSetWrapper.ClassifierSetsForm.AddClassifierSet(classifierSetString, False) And allStandsAdded)
 
         Next standNumber
-        Return bandretVal
+        Return allStandsAdded
     End Function
 
     Public Shared Function CopyDefaultClimateInfo()
