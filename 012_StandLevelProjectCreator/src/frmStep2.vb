@@ -43,8 +43,8 @@ Partial Public Class frmStep2
   End Sub
 
   Private Sub btnAddClassifiers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddClassifiers.Click
-    Dim fXT As frmOptionalClassifiers = frmOptionalClassifiers.GetInstance
-    fXT.ShowDialog()
+    Dim frmOptional As frmOptionalClassifiers = frmOptionalClassifiers.GetInstance
+    frmOptional.ShowDialog()
 
   End Sub
 
