@@ -38,7 +38,7 @@ Public Class clsInventoryEditor
     Friend WithEvents MyCombo As New ComboBox
     Dim _htCValIDs As New Hashtable
     Dim _qryCValues As String = "Select * from tblClassifierValues"
-    Dim bl1 As Boolean = False
+    Dim spuHasNoInventory As Boolean = False
 
     Public Sub New()
         ' This is set before InitializeComponent, so ApplyResources loads the form's text and
@@ -152,7 +152,7 @@ Public Class clsInventoryEditor
             ' When the SPU has no records the grid stays empty.
             If _br.ds.Tables("_tblInv").Rows.Count > 0 Then
             Else
-                bl1 = True
+                spuHasNoInventory = True
                 Exit Sub
             End If
 
