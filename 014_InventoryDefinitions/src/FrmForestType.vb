@@ -27,12 +27,12 @@ Public Class FrmForestType
         Me.dgClassifierSets.DataSource = dvAllClassifierset
 
         Dim cm As CurrencyManager
-        Dim clase As New DataGridTableStyle
+        Dim tableStyle As New DataGridTableStyle
 
         dgClassifierSets.TableStyles.Clear()
-        dgClassifierSets.TableStyles.Add(clase)
+        dgClassifierSets.TableStyles.Add(tableStyle)
 
-        With clase
+        With tableStyle
             .AlternatingBackColor = Color.GhostWhite
             .GridLineColor = Color.LightBlue
             .HeaderFont = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
