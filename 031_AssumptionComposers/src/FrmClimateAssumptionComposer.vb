@@ -648,9 +648,9 @@ Public Class FrmClimateAssumptionComposer
                                            DialogResult.No Then
                        Exit sub                   
                    End If
-				Dim x as Boolean
-				x = GeneratedDataset.RunClimateScenarioForm.DeleteRow(Id)
-                   If x Then
+				Dim deleted as Boolean
+				deleted = GeneratedDataset.RunClimateScenarioForm.DeleteRow(Id)
+                   If deleted Then
                        ' The dataset is refreshed before the tree is rebuilt, so the deleted
                        ' scenario and its lookups no longer appear.
                        GeneratedDataset.RefreshAll.RefreshClimateDs()
@@ -674,9 +674,9 @@ Public Class FrmClimateAssumptionComposer
                    If MessageBox.Show(myMsg, myCap, MessageBoxButtons.YesNo, _
                                        MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = _
                                            DialogResult.Yes Then
-                       Dim x as Boolean
-                       x = GeneratedDataset.RunClimateScenarioForm.DeleteRow(Id)
-                       If x Then
+                       Dim deleted as Boolean
+                       deleted = GeneratedDataset.RunClimateScenarioForm.DeleteRow(Id)
+                       If deleted Then
                            GeneratedDataset.RefreshAll.RefreshClimateDs()
                            updateTrvClm()
                            Dim options1 As Options = Options.getInstance("", True)
@@ -876,9 +876,9 @@ Public Class FrmClimateAssumptionComposer
                                            DialogResult.No Then
                        Exit Sub
                    End If
-				Dim x as Boolean
-                   x = GeneratedDataset.SPUGroupClimateScenarioForm.DeleteRow(CInt(spuCId))
-                   If x Then
+				Dim deleted as Boolean
+                   deleted = GeneratedDataset.SPUGroupClimateScenarioForm.DeleteRow(CInt(spuCId))
+                   If deleted Then
                        GeneratedDataset.RefreshAll.RefreshClimateDs()
                        UpdateBindingAfterDeleting()
                        updateAppAndAvaSpuGrpClms()
@@ -903,9 +903,9 @@ Public Class FrmClimateAssumptionComposer
                    If MessageBox.Show(myMsg, myCap, MessageBoxButtons.YesNo, _
                                        MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = _
                                            DialogResult.Yes Then
-                       Dim x as Boolean
-                       x = GeneratedDataset.SPUGroupClimateScenarioForm.DeleteRow(CInt(spuCId))
-                       If x Then
+                       Dim deleted as Boolean
+                       deleted = GeneratedDataset.SPUGroupClimateScenarioForm.DeleteRow(CInt(spuCId))
+                       If deleted Then
                            GeneratedDataset.RefreshAll.RefreshClimateDs()
                            UpdateBindingAfterDeleting()
                            updateAppAndAvaSpuGrpClms()
