@@ -498,10 +498,10 @@ Partial Public Class FrmDMComposer
                     ' A filter is applied only when exactly one association row exists and no edit
                     ' is in progress. With zero or several rows, or while editing, dvDistMatrix
                     ' keeps its current filter.
-                    Dim x As DataRow() = GeneratedDataset.DMAssociationForm.Table.Select("SPUGroupDMScenarioID =" + CStr(lstSpuGrpDm.SelectedValue))
+                    Dim associationRows As DataRow() = GeneratedDataset.DMAssociationForm.Table.Select("SPUGroupDMScenarioID =" + CStr(lstSpuGrpDm.SelectedValue))
                     lastEditRdmId = selRunDmId
-                    If x.Length = 1 And Not doingEdit Then
-                        dvDistMatrix.RowFilter = "DMID = " & CStr(x(0)("DMID"))
+                    If associationRows.Length = 1 And Not doingEdit Then
+                        dvDistMatrix.RowFilter = "DMID = " & CStr(associationRows(0)("DMID"))
                     End If
                 End If
             End If
