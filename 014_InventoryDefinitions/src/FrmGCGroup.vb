@@ -6,7 +6,7 @@ Public Class FrmGCGroup
     Inherits System.Windows.Forms.UserControl
 
     Private dvGCGroupLookup As DataView
-    Private WithEvents a_tblDisturbanceType As GeneratedDataset.GCGroupData.tblGCGroupDataTable = GeneratedDataset.GCGroupForm.Table
+    Private WithEvents gcGroupTable As GeneratedDataset.GCGroupData.tblGCGroupDataTable = GeneratedDataset.GCGroupForm.Table
     ''' <summary>
     ''' While True, the row-change handlers and the buttons ignore events, so activity during the
     ''' add dialog neither marks Save as pending nor starts edits or deletes.
@@ -100,7 +100,7 @@ Public Class FrmGCGroup
                 btnDelete.Enabled = False
                 btnSave.Enabled = True
                 ' Lights Save and Cancel as soon as editing starts, before any row has changed.
-                a_tblDisturbanceTypeRowChanged(Nothing, Nothing)
+                gcGroupTable_tblGCGroupRowChanged(Nothing, Nothing)
                 Dim c As CurrencyManager = BindingContext(dgGCGroupLookup.DataSource, dgGCGroupLookup.DataMember)
 
                 ' Editing may change existing rows only; the grid offers no new-row line.
@@ -151,10 +151,10 @@ Public Class FrmGCGroup
     End Sub
 
     Private Sub FrmGCGroup_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        a_tblDisturbanceType = Nothing
+        gcGroupTable = Nothing
     End Sub
 
-    Private Sub a_tblDisturbanceTypeRowChanged(ByVal sender As Object, ByVal e As GeneratedDataset.GCGroupData.tblGCGroupRowChangeEvent) Handles a_tblDisturbanceType.tblGCGroupRowChanged
+    Private Sub gcGroupTable_tblGCGroupRowChanged(ByVal sender As Object, ByVal e As GeneratedDataset.GCGroupData.tblGCGroupRowChangeEvent) Handles gcGroupTable.tblGCGroupRowChanged
         Try
             If AddDialogBusy = False Then
                 btnSave.Enabled = True
@@ -167,7 +167,7 @@ Public Class FrmGCGroup
         End Try
     End Sub
 
-    Private Sub a_tblDisturbanceTypeRowDeleted(ByVal sender As Object, ByVal e As GeneratedDataset.GCGroupData.tblGCGroupRowChangeEvent) Handles a_tblDisturbanceType.tblGCGroupRowDeleted
+    Private Sub gcGroupTable_tblGCGroupRowDeleted(ByVal sender As Object, ByVal e As GeneratedDataset.GCGroupData.tblGCGroupRowChangeEvent) Handles gcGroupTable.tblGCGroupRowDeleted
         Try
             If AddDialogBusy = False Then
                 btnSave.Enabled = True
