@@ -101,7 +101,7 @@ Partial Public Class FrmInventoryGroup
                 btnSave.Enabled = True
                 ' Reuses the row-changed handler to enable Save and Cancel and tint Save. The
                 ' handler ignores its arguments.
-                tblDisturbanceTypeRowChanged(Nothing, Nothing)
+                InventoryGroupTable_tblInventoryGroupRowChanged(Nothing, Nothing)
                 Dim c As CurrencyManager = CType(Me.BindingContext(dgInventoryGroupLookup.DataSource, dgInventoryGroupLookup.DataMember), CurrencyManager)
                 ' Hides the grid's new-row line, so editing only touches existing rows. The cast
                 ' assumes the grid is bound to a DataView.
@@ -155,7 +155,7 @@ Partial Public Class FrmInventoryGroup
         InventoryGroupTable = Nothing
     End Sub
 
-    Private Sub tblDisturbanceTypeRowChanged(ByVal sender As System.Object, ByVal e As GeneratedDataset.InventoryGroupData.tblInventoryGroupRowChangeEvent) Handles InventoryGroupTable.tblInventoryGroupRowChanged
+    Private Sub InventoryGroupTable_tblInventoryGroupRowChanged(ByVal sender As System.Object, ByVal e As GeneratedDataset.InventoryGroupData.tblInventoryGroupRowChangeEvent) Handles InventoryGroupTable.tblInventoryGroupRowChanged
         Try
             If Not AddDialogBusy Then
                 btnSave.Enabled = True
@@ -168,7 +168,7 @@ Partial Public Class FrmInventoryGroup
         End Try
     End Sub
 
-    Private Sub tblDisturbanceTypeRowDeleted(ByVal sender As System.Object, ByVal e As GeneratedDataset.InventoryGroupData.tblInventoryGroupRowChangeEvent) Handles InventoryGroupTable.tblInventoryGroupRowDeleted
+    Private Sub InventoryGroupTable_tblInventoryGroupRowDeleted(ByVal sender As System.Object, ByVal e As GeneratedDataset.InventoryGroupData.tblInventoryGroupRowChangeEvent) Handles InventoryGroupTable.tblInventoryGroupRowDeleted
         Try
             If Not AddDialogBusy Then
                 btnSave.Enabled = True
