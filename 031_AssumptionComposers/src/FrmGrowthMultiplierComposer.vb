@@ -50,7 +50,7 @@ Public Class FrmGrowthMultiplierComposer
     End Set
   End Property
 
-  Private Sub FrmRun_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+  Private Sub FrmGrowthMultiplierComposer_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
     If Visible Then
       BringToFront()
       okToHandleIndexChanges = True
@@ -59,7 +59,7 @@ Public Class FrmGrowthMultiplierComposer
     End If
   End Sub
 
-  Private Sub FrmRun_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+  Private Sub FrmGrowthMultiplierComposer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
     _theInstance = Nothing
   End Sub
 

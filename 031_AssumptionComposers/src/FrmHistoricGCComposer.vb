@@ -36,7 +36,7 @@ Public Class FrmHistoricGCComposer
         End Set
     End Property
 
-    Private Sub FrmRun_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+    Private Sub FrmHistoricGCComposer_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible Then
             Me.BringToFront()
             okToHandleIndexChanges = True
@@ -45,7 +45,7 @@ Public Class FrmHistoricGCComposer
         End If
     End Sub
 
-    Private Sub FrmRun_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub FrmHistoricGCComposer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         _theInstance = Nothing
     End Sub
 

@@ -18,7 +18,7 @@ Public Class FrmNonForestComposer
     ''' </summary>
     Private StandInitNonForestAssumptionID As Integer = -1
 
-    Private Sub FrmHistoricDistTypeComposer_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+    Private Sub FrmNonForestComposer_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible Then
             Me.BringToFront()
             okToHandleIndexChanges = True
@@ -41,7 +41,7 @@ Public Class FrmNonForestComposer
     ''' <summary>
     ''' Clears the shared instance so getInstance never returns a disposed control.
     ''' </summary>
-    Private Sub FrmHistoricDistTypeComposer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub FrmNonForestComposer_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         _theInstance = Nothing
     End Sub
     Private okToHandleIndexChanges As Boolean = False

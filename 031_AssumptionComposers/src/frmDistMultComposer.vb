@@ -23,7 +23,7 @@ Public Class FrmDistMultComposer
         End Set
     End Property
 
-    Private Sub FrmRun_VisibleChanged(ByVal Sender As System.Object, _
+    Private Sub FrmDistMultComposer_VisibleChanged(ByVal Sender As System.Object, _
        ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible Then
             Me.BringToFront()
@@ -33,7 +33,7 @@ Public Class FrmDistMultComposer
         End If
     End Sub
 
-    Private Sub FrmRun_Disposed(ByVal Sender As System.Object, _
+    Private Sub FrmDistMultComposer_Disposed(ByVal Sender As System.Object, _
        ByVal e As System.EventArgs) Handles Me.Disposed
 
         ' Clearing the instance makes the next getInstance call build a new control instead of
