@@ -402,7 +402,7 @@ Partial Public Class ucInventoryEditor
     ' Programatically create a combo box for Classifier Value combos.
 #End Region
 
-    Private Sub frmINventoryEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ucInventoryEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             mycombo.Name = "MyCombo"
             mycombo.Visible = False
