@@ -282,7 +282,7 @@ Public Class frmOptionalClassifiers
 		Call ResetForAdding()
 	End Sub
 
-	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+	Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
 		Call Me.Close()
 		' Clearing the singleton makes the next GetInstance build a new form and run InitBinding
 		' again.
