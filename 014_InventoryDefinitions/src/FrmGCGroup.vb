@@ -61,7 +61,7 @@ Public Class FrmGCGroup
 
     End Sub
 
-    Private Sub btnSaveDT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNewGCGroup.Click
+    Private Sub btnAddNewGCGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNewGCGroup.Click
         Try
             Dim command As New FrmAddingGCGroup
             ' Both controls are unbound while the dialog is open and are rebound to fresh views
