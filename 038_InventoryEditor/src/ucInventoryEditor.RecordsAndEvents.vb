@@ -423,7 +423,7 @@ Partial Public Class ucInventoryEditor
 #Region " Variable declarations "
 #End Region
 
-    Private Sub DataGrid1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridInventory.CurrentCellChanged
+    Private Sub DataGridInventory_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridInventory.CurrentCellChanged
         ' blnGridClicked is set in the grid's MouseDown, so the combo appears only when the cell
         ' change came from a click and not from keyboard navigation.
         If blnGridClicked = True Then
@@ -442,7 +442,7 @@ Partial Public Class ucInventoryEditor
         End Try
     End Sub
 
-    Private Sub DataGrid1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridInventory.Scroll
+    Private Sub DataGridInventory_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridInventory.Scroll
         mycombo.Visible = False
     End Sub
 
@@ -480,7 +480,7 @@ Partial Public Class ucInventoryEditor
         End Try
     End Sub
 
-    Private Sub Datagrid1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridInventory.MouseDown
+    Private Sub DataGridInventory_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridInventory.MouseDown
         ' The MouseDown event occurs before the SelectionChanged or CurrentCellChanged events,
         ' so if the DataGrid is about to scroll or change the current cell we can hide the combo box.
         ' Use HitTest to determine where the user clicked.
