@@ -980,7 +980,7 @@ Public Class FrmClimateAssumptionComposer
 		End Try      
 	End sub
 
-       Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbCtrl.SelectedIndexChanged
+       Private Sub tbCtrl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbCtrl.SelectedIndexChanged
            Try
                If tbCtrl.SelectedIndex = 1 Then
                    Dim tmpsel As Int16 = selSpuGrpClmId
