@@ -119,7 +119,7 @@ Public Class FrmSimuExplorer
                 ' create the node for the simulation and
                 ' add it to the simulations folder
 
-                simName = CStr(simNode.ChildNodes(0).Value.Trim)
+                simName = simNode.ChildNodes(0).Value.Trim
                 simNameNode = New TreeNode(simName)
                 simNameNode.ImageIndex = 1
                 simtreeTop.Nodes.Add(simNameNode)
