@@ -294,7 +294,7 @@ Public Class FrmSimuExplorer
     ''' <summary>
     ''' This is raised on mouse entry only. Keyboard focus is not changed here.
     ''' </summary>
-    Private Sub trvPro_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles trvSim.MouseEnter
+    Private Sub trvSim_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles trvSim.MouseEnter
         RaiseEvent hasFocus()
     End Sub
 
