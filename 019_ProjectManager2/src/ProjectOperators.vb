@@ -442,7 +442,7 @@ Public Class ProjectOperators
                simulation.resultsDbPath = Path.GetDirectoryName(newFileNamePathdName)
                simulation.resultsDBName = Path.GetFileName(newFileNamePathdName)
                simulation.simName = StringUtilities.GetStringResource("CopyOf") + " " + simulation.simName
-               simulation.iDBPathnName = CType(newInputDB, InputDB).PathnName
+               simulation.iDBPathnName = newInputDB.PathnName
                simulation.Save()
             End If
          End With
