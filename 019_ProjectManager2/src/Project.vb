@@ -84,7 +84,7 @@ Public Class Project
         Dim dr() As DataRow
         myAIInputDBIDString = _
                 "InputDBID = " & CType(Me.ProjectID, String)
-        dr = CType(ArchiveIndexDataset.InputDBForm.Table, DataTable).Select(myAIInputDBIDString)
+        dr = ArchiveIndexDataset.InputDBForm.Table.Select(myAIInputDBIDString)
         If dr.Length = 1 Then
             Return True
         Else
@@ -147,7 +147,7 @@ Public Class Project
             Dim whereString As String = _
                     "InputDBID = " & CType(aiDBInputDBID, String) & " AND " & _
                     "InputSimulationID = " & CType(mySimID, String)
-            correspondingRows = CType(ArchiveIndexDataset.SimulationController.Table, DataTable).Select(whereString)
+            correspondingRows = ArchiveIndexDataset.SimulationController.Table.Select(whereString)
             ' Here only a missing row fails. A duplicate for this input database is caught by the
             ' second loop.
             If correspondingRows.Length < 1 Then
@@ -164,7 +164,7 @@ Public Class Project
             Dim simAppropRows() As DataRow
             Dim simAppropWhereString As String = _
                     "SimulationID = " & CType(myInputSimID, String)
-            simAppropRows = CType(GeneratedDataset.SimulationAssumptionForm.Table, DataTable).Select(simAppropWhereString)
+            simAppropRows = GeneratedDataset.SimulationAssumptionForm.Table.Select(simAppropWhereString)
             If simAppropRows.Length < 1 Then
                 Return False
             End If
@@ -173,7 +173,7 @@ Public Class Project
                     "InputSimulationID = " & CType(myInputSimID, String) & " AND " & _
                     "InputDBID = " & CType(aiDBInputDBID, String)
             as_CBMSim_rows = _
-                    CType(ArchiveIndexDataset.SimulationController.Table, DataTable).Select(as_CBMSim_whereString)
+                    ArchiveIndexDataset.SimulationController.Table.Select(as_CBMSim_whereString)
             If as_CBMSim_rows.Length > 1 Then
                 Return False
             End If
@@ -193,7 +193,7 @@ Public Class Project
             Dim whereString As String = _
                     "InputDBID = " & CType(aiDBInputDBID, String) & " AND " & _
                     "InputStandInitializationID = " & CType(myStandInitID, String)
-            correspondingRows = CType(ArchiveIndexDataset.StandInitController.Table, DataTable).Select(whereString)
+            correspondingRows = ArchiveIndexDataset.StandInitController.Table.Select(whereString)
             ' Unlike ValidSimID, this direction already rejects both missing and duplicated
             ' controller rows.
             If correspondingRows.Length <> 1 Then
@@ -210,7 +210,7 @@ Public Class Project
             Dim standIniAppropRows() As DataRow
             Dim standIniAppropWhereString As String = _
                     "StandInitID = " & CType(myInputStandInitID, String)
-            standIniAppropRows = CType(GeneratedDataset.StandInitializationForm.Table, DataTable).Select(standIniAppropWhereString)
+            standIniAppropRows = GeneratedDataset.StandInitializationForm.Table.Select(standIniAppropWhereString)
             If standIniAppropRows.Length < 1 Then
                 Return False
             End If
@@ -219,7 +219,7 @@ Public Class Project
                     "InputStandInitializationID = " & CType(myInputStandInitID, String) & " AND " & _
                     "InputDBID = " & CType(aiDBInputDBID, String)
             as_CBMSim_rows = _
-                    CType(ArchiveIndexDataset.StandInitController.Table, DataTable).Select(as_CBMSim_whereString)
+                    ArchiveIndexDataset.StandInitController.Table.Select(as_CBMSim_whereString)
             If as_CBMSim_rows.Length > 1 Then
                 Return False
             End If
@@ -242,7 +242,7 @@ Public Class Project
                     "InputDBID = " & CType(aiDBInputDBID, String) & " AND " & _
                     "InputCBMRunID = " & CType(myCBMRunID, String)
             correspondingRows = _
-                    CType(ArchiveIndexDataset.CbmRunController.Table, DataTable).Select(whereString)
+                    ArchiveIndexDataset.CbmRunController.Table.Select(whereString)
             ' Zero or more than one CbmRunController row for the run both fail.
             If correspondingRows.Length <> 1 Then
                 Return False
@@ -258,7 +258,7 @@ Public Class Project
             Dim cbmRunIDAppropRows() As DataRow
             Dim cbmRunIDAppropWhereString As String = _
                     "RunID = " & CType(myInputCBMRunID, String)
-            cbmRunIDAppropRows = CType(GeneratedDataset.RunTableForm.Table, DataTable).Select(cbmRunIDAppropWhereString)
+            cbmRunIDAppropRows = GeneratedDataset.RunTableForm.Table.Select(cbmRunIDAppropWhereString)
             If cbmRunIDAppropRows.Length < 1 Then
                 Return False
             End If
@@ -267,7 +267,7 @@ Public Class Project
                     "InputCBMRunID = " & CType(myInputCBMRunID, String) & " AND " & _
                     "InputDBID = " & CType(aiDBInputDBID, String)
             cbmRunID_as_InputRows = _
-                    CType(ArchiveIndexDataset.CbmRunController.Table, DataTable).Select(cbmRunID_as_InputWhereString)
+                    ArchiveIndexDataset.CbmRunController.Table.Select(cbmRunID_as_InputWhereString)
             If cbmRunID_as_InputRows.Length > 1 Then
                 Return False
             End If
@@ -309,7 +309,7 @@ Public Class Project
                "InputDBID = " & CType(inputDBID, String) & " AND "
         ' All rows are read without a filter, so every simulation in the loaded input dataset must
         ' be in the archive.
-        For Each simAssumpRow In CType(GeneratedDataset.SimulationAssumptionForm.Table, DataTable).Select()
+        For Each simAssumpRow In GeneratedDataset.SimulationAssumptionForm.Table.Select()
             Dim rulesVersionID_inputDB As Integer
             Dim numYearsInTimestep_inputDB As Integer
             Dim rulesVersionID_AI As Integer
@@ -318,7 +318,7 @@ Public Class Project
                     simAppropWhereString & "InputSimulationID = " & CType( _
                     CType(simAssumpRow("SimulationID"), Integer), String)
             simAppropRows = _
-                        CType(ArchiveIndexDataset.SimulationController.Table, DataTable).Select(simAppropRowWhereString)
+                        ArchiveIndexDataset.SimulationController.Table.Select(simAppropRowWhereString)
             If simAppropRows.Length <> 1 Then
                 Return False
             Else
@@ -359,12 +359,12 @@ Public Class Project
         Dim AIRows() As DataRow
         Dim AIWhereString As String = _
                 "InputDBID = " & CType(inputDBID, String)
-        AIRows = CType(ArchiveIndexDataset.SimulationController.Table, DataTable).Select(AIWhereString)
+        AIRows = ArchiveIndexDataset.SimulationController.Table.Select(AIWhereString)
         For Each AIRow In AIRows
             Dim simAssumpRows() As DataRow
             Dim simAssumpWhereString As String = _
                    "SimulationID = " & CType(CType(AIRow("InputSimulationID"), Integer), String)
-            simAssumpRows = CType(GeneratedDataset.SimulationAssumptionForm.Table, DataTable).Select(simAssumpWhereString)
+            simAssumpRows = GeneratedDataset.SimulationAssumptionForm.Table.Select(simAssumpWhereString)
             If simAssumpRows.Length <> 1 Then
                 Return False
             Else
@@ -400,11 +400,11 @@ Public Class Project
         Dim rows() As DataRow
         Dim whereString As String = _
                 "InputDBID = " & CType(inputDBID, String)
-        rows = CType(ArchiveIndexDataset.SimulationController.Table, DataTable).Select(whereString)
+        rows = ArchiveIndexDataset.SimulationController.Table.Select(whereString)
 
         Dim rows_inputDBSimAssum() As DataRow
         rows_inputDBSimAssum = _
-                CType(GeneratedDataset.SimulationAssumptionForm.Table, DataTable).Select()
+                GeneratedDataset.SimulationAssumptionForm.Table.Select()
 
         For Each row In rows
             ' Values are used as stored, without trimming, so File.Exists sees the raw path.

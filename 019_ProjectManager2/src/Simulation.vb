@@ -183,7 +183,7 @@ Public Class Simulation
 
         'Find the id for this input DB into the Archiving Indexing DB
         Dim strWhereClause As String = "Name = '" + Replace(iDBName, "'", "''") + "' AND Path = '" + Replace(iDBPath, "'", "''") + "'"
-        Dim rowInputDB() As DataRow = CType(ArchiveIndexDataset.InputDbController.Table, DataTable).Select(strWhereClause)
+        Dim rowInputDB() As DataRow = ArchiveIndexDataset.InputDbController.Table.Select(strWhereClause)
         ' Name plus Path must identify one index row. Duplicates throw without a message.
         If rowInputDB.Length > 1 Then
             Throw New Exception
@@ -266,7 +266,7 @@ Public Class Simulation
             Try
                 With Me
                     strWhereClause = "SimulationID = " & CStr(.simID)
-                    rows = CType(GeneratedDataset.SimulationAssumptionForm.Table, DataTable).Select(strWhereClause)
+                    rows = GeneratedDataset.SimulationAssumptionForm.Table.Select(strWhereClause)
 
                     ' SimulationID is expected to be unique in the input DB. More than one row
                     ' means the table is corrupt.
