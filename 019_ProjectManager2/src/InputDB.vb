@@ -131,8 +131,7 @@ Public Class InputDB
         If arySelectedRows.Length = 1 Then 'success
             ' Both rrdbPath and rrdbName must be present to build the results database object.
             If Not Convert.IsDBNull(arySelectedRows(0)("rrdbPath")) AndAlso Not Convert.IsDBNull(arySelectedRows(0)("rrdbName")) Then
-                Dim rrdbObj As New ResultsDB(FieldToString(arySelectedRows(0), "rrdbPath"), FieldToString(arySelectedRows(0), "rrdbName"))
-                Return rrdbObj
+                Return New ResultsDB(FieldToString(arySelectedRows(0), "rrdbPath"), FieldToString(arySelectedRows(0), "rrdbName"))
             Else
                 Throw New Exception(String.Format(GetStringResource("ProjectManagerError10"), simID, FullPath))
             End If

@@ -324,8 +324,7 @@ Public Class ProjectOperators
          Dim msg As String = String.Format(StringUtilities.GetStringResource("ProjectManagerError36"), Path.Combine([Global].Options.getInstance.InputDbPath, [Global].Options.getInstance.InputDbFileName))
          Throw New Exception(msg)
       End If
-      Dim rrdb As New ResultsDB(foundrows(0).Item("ResultsDBPath").ToString.Trim, foundrows(0).Item("ResultsDBName").ToString.Trim)
-      Return rrdb
+      Return New ResultsDB(foundrows(0).Item("ResultsDBPath").ToString.Trim, foundrows(0).Item("ResultsDBName").ToString.Trim)
    End Function
 
    Private Shared Sub UpdateRRDBwSimID(aiSimID As Integer, rrdb As ResultsDB)
