@@ -498,10 +498,10 @@ Public Class frmProjectManager
                 Not fcp.txtTo.Text Is Nothing AndAlso _
                 Not fcp.txtTo.Text.Trim = "" Then
                 Dim dir As String = fcp.txtTo.Text
-                Dim renamedProj As Project = ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.Relocate, dir, _aiDB)
+                Dim relocatedProj As Project = ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.Relocate, dir, _aiDB)
                 ' The relocated project replaces the old entry and goes to the end of the list.
                 lstConnecteds.Items.Remove(lstConnecteds.SelectedItem)
-                lstConnecteds.Items.Add(renamedProj)
+                lstConnecteds.Items.Add(relocatedProj)
             End If
         End If
         Me.Cursor = Cursors.Default
@@ -552,29 +552,29 @@ Public Class frmProjectManager
         ' AndAlso skips the confirmation entirely while no list has had focus.
         If _lastBoxClicked IsNot Nothing AndAlso _
            MsgBox(StringUtilities.GetStringResource("ConfirmProjectDeletion"), MsgBoxStyle.YesNo, StringUtilities.GetStringResource("ConfirmProjectDeletionTitle")) = MsgBoxResult.Yes Then
-            Dim selectedInvalidProjects As New ArrayList
+            Dim selectedProjects As New ArrayList
             Dim proj As Project
             ' Names are compared, and only one of the three checks can match, so only one list's
             ' selection is deleted.
             If _lastBoxClicked.Name = lstConnecteds.Name Then
                 For Each proj In lstConnecteds.SelectedItems
-                    selectedInvalidProjects.Add(proj)
+                    selectedProjects.Add(proj)
                 Next proj
                 ' A Nothing target list means deleted projects are only removed from their list.
-                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstConnecteds, Nothing, selectedInvalidProjects)
+                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstConnecteds, Nothing, selectedProjects)
             End If
 
             If _lastBoxClicked.Name = lstDisconnecteds.Name Then
                 For Each proj In lstDisconnecteds.SelectedItems
-                    selectedInvalidProjects.Add(proj)
+                    selectedProjects.Add(proj)
                 Next proj
-                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstDisconnecteds, Nothing, selectedInvalidProjects)
+                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstDisconnecteds, Nothing, selectedProjects)
             End If
             If _lastBoxClicked.Name = lstInvalids.Name Then
                 For Each proj In lstInvalids.SelectedItems
-                    selectedInvalidProjects.Add(proj)
+                    selectedProjects.Add(proj)
                 Next proj
-                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstInvalids, Nothing, selectedInvalidProjects)
+                PerformOperation(ProjectOperators.ProjectOperationType.Delete, lstInvalids, Nothing, selectedProjects)
             End If
         End If
         Me.Cursor = Cursors.Default
@@ -588,20 +588,20 @@ Public Class frmProjectManager
         Me.Cursor = Cursors.WaitCursor
 
         'Connect the projects that are highlighted in the connected list
-        Dim selectedInvalidProjects As New ArrayList
+        Dim selectedProjects As New ArrayList
         ' Selections in both lists are connected. Connected-list items are removed and re-appended
         ' at the end of that list.
         For Each proj As Project In lstConnecteds.SelectedItems
-            selectedInvalidProjects.Add(proj)
+            selectedProjects.Add(proj)
         Next proj
-        PerformOperation(ProjectOperators.ProjectOperationType.Connect, lstConnecteds, lstConnecteds, selectedInvalidProjects)
+        PerformOperation(ProjectOperators.ProjectOperationType.Connect, lstConnecteds, lstConnecteds, selectedProjects)
 
         'Move the disconnected projects that are highlighted to the connected list
-        selectedInvalidProjects = New ArrayList
+        selectedProjects = New ArrayList
         For Each proj As Project In lstDisconnecteds.SelectedItems
-            selectedInvalidProjects.Add(proj)
+            selectedProjects.Add(proj)
         Next proj
-        PerformOperation(ProjectOperators.ProjectOperationType.Connect, lstDisconnecteds, lstConnecteds, selectedInvalidProjects)
+        PerformOperation(ProjectOperators.ProjectOperationType.Connect, lstDisconnecteds, lstConnecteds, selectedProjects)
         cmuValidate_Activate(sender, e)
 
         Me.Cursor = Cursors.Default
@@ -613,11 +613,11 @@ Public Class frmProjectManager
     ''' </summary>
     Private Sub cmuDisconnect_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmuDisconnect.Activate
         Me.Cursor = Cursors.WaitCursor
-        Dim selectedInvalidProjects As New ArrayList
+        Dim selectedProjects As New ArrayList
         For Each proj As Project In lstConnecteds.SelectedItems
-            selectedInvalidProjects.Add(proj)
+            selectedProjects.Add(proj)
         Next proj
-        PerformOperation(ProjectOperators.ProjectOperationType.Disconnect, lstConnecteds, lstDisconnecteds, selectedInvalidProjects)
+        PerformOperation(ProjectOperators.ProjectOperationType.Disconnect, lstConnecteds, lstDisconnecteds, selectedProjects)
         Me.Cursor = Cursors.Default
     End Sub
 
