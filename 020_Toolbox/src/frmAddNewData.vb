@@ -147,9 +147,9 @@ Public Class frmAddNewData
         ' than four characters throws here.
         Dim baseName As String = inputDbFileName.Substring(0, inputDbFileName.Length - 4)
 
-        Dim lVL As Integer = optn.status   ' initiaize simulation longTowerLast to output longTowerLast
-        Dim cpSR As Integer = optn.status  'initialize simulation currentPSDBRecId to output currentPSDBRecId
-        Dim comboPSDBRecId As Integer = optn.status ' initialize simulation comboPSDBRecId to output comboPSDBRecId
+        Dim standInitStatus As Integer = optn.status   ' status of the new stand initialization record, from the options
+        Dim runStatus As Integer = optn.status  'status of the new run record, from the options
+        Dim simulationStatus As Integer = optn.status ' status of the new simulation record, from the options
         description = "Added on " & System.DateTime.Now.ToShortDateString()
         ' Single quotes are doubled for the filter expression. If no row has this path, indexing
         ' with (0) throws and the caller logs the error.
@@ -157,7 +157,7 @@ Public Class frmAddNewData
         Dim projectId As Integer = Convert.ToInt32(dr("InputDBID"))
         Dim tmpIndex As Integer = 0
         success = ArchiveIndexDataset.StandInitController.AddRow(tmpIndex, String.Format(StringUtilities.GetStringResource("StandInitScenario"), baseName, ""), String.Format(StringUtilities.GetStringResource("StandInitScenario"), baseName, ""), optn.standardImportAuthorName, _
-                    lVL, defaultDate, defaultDate, optn.clientId, _
+                    standInitStatus, defaultDate, defaultDate, optn.clientId, _
                     projectId, optn.inputStandInitializationId + 1, optn.makelistVersionId)
         Options.getInstance.setOption("ProjectID", projectId)
         ' The simulation row below refers to this id, so it must be taken after AddRow.
@@ -172,7 +172,7 @@ Public Class frmAddNewData
                     System.DateTime.Now.ToShortDateString()
         success = ArchiveIndexDataset.CbmRunController.AddRow(cbmRunId, _
             name, description, optn.standardImportAuthorName, optn.inputCbmRunId + 1, projectId, _
-            cpSR, optn.cbmVersionId, optn.clientId, defaultDate, defaultDate)
+            runStatus, optn.cbmVersionId, optn.clientId, defaultDate, defaultDate)
         ' The simulation refers to both standInitId and cbmRunId, so it is added only after the
         ' stand-init and run-assumption rows succeed.
         If success AndAlso standInitAdded Then
@@ -185,7 +185,7 @@ Public Class frmAddNewData
                 standInitId, cbmRunId, projectId, optn.inputSimulationId + 1, _
                 " ", " ", " ", " ", optn.resultsPermArchId, optn.rulesVersionId, _
                 optn.allSPUsProcessed, optn.isArchived, optn.isInCombinedArchive, _
-                defaultDate, defaultDate, comboPSDBRecId, optn.yearsInTimestep)
+                defaultDate, defaultDate, simulationStatus, optn.yearsInTimestep)
         End If
 
     End Sub
