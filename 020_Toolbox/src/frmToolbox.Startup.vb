@@ -60,8 +60,8 @@ Partial Public Class frmToolbox
 
         'if anything needs to be changed in the options file (not available from the UI)
         'do it here
-        Dim yes As Boolean = globalOptions.UseCUDAMakelist
-        globalOptions.UseCUDAMakelist = yes
+        Dim useCUDAMakelist As Boolean = globalOptions.UseCUDAMakelist
+        globalOptions.UseCUDAMakelist = useCUDAMakelist
 
         Dim chunk As Integer = globalOptions.GPUChunkSize
         globalOptions.GPUChunkSize = chunk
@@ -171,9 +171,9 @@ Partial Public Class frmToolbox
             ' Any .cbmproj beside the startup project is deleted before the archive index record
             ' is created from the .mdb and the .cbmproj path is opened. Example:
             ' "C:\data\Forest.mdb" gives "C:\data\Forest.cbmproj".
-            Dim ArchiveIndexDatabasePath As String = Path.Combine(Path.GetDirectoryName(InitialProject), Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj")
-            If File.Exists(ArchiveIndexDatabasePath) Then
-                File.Delete(ArchiveIndexDatabasePath)
+            Dim projectFilePath As String = Path.Combine(Path.GetDirectoryName(InitialProject), Path.GetFileNameWithoutExtension(InitialProject) & ".cbmproj")
+            If File.Exists(projectFilePath) Then
+                File.Delete(projectFilePath)
             End If
 
             Dim AIDB As New ArchiveIndexDB(Options.getInstance("", True).ArchiveIndexDbPath, Options.getInstance("", True).ArchiveIndexDbFileName)
