@@ -68,8 +68,8 @@ Partial Public Class frmToolbox
                     ' GetInstance is called twice, once to add the control and once to find it
                     ' again. Both calls must return the same object, or IndexOf gives -1 and the
                     ' indexer throws.
-                    dcProp.Controls.Add(DirectCast(ToolboxProp.GetInstance(Me.isProjectSelected), ToolboxControls.Base).ContainerCtrl())
-                    dcProp.Controls(dcProp.Controls.IndexOf(DirectCast(ToolboxProp.GetInstance(Me.isProjectSelected), ToolboxControls.Base).ContainerCtrl())).Dock = DockStyle.Fill
+                    dcProp.Controls.Add(ToolboxProp.GetInstance(Me.isProjectSelected).ContainerCtrl())
+                    dcProp.Controls(dcProp.Controls.IndexOf(ToolboxProp.GetInstance(Me.isProjectSelected).ContainerCtrl())).Dock = DockStyle.Fill
                 End If
 
                 dcProp.Open() ' ensure the container is open
