@@ -39,9 +39,7 @@ Public Class frmAbout
         grpCredits.Visible = True
 
         ' The version shown comes from the executing application's assembly information.
-        Dim myAssembly As System.Version = My.Application.Info.Version
-
-        LabelBuild.Text = myAssembly.ToString()
+        LabelBuild.Text = My.Application.Info.Version.ToString()
 
 
     End Sub
