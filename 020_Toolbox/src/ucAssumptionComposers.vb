@@ -320,7 +320,7 @@ Public Class ucAssumptionComposers
 
     End Sub
 
-    Private Sub _ucDisturbanceActivityAssumptionComposer_CloseGCAssumptionComposer() Handles _ucDisturbanceActivityAssumptionComposer.CloseDistAssumptionComposer
+    Private Sub _ucDisturbanceActivityAssumptionComposer_CloseDistAssumptionComposer() Handles _ucDisturbanceActivityAssumptionComposer.CloseDistAssumptionComposer
 
         RaiseEvent CloseAssumptionComposers()
 
