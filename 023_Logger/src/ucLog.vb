@@ -69,7 +69,7 @@ Public Class ucLog
     ''' <summary>
     ''' Logs every item in the current collection when the form is loaded
     ''' </summary>
-    Private Sub frmLog_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub ucLog_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If Not Visible Then Exit Sub
         Try
             lvLog.Columns(0).Width = lvLog.Width - 17
@@ -98,7 +98,7 @@ Public Class ucLog
     ''' Rebuilds the list and subscribes when the control becomes visible
     ''' </summary>
     Private Sub ucLog_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.VisibleChanged
-        If Visible Then frmLog_Load(sender, e)
+        If Visible Then ucLog_Load(sender, e)
     End Sub
 
     ''' <summary>
