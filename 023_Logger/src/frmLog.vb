@@ -79,7 +79,7 @@ Public Class frmLog
             txtDetails.Text = String.Empty
         End Try
     End Sub
-    Private Sub mnuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub btnSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
      Handles btnSaveAs.Click
         Dim i As DialogResult = SaveFileDialog.ShowDialog()
         If i = DialogResult.OK Then _ljc.Save(SaveFileDialog.FileName)
@@ -113,13 +113,13 @@ Public Class frmLog
         chkEnabled.Checked = _ljc.Enabled
         chkScroll.Checked = True
     End Sub
-    Private Sub mnuEnabled_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub chkEnabled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
      Handles chkEnabled.CheckedChanged
         _ljc.Enabled = chkEnabled.Checked
         ' Reads the value back so the box shows what the collection actually holds.
         chkEnabled.Checked = _ljc.Enabled
     End Sub
-    Private Sub mnuScroll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub chkScroll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
      Handles chkScroll.CheckedChanged
         chkScroll.Checked = chkScroll.Checked
     End Sub
