@@ -91,7 +91,7 @@ public override object ConvertFrom(ITypeDescriptorContext context, System.Global
         }
         catch
         {
-            throw new ArgumentException(String.Format(Global.StringUtilities.GetStringResource("ToolBoxPropSpellingOptionsArgEx"), (string)value));
+            throw new ArgumentException(String.Format(Global.StringUtilities.GetStringResource("ToolBoxPropSpellingOptionsArgEx"), value));
         }
     }
 
