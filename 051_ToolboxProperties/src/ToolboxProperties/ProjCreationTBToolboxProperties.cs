@@ -229,12 +229,12 @@ namespace ToolboxProperties {
             // template path or name. With both unset, the template path is an empty string, so
             // File.Exists fails and writeToSink leaves those options unchanged.
             _inputDBTemplate = Path.Combine(op.InputDbTemplatePath ?? "", op.InputDbTemplateFileName ?? "");
-            int defualtPreviewId = 1;
+            int defaultVersionId = 1;
             // Both executable paths come from version entry 1 of the version tables, resolved
             // under the default project file path. If that entry is missing, the lookup yields
             // null and the constructor throws before any property is set.
-            _cbmExe = Path.Combine(Path.Combine(Options.DefaultProjectFilePath, ArchiveIndexDataset.CBMVersionForm.Table.FindByCBMVersionID(defualtPreviewId).ExecutablePath), ArchiveIndexDataset.CBMVersionForm.Table.FindByCBMVersionID(defualtPreviewId).ExecutableFileName);
-            _makelistExe = Path.Combine(Path.Combine(Options.DefaultProjectFilePath, ArchiveIndexDataset.MakelistVersionForm.Table.FindByMakelistVersionID(defualtPreviewId).ExecutablePath), ArchiveIndexDataset.MakelistVersionForm.Table.FindByMakelistVersionID(defualtPreviewId).ExecutableFileName);
+            _cbmExe = Path.Combine(Path.Combine(Options.DefaultProjectFilePath, ArchiveIndexDataset.CBMVersionForm.Table.FindByCBMVersionID(defaultVersionId).ExecutablePath), ArchiveIndexDataset.CBMVersionForm.Table.FindByCBMVersionID(defaultVersionId).ExecutableFileName);
+            _makelistExe = Path.Combine(Path.Combine(Options.DefaultProjectFilePath, ArchiveIndexDataset.MakelistVersionForm.Table.FindByMakelistVersionID(defaultVersionId).ExecutablePath), ArchiveIndexDataset.MakelistVersionForm.Table.FindByMakelistVersionID(defaultVersionId).ExecutableFileName);
         }
 
         /// <summary>
