@@ -37,7 +37,7 @@ Partial Public Class frmToolbox
                 ' Removing the hosted control before closing detaches it from the dock window.
                 ' Setting _frmResExp to Nothing below makes LaunchResultsExplorer build a fresh
                 ' viewer next time.
-                CType(dcResExp, System.Windows.Forms.Control).Controls.Clear()
+                dcResExp.Controls.Clear()
                 dcResExp.Close()
             End If
             If _frmResExp IsNot Nothing Then
@@ -51,7 +51,7 @@ Partial Public Class frmToolbox
 
             'dispose of projectSimulationExplorer
             If (dcProjExp IsNot Nothing) Then
-                CType(dcProjExp, System.Windows.Forms.Control).Controls.Clear()
+                dcProjExp.Controls.Clear()
                 dcProjExp.Close()
             End If
             If _ucProjExp IsNot Nothing Then
@@ -61,7 +61,7 @@ Partial Public Class frmToolbox
             End If
 
             If dcSimExp IsNot Nothing Then
-                CType(dcSimExp, System.Windows.Forms.Control).Controls.Clear()
+                dcSimExp.Controls.Clear()
                 dcSimExp.Close()
             End If
             If _ucSimExp IsNot Nothing Then
@@ -239,8 +239,8 @@ Partial Public Class frmToolbox
                 AddHandler _frmResExp.GraphGenerated, AddressOf ResultsExplorer_2ndPart
                 AddHandler _frmResExp.Load, AddressOf CallSetToolbarUserFromSystemEventHandler
                 AddHandler _frmResExp.CloseRequest, AddressOf HandleResExpCloseRequest
-                CType(dcResExp, System.Windows.Forms.Control).Controls.Add(_frmResExp)
-                CType(_frmResExp, System.Windows.Forms.Control).Dock = System.Windows.Forms.DockStyle.Fill
+                dcResExp.Controls.Add(_frmResExp)
+                _frmResExp.Dock = System.Windows.Forms.DockStyle.Fill
             End If
 
 
