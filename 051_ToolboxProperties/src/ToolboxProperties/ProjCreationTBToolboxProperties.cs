@@ -50,7 +50,7 @@ namespace ToolboxProperties {
         private string _cbmExe;
         private string _makelistExe;
         private string _reportType;
-        private Options.ProjectTypeValues _isNonForestProj;
+        private Options.ProjectTypeValues _projectType;
         private int _projectId;
         private string _tempAfforestationOnly;
         #endregion
@@ -217,7 +217,7 @@ namespace ToolboxProperties {
             _reportType = propPro.parseReportType(op.ReportType);
             // The stored integer is cast to the enum and written back with the reverse cast, so
             // the value round-trips unchanged.
-            _isNonForestProj = (Options.ProjectTypeValues)op.ProjectType;
+            _projectType = (Options.ProjectTypeValues)op.ProjectType;
             _archiveDBPath = Path.Combine(op.AiDbPath, op.AiDbFileName);
             _inputDbPath = Path.Combine(op.InputDbPath, op.InputDbFileName);
             _runResultDbPath = Path.Combine(op.RunResultsDbPath, op.RunResultsDbFileName);
@@ -311,7 +311,7 @@ namespace ToolboxProperties {
                 //write report type to sink
                 op.ReportType = propPro.convertReportType(_reportType);
                 //write non forest
-                op.ProjectType = (int)_isNonForestProj;
+                op.ProjectType = (int)_projectType;
                 if (File.Exists(_basicViewEditorRule)) {
                     op.BVERulesPath = _basicViewEditorRule;
                 }
@@ -321,7 +321,7 @@ namespace ToolboxProperties {
                 op.RunResultsTemplateDbPath = _runResultDBTemplate;
                 propPro.updateCbmMakelistExe(_cbmExe, _makelistExe);
                 //update standby afforestation only
-                propPro.updateStandByAfforestationProperty(_projectId, _isNonForestProj);
+                propPro.updateStandByAfforestationProperty(_projectId, _projectType);
                 op.save();
             } catch (Exception e) {
                 Console.WriteLine(e.ToString());

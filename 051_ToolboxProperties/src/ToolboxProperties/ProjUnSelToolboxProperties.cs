@@ -30,7 +30,7 @@ namespace ToolboxProperties
         /// Cached from the project options at construction; no property in this class exposes or
         /// changes it.
         /// </summary>
-        private Global.Options.ProjectTypeValues _isNonForestProj;
+        private Global.Options.ProjectTypeValues _projectType;
 
         [LocalizedDiplayName("TBProp_SimulationSchedulerDir")]
         [LocalizedDecription("TBProp_SimulationSchedulerDirDesc")]
@@ -247,7 +247,7 @@ namespace ToolboxProperties
             // so they read and write one shared set of options.
             Global.Options prjOptions = Global.Options.getInstance("", true);
             _reportType = propPro.parseReportType(prjOptions.ReportType);
-            _isNonForestProj = (Global.Options.ProjectTypeValues)(prjOptions.ProjectType);
+            _projectType = (Global.Options.ProjectTypeValues)(prjOptions.ProjectType);
             // Path.Combine keeps the file name alone if it is rooted, and throws if either part is
             // null.
             _archiveDBPath = System.IO.Path.Combine(prjOptions.AiDbPath, prjOptions.AiDbFileName);

@@ -87,7 +87,7 @@ namespace ToolboxProperties
             return rptType;
         }
 
-        public void updateStandByAfforestationProperty(int projectId, Global.Options.ProjectTypeValues isAfforestationOnly)
+        public void updateStandByAfforestationProperty(int projectId, Global.Options.ProjectTypeValues projectType)
         {
             string q = "InputDBID = " + projectId;
             // Takes the first stand initialization row for the project and throws if there is
@@ -96,7 +96,7 @@ namespace ToolboxProperties
             int enabled;
             // Non-forest-only projects store 0 in the enabled column; every other project type
             // stores 2.
-            if (Global.Options.ProjectTypeValues.NON_FOREST_ONLY == isAfforestationOnly)
+            if (Global.Options.ProjectTypeValues.NON_FOREST_ONLY == projectType)
             {
                 enabled = 0;
             }
@@ -110,45 +110,45 @@ namespace ToolboxProperties
         /// <summary>
         /// Gives the localized label for a project type, or null for an unlisted value.
         /// </summary>
-        public string parseAfforestationType(Global.Options.ProjectTypeValues isNonForestProj)
+        public string parseAfforestationType(Global.Options.ProjectTypeValues projectType)
         {
-            string isAfforestation = null;
-            switch (isNonForestProj)
+            string label = null;
+            switch (projectType)
             {
-                case Global.Options.ProjectTypeValues.FOREST_ONLY: isAfforestation = Global.StringUtilities.GetStringResource("TBProp_ForestOnly");
+                case Global.Options.ProjectTypeValues.FOREST_ONLY: label = Global.StringUtilities.GetStringResource("TBProp_ForestOnly");
                     break;
-                case Global.Options.ProjectTypeValues.NON_FOREST_ONLY: isAfforestation =  Global.StringUtilities.GetStringResource("TBProp_NonForestOnly");
+                case Global.Options.ProjectTypeValues.NON_FOREST_ONLY: label =  Global.StringUtilities.GetStringResource("TBProp_NonForestOnly");
                     break;
-                case Global.Options.ProjectTypeValues.BOTH_FOREST_AND_NONFOREST: isAfforestation = Global.StringUtilities.GetStringResource("TBProp_ForestAndNonForest");
+                case Global.Options.ProjectTypeValues.BOTH_FOREST_AND_NONFOREST: label = Global.StringUtilities.GetStringResource("TBProp_ForestAndNonForest");
                     break;
             }
 
-            return isAfforestation;
+            return label;
        }
 
         public Global.Options.ProjectTypeValues convertProjectType(string projectType)
         {
             // Accepts the English or French code names; any other text, including a localized
             // label, falls back to FOREST_ONLY.
-            Global.Options.ProjectTypeValues isNonForestProj = Global.Options.ProjectTypeValues.FOREST_ONLY;
+            Global.Options.ProjectTypeValues projectTypeValue = Global.Options.ProjectTypeValues.FOREST_ONLY;
             switch(projectType)
             {
                 case "FOREST_ONLY":
                 case "FORESTIERE_SEULEMENT":
-                    isNonForestProj = Global.Options.ProjectTypeValues.FOREST_ONLY;
+                    projectTypeValue = Global.Options.ProjectTypeValues.FOREST_ONLY;
                     break;
                 case "NON_FOREST_ONLY":
                 case "NON_FORESTIERE_SEULEMENT":
-                    isNonForestProj = Global.Options.ProjectTypeValues.NON_FOREST_ONLY;
+                    projectTypeValue = Global.Options.ProjectTypeValues.NON_FOREST_ONLY;
                     break;
                 case "BOTH_FOREST_AND_NONFOREST":
                 case "FORESTIERE_ET_NON_FORESTIERE":
-                    isNonForestProj = Global.Options.ProjectTypeValues.BOTH_FOREST_AND_NONFOREST;
+                    projectTypeValue = Global.Options.ProjectTypeValues.BOTH_FOREST_AND_NONFOREST;
                     break;
 
             }
 
-            return isNonForestProj;
+            return projectTypeValue;
         }
     
     }
