@@ -383,7 +383,7 @@ Public Class TranslatorManager
                 For i = 0 To sourceTbl.Columns.Count - 1
                     rowToAdd(i) = timeStep1(i)
                 Next
-                rowToAdd("TimeStep") = CInt(0)
+                rowToAdd("TimeStep") = 0
                 ' Each new DistIndID is the current row count plus 1. With 100 rows the first copy
                 ' gets 101 and the next gets 102. IDs stay unique only if no existing DistIndID is
                 ' above the row count.
@@ -516,10 +516,10 @@ Public Class TranslatorManager
                         Call LoadDistUnRealized(rrdbPathAndName)
                     ElseIf fileName.ToString.Trim.ToUpper = _kFluxIndsOutFileName.Trim.ToUpper Then
 
-                        Call LoadFluxInd(Path.Combine(_filePath, CStr(fileNameShort).Trim), classifierObject)
+                        Call LoadFluxInd(Path.Combine(_filePath, fileNameShort.Trim), classifierObject)
 
                     ElseIf fileName.ToString.Trim.ToUpper = _kDistIndsOutFileName.Trim.ToUpper Then
-                        Call LoadDistInds(Path.Combine(_filePath, CStr(fileNameShort).Trim), classifierObject)
+                        Call LoadDistInds(Path.Combine(_filePath, fileNameShort.Trim), classifierObject)
                         Call FinalizeDistIndLoad()
 
                     Else
@@ -529,8 +529,8 @@ Public Class TranslatorManager
                         'record of the current SVL/classifier set; the rest of the records in 
                         'the file will be the indicators with this id  
 
-                        If File.Exists(Path.Combine(_filePath, CStr(fileNameShort).Trim)) = True AndAlso _
-                           New FileInfo(Path.Combine(_filePath, CStr(fileNameShort).Trim)).Length > 0 Then
+                        If File.Exists(Path.Combine(_filePath, fileNameShort.Trim)) = True AndAlso _
+                           New FileInfo(Path.Combine(_filePath, fileNameShort.Trim)).Length > 0 Then
                             ' This is the position of "SVL" in the name plus 1, or 0 when the name
                             ' has no "SVL". It drops by 1 for each record. For example,
                             ' "abcSVL.out" gives 4, then 3, 2, 1, 0, -1 and so on.
@@ -566,8 +566,8 @@ Public Class TranslatorManager
                                 lastSVLIndex = lastSVLIndex - 1
                             End While
 
-                        ElseIf Not File.Exists(Path.Combine(_filePath, CStr(fileNameShort).Trim)) = True OrElse _
-                            New FileInfo(Path.Combine(_filePath, CStr(fileNameShort).Trim)).Length < 1 Then
+                        ElseIf Not File.Exists(Path.Combine(_filePath, fileNameShort.Trim)) = True OrElse _
+                            New FileInfo(Path.Combine(_filePath, fileNameShort.Trim)).Length < 1 Then
                             Log.WriteLine(fileNameShort.Trim & " is either empty or does not exist... loader will try to ignore translating this file!!", EnumModule.LogIcons.Exclamation)
                         End If
                         ' Classifiers are committed once per file, before that file's tables are
@@ -576,7 +576,7 @@ Public Class TranslatorManager
                         If _stopRequested Then
                             Return
                         End If
-                        If CStr(fileNameShort).Trim.ToUpper = _kDistIndsOutFileName.ToUpper.Trim Then
+                        If fileNameShort.Trim.ToUpper = _kDistIndsOutFileName.ToUpper.Trim Then
                             Call FinalizeDistIndLoad()
                         Else
                             ' The parent table is saved before the child. A stop between the two
