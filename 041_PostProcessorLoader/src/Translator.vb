@@ -356,8 +356,8 @@ Public Class Translator
 
             ' The rule is found by position, but its value is read from the rule's
             ' ArrayElementID, which may point to another element of the array.
-            If Not Me._rrList.Item(CType(Ct, Integer)) Is Nothing Then  'there IS a RuleRecord.
-                rr = CType(Me._rrList.Item(CType(Ct, Integer)), RuleRecord)
+            If Not Me._rrList.Item(Ct) Is Nothing Then  'there IS a RuleRecord.
+                rr = CType(Me._rrList.Item(Ct), RuleRecord)
                 newrecord.Item(CType(rr("DestinationFieldID"), Integer)) = DataArray(CType(rr("ArrayElementID"), Integer))
             End If  'Not Me._rrList.Item(Ct) Is Nothing
 
@@ -766,8 +766,8 @@ Public Class Translator
                 Ct += classifierObject.GetNumberOfClassifiers
             End If 'Ct = firstIndexOfClassifierValueID
 
-            If Not Me._rrList.Item(CType(Ct, Integer)) Is Nothing Then  'there IS a RuleRecord.
-                Dim rr As RuleRecord = CType(Me._rrList.Item(CType(Ct, Integer)), RuleRecord)
+            If Not Me._rrList.Item(Ct) Is Nothing Then  'there IS a RuleRecord.
+                Dim rr As RuleRecord = CType(Me._rrList.Item(Ct), RuleRecord)
                 newrecord.Item(CType(rr("DestinationFieldID"), Integer)) = DataArray(CType(rr("ArrayElementID"), Integer))
             End If  'Not Me._rrList.Item(Ct) Is Nothing
 
