@@ -18,7 +18,7 @@ Public Class frmLoaderAlone
         txtInputDBPathAndName.Text = "C:\Program Files\Op Scale - Jan 07\Projects\NewDefault_ws\NewDefault_ws.mdb"
         txtAiDBPathandName.Text = "C:\Program Files\Op Scale - Jan 07\Admin\DBs\ArchiveIndex_Beta_Install.mdb"
         ' This yields the text "1", the default simulation number.
-        txtSimID.Text = CStr(CInt("1"))
+        txtSimID.Text = "1"
     End Sub
 
     Private Sub btnOutPutFilesPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOutPutFilesPath.Click
