@@ -151,14 +151,14 @@ Public Class ViewOperations
                             ' hung under the "Copy Of" name.
                             viewNewDisplayName = childPath.Remove(0, (pathOnly + pathSeparator + viewOldDisplayName).Length)
                             If myViewsCollection.ItemIsAView(childPath) = True Then
-                                Dim viewToBeCloned As IView = CType(myViewsCollection.Item(myViewsCollection.GetViewsGUID(childPath)), IView)
+                                Dim viewToBeCloned As IView = myViewsCollection.Item(myViewsCollection.GetViewsGUID(childPath))
                                 Dim newView As IView = CType(viewToBeCloned.Clone(), IView)
-                                newView.Title = CType(viewToBeCloned.Title, String)
-                                Dim newPath As String = CType(pathOnly + pathSeparator + copyName + viewNewDisplayName, String)
+                                newView.Title = viewToBeCloned.Title
+                                Dim newPath As String = pathOnly + pathSeparator + copyName + viewNewDisplayName
                                 myViewsCollection.Add(newView, newPath, pathSeparator)
                             Else
                                 'This block adds blank paths to the viewsCollection to be analysed sometime later...
-                                Dim newPath As String = CType(pathOnly + pathSeparator + copyName, String)
+                                Dim newPath As String = pathOnly + pathSeparator + copyName
                                 If childPath.Length > fullPathAndName.Length Then
                                     newPath = newPath + childPath.Remove(0, fullPathAndName.Length)
                                 End If
@@ -180,7 +180,7 @@ Public Class ViewOperations
     <Welvevik.VB.Comments.VBXC_Param("ViewToBeRenamed", "The view whose name should be changed")> _
     Public Shared Function Rename(ByVal guidOfViewToBeRenamed As Guid, ByVal pathSeparator As Char, ByVal newName As String) As Boolean
         Dim selectedView As IView = ViewsCollection.GetInstance().Item(guidOfViewToBeRenamed)
-        Dim viewFullPath As String = CType(ViewsCollection.GetInstance().GetViewsFullPath(guidOfViewToBeRenamed), String)
+        Dim viewFullPath As String = ViewsCollection.GetInstance().GetViewsFullPath(guidOfViewToBeRenamed)
         ' Items with no stored path and the editor root nodes cannot be renamed. Both cases
         ' fall through to the message below.
         If viewFullPath IsNot Nothing AndAlso viewFullPath.Trim() <> "" AndAlso IsAViewEditor(viewFullPath) = False Then
@@ -189,8 +189,8 @@ Public Class ViewOperations
             Dim viewName As String
             ' The split is at the last separator: "Views\A\B" gives parent "Views\A" and name
             ' "B".
-            Dim fullPath As String = CType(viewFullPath.Substring(0, viewFullPath.LastIndexOf(pathSeparator)), String)
-            viewName = CType(viewFullPath.Substring(CType(viewFullPath.LastIndexOf(pathSeparator) + 1, Int32)), String)
+            Dim fullPath As String = viewFullPath.Substring(0, viewFullPath.LastIndexOf(pathSeparator))
+            viewName = viewFullPath.Substring(viewFullPath.LastIndexOf(pathSeparator) + 1)
             Dim newNameEnteredByUser As New frmViewRenameTV(viewName, pth)
             hshRenamedChildren = New Hashtable
             ' Nothing or "" opens the rename dialog. A name of only blanks returns False with
@@ -214,7 +214,7 @@ Public Class ViewOperations
                     MsgBox([Global].StringUtilities.GetStringResource("nameAlreadyExists"), MsgBoxStyle.Exclamation, [Global].StringUtilities.GetStringResource("nameAlreadyExistsTitle"))
                     Return False
                 Else
-                    hshRenamedChildren = TreeViewOperations.RenameChildrenOfSelectedNode(ViewsCollection.GetInstance.Paths, viewFullPath, fullPath + pathSeparator + CType(newName, String), pathSeparator)
+                    hshRenamedChildren = TreeViewOperations.RenameChildrenOfSelectedNode(ViewsCollection.GetInstance.Paths, viewFullPath, fullPath + pathSeparator + newName, pathSeparator)
                 End If
             Else : Return False
             End If
