@@ -1036,7 +1036,7 @@ Public Class Loader
             selectKey = dtAllCombo.Rows(rowIndex).Item("SPUID").ToString & "|" & dtAllCombo.Rows(rowIndex).Item("DistTypeID").ToString
 
             ' determine which combos in SPU, Dist Lookup Table (dt) are not in dtCurrent
-            If combinationsWith_spG_not_N_dTG(CObj(selectKey)) Is Nothing OrElse combinationsWith_spG_not_N_dTG(CObj(selectKey)).ToString.Trim = "" Then
+            If combinationsWith_spG_not_N_dTG(selectKey) Is Nothing OrElse combinationsWith_spG_not_N_dTG(selectKey).ToString.Trim = "" Then
 
 
                 nextRow = dtCurrent.NewRow
