@@ -95,8 +95,7 @@ Public Class FilterObject
         returnField.Add("filter Type")
         dt = dtm.selectRows(dt, "filter Name", filterName, False)
         ' Throws when tblFilterNames has no row for this filter name.
-        Dim temp As String = dt.Rows(0).Item("filter Type").ToString
-        Return temp
+        Return dt.Rows(0).Item("filter Type").ToString
     End Function
 
     Public Function createFilterFromFilterStyleString(ByVal listOfFilterStyleStrings As ArrayList, ByVal fromClause As String) As String
