@@ -364,9 +364,7 @@ Public Class SQLGenerator
         Try
           strFrom += ds.Tables(0).Rows(j).Item(Me.sqlHashTable("sqlFrom")).ToString
         Catch e As Exception
-          Dim str1 As String = StringUtilities.GetStringResource("FromClauseCreationFailed")
-          Dim w As String = str1
-          Throw New System.Exception(w)
+          Throw New System.Exception(StringUtilities.GetStringResource("FromClauseCreationFailed"))
         End Try
         Me._sqlFrom = strFrom
         Return Me._sqlFrom
@@ -400,9 +398,7 @@ Public Class SQLGenerator
           Try
             strFrom += ds.Tables(0).Rows(j).Item(1).ToString
           Catch e As System.Exception
-            Dim str1 As String = StringUtilities.GetStringResource("")
-            Dim w As String = str1
-            Throw New System.Exception(w)
+            Throw New System.Exception(StringUtilities.GetStringResource(""))
           End Try
 
 
