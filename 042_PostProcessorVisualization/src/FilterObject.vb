@@ -51,17 +51,13 @@ Public Class FilterObject
         Dim filterColumn As String = getTableNameDotColumnName(filtername)
         ' For filter Status and value O'K the result is t.c ='O''K', with no space after "=". The
         ' removal methods depend on this exact text.
-        Dim temp As String = filterColumn.Trim & " ='" & filterValue.Trim.Replace("'", "''") & "'"
-
-        Return temp
+        Return filterColumn.Trim & " ='" & filterValue.Trim.Replace("'", "''") & "'"
     End Function
 
     Public Function createFilterEqualsValue(ByVal filtername As String, ByVal filterValue As Integer) As String
         'eg. "geoDB Table Name.geoDB Table Name" = 'SENSOR_INFO'
         Dim filterColumn As String = getTableNameDotColumnName(filtername)
-        Dim temp As String = filterColumn.Trim & " = " & filterValue
-
-        Return temp
+        Return filterColumn.Trim & " = " & filterValue
     End Function
 
     Public Function createSelect(ByVal filterName As String) As String
