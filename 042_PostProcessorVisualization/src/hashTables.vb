@@ -17,14 +17,14 @@ Module hashTables
 
     Public Sub hashTableNames()
         Dim iFieldOrder As Integer
-        Dim it As dbConnector
+        Dim rulesDBC As dbConnector
         Dim irow As Int32
         Dim dtVariable As New DataTable
 
-        it = New dbConnector(visualrulesdbpath)
+        rulesDBC = New dbConnector(visualrulesdbpath)
 
         _hstTableNames.Clear()
-        dtVariable = it.connectToDB("tblTableNames")
+        dtVariable = rulesDBC.connectToDB("tblTableNames")
 
         While irow < dtVariable.Rows.Count
             iFieldOrder = 0
