@@ -323,9 +323,9 @@ Public Class Exporter
     '''</summary>
     Public Sub WriteToExcel()
 
-        Dim temp As New ExcelExporter(_desFilePath, _srcDataTable, _colHeadersReq)
-        AddHandler temp.RowWrittenEvent, AddressOf Me.HandleExcelRowUpdatedEvents
-        temp.AdoExcelWriter()
+        Dim excelWriter As New ExcelExporter(_desFilePath, _srcDataTable, _colHeadersReq)
+        AddHandler excelWriter.RowWrittenEvent, AddressOf Me.HandleExcelRowUpdatedEvents
+        excelWriter.AdoExcelWriter()
 
     End Sub
 
@@ -335,10 +335,10 @@ Public Class Exporter
     ''' </summary>
     Public Sub WriteToExcel(ByVal sheetVal As String)
 
-        Dim temp As New ExcelExporter(_desFilePath, _srcDataTable)
-        AddHandler temp.RowWrittenEvent, AddressOf Me.HandleExcelRowUpdatedEvents
-        temp.Sheet = sheetVal
-        temp.AdoExcelWriter()
+        Dim excelWriter As New ExcelExporter(_desFilePath, _srcDataTable)
+        AddHandler excelWriter.RowWrittenEvent, AddressOf Me.HandleExcelRowUpdatedEvents
+        excelWriter.Sheet = sheetVal
+        excelWriter.AdoExcelWriter()
 
     End Sub
 
