@@ -45,7 +45,7 @@ Partial Public Class ucEcoIndicators
     End Property
     Public ReadOnly Property QueryControl() As System.Windows.Forms.UserControl Implements PostProcessorVisualization.IViewEditor.QueryControl
         Get
-            Return CType(Me, System.Windows.Forms.UserControl)
+            Return Me
         End Get
     End Property
     Public ReadOnly Property XAxisTitle() As String Implements PostProcessorVisualization.IViewEditor.XAxisTitle
