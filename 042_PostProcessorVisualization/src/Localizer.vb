@@ -40,7 +40,7 @@ Public Class Localizer
             Dim title As String = v.Title
 
             'this one is in the chart but not a query... It comes before the query, but now appears with the titlebar of the view
-            Dim eViewString As String = CStr(cat.ToString & "_" & title.Replace(" ", "_"))
+            Dim eViewString As String = cat.ToString & "_" & title.Replace(" ", "_")
             Dim sViewString = StringUtilities.GetStringResource(eViewString)
 
             v.Title = sViewString
