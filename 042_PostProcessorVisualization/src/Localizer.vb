@@ -13,7 +13,7 @@ Public Class Localizer
     ''' </summary>
     Shared Sub Main()
 
-        Dim mainminus As New ViewsCollection
+        Dim localizedViews As New ViewsCollection
         Dim mainViews As ViewsCollection = Deserialize("F:\Dev\Toolbox\main\Unified\Install Directory\Views\iview.dat")
 
         ' Set before the first GetStringResource call in the loop.
@@ -31,7 +31,7 @@ Public Class Localizer
             Dim eNresource As String = "Visualization " & pathway
 
             es = es & eNresource & " = " & ControlChars.CrLf
-            ' Views that are Nothing are left out of mainminus.
+            ' Views that are Nothing are left out of localizedViews.
             If v Is Nothing Then
                 Continue For
             End If
@@ -69,18 +69,18 @@ Public Class Localizer
 
             v.listOfQueryObjects = newList
             ' Backslashes in the path are doubled before the lookup. The looked-up text becomes
-            ' the view's key in mainminus, with '/' as the separator.
+            ' the view's key in localizedViews, with '/' as the separator.
             Dim key As String = StringUtilities.GetStringResource(eNresource.Replace("\", "\\"))
 
-            mainminus.Add(v, key, "/"c)
+            localizedViews.Add(v, key, "/"c)
 
         Next
 
-        mainminus.Save()
+        localizedViews.Save()
 
         ' Written to a different file from the one read, so the input views file is not
         ' overwritten.
-        Serialize("F:\Dev\Toolbox\main\Unified\Install Directory\Views\ivew.es.new.dat", mainminus)
+        Serialize("F:\Dev\Toolbox\main\Unified\Install Directory\Views\ivew.es.new.dat", localizedViews)
 
     End Sub
 
