@@ -431,15 +431,15 @@ Public Class DBConnector
         ' propagates, earlier statements stay applied, and an empty list runs nothing.
         Select Case Me.getOpenConnection
             Case DBConnector.connectionType.odbc
-                For insertClause As Int32 = 0 To listOfCommandClauses.Count - 1
-                    Dim odbbcCMD As OdbcCommand = New OdbcCommand(listOfCommandClauses(insertClause).ToString, Me.getODBCConnection)
+                For clauseIndex As Int32 = 0 To listOfCommandClauses.Count - 1
+                    Dim odbbcCMD As OdbcCommand = New OdbcCommand(listOfCommandClauses(clauseIndex).ToString, Me.getODBCConnection)
                     odbbcCMD.ExecuteNonQuery()
                 Next
 
 
             Case DBConnector.connectionType.oledb
-                For insertClause As Int32 = 0 To listOfCommandClauses.Count - 1
-                    Dim oleCMD As OleDbCommand = New OleDbCommand(listOfCommandClauses(insertClause).ToString, Me.getOLEDBConnection)
+                For clauseIndex As Int32 = 0 To listOfCommandClauses.Count - 1
+                    Dim oleCMD As OleDbCommand = New OleDbCommand(listOfCommandClauses(clauseIndex).ToString, Me.getOLEDBConnection)
                     oleCMD.ExecuteNonQuery()
                 Next
 

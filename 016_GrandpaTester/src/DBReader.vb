@@ -54,13 +54,13 @@ Public Class DBReader
 
         Dim tbltoGet As DataTable
         tbltoGet = New DataTable
-        For rowtoGet As Int32 = 0 To myTables.Length - 1
+        For tableIndex As Int32 = 0 To myTables.Length - 1
             tbltoGet = New DataTable
             ' The name is bracket-quoted with any "]" doubled, so a table named a]b is queried as
             ' [a]]b].
-            da = New OleDbDataAdapter("Select * " & "From [" & myTables.GetValue(rowtoGet).ToString.Replace("]", "]]") & "]", Me.getOLEDBConnection)
+            da = New OleDbDataAdapter("Select * " & "From [" & myTables.GetValue(tableIndex).ToString.Replace("]", "]]") & "]", Me.getOLEDBConnection)
             da.Fill(tbltoGet)
-            tbltoGet.TableName = myTables.GetValue(rowtoGet).ToString
+            tbltoGet.TableName = myTables.GetValue(tableIndex).ToString
             ds.Tables.Add(tbltoGet)
         Next
 

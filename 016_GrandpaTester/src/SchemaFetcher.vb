@@ -147,13 +147,13 @@ Public Class SchemaFetcher
             Dim arrayTables(schemaTable.Rows.Count - 1) As String
 
             For tblCount As Int32 = 0 To schemaTable.Rows.Count - 1
-                For addedTableName As Int32 = 0 To ListOfTablesToGet.Count - 1
+                For nameIndex As Int32 = 0 To ListOfTablesToGet.Count - 1
 
-                    If schemaTable.Rows(tblCount).Item(_colNameContainingTableNames).ToString = ListOfTablesToGet.Item(addedTableName).ToString Then
+                    If schemaTable.Rows(tblCount).Item(_colNameContainingTableNames).ToString = ListOfTablesToGet.Item(nameIndex).ToString Then
                         arrayTables.SetValue(schemaTable.Rows(tblCount).Item(_colNameContainingTableNames).ToString, tblCount)
                         ' Removing shifts later indices, so the inner loop must exit right after.
                         ' A name listed twice is removed once per matching schema row.
-                        ListOfTablesToGet.RemoveAt(addedTableName)
+                        ListOfTablesToGet.RemoveAt(nameIndex)
                         Exit For
                     End If
                 Next
