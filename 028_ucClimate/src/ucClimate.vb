@@ -26,7 +26,7 @@ Public Class ucClimate
             BuildInternalTable()
             FillInternalTable()
             dgClimate.DataSource = dtClimate
-            SetTableStyleForAgeClass()
+            SetTableStyleForClimate()
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Error)
         End Try
@@ -67,7 +67,7 @@ Public Class ucClimate
         End Try
     End Sub
 
-    Private Sub SetTableStyleForAgeClass()
+    Private Sub SetTableStyleForClimate()
         Try
             Dim dgClimateStyle As New DataGridTableStyle
             With dgClimateStyle
