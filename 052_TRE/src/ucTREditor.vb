@@ -203,21 +203,21 @@ Public Class ucTREditor
                 .AllowSorting = False
                 .ReadOnly = True
             End With
-            Dim ACBeginSw As New DataGridTextBoxColumn()
-            With ACBeginSw
+            Dim ACSoftwoodAges As New DataGridTextBoxColumn()
+            With ACSoftwoodAges
                 .HeaderText = GetStringResource("QCValueSoftwood")
                 .Alignment = HorizontalAlignment.Center
                 .MappingName = "SoftwoodAges"
                 .Width = 82
             End With
-            Dim ACEndSw As New DataGridTextBoxColumn()
-            With ACEndSw
+            Dim ACHardwoodAges As New DataGridTextBoxColumn()
+            With ACHardwoodAges
                 .HeaderText = GetStringResource("QCValueHardwood")
                 .Alignment = HorizontalAlignment.Center
                 .MappingName = "HardwoodAges"
                 .Width = 82
             End With
-            ACTable.GridColumnStyles.AddRange(New DataGridColumnStyle() {ACBeginSw, ACEndSw})
+            ACTable.GridColumnStyles.AddRange(New DataGridColumnStyle() {ACSoftwoodAges, ACHardwoodAges})
             Me.dgTrOptions.TableStyles.Add(ACTable)
         Catch ex As Exception
         End Try
