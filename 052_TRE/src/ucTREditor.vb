@@ -292,9 +292,9 @@ Public Class ucTREditor
         Try
             ftName = ucFTTarget.selFT
             classifierSetID = ClassifierSetsForm.GetClassiferSetID(ftName)
-            ' -9 is the not-found result from GetClassiferSetID; a new classifier set is created
+            ' UN_DEFINED is the not-found result from GetClassiferSetID; a new classifier set is created
             ' with the typed name.
-            If (classifierSetID = -9) Then
+            If (classifierSetID = Utilities.UN_DEFINED) Then
                 ''classifier set doesn't exist yet, in this case, create a new one
                 classifierSetID = ClassifierSetsForm.AddClassifierSet(ftName, False)
             End If
@@ -488,7 +488,7 @@ Public Class ucTREditor
 
         ftName = ucFTTarget.selFT
         classifierSetID = ClassifierSetsForm.GetClassiferSetID(ftName)
-        If (classifierSetID = -9) Then
+        If (classifierSetID = Utilities.UN_DEFINED) Then
             ''classifier set doesn't exist yet, in this case, create a new one
             classifierSetID = ClassifierSetsForm.AddClassifierSet(ftName, False)
         End If
