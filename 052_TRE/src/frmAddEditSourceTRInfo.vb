@@ -170,7 +170,7 @@ Public Class frmAddEditSourceTRInfo
     Private Function AddNewForestTypeTROptionAndTRScenarioLookup() As Boolean
 
         ' Holds the success result. It stays False when no row is added.
-        Dim iTRoptionID As Boolean = False
+        Dim added As Boolean = False
 
         Dim HwMin As Integer
         Dim SwMin As Integer
@@ -239,9 +239,9 @@ Public Class frmAddEditSourceTRInfo
                     Return False
                 End If
 
-                iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
+                added = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             Else
-                iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
+                added = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             End If
         Else
             'classifier set is not used yet
@@ -249,12 +249,12 @@ Public Class frmAddEditSourceTRInfo
             ' function returns False.
             fTId = CShort(GeneratedDataset.ClassifierSetsForm.AddClassifierSet(ftText, False))
             If fTId > 0 Then
-                iTRoptionID = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
+                added = AddTROptionAndSPUTrLookup(sourceSPUTrAssumptionID, fTId, SwMin, SwMax, HwMin, HwMax, description)
             End If
         End If
 
 
-        Return iTRoptionID
+        Return added
     End Function
 
     Private Function AddTROptionAndTRScenarioLookup() As Boolean
