@@ -136,8 +136,8 @@ Public Class frmAddEditSourceTRInfo
 
     Private Sub DisplayTROptionInfos()
         ' trOptionID is numeric, so the filter needs no quoting.
-        Dim description As String = "[OptionID] = " & trOptionID
-        Dim rows As DataRow() = GeneratedDataset.TransitionRuleOptionsForm.Table.Select(description)
+        Dim filter As String = "[OptionID] = " & trOptionID
+        Dim rows As DataRow() = GeneratedDataset.TransitionRuleOptionsForm.Table.Select(filter)
         If Not IsNothing(rows) And rows.Length > 0 Then
             Dim rowOption As DataRow
 
