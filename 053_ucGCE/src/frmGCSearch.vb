@@ -289,14 +289,14 @@ Public Class frmGCSearch
         'From the classifier set...search for Classifier set id
         'Get the list of gc ids based on spugroup id and forest type
 
-        Dim newClassifierSetID As ArrayList = GetClassiferSetIDs()
+        Dim classifierSetIDs As ArrayList = GetClassiferSetIDs()
         Dim spuGroupID As Short = CType(cbSPUGroup.SelectedValue, Short)
 
         'Get the list of GCIDS.
-        If newClassifierSetID.Count > 0 Then
+        If classifierSetIDs.Count > 0 Then
             ' With no classifier sets nothing is rebound, and the reset filter from
             ' DelegateSearchMethod stays in place.
-            Dim gcids As ArrayList = GCForm.GetGCIDsBySpuGroupAndForestTypes(spuGroupID, newClassifierSetID)
+            Dim gcids As ArrayList = GCForm.GetGCIDsBySpuGroupAndForestTypes(spuGroupID, classifierSetIDs)
             UpdateGrowthCurveView(gcids)
         End If
 
@@ -318,14 +318,14 @@ Public Class frmGCSearch
     Private Sub SearchBySpuGroupGrowthAssumpAndForestType()
 
         'From the classifier set...search for Classifier set id
-        Dim newClassifierSetID As ArrayList = GetClassiferSetIDs()
+        Dim classifierSetIDs As ArrayList = GetClassiferSetIDs()
 
         'Get the list of GCIDS.
         Dim spuGroupGrowthScenarioID As Short = CType(cbSpuGrpGrowthAssumption.SelectedValue, Short)
 
-        If newClassifierSetID.Count > 0 Then
+        If classifierSetIDs.Count > 0 Then
             'Get the list of GCIDS.
-            Dim gcids As ArrayList = GCAssociationForm.GetGCIDsBySPUGroupGrothAssumptionAndForestTypes(spuGroupGrowthScenarioID, newClassifierSetID)
+            Dim gcids As ArrayList = GCAssociationForm.GetGCIDsBySPUGroupGrothAssumptionAndForestTypes(spuGroupGrowthScenarioID, classifierSetIDs)
             UpdateGrowthCurveView(gcids)
         Else
             ' An empty list shows the no-match message.
@@ -336,12 +336,12 @@ Public Class frmGCSearch
 
     'Forest Type Only, No SPU Group and growth assumption.
     Private Sub SearchByClassiferSetOnly()
-        Dim intClassifierSetID As ArrayList
+        Dim classifierSetIDs As ArrayList
         ' The forest type is trimmed before lookup.
         Dim forestType As String = userCtrolForestType.selFT.Trim
 
-        intClassifierSetID = ClassifierSetsForm.GetClassiferSetID(forestType, True)
-        UpdateGrowthCurveViewByFilterStr(SetDataviewRowFilterStr("ClassifierSetID", intClassifierSetID))
+        classifierSetIDs = ClassifierSetsForm.GetClassiferSetID(forestType, True)
+        UpdateGrowthCurveViewByFilterStr(SetDataviewRowFilterStr("ClassifierSetID", classifierSetIDs))
     End Sub
 
     'Get all of the classifier ids for search
