@@ -346,12 +346,10 @@ Public Class frmGCSearch
 
     'Get all of the classifier ids for search
     Private Function GetClassiferSetIDs() As ArrayList
-        Dim intClassifierSetID As ArrayList
         Dim spuGroupGrowthScenarioID As Short = CType(cbSpuGrpGrowthAssumption.SelectedValue, Short)
         Dim forestType As String = userCtrolForestType.selFT.Trim
 
-        intClassifierSetID = ClassifierSetsForm.GetClassiferSetID(forestType, True)
-        Return intClassifierSetID
+        Return ClassifierSetsForm.GetClassiferSetID(forestType, True)
 
     End Function
 
