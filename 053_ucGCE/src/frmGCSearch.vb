@@ -420,29 +420,29 @@ Public Class frmGCSearch
 
         Dim lbindexCollection As ListBox.SelectedIndexCollection = lbGCNames.SelectedIndices
         If lbindexCollection.Count > 0 AndAlso lbGCNames.DataSource IsNot Nothing Then
-            Dim gciDs(lbindexCollection.Count - 1) As Short
+            Dim selectedPositions(lbindexCollection.Count - 1) As Short
             Dim i As Integer
 
             For i = 0 To lbindexCollection.Count - 1
                 ' These are list positions, not GCIDs, converted to Short.
-                gciDs(i) = CShort(lbindexCollection(i))
+                selectedPositions(i) = CShort(lbindexCollection(i))
             Next
 
             If MessageBox.Show(GetStringResource("ucConfirmDeleteGrowthCurve"), GetStringResource("ucDeleteGrowthCurveTitle"), _
                             MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 
-                Dim found As Integer = 0
+                Dim position As Integer = 0
                 Dim deletedSoFar As Integer = 0
 
                 Dim j As Integer
 
-                For j = 0 To gciDs.Length - 1
-                    found = gciDs(j) - deletedSoFar
+                For j = 0 To selectedPositions.Length - 1
+                    position = selectedPositions(j) - deletedSoFar
                     ' Selected indices are view positions and are taken in ascending order. Each
                     ' Delete shifts later rows up by one, so each position is reduced by the
                     ' number already deleted; selecting 2 and 5 deletes position 2, then position
                     ' 4.
-                    growthCurveView.Delete(found)
+                    growthCurveView.Delete(position)
                     deletedSoFar = deletedSoFar + 1
                 Next
 
