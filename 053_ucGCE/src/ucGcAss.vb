@@ -133,25 +133,23 @@ Public Class ucGcAss
 
     Private Sub AddAssociation()
         Dim classifierID As Integer
-        Dim gcId As Int16
-        ' Despite its name, gcId holds the scenario ID from the combo box; it is passed where the
-        ' scenario ID is expected.
-        gcId = CType(cbGcSpuGa.SelectedValue, Int16)
+        Dim spuGaId As Int16
+        spuGaId = CType(cbGcSpuGa.SelectedValue, Int16)
 
         Dim gcTable As GeneratedDataset.GCData.tblGCDataTable = GeneratedDataset.GCForm.Table
-        Dim gcID_int As Integer = CInt(lstGCs.SelectedValue)
+        Dim gcId As Integer = CInt(lstGCs.SelectedValue)
         If lstGCs.SelectedValue Is Nothing Then Return
         ' With no classifier set selected, the curve's own ClassifierSetID is selected, so the
         ' default pair is used.
         If lstCSets.SelectedItems.Count = 0 Then
-            classifierID = gcTable.FindByGCID(gcID_int).ClassifierSetID
+            classifierID = gcTable.FindByGCID(gcId).ClassifierSetID
             lstCSets.SelectedValue = classifierID
         End If
 
         Dim context As Object
         For Each context In lstCSets.SelectedItems
             classifierID = CInt(CType(context, DataRowView).Row("ClassifierSetID"))
-            GeneratedDataset.GCAssociationForm.DeleteRowsOnClassifierSetIDWithDelayUpdate(classifierID, gcId, False)
+            GeneratedDataset.GCAssociationForm.DeleteRowsOnClassifierSetIDWithDelayUpdate(classifierID, spuGaId, False)
         Next
         'force to commit the changes within "GCAssociationForm" class beforehand
         'so that we can re-check the existence of GC associations
@@ -159,7 +157,7 @@ Public Class ucGcAss
 
         For Each context In lstCSets.SelectedItems
             classifierID = CInt(CType(context, DataRowView).Row("ClassifierSetID"))
-            GeneratedDataset.GCAssociationForm.AddRowsWithDelayedUpdate(classifierID, gcID_int, gcId)
+            GeneratedDataset.GCAssociationForm.AddRowsWithDelayedUpdate(classifierID, gcId, spuGaId)
         Next
         ' A second commit is needed to write the added rows.
         GeneratedDataset.GCAssociationForm.GetInstance.UpdateDataSet()
