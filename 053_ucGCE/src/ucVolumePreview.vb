@@ -49,9 +49,9 @@ Public Class ucVolumePreview
         End If
         ' A string in the first cell means text labels, and only numeric keys get the zero row.
         If TypeOf dtSource.Rows(0).Item(0) Is System.String Then
-            chartToBeFormatted.DataType(xColIndex) = CType(1, SoftwareFX.ChartFX.DataType)
+            chartToBeFormatted.DataType(xColIndex) = SoftwareFX.ChartFX.DataType.String
         Else
-            chartToBeFormatted.DataType(xColIndex) = CType(3, SoftwareFX.ChartFX.DataType)
+            chartToBeFormatted.DataType(xColIndex) = SoftwareFX.ChartFX.DataType.Number
 
             'add zero row to make chart look good
             keyColumn = "[" & dtSource.Columns(xColIndex).ColumnName & "]"
