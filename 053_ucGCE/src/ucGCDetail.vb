@@ -191,14 +191,14 @@ Public Class ucGCDetail
         ' Rows of one GCSpeciesID must be contiguous and must come in the same order as the
         ' species columns, because each change of ID moves on to the next column. An empty view
         ' throws here, and the caller's Catch leaves DtAgeVolAll with only its schema.
-        Dim definedColumnNumber As Integer = dv(0)("GCSpeciesID")
+        Dim groupGCSpeciesId As Integer = dv(0)("GCSpeciesID")
 
         For Each dvRowYieldLookup In dv
             Try
                 gcSpeciesId = dvRowYieldLookup("GCSpeciesID")
-                If gcSpeciesId <> definedColumnNumber Then
+                If gcSpeciesId <> groupGCSpeciesId Then
                     ' Add another specie
-                    definedColumnNumber = gcSpeciesId
+                    groupGCSpeciesId = gcSpeciesId
                     firstGroup = False
                     ageVolumeAllRowIdx = 0
                     ageVolumeAllColumnIdx = ageVolumeAllColumnIdx + 1
