@@ -342,7 +342,7 @@ Partial Public Class ucGridView
     ''' -----------------------------------------------------------------------------
     Public Function CheckSumOfEachRowFailed() As Boolean
         'variable for the column add values
-        Dim SndVal As Single
+        Dim rowSum As Single
         Dim CheckFailed As Boolean = False
         Dim row As DataRow
         Dim idx As Integer
@@ -355,10 +355,10 @@ Partial Public Class ucGridView
             ' Empty cells add nothing. A non-numeric cell fails the check and does not stop the
             ' loop, so every row is still checked.
             For c = 0 To row.ItemArray.Length - 1
-                'Don't add to SndVal if nothing,Also if Source name nothing
+                'Don't add to rowSum if nothing,Also if Source name nothing
                 If Not (IsNothing(row(c))) And row(c).length <> 0 Then
                     If (IsNumeric(row(c)) = True) Then
-                        SndVal += Single.Parse(CType(row(c), String))
+                        rowSum += Single.Parse(CType(row(c), String))
                     Else
                         ' select the invalid cell punctually
                         dmLookupGrid.Select(idx)
@@ -370,14 +370,14 @@ Partial Public Class ucGridView
             ' The sum is rounded to two decimals before comparing. For example, 0.333 + 0.333 +
             ' 0.334 = 1.00 passes, 0.33 + 0.33 + 0.33 = 0.99 fails, and a row of empty cells (sum
             ' 0) fails.
-            If Math.Round(SndVal, 2) <> 1 Then
+            If Math.Round(rowSum, 2) <> 1 Then
                 'if Sum does not equal 1 return True,means that the sum failed
                 dmLookupGrid.Select(idx)
                 CheckFailed = True
             End If
 
             'once we move to next row set the value to 0
-            SndVal = 0
+            rowSum = 0
         Next
         ' True if any row failed. Every failing row has been selected in the grid.
         Return CheckFailed
