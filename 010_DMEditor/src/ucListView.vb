@@ -456,17 +456,17 @@ Partial Public Class ucListView
             ' Otherwise this throws and the exception is logged.
             Dim dvHelp As New DataView(dvDistMatrixValues.Table)
             Dim count As Decimal
-            Dim enum1 As IEnumerator
+            Dim proportionRows As IEnumerator
             Dim newFilter As New Text.StringBuilder("(") 'check completion
 
-            Dim enum2 As IEnumerator = New DataView(dvSourceNames.Table, "[DMStructureID] = " & _distMatrixStructureId, "", DataViewRowState.CurrentRows).GetEnumerator
-            Do While enum2.MoveNext
-                value = CType(enum2.Current, DataRowView).Row
+            Dim sourceRows As IEnumerator = New DataView(dvSourceNames.Table, "[DMStructureID] = " & _distMatrixStructureId, "", DataViewRowState.CurrentRows).GetEnumerator
+            Do While sourceRows.MoveNext
+                value = CType(sourceRows.Current, DataRowView).Row
                 count = 0
                 dvHelp.RowFilter = "[DMID] = " & _distMatrixId & " AND DMRow = " & value.Item("Row")
-                enum1 = dvHelp.GetEnumerator
-                Do While enum1.MoveNext
-                    count += CDec(enum1.Current.item("Proportion"))
+                proportionRows = dvHelp.GetEnumerator
+                Do While proportionRows.MoveNext
+                    count += CDec(proportionRows.Current.item("Proportion"))
                 Loop
                 ' Decimal comparison is exact, so 0.5 + 0.4 = 0.9 marks the source as incomplete.
                 ' A source with no value rows sums to 0 and is also listed.
