@@ -1,4 +1,4 @@
-// Stand-in for the SoftwareFX ChartFX chart control (not available from any registry): the members the project calls; it draws the series of its data source with GDI+.
+// Stand-in for the SoftwareFX ChartFX chart control (not available from any registry): the enums, titles, axes and settings objects the project sets on a Chart (the control itself is in Chart.cs).
 using System;
 using System.Collections;
 using System.Collections.Generic;
