@@ -32,11 +32,10 @@ namespace VolumeToBioLib
                 {
                     HWFoliageCurve.Add(HWBoudewyn[i].Foliage * BiomassToCarbon);
 
-                    // This value comes from the top proportion and the next one from the stump
-                    // proportion. Both are subtracted from merch and added to other, so swapping
-                    // them does not change any total. Proportions are percentages: 10 gives 0.1.
-                    var hwStump = HWBoudewyn[i].MerchStemwood * stumpParameter.HardwoodTopProportion * 0.01;
-                    var hwMerchTop = HWBoudewyn[i].MerchStemwood * stumpParameter.HardwoodStumpProportion * 0.01;
+                    // Both are subtracted from merch and added to other. Proportions are
+                    // percentages: 10 gives 0.1.
+                    var hwMerchTop = HWBoudewyn[i].MerchStemwood * stumpParameter.HardwoodTopProportion * 0.01;
+                    var hwStump = HWBoudewyn[i].MerchStemwood * stumpParameter.HardwoodStumpProportion * 0.01;
                     double hwBark = 0;
                     if (HWBoudewyn[i].TotalStemWood > 0)
                     {
@@ -76,10 +75,9 @@ namespace VolumeToBioLib
                 {
                     SWFoliageCurve.Add(SWBoudewyn[i].Foliage * BiomassToCarbon);
 
-                    // Same as the hardwood case above: the softwood top share goes into "stump"
-                    // and the stump share into "merchTop". Only their sum matters to the outputs.
-                    var stump = SWBoudewyn[i].MerchStemwood * stumpParameter.SoftwoodTopProportion * 0.01;
-                    var merchTop = SWBoudewyn[i].MerchStemwood * stumpParameter.SoftwoodStumpProportion * 0.01;
+                    // Same as the hardwood case above.
+                    var merchTop = SWBoudewyn[i].MerchStemwood * stumpParameter.SoftwoodTopProportion * 0.01;
+                    var stump = SWBoudewyn[i].MerchStemwood * stumpParameter.SoftwoodStumpProportion * 0.01;
                     double bark = 0;
                     if (SWBoudewyn[i].TotalStemWood > 0)
                     {
