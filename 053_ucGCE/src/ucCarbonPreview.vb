@@ -149,8 +149,8 @@ Public Class ucCarbonPreview
             ' and DtCarbon must both reach index maxAge.
             For j = maxAge To 1 Step -1
                 If Not bendEnded Then
-                    inMerch = CalcBio(1, Volume(j), PERD.MerchParamA, PERD.MerchParamB)
-                    inHW = CalcBio(2, inMerch, PERD.NonMerchParamA, PERD.NonMerchParamB, PERD.NonMerchParamK)
+                    inMerch = CalcBio(PERDFactors.MERCH_EQUATION_ID, Volume(j), PERD.MerchParamA, PERD.MerchParamB)
+                    inHW = CalcBio(PERDFactors.NONMERCH_EQUATION_ID, inMerch, PERD.NonMerchParamA, PERD.NonMerchParamB, PERD.NonMerchParamK)
                     ' inHW and inSW act as expansion factors. They are held between 1 and the cap
                     ' so that inOther and inFol stay non-negative. Example: inHW = 1.25 with
                     ' inMerch = 40 gives inOther = 10.
@@ -162,7 +162,7 @@ Public Class ucCarbonPreview
                     End If
                     inOther = (inHW - 1) * inMerch
 
-                    inSW = CalcBio(4, inMerch + inOther, PERD.SaplingParamA, PERD.SaplingParamB, PERD.SaplingParamK)
+                    inSW = CalcBio(PERDFactors.SAPLING_EQUATION_ID, inMerch + inOther, PERD.SaplingParamA, PERD.SaplingParamB, PERD.SaplingParamK)
                     If inSW < 1 Then
                         inSW = 1
                     End If
@@ -174,7 +174,7 @@ Public Class ucCarbonPreview
                 Else
                     'This is zero for HW
                     If Volume(j) > 0 Then
-                        inMerch = CalcBio(1, Volume(j), PERD.MerchParamA, PERD.MerchParamB)
+                        inMerch = CalcBio(PERDFactors.MERCH_EQUATION_ID, Volume(j), PERD.MerchParamA, PERD.MerchParamB)
                     Else
                         inMerch = 0 'inMerch should not be negative
                     End If
@@ -186,9 +186,9 @@ Public Class ucCarbonPreview
                 End If
 
                 'Replaced Hardwood values with merchantable split values for 'Branches; Bark; Roots' 
-                Dim a1 As Single = CalcBio(7, Volume(j), PERD.a1, PERD.a2, PERD.a3)
-                Dim b1 As Single = CalcBio(7, Volume(j), PERD.b1, PERD.b2, PERD.b3)
-                Dim w1 As Single = CalcBio(7, Volume(j), PERD.c1, PERD.c2, PERD.c3)
+                Dim a1 As Single = CalcBio(PERDFactors.OTHER_EQUATION_ID, Volume(j), PERD.a1, PERD.a2, PERD.a3)
+                Dim b1 As Single = CalcBio(PERDFactors.OTHER_EQUATION_ID, Volume(j), PERD.b1, PERD.b2, PERD.b3)
+                Dim w1 As Single = CalcBio(PERDFactors.OTHER_EQUATION_ID, Volume(j), PERD.c1, PERD.c2, PERD.c3)
 
                 'Labels and Values for the pie chart values, and bole labels
                 'these factors are "Mean Annual Increment" not "Proportion" as they are labeled in CBM
@@ -234,12 +234,12 @@ Public Class ucCarbonPreview
                 Dim HWMerchToStem, AnnHWStemPct As Single
                 If PERD.SoftWood Then
                     '1.794% of merchantable volume adjustment to  adjust from merchantable volume to realistic stem wood
-                    HWMerchToStem = 1.794
-                    AnnHWStemPct = 5.39
+                    HWMerchToStem = PERDFactors.SoftWoodTopPercent
+                    AnnHWStemPct = PERDFactors.SoftWoodStumpPercent
                 Else
                     '3.002% of merchantable volume adjustment to  adjust from merchantable volume to realistic stem wood
-                    HWMerchToStem = 3.002
-                    AnnHWStemPct = 5.52
+                    HWMerchToStem = PERDFactors.HardWoodTopPercent
+                    AnnHWStemPct = PERDFactors.HardWoodStumpPercent
 
                 End If
                 If inMerch > 0 Then
@@ -376,10 +376,10 @@ Public Class ucCarbonPreview
 
         Try
             'if the equation is the first layer
-            If equationID = 1 Then
+            If equationID = PERDFactors.MERCH_EQUATION_ID Then
                 fResult = Aval * (x ^ Bval)
                 'if the equation is second layer which changes depending on soft- or -hardwood ( and the only time delta x != 1 yrs
-            ElseIf equationID = 2 Or equationID = 4 Then
+            ElseIf equationID = PERDFactors.NONMERCH_EQUATION_ID Or equationID = PERDFactors.SAPLING_EQUATION_ID Then
                 'This is the boxcox transform, should be fine for both MATLAB and C#
 
                 'If the Ix Values for this page are 1 in UCFTC_MendGrowthIncrements() Then the below If wont trigger the else will
@@ -393,7 +393,7 @@ Public Class ucCarbonPreview
                     fResult = Math.Exp(Aval) 'e^Aval
                 End If
                 'if the equation is third layer (there is no delta here)
-            ElseIf equationID = 7 Then
+            ElseIf equationID = PERDFactors.OTHER_EQUATION_ID Then
                 ' The +5 keeps the log argument positive for any non-negative x.
                 fResult = Math.Exp(Aval + (Bval * x) + (CVal * Math.Log(x + 5.0))) 'e^(Aval+Bval*x+Cval*ln(x+5));
             ElseIf equationID <= 0 Then
