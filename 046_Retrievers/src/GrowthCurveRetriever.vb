@@ -15,7 +15,6 @@ Public Class GrowthCurveRetriever
 
 
     Dim row As DataRow
-    Dim sdfgsd As Integer
     Dim _htRunGrowthScenarioIDs As New System.Collections.Hashtable()
     Dim _htSPUGrowthScenarioIDs As New System.Collections.Hashtable()
 
