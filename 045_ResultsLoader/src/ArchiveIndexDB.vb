@@ -433,7 +433,7 @@ Public Class ArchiveIndexDB
 
             tempTable1 = ds.Tables("tblSimulation")
             'make the columns the primary key, then query based on a constraint that is the primary key
-            tempTable1.PrimaryKey = New DataColumn() {DirectCast(tempTable1, DataTable).Columns("SimulationID")}
+            tempTable1.PrimaryKey = New DataColumn() {tempTable1.Columns("SimulationID")}
 
             filter1 = tempTable1.Select("SimulationID = " & _simID)
 
@@ -458,7 +458,7 @@ Public Class ArchiveIndexDB
             'of the input table directly.
             tempTable1 = ds.Tables("tblInputDB")
             'make the columns the primary key, then query based on a constraint that is the primary key
-            tempTable1.PrimaryKey = New DataColumn() {DirectCast(tempTable1, DataTable).Columns("InputDBID")}
+            tempTable1.PrimaryKey = New DataColumn() {tempTable1.Columns("InputDBID")}
             tempTable1.Select("InputDBID = " & OpenInputDBID)
 
 
@@ -478,7 +478,7 @@ Public Class ArchiveIndexDB
             ' The key is taken by position, so the first two columns must be SimulationID then
             ' SPUID; Rows.Find in UpdateSpuProcessedSwitches and Rows.Add in
             ' InsertAllSPUsForThisRun both pass values in that order.
-            tempTable1.PrimaryKey = New DataColumn() {DirectCast(tempTable1, DataTable).Columns(0), DirectCast(tempTable1, DataTable).Columns(1)}
+            tempTable1.PrimaryKey = New DataColumn() {tempTable1.Columns(0), tempTable1.Columns(1)}
 
 
             ' ensure case sensitivity in the data table names
