@@ -68,7 +68,7 @@ Public Module SVLLoader
             l.Load()
             ' Overwrites the source with the loaded temporary copy.
             File.Copy(tempDB, sourceDb, True)
-            DirectCast(l, Retrievers.BaseRetriever).Dispose()
+            l.Dispose()
             System.GC.Collect()
             System.GC.WaitForPendingFinalizers()
         Else
