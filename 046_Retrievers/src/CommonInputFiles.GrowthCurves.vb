@@ -46,7 +46,7 @@ Partial Public Class CommonInputFiles
     ' The first cell of the age-class query is used in two ways: as the age bound in headers and
     ' flat curves, and as the step between padded ages. An empty result throws here, before any
     ' file is opened.
-    Dim iUsedAgeClasses As Integer = a.Tables(DbXmlUtilities.DBName.TBL_AGE_CLASSES).Rows(0)(0)
+    Dim iUsedAgeClasses As Integer = ds.Tables(DbXmlUtilities.DBName.TBL_AGE_CLASSES).Rows(0)(0)
     Dim sb As New StringBuilder
     Dim iGCIDTarget As Integer = 1
     Dim iGCIDcurrent As Integer = 0
@@ -117,15 +117,15 @@ Partial Public Class CommonInputFiles
 
       '2009.02.26 rowIx starts from 0.  This points to the data row with the first gc.inf at...
 
-      iGCID1 = a.Tables("tblGC").Rows(rowIx).Item(0)
+      iGCID1 = ds.Tables("tblGC").Rows(rowIx).Item(0)
       ' This is the index of the last row, not the row count, so the bounds checks below use <=.
-      tblSz = a.Tables("tblGC").Rows.Count - 1
+      tblSz = ds.Tables("tblGC").Rows.Count - 1
 
       ' Gap filling: when tblGCID skips IDs, a flat type 1 block and a flat type 2 block are
       ' written for each missing ID, which keeps gc.inf numbering contiguous. For example, after
       ' ID 2 the current value is 3. A target of 5 then writes blocks for 3 and 4, and the
       ' current value ends at 6.
-      For Each dr In a.Tables("tblGCID").Rows
+      For Each dr In ds.Tables("tblGCID").Rows
         iGCIDTarget = dr(0)
 
         ' Rows with -1 skip gap filling but still reach the GCINF step below.
@@ -152,14 +152,14 @@ Partial Public Class CommonInputFiles
                   rowIx += 1
 
                   If rowIx <= tblSz Then
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                   Else
                     rowIx -= 1
                     Exit While
                   End If
 
                   If iGCID1 <> iGCIDcurrent Then
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                     rowIx2 = rowIx
                     Exit While
                   End If
@@ -189,7 +189,7 @@ Partial Public Class CommonInputFiles
         End If 'iGCIDTarget <> -1 (more like > 0, I think)
 
         If currentGCID <> CInt(dr(0)) Then
-          Dim GCI As New GCINF(dr(0), a.Tables("tblGC_LSP"))
+          Dim GCI As New GCINF(dr(0), ds.Tables("tblGC_LSP"))
 
           ' Blocks are written only for a positive intGCID. Other IDs only feed iMaxGCID.
           If GCI.intGCID > 0 Then
@@ -218,25 +218,25 @@ Partial Public Class CommonInputFiles
                   ' becomes "12.35", 0 becomes "0"). Leading zeros are kept. Once a positive
                   ' volume has been written, the first zero ends the curve. A negative volume
                   ' ends it at any point.
-                  If CSng(a.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
-                  ElseIf CSng(a.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
+                  If CSng(ds.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
+                  ElseIf CSng(ds.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
                   Else
                     ' The ending row's age is rewritten in the table itself, not in a local. The
                     ' header built after the loop reads Rows(rowIx)(2), so it gets the previous
                     ' point's age when ages are spaced iUsedAgeClasses apart. For example, with
                     ' step 10 and ages 10, 20, 30 holding volumes 5, 8, 0, the lines "10 5" and
                     ' "20 8" are written and the header gets 20.
-                    a.Tables("tblGC").Rows(rowIx)(2) = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                    ds.Tables("tblGC").Rows(rowIx)(2) = CInt(ds.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                     Exit While
                   End If
 
                   rowIx += 1
                   If rowIx <= tblSz Then
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                   Else
                     rowIx -= 1
                     Exit While
@@ -245,14 +245,14 @@ Partial Public Class CommonInputFiles
                   ' GC's age, and the skip loop below does the actual advance.
                   If iGCID1 <> iGCIDTarget Then
                     rowIx -= 1
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                     Exit While
                   End If
                 End While
                 ' The header needs the last age, which is only known after the loop, so it is
                 ' built afterwards and inserted in front of the points.
                 Dim sb1 As New StringBuilder
-                sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
+                sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
                 sb.Insert(0, sb1.ToString)
                 iAgeClass = iUsedAgeClasses
                 sb.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, iUsedAgeClasses, iUsedAgeClasses, GCI.HardwoodID)
@@ -273,34 +273,34 @@ Partial Public Class CommonInputFiles
                 Dim iSwLen As Integer = sb.Length
                 Dim useValue As Single = 0.0
                 While iGCID1 = iGCIDTarget
-                  If CSng(a.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
-                  ElseIf CSng(a.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
+                  If CSng(ds.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
+                  ElseIf CSng(ds.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
                   Else
-                    a.Tables("tblGC").Rows(rowIx)(2) = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                    ds.Tables("tblGC").Rows(rowIx)(2) = CInt(ds.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                     Exit While
                   End If
 
                   rowIx += 1
                   If rowIx <= tblSz Then
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                   Else
                     rowIx -= 1
                     Exit While
                   End If
                   If iGCID1 <> iGCIDTarget Then
                     rowIx -= 1
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                     Exit While
                   End If
 
                 End While
                 Dim sb1 As New StringBuilder
 
-                sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
+                sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
                 sb.Insert(iSwLen, sb1.ToString)
 
                 If swGrowthCurves IsNot Nothing Then
@@ -315,7 +315,7 @@ Partial Public Class CommonInputFiles
               Else
                 ' If the current row is not this GC's, no data rows are present, so both curves
                 ' are written flat.
-                If CInt(a.Tables("tblGC").Rows(rowIx)(0)) <> iGCIDTarget Then
+                If CInt(ds.Tables("tblGC").Rows(rowIx)(0)) <> iGCIDTarget Then
                   iAgeClass = iUsedAgeClasses
                   sb.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, iUsedAgeClasses, iUsedAgeClasses, GCI.SoftwoodID)
                   sb.Append("0 0" & vbCrLf)
@@ -335,17 +335,17 @@ Partial Public Class CommonInputFiles
                   ' These are zero points from age 0 up to one step before the first data age.
                   ' For example, a first age of 30 with step 10 writes "0 0", "10 0" and "20 0".
                   ' When the first age is below one step, nothing is padded.
-                  If CInt(a.Tables("tblGC").Rows(rowIx2)(2)) > 0 Then
-                    iDiff = CInt(a.Tables("tblGC").Rows(rowIx2)(2)) - iUsedAgeClasses
+                  If CInt(ds.Tables("tblGC").Rows(rowIx2)(2)) > 0 Then
+                    iDiff = CInt(ds.Tables("tblGC").Rows(rowIx2)(2)) - iUsedAgeClasses
                     For j As Integer = 0 To iDiff Step iUsedAgeClasses
                       sb.AppendFormat("{0} 0" & vbCrLf, j)
                     Next
                   End If
                   Dim useValue As Single = 0.0
-                  Dim prevRow As Integer = a.Tables("tblGC").Rows(rowIx2)(1)
+                  Dim prevRow As Integer = ds.Tables("tblGC").Rows(rowIx2)(1)
                   Dim currRow As Integer = 0
                   While iGCID1 = iGCIDTarget
-                    currRow = a.Tables("tblGC").Rows(rowIx)(1)
+                    currRow = ds.Tables("tblGC").Rows(rowIx)(1)
                     ' A change in column 1 closes the previous type's block. Its header takes
                     ' its age from GCI rather than from a row. The new type is then padded from
                     ' its own first age, so rows of one type must be contiguous within a GC.
@@ -366,24 +366,24 @@ Partial Public Class CommonInputFiles
                       sb.Length = 0
                       prevRow = currRow
                       useValue = 0.0
-                      iDiff = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                      iDiff = CInt(ds.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                       For j As Integer = 0 To iDiff Step iUsedAgeClasses
                         sb.AppendFormat("{0} 0" & vbCrLf, j)
                       Next
                     End If
-                    If CSng(a.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
-                      sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                      useValue = a.Tables("tblGC").Rows(rowIx)(3)
-                    ElseIf CSng(a.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
-                      sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                      useValue = a.Tables("tblGC").Rows(rowIx)(3)
+                    If CSng(ds.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
+                      sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                      useValue = ds.Tables("tblGC").Rows(rowIx)(3)
+                    ElseIf CSng(ds.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
+                      sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                      useValue = ds.Tables("tblGC").Rows(rowIx)(3)
                     Else
-                      a.Tables("tblGC").Rows(rowIx)(2) = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                      ds.Tables("tblGC").Rows(rowIx)(2) = CInt(ds.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                       Dim iNext As Integer = rowIx + 1
-                      While iNext <= tblSz AndAlso CInt(a.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget AndAlso CInt(a.Tables("tblGC").Rows(iNext)(1)) = currRow
+                      While iNext <= tblSz AndAlso CInt(ds.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget AndAlso CInt(ds.Tables("tblGC").Rows(iNext)(1)) = currRow
                         iNext += 1
                       End While
-                      If iNext <= tblSz AndAlso CInt(a.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget Then
+                      If iNext <= tblSz AndAlso CInt(ds.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget Then
                         rowIx = iNext
                         Continue While
                       End If
@@ -392,14 +392,14 @@ Partial Public Class CommonInputFiles
 
                     rowIx += 1
                     If rowIx <= tblSz Then
-                      iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                      iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                     Else
                       rowIx -= 1
                       Exit While
                     End If
                     If iGCID1 <> iGCIDTarget Then
                       rowIx -= 1
-                      iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                      iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                       Exit While
                     End If
 
@@ -408,9 +408,9 @@ Partial Public Class CommonInputFiles
 
                   ' currRow decides which type the still-open block belongs to.
                   If currRow = 1 Then
-                    sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
+                    sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
                   Else
-                    sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
+                    sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
                   End If
                   sb.Insert(0, sb1.ToString)
 
@@ -447,42 +447,42 @@ Partial Public Class CommonInputFiles
               Else
                 'MIXED
                 Dim iDiff As Integer
-                If CInt(a.Tables("tblGC").Rows(rowIx2)(2)) > 0 Then
-                  iDiff = CInt(a.Tables("tblGC").Rows(rowIx2)(2)) - iUsedAgeClasses
+                If CInt(ds.Tables("tblGC").Rows(rowIx2)(2)) > 0 Then
+                  iDiff = CInt(ds.Tables("tblGC").Rows(rowIx2)(2)) - iUsedAgeClasses
                   For j As Integer = 0 To iDiff Step iUsedAgeClasses
                     sb.AppendFormat("{0} 0" & vbCrLf, j)
                   Next
                 End If
                 Dim useValue As Single = 0.0
                 While iGCID1 = iGCIDTarget
-                  If CSng(a.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
-                  ElseIf CSng(a.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
-                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(a.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(a.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
-                    useValue = a.Tables("tblGC").Rows(rowIx)(3)
+                  If CSng(ds.Tables("tblGC").Rows(rowIx)(3)) = 0 And useValue = 0.0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
+                  ElseIf CSng(ds.Tables("tblGC").Rows(rowIx)(3)) > 0 Then
+                    sb.AppendFormat("{0} {1}" & vbCrLf, CInt(ds.Tables("tblGC").Rows(rowIx)(2)).ToString, CSng(ds.Tables("tblGC").Rows(rowIx)(3)).ToString("#0.##"))
+                    useValue = ds.Tables("tblGC").Rows(rowIx)(3)
                   Else
-                    a.Tables("tblGC").Rows(rowIx)(2) = CInt(a.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
+                    ds.Tables("tblGC").Rows(rowIx)(2) = CInt(ds.Tables("tblGC").Rows(rowIx)(2)) - iUsedAgeClasses
                     Exit While
                   End If
 
                   rowIx += 1
                   If rowIx <= tblSz Then
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                   Else
                     rowIx -= 1
                     Exit While
                   End If
                   If iGCID1 <> iGCIDTarget Then
                     rowIx -= 1
-                    iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                    iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
                     Exit While
                   End If
 
                 End While
                 Dim sb1 As New StringBuilder
                 If GCI.IsOnlySoftwood Then
-                  sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
+                  sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.SoftwoodID)
                   sb.Insert(0, sb1.ToString)
                   sb.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, iUsedAgeClasses, iUsedAgeClasses, GCI.HardwoodID)
                   sb.Append("0 0" & vbCrLf)
@@ -493,7 +493,7 @@ Partial Public Class CommonInputFiles
                   sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, iUsedAgeClasses, iUsedAgeClasses, GCI.SoftwoodID)
                   sb1.Append("0 0" & vbCrLf)
                   sb1.AppendFormat("{0} 0" & vbCrLf, iUsedAgeClasses)
-                  sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, a.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
+                  sb1.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx)(2), iUsedAgeClasses, GCI.HardwoodID)
                   sb.Insert(0, sb1.ToString)
                 End If
 
@@ -511,7 +511,7 @@ Partial Public Class CommonInputFiles
             While iGCID1 = iGCIDTarget
               rowIx += 1
               If rowIx <= tblSz Then
-                iGCID1 = a.Tables("tblGC").Rows(rowIx)(0)
+                iGCID1 = ds.Tables("tblGC").Rows(rowIx)(0)
               Else
                 rowIx -= 1
                 Exit While
@@ -551,10 +551,10 @@ Partial Public Class CommonInputFiles
       Dim htForGCPAR As New Hashtable
 
       getTable("tblGCPAR", Retrievers.qryStrings.qryGCPAR.strGCPAR, -999)
-      For Each dr In a.Tables("tblGCPAR").Rows
+      For Each dr In ds.Tables("tblGCPAR").Rows
         htForGCPAR.Add(dr(0), dr(1))
       Next
-      For Each dr In a.Tables("tblGCID").Rows
+      For Each dr In ds.Tables("tblGCID").Rows
         ' A non-positive ID or an ID missing from tblGCPAR gets 0 in the second field.
         If CInt(dr(0)) > 0 Then
           If htForGCPAR(dr(0)) IsNot Nothing Then
@@ -605,7 +605,7 @@ Partial Public Class CommonInputFiles
       Dim gcfacs As New SortedDictionary(Of Integer, SortedDictionary(Of Integer, GCFAC()))
       Dim pair As GCFAC()
 
-      For Each dr In a.Tables("tblGCFAC").Rows
+      For Each dr In ds.Tables("tblGCFAC").Rows
         Dim curFac As New GCFAC(dr)
         ' Sorted dictionaries make gc.fac come out in ascending GCID and then SPUID order,
         ' whatever order the query returns.

@@ -26,15 +26,6 @@ Partial Public Class CommonInputFiles
         _runRow = ds.Tables("tblRunTable").Select("RunID = " & CInt(_simulationRow("RunID")))(0)
     End Sub
 
-    ''' <summary>
-    ''' The DataSet the writers fill through getTable.
-    ''' </summary>
-    Private ReadOnly Property a() As DataSet
-        Get
-            Return ds
-        End Get
-    End Property
-
     Private Function StandInit(ByVal column As String) As Integer
         Return CInt(_standInitRow(column))
     End Function
