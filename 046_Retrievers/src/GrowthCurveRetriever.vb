@@ -1290,7 +1290,7 @@ Public Class GrowthCurveRetriever
     End Sub
 
     Public Function getMaxGrowthScenarioID() As Integer
-        Dim Here As Integer
+        Dim maxGrowthScenarioID As Integer
         Try
             Dim MaxID As Integer = 0
             Dim Query As String = "SELECT Max(tblSPUGrowthScenario.SPUGrowthScenarioID) AS Expr1 FROM tblSPUGrowthScenario"
@@ -1301,19 +1301,19 @@ Public Class GrowthCurveRetriever
             If MaxID = Nothing Then
                 MaxID = 0
             End If
-            Here = MaxID
+            maxGrowthScenarioID = MaxID
 
         Catch ex As Exception
             Trace.WriteLine("Error in the getMaxGrowthScenarioID Function of the growth curve retirever! ")
             Throw ex
         End Try
 
-        Return Here
+        Return maxGrowthScenarioID
 
     End Function
 
     Public Function getMaxRunGrowthScenarioID() As Integer
-        Dim Here As Integer
+        Dim maxRunGrowthScenarioID As Integer
         Try
             Dim MaxID As Integer
             Dim Query As String = "SELECT Max(tblRunGrowthScenario.RunGrowthScenarioID) AS Expr1 FROM tblRunGrowthScenario"
@@ -1325,13 +1325,13 @@ Public Class GrowthCurveRetriever
                 MaxID = 0
             End If
 
-            Here = MaxID
+            maxRunGrowthScenarioID = MaxID
         Catch ex As Exception
             Trace.WriteLine("Error in the getMaxRunGrowthScenarioID Function of the growth curve retirever! ")
             Throw ex
         End Try
 
-        Return Here
+        Return maxRunGrowthScenarioID
     End Function
 
     ''' <summary>
@@ -1340,7 +1340,7 @@ Public Class GrowthCurveRetriever
     ''' result with Rows.Count before using it as an index.
     ''' </summary>
     Public Function getRecordIndex(ByVal keyId As Integer, ByVal tblName As String) As Integer
-        Dim Here As Integer
+        Dim recordIndex As Integer
         Try
             Dim RowIndex As Integer = 0
             Dim RowEnum As IEnumerator
@@ -1357,14 +1357,14 @@ Public Class GrowthCurveRetriever
                 RowIndex += 1
             End While
 
-            Here = RowIndex
+            recordIndex = RowIndex
 
         Catch ex As Exception
             Trace.WriteLine("Error in the getRecordIndex Function of the growth curve retirever! ")
             Throw ex
         End Try
 
-        Return Here
+        Return recordIndex
     End Function
 
 End Class
