@@ -231,7 +231,10 @@ Imports InventoryDefinitions
                            Find(Of ListBox)(f, "ListBoxLandClass").SelectedValue = 0
                            Click(f, "ButtonUpdateMatches")
                            Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
-                           WaitFor(Function() matches.Items.Count > 0)
+                           Dim write = Find(Of Button)(f, "ButtonWriteGroup")
+                           ' Write Group does nothing until the form's timer has enabled it for the listed
+                           ' matches and while the thread that listed them is still ending.
+                           WaitFor(Function() matches.Items.Count > 0 AndAlso write.Enabled AndAlso Not DirectCast(Field(f, "Worker"), Threading.Thread).IsAlive)
                            Assert.AreEqual(1, matches.Items.Count)
                            Find(Of TextBox)(f, "TextBoxGroupName").Text = "Young forest"
                            Click(f, "ButtonWriteGroup")
@@ -283,7 +286,8 @@ Imports InventoryDefinitions
                            DirectCast(Find(Of Panel)(f, "PanelClassifierSelector").Controls(0), ucFTC.clucFTC).selFT = "Spruce,?"
                            Click(f, "ButtonFindMatches")
                            Dim matches = Find(Of ListBox)(f, "ListBoxMatches")
-                           WaitFor(Function() matches.Items.Count > 0)
+                           ' The form's timer enables Write Group once matches are listed.
+                           WaitFor(Function() matches.Items.Count > 0 AndAlso Find(Of Button)(f, "ButtonWriteGroup").Enabled)
                            Assert.AreEqual("ID: 1, 'Spruce,Forest'", matches.Items(0))
                            Assert.AreEqual(1, matches.Items.Count)
                            Find(Of TextBox)(f, "TextBoxGroupName").Text = "Spruce curves"
