@@ -8,12 +8,7 @@ Public Class DrawTests
     Private Function ExplorerWithViews(ByVal ParamArray views()() As String) As frmViewManager
         Dim manager As frmViewManager = OpenExplorer()
         For Each view As String() In views
-            Dim v As String() = view
-            WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                        DefineView(editor, "llblStocks", v(0), False, v.Skip(1).ToArray)
-                                        Click(editor, "btnDone")
-                                    End Sub)
-            manager.NewHandler(Nothing, EventArgs.Empty)
+            NewView(manager, "llblStocks", view(0), view.Skip(1).ToArray)
         Next
         Return manager
     End Function

@@ -149,6 +149,15 @@ Public MustInherit Class ResultsFixture
         If title IsNot Nothing Then CType(Field(Field(editor, "_propertyManager"), "txtGraphTitle"), TextBox).Text = title
     End Sub
 
+    ''' <summary>New in the Results Explorer: the view editor defines the view (items added, not summed) and Done saves it.</summary>
+    Protected Sub NewView(ByVal manager As frmViewManager, ByVal categoryLink As String, ByVal title As String, ByVal ParamArray items() As String)
+        WhenOpen(Of frmBVEvTwo)(Sub(editor)
+                                    DefineView(editor, categoryLink, title, False, items)
+                                    Click(editor, "btnDone")
+                                End Sub)
+        manager.NewHandler(Nothing, EventArgs.Empty)
+    End Sub
+
     Protected Function TreePaths(ByVal manager As frmViewManager) As List(Of String)
         Dim paths As New List(Of String)
         AddPaths(CType(Field(manager, "trvViews"), TreeView).Nodes, paths)

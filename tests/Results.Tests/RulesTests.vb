@@ -78,11 +78,7 @@ Public Class RulesTests
         Execute(SecondResultsDb, "INSERT INTO tblPoolIndicators (UserDefdClassSetID, TimeStep, SPUID, LandClassID, SW_Merch) VALUES (1, 3, 1, 0, 40)")
         Dim manager As frmViewManager = OpenExplorer()
         CType(Field(manager, "trvViews"), TreeView).SelectedNode = Nothing
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblStocks", "Merchantable", False, "Softwood Merchantable")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewView(manager, "llblStocks", "Merchantable", "Softwood Merchantable")
         CType(Field(manager, "trvViews"), TreeView).SelectedNode = Node(manager, "Views\Merchantable")
         RRDBsCollection.GetInstance.Add(New DBDesc(1, Date.Today, "", "Run 1", "", "", "", 1, "", dbDir, "Results.mdb"))
         RRDBsCollection.GetInstance.Add(New DBDesc(2, Date.Today, "", "Run 2", "", "", "", 1, "", dbDir, "Results2.mdb"))

@@ -88,11 +88,7 @@ Public Class ViewTreeTests
     End Sub
 
     Private Sub NewStocksView(ByVal manager As frmViewManager)
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblStocks", "Ecosystem Stocks", False, "Total Ecosystem")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewView(manager, "llblStocks", "Ecosystem Stocks", "Total Ecosystem")
     End Sub
 
     Private Shared Sub SelectNode(ByVal manager As frmViewManager, ByVal path As String)

@@ -9,11 +9,7 @@ Public Class ViewsFileTests
 
     Private Function ExplorerWithAView() As frmViewManager
         Dim manager As frmViewManager = OpenExplorer()
-        WhenOpen(Of frmBVEvTwo)(Sub(editor)
-                                    DefineView(editor, "llblPoolChanges", "Biomass Change", False, "Delta Total Biomass")
-                                    Click(editor, "btnDone")
-                                End Sub)
-        manager.NewHandler(Nothing, EventArgs.Empty)
+        NewView(manager, "llblPoolChanges", "Biomass Change", "Delta Total Biomass")
         Return manager
     End Function
 
