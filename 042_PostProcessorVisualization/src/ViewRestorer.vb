@@ -81,6 +81,7 @@ Public Class ViewRestorer
 
             Try
                 Dim m As Runtime.Serialization.IFormatter = New BinaryFormatter
+                m.Binder = New ViewsFileBinder
                 Dim ms As MemoryStream = New MemoryStream(buffer)
                 Dim vc As ViewsCollection = CType(m.Deserialize(ms), ViewsCollection)
             Catch ex As Exception
@@ -109,4 +110,22 @@ Public Class ViewRestorer
         Dim regkey As Microsoft.Win32.RegistryKey = Registry.CurrentUser
         regkey.DeleteSubKeyTree(Global.Options.getInstance("", True).GetViewsRegistryPath)
     End Sub
+
+    ''' <summary>
+    ''' Builds only the types that SaveViews writes into a views file; any other type in the file stops the read.
+    ''' </summary>
+    Private Class ViewsFileBinder
+        Inherits Runtime.Serialization.SerializationBinder
+        Private Shared ReadOnly _viewsFileTypes() As Type = {GetType(ViewsCollectionSerializationHelper), GetType(IviewMaker), GetType(SqlObject), _
+            GetType(QueryObject), GetType(QueryOperationTypes), GetType(AppliedFilter), GetType(GridColumnCollection), GetType(GridColumn), _
+            GetType(SoftwareFX.ChartFX.Gallery), GetType(SoftwareFX.ChartFX.DataType), GetType(Hashtable), GetType(ArrayList), GetType(Guid), _
+            GetType(DataTable), GetType(Version), GetType(IComparer), GetType(IHashCodeProvider)}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each t As Type In _viewsFileTypes
+                If t.FullName = typeName Then Return t
+            Next
+            Throw New Runtime.Serialization.SerializationException(typeName)
+        End Function
+    End Class
 End Class

@@ -149,6 +149,19 @@ Public MustInherit Class ResultsFixture
         If title IsNot Nothing Then CType(Field(Field(editor, "_propertyManager"), "txtGraphTitle"), TextBox).Text = title
     End Sub
 
+    ''' <summary>Applies a filter in the view editor: the category whose name ends with filter, one value checked, Not as given.</summary>
+    Protected Shared Sub ApplyFilter(ByVal editor As frmBVEvTwo, ByVal filter As String, ByVal value As String, ByVal negated As Boolean)
+        Dim filters As Control = CType(Field(editor, "pnlFilterContainer"), Panel).Controls(0)
+        Dim filterList As ComboBox = CType(Field(filters, "cmbFilterCategories"), ComboBox)
+        For i As Integer = 0 To filterList.Items.Count - 1
+            If filterList.Items(i).ToString.EndsWith(filter) Then filterList.SelectedIndex = i
+        Next
+        Dim values As CheckedListBox = CType(Field(filters, "clbFilterValues"), CheckedListBox)
+        values.SetItemChecked(values.FindString(value), True)
+        CType(Field(filters, "chkNot"), CheckBox).Checked = negated
+        Click(editor, "btnApplyFilter")
+    End Sub
+
     ''' <summary>New in the Results Explorer: the view editor defines the view (items added, not summed) and Done saves it.</summary>
     Protected Sub NewView(ByVal manager As frmViewManager, ByVal categoryLink As String, ByVal title As String, ByVal ParamArray items() As String)
         WhenOpen(Of frmBVEvTwo)(Sub(editor)

@@ -17,18 +17,6 @@ Public Class RulesTests
         Return sqlShown
     End Function
 
-    Private Shared Sub ApplyFilter(ByVal editor As frmBVEvTwo, ByVal filter As String, ByVal value As String, ByVal negated As Boolean)
-        Dim filters As Control = CType(Field(editor, "pnlFilterContainer"), Panel).Controls(0)
-        Dim filterList As ComboBox = CType(Field(filters, "cmbFilterCategories"), ComboBox)
-        For i As Integer = 0 To filterList.Items.Count - 1
-            If filterList.Items(i).ToString.EndsWith(filter) Then filterList.SelectedIndex = i
-        Next
-        Dim values As CheckedListBox = CType(Field(filters, "clbFilterValues"), CheckedListBox)
-        values.SetItemChecked(values.FindString(value), True)
-        CType(Field(filters, "chkNot"), CheckBox).Checked = negated
-        Click(editor, "btnApplyFilter")
-    End Sub
-
     ' Not (exclude) on a classifier value keeps every other classifier set.
     <Test>
     Public Sub NegatedClassifierFilterExcludesItsValue()

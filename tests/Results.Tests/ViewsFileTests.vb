@@ -9,7 +9,12 @@ Public Class ViewsFileTests
 
     Private Function ExplorerWithAView() As frmViewManager
         Dim manager As frmViewManager = OpenExplorer()
-        NewView(manager, "llblPoolChanges", "Biomass Change", "Delta Total Biomass")
+        WhenOpen(Of frmBVEvTwo)(Sub(editor)
+                                    DefineView(editor, "llblPoolChanges", "Biomass Change", False, "Delta Total Biomass")
+                                    ApplyFilter(editor, "Disturbance Type", "Wildfire", False)
+                                    Click(editor, "btnDone")
+                                End Sub)
+        manager.NewHandler(Nothing, EventArgs.Empty)
         Return manager
     End Function
 
@@ -23,7 +28,7 @@ Public Class ViewsFileTests
     End Sub
 
     ' Save asks the default-views password (a wrong one is refused, Yes tries again) and writes the views file;
-    ' Open replaces the views with the file's after the user confirms.
+    ' Open replaces the views with the file's (a view's filter included) after the user confirms.
     <Test>
     Public Sub SavesAndOpensAViewsFile()
         AnswerMessageBoxes()
@@ -42,6 +47,7 @@ Public Class ViewsFileTests
         manager.OpenHandler(Nothing, EventArgs.Empty)
         Assert.That(TreePaths(manager), Has.Member("Views\Biomass Change"))
         Assert.That(ViewsCollection.GetInstance.Item(biomass).SQLItem.sSelect, Does.Contain("DeltaBiomass_AG"))
+        Assert.That(CType(ViewsCollection.GetInstance.Item(biomass).AppliedFiltersList(0), AppliedFilter).Values, Has.Member("Wildfire"))
     End Sub
 
     ' Saving the default views needs their password: a wrong one, not retried, saves nothing.
