@@ -220,8 +220,8 @@ Public Class frmGUI
 
     Public Sub InitPBar()
         pbar.Minimum = 0
-        ' One step per row: with 5 rows the bar runs from 0 to 4.
-        pbar.Maximum = _dt.Rows.Count - 1
+        ' One step per row: with 5 rows the bar runs from 0 to 5, and with none it stays at 0.
+        pbar.Maximum = _dt.Rows.Count
         pbar.Value = 0
         pbar.Step = 1
     End Sub

@@ -95,6 +95,16 @@ Public Class DrawTests
         Assert.That(IO.File.ReadAllLines(textFile), [Is].EqualTo(New String() {"""TimeStep"" ""Softwood Merchantable"" ", "0 10 ", "1 12 ", "2 14 "}))
     End Sub
 
+    ' A view with no result rows exports its column headers alone.
+    <Test>
+    Public Sub ExportsAnEmptyTable()
+        AnswerMessageBoxes()
+        Execute(ResultsDb, "DELETE FROM tblPoolIndicators")
+        Dim textFile As String = IO.Path.Combine(dbDir, "empty.txt")
+        ExportAs(ChartOfAView(), "rdiTextFile", textFile)
+        Assert.That(IO.File.ReadAllLines(textFile), [Is].EqualTo(New String() {"""TimeStep"" ""Softwood Merchantable"" "}))
+    End Sub
+
     ' Export to Excel goes through the Excel driver (a sheet table in the workbook file).
     <Test>
     Public Sub ExportsTheTableToExcel()
