@@ -337,8 +337,8 @@ Public Class FrmAddingInventoryGroup
         Next
 
         ' List box updates must run on the UI thread, so the worker hands them over through
-        ' Invoke.
-        Me.Invoke(New MethodInvoker(AddressOf Me.UpdateMatchesListBox))
+        ' Invoke, unless the dialog was closed before the search ended and has no window left.
+        If IsHandleCreated Then Me.Invoke(New MethodInvoker(AddressOf Me.UpdateMatchesListBox))
     End Sub
 
     Private Sub WriteMatchesThread()
@@ -355,7 +355,7 @@ Public Class FrmAddingInventoryGroup
             ' Saving reports 0 to 100 directly, with no 10 percent start step.
             Progress = Convert.ToInt32((current / total) * 100)
         Next
-        Me.Invoke(New MethodInvoker(AddressOf FinishDialog))
+        If IsHandleCreated Then Me.Invoke(New MethodInvoker(AddressOf FinishDialog))
     End Sub
 
 End Class

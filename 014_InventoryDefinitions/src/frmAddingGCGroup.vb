@@ -77,8 +77,9 @@ Public Class FrmAddingGCGroup
 
         GCRows = matches
 
-        ' The list box may only be touched on the UI thread, so the update is marshalled there.
-        Me.Invoke(New MethodInvoker(AddressOf UpdateMatchesListBox))
+        ' The list box may only be touched on the UI thread, so the update is marshalled there. A
+        ' dialog closed before the search ended has no window left to marshal to or update.
+        If IsHandleCreated Then Me.Invoke(New MethodInvoker(AddressOf UpdateMatchesListBox))
 
     End Sub
 
@@ -122,7 +123,7 @@ Public Class FrmAddingGCGroup
             Progress = Convert.ToInt32((Counter / TotalCount) * 100)
         Next
 
-        Me.Invoke(New MethodInvoker(AddressOf FinishDialog))
+        If IsHandleCreated Then Me.Invoke(New MethodInvoker(AddressOf FinishDialog))
     End Sub
 
     Private Sub ButtonWriteGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonWriteGroup.Click

@@ -256,6 +256,24 @@ Imports InventoryDefinitions
         Assert.AreEqual(0, Query("SELECT * FROM tblInventoryGroupLookup").Rows.Count)
     End Sub
 
+    <Test()> Public Sub SearchThatEndsAfterTheInventoryGroupDialogIsCancelledEndsQuietly()
+        Dim editor As New FrmInventoryGroup
+        Host(editor)
+        Dim dialog As Form = Nothing
+        WhenModalOpens(Sub(f)
+                           dialog = f
+                           Find(Of RadioButton)(f, "RadioButtonAgeSingle").Checked = True
+                           Find(Of TextBox)(f, "TextBoxAgeEqualTo").Text = "1"
+                           AnswerMessageBox(DialogResult.OK)
+                           Click(f, "ButtonUpdateMatches")
+                           WaitFor(Function() Not DirectCast(Field(f, "Worker"), Threading.Thread).IsAlive)
+                           Click(f, "ButtonCancel")
+                       End Sub)
+        Click(editor, "btnSaveDT")
+        ' The search thread, as it ends when the user cancelled before it did (age 1 matches no stand).
+        dialog.GetType().GetMethod("SelectMatchesThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, Nothing)
+    End Sub
+
     <Test()> Public Sub InventoryNamedBeforeAClassifierWasAddedMatchesTheWildcard()
         Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Region', 3, 3, 3)",
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 101, 'North', 'North')")
@@ -304,6 +322,19 @@ Imports InventoryDefinitions
         Click(editor, "ButtonDeleteGroup")
         Assert.AreEqual(0, Query("SELECT * FROM tblGCGroup").Rows.Count)
         Assert.AreEqual(0, Query("SELECT * FROM tblGCGroupLookup").Rows.Count)
+    End Sub
+
+    <Test()> Public Sub SearchThatEndsAfterTheGCGroupDialogIsCancelledEndsQuietly()
+        Dim editor As New FrmGCGroup
+        Host(editor)
+        Dim dialog As Form = Nothing
+        WhenModalOpens(Sub(f)
+                           dialog = f
+                           Click(f, "ButtonCancel")
+                       End Sub)
+        Click(editor, "btnAddNewGCGroup")
+        ' The search thread, as it ends when the user cancelled before it did.
+        dialog.GetType().GetMethod("SelectMatchesThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, Nothing)
     End Sub
 
     <Test()> Public Sub DeleteInTheMembersGridRemovesOnlyTheChosenCurve()
