@@ -114,9 +114,11 @@ Public Class FrmGCGroup
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             If AddDialogBusy = False Then
-                ' Reloading discards unsaved edits, and rebinding makes the grid show the reloaded
-                ' rows.
-                GeneratedDataset.InventoryGroupForm.GetInstance.LoadDataSet()
+                ' Reloading discards unsaved edits. The grid is unbound while its table is cleared
+                ' and refilled (Mono's DataGrid, if still bound, stays empty), and rebinding makes
+                ' it show the reloaded rows.
+                dgGCGroupLookup.SetDataBinding(Nothing, "")
+                GeneratedDataset.GCGroupLookupForm.GetInstance.LoadDataSet()
                 dgGCGroupLookup.SetDataBinding(dvGCGroupLookup, "")
                 dgGCGroupLookup.ReadOnly = True
                 btnSave.BackColor = SystemColors.ActiveCaption
@@ -136,7 +138,7 @@ Public Class FrmGCGroup
             If AddDialogBusy = False Then
                 ' The update must run before the commit, or the commit would hold none of the
                 ' pending changes.
-                GeneratedDataset.InventoryGroupForm.GetInstance.UpdateDataSet()
+                GeneratedDataset.GCGroupLookupForm.GetInstance.UpdateDataSet()
                 GeneratedDataset.Utilities.CommitTransaction()
                 btnSave.BackColor = SystemColors.ActiveCaption
                 btnSave.ForeColor = SystemColors.ActiveCaptionText

@@ -115,9 +115,11 @@ Partial Public Class FrmInventoryGroup
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             If Not AddDialogBusy Then
-                ' Reloading discards unsaved edits. Rebinding makes the grid show the reloaded
-                ' rows.
-                GeneratedDataset.InventoryGroupForm.GetInstance.LoadDataSet()
+                ' Reloading discards unsaved edits. The grid is unbound while its table is cleared
+                ' and refilled (Mono's DataGrid, if still bound, stays empty), and rebinding makes
+                ' it show the reloaded rows.
+                dgInventoryGroupLookup.SetDataBinding(Nothing, "")
+                GeneratedDataset.InventoryGroupLookupForm.GetInstance.LoadDataSet()
                 dgInventoryGroupLookup.SetDataBinding(dvInventoryGroupLookup, "")
                 dgInventoryGroupLookup.ReadOnly = True
                 btnSave.BackColor = System.Drawing.SystemColors.ActiveCaption
@@ -137,7 +139,7 @@ Partial Public Class FrmInventoryGroup
             If Not AddDialogBusy Then
                 ' Changes are written before the transaction is committed. If either step throws,
                 ' the error is only logged and the buttons keep their edit state.
-                GeneratedDataset.InventoryGroupForm.GetInstance.UpdateDataSet()
+                GeneratedDataset.InventoryGroupLookupForm.GetInstance.UpdateDataSet()
                 GeneratedDataset.Utilities.CommitTransaction()
                 btnSave.BackColor = System.Drawing.SystemColors.ActiveCaption
                 btnSave.ForeColor = System.Drawing.SystemColors.ActiveCaptionText

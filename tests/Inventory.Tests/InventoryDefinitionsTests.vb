@@ -274,6 +274,29 @@ Imports InventoryDefinitions
         dialog.GetType().GetMethod("SelectMatchesThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, Nothing)
     End Sub
 
+    <Test()> Public Sub MemberDeletedInTheInventoryGroupsGridComesBackOnCancelAndGoesOnSave()
+        Execute("INSERT INTO tblInventoryGroup (InventoryGroupID, Name) VALUES (1, 'All')",
+                "INSERT INTO tblInventoryGroupLookup (InventoryGroupID, InventoryID) VALUES (1, 1)",
+                "INSERT INTO tblInventoryGroupLookup (InventoryGroupID, InventoryID) VALUES (1, 2)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        DeleteAMemberCancelThenDeleteItAndSave(New FrmInventoryGroup, "lbInventoryGroup", "dgInventoryGroupLookup")
+        Assert.AreEqual(1, Query("SELECT * FROM tblInventoryGroupLookup").Rows.Count)
+    End Sub
+
+    ' In Edit mode the members grid deletes the chosen row, as its Delete key does.
+    Private Shared Sub DeleteAMemberCancelThenDeleteItAndSave(ByVal editor As Control, ByVal list As String, ByVal gridName As String)
+        Host(editor)
+        Find(Of ListBox)(editor, list).SelectedIndex = 0
+        Dim grid = Find(Of DataGrid)(editor, gridName)
+        Click(editor, "btnEdit")
+        DirectCast(grid.DataSource, DataView).Delete(1)
+        Click(editor, "btnCancel")
+        Assert.AreEqual(2, grid.VisibleRowCount, "Cancel brings the member back into the grid")
+        Click(editor, "btnEdit")
+        DirectCast(grid.DataSource, DataView).Delete(1)
+        Click(editor, "btnSave")
+    End Sub
+
     <Test()> Public Sub InventoryNamedBeforeAClassifierWasAddedMatchesTheWildcard()
         Execute("INSERT INTO tblClassifiers (ClassifierID, Name, RepdOrderDist, RepdOrderInd, RepdOrderSVOs) VALUES (3, 'Region', 3, 3, 3)",
                 "INSERT INTO tblClassifierValues (ClassifierID, ClassifierValueID, Description, Name) VALUES (3, 101, 'North', 'North')")
@@ -354,6 +377,17 @@ Imports InventoryDefinitions
         Dim members = Query("SELECT GCID FROM tblGCGroupLookup")
         Assert.AreEqual(1, members.Rows.Count)
         Assert.AreEqual(1, CInt(members.Rows(0)(0)))
+    End Sub
+
+    <Test()> Public Sub MemberDeletedInTheGCGroupsGridComesBackOnCancelAndGoesOnSave()
+        Execute("INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (1, 1, 'Spruce curve')",
+                "INSERT INTO tblGC (GCID, ClassifierSetID, Name) VALUES (2, 1, 'Spruce curve 2')",
+                "INSERT INTO tblGCGroup (GCGroupID, GCGroupName) VALUES (1, 'Spruce curves')",
+                "INSERT INTO tblGCGroupLookup (GCGroupID, GCID) VALUES (1, 1)",
+                "INSERT INTO tblGCGroupLookup (GCGroupID, GCID) VALUES (1, 2)")
+        GeneratedDataset.RefreshAll.DoRefreshAll()
+        DeleteAMemberCancelThenDeleteItAndSave(New FrmGCGroup, "lbGCGroup", "dgGCGroupLookup")
+        Assert.AreEqual(1, Query("SELECT * FROM tblGCGroupLookup").Rows.Count)
     End Sub
 
     <Test()> Public Sub ShowAllEditorsThenBuildRenameAndDeleteAnAgeClassSeries()
