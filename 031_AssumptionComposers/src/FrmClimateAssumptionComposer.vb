@@ -359,9 +359,9 @@ Public Class FrmClimateAssumptionComposer
 			Dim str As String
 			Dim e As DataRow
 			If doingCopy Then
-				' The source scenario is read from lstSpuGrpClms. The list must therefore
-				' still select the scenario being copied when this runs.
-				str = "SPUGroupClimateScenarioID = " & lstSpuGrpClms.SelectedValue
+				' The source scenario is the selected one, held in selSpuGrpClmId: adding the
+				' copy's record can clear the selection of lstSpuGrpClms.
+				str = "SPUGroupClimateScenarioID = " & selSpuGrpClmId
 				dRows = sourceClimateTbl.Select(str)
 				For Each e In dRows
                        GeneratedDataset.ClimateForm.AddRow(newSPUGrpClmScnID, CType(e("TimeStep"), Short), _
@@ -379,7 +379,7 @@ Public Class FrmClimateAssumptionComposer
            Me.Cursor = Cursors.WaitCursor
            Try
                If doingCopy Then
-                   Dim str As String = "SPUGroupClimateScenarioID = " & lstSpuGrpClms.SelectedValue
+                   Dim str As String = "SPUGroupClimateScenarioID = " & selSpuGrpClmId
                    Dim objRows() As Object = CType(GeneratedDataset.ClimateEffectsForm.Table, DataTable).Select(str)
                    Dim e As DataRow
                    For Each e In objRows
@@ -833,11 +833,10 @@ Public Class FrmClimateAssumptionComposer
 			Handles btnCopySpuRc.Click
 		addNewSpuRc = true
 		doingCopy = true
-           ' Order matters. The record is created first so its id exists, then the source's
-           ' effects and climate rows are copied under that id while lstSpuGrpClms still selects
-           ' the source.
+           ' Order matters. The record is created first so its id exists (updateSPURcRecord
+           ' copies the source's effects row under it), then the source's climate rows are
+           ' copied under that id.
            Dim newSPUGrpClmScnID As Integer = updateSPURcRecord()
-           updateClimateEffects(newSPUGrpClmScnID)
            updateClimateRecord(newSPUGrpClmScnID)
 		addNewSpuRc = false
 		doingCopy = false

@@ -36,6 +36,15 @@ Imports AssumptionComposers
         groups.SelectedValue = spuClmID
         Click(clm, "btnEdtClm")
         Assert.AreEqual(spuClmID, CInt(opened.sgsClimId))
+
+        Dim errors As Func(Of Integer) = Function() Logger.LogJamCollection.GetInstance.Cast(Of Logger.LogJam)().Count(Function(lj) lj.Type = Logger.LogIcons.Error)
+        Dim errorsBefore As Integer = errors()
+        GeneratedDataset.ClimateForm.AddRow(spuClmID, 1, 500, 5)
+        Click(clm, "btnCopySpuRc")
+        Dim copyID As Integer = CInt(Query(dbFile, "SELECT SPUGroupClimateScenarioID FROM tblSPUGroupClimateScenario WHERE Name LIKE '%Warm SPUs' AND SPUGroupClimateScenarioID <> " & spuClmID).Rows(0)(0))
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblClimateEffects WHERE SPUGroupClimateScenarioID = " & copyID).Rows.Count)
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblClimate WHERE SPUGroupClimateScenarioID = " & copyID).Rows.Count)
+        Assert.AreEqual(errorsBefore, errors())
     End Sub
 
     <Test()> Public Sub RunClimateTreeShowsTheFirstRunClimateOfAProject()
