@@ -97,7 +97,6 @@ namespace CBMRunClient
         {
             // A Thread can be started only once; calling Start a second time throws.
             RunThread.Start();
-            HasBeenStarted = true;
         }
         private void Run()
         {
@@ -113,6 +112,7 @@ namespace CBMRunClient
             {
                 return;
             }
+            HasBeenStarted = true;
             try
             {
                 // Unlike SimulationSet, this keys on the project directory, so two project files

@@ -114,7 +114,7 @@ namespace CBMRunClient
         }
 
         /// <summary>
-        /// Polls every 100 ms. Each finished worker that had been started adds one to
+        /// Polls every 100 ms. Each finished worker that had taken a simulation adds one to
         /// RunsProcessed, then a fresh worker is started for that address, and a new worker pulls
         /// work through GetNext. Once the queue is empty, the runs still in flight are counted as
         /// they finish.
@@ -131,7 +131,7 @@ namespace CBMRunClient
                         AutoScheduledThread Process = ExecutionThreads[ip];
                         if (!Process.IsAlive)
                         {
-                            // A worker that has not started yet is replaced without being counted.
+                            // A worker that took no simulation is replaced without being counted.
                             if (Process.HasBeenStarted)
                                 RunsProcessed++;
                             Process = new AutoScheduledThread(ip, this, new ClientConnection(ConnectionPool.GetConnection(ip)), LogFiles[ip]);
@@ -155,7 +155,8 @@ namespace CBMRunClient
                 {
                     System.Threading.Thread.Sleep(100);
                 }
-                RunsProcessed++;
+                if (ExecutionThreads[ip].HasBeenStarted)
+                    RunsProcessed++;
             }
         }
 

@@ -3,6 +3,7 @@ using System;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using CBMRunClient;
@@ -144,6 +145,26 @@ namespace RunService.Tests
 			worker.Start();
 			Assert.IsTrue(Wait(() => !worker.IsAlive, 60));
 			Assert.AreEqual(1, Text(log).Trim().Split('\n').Length, "only the archive DB sent: " + Text(log));
+		}
+
+		[Test]
+		public void AutoSchedulingCountsNoRunForAServerThatGotNoSimulation()
+		{
+			string ip = FreeServerIP();
+			HostService(ServerAddress(ip));
+			Off(() => ConnectionPool.TryAddConnection(ip, "client"));
+			AutoScheduler scheduler = new AutoScheduler(new System.Collections.Generic.List<SimulationDescription>());
+			scheduler.Run();
+			try
+			{
+				Assert.IsTrue(((Thread)typeof(AutoScheduler).GetField("ScheduleThread", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(scheduler)).Join(60000));
+				Assert.AreEqual(100, scheduler.Progress);
+				StringAssert.StartsWith("All tasks complete", scheduler.Status);
+			}
+			finally
+			{
+				foreach (string log in Directory.GetFiles(Global.Options.StartupPath, "Log_*_" + ip + ".txt")) File.Delete(log);
+			}
 		}
 
 		/// <summary>The log as written so far ("" while its writer holds it open).</summary>
