@@ -125,7 +125,7 @@ Public MustInherit Class BaseProcessor
 
             ' Commits only when the connection comes back open; otherwise the result stays
             ' False.
-            If cn.State = ConnectionState.Open Then
+            If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then
                 ok = DbXmlUtilities.DBUtil.commitTable(_archiveDs, cn, tblName)
 
             End If
@@ -160,7 +160,7 @@ Public MustInherit Class BaseProcessor
             Dim cn As OleDb.OleDbConnection
             cn = DbXmlUtilities.DBUtil.connectDb(Me.inputDbPath)
 
-            If cn.State = ConnectionState.Open Then
+            If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then
                 ok = DbXmlUtilities.DBUtil.commitTable(_inputDs, cn, tblName)
 
             End If
@@ -184,7 +184,7 @@ Public MustInherit Class BaseProcessor
 
         cn = DbXmlUtilities.DBUtil.connectDb(archiveDbPath)
 
-        If cn.State = ConnectionState.Open AndAlso _
+        If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open AndAlso _
         DbXmlUtilities.DBUtil.delRecord(_archiveDs, cn, tblName, keyId) Then
             ok = True
         End If
@@ -199,7 +199,7 @@ Public MustInherit Class BaseProcessor
 
         cn = DbXmlUtilities.DBUtil.connectDb(inputDbPath)
 
-        If cn.State = ConnectionState.Open AndAlso _
+        If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open AndAlso _
         DbXmlUtilities.DBUtil.delRecord(_inputDs, cn, tblName, keyId) Then
             ok = True
         End If
@@ -275,7 +275,7 @@ Public MustInherit Class BaseProcessor
         Catch ex As Exception
 
         Finally
-            cn.Close()
+            If Not cn Is Nothing Then cn.Close()
 
         End Try
 

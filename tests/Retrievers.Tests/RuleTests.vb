@@ -98,4 +98,16 @@ Imports NUnit.Framework
     <Test()> Public Sub UnknownSimulation_IsRefused()
         Assert.Throws(Of ApplicationException)(Sub() Call New Retrievers.CommonInputFiles(99, dbFile).Dispose())
     End Sub
+
+    <Test()> Public Sub AnArchiveThatCannotBeOpened_DeletesNoRecordAndSaysSo()
+        [Global].Options.getInstance().ArchiveIndexDbFileName = "Missing.mdb"
+        Assert.IsFalse(New Processor().deleteArchiveRecord("tblSimulation", 1))
+    End Sub
+
+    Private Class Processor
+        Inherits Retrievers.BaseProcessor
+        Public Sub New()
+            MyBase.New(True)
+        End Sub
+    End Class
 End Class
