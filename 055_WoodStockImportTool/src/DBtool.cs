@@ -78,9 +78,11 @@ namespace WoodStockImportTool
             {
                 if (targetTable.CompareTo(tableRow[2]) == 0)
                 {
+                    conn.Close();
                     return true;
                 }
             }
+            conn.Close();
             return false;
         }
 
