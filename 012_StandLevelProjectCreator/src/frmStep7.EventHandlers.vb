@@ -250,6 +250,14 @@ Partial Public Class frmStep7
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Tells the user that a box to be saved holds no number, for the four Update buttons.
+    ''' </summary>
+    Private Sub RefuseBoxWithNoNumber()
+        Me.Cursor = Cursors.Default
+        MessageBox.Show(StringUtilities.GetStringResource("SimpleDEEIsNumericError"), String.Format(StringUtilities.GetStringResource("UpdateParametersTitle"), ""), MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Sub
+
     Private Function CheckEmptyStr(ByVal strContents As String) As String
         ' Only the exact empty string becomes "0". Any other text is returned unchanged, and the
         ' caller converts it to Single. Non-numeric text therefore fails at that conversion, not
@@ -506,9 +514,14 @@ Partial Public Class frmStep7
         'selects a different eco or species to update, and asks for another record,
         'but then goes back and makes changes to the record but doesn't ask to update it.
         Me.Cursor = Cursors.WaitCursor
-        ' If the save throws, the steps below are skipped. The fields stay editable and the button
-        ' stays enabled, so Next stays blocked.
-        updateBioTurnParameters()
+        ' A box that does not hold a number is refused with a message and nothing is saved. The
+        ' fields stay editable and the button stays enabled, so Next stays blocked.
+        Try
+            updateBioTurnParameters()
+        Catch ex As InvalidCastException
+            RefuseBoxWithNoNumber()
+            Return
+        End Try
         ' disableEditParas pairs with enableEditBioTurnParameters and locks the same seven boxes.
         disableEditParas()
         ' Disabling the button clears this tab's pending state for IsEditUpdated.
@@ -525,9 +538,14 @@ Partial Public Class frmStep7
     End Sub
 
     Private Sub btnUpdateDomTurn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateDomTurn.Click
-        ' The wait cursor is reset only if the save returns.
+        ' A box that does not hold a number is refused as on the biomass turnover tab.
         Me.Cursor = Cursors.WaitCursor
-        updateDomTurnParameters()
+        Try
+            updateDomTurnParameters()
+        Catch ex As InvalidCastException
+            RefuseBoxWithNoNumber()
+            Return
+        End Try
         ' Locks the fields only after the save, so the values written are the ones the user
         ' entered.
         disableEditDomTurn()
@@ -545,9 +563,14 @@ Partial Public Class frmStep7
     End Sub
 
     Private Sub btnUpdateDomPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateDomPar.Click
-        ' The wait cursor is reset only if the save returns.
+        ' A box that does not hold a number is refused as on the biomass turnover tab.
         Me.Cursor = Cursors.WaitCursor
-        updateDomPeatParameters()
+        Try
+            updateDomPeatParameters()
+        Catch ex As InvalidCastException
+            RefuseBoxWithNoNumber()
+            Return
+        End Try
         ' Locks the fields only after the save, so the values written are the ones the user
         ' entered.
         disableEditDomPar()
@@ -585,12 +608,17 @@ Partial Public Class frmStep7
     End Sub
 
     Private Sub btnSvoUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSvoUpdate.Click
-        ' The wait cursor is reset only if the save returns.
         Me.Cursor = Cursors.WaitCursor
         ' The fields are locked before saving. This does not change what is saved, because
-        ' ReadOnly leaves Text as it is.
+        ' ReadOnly leaves Text as it is. A box that does not hold a number is refused as on the
+        ' biomass turnover tab; Edit unlocks the fields again.
         DisableEditNonForestStandInitParameters()
-        UpdateStandInitNonForestRow()
+        Try
+            UpdateStandInitNonForestRow()
+        Catch ex As InvalidCastException
+            RefuseBoxWithNoNumber()
+            Return
+        End Try
         ' Disabling the button clears this tab's pending state for IsEditUpdated.
         btnSvoUpdate.Enabled = False
         Me.Cursor = Cursors.Default

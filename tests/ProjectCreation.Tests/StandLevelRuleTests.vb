@@ -91,7 +91,7 @@ Imports NUnit.Framework
         Assert.AreEqual(StringUtilities.GetStringResource("OptionalClassifierAdded"), Messages(0))
     End Sub
 
-    <Test()> Public Sub Step7KeepsTheBiomassTotalAndBackTakesItsUpdateBack()
+    <Test()> Public Sub Step7KeepsTheBiomassTotalRefusesAPoolThatIsNoNumberAndBackTakesItsUpdateBack()
         Dim total As String = Nothing
         Dim updated, afterBack As Single
         WhenModalOpens(Sub(main)
@@ -104,6 +104,10 @@ Imports NUnit.Framework
                            Dim tabs As TabControl = Find(Of TabControl)(s7, "tabCtrlParameters")
                            tabs.SelectedTab = Find(Of TabPage)(s7, "tpNonForestData")
                            Click(s7, "btnSvoEdit")
+                           Find(Of TextBox)(s7, "MSoilPoolC").Text = "-"
+                           Answer(DialogResult.OK)
+                           Click(s7, "btnSvoUpdate")
+                           Find(Of TextBox)(s7, "MSoilPoolC").Text = "5"
                            Find(Of TextBox)(s7, "SW_MerchantableBiomassCarbon").Text = "4"
                            Find(Of TextBox)(s7, "HW_FineRootBiomassCarbon").Text = "1.25"
                            total = Find(Of TextBox)(s7, "TotalBiomassCarbon").Text
@@ -119,6 +123,7 @@ Imports NUnit.Framework
                        End Sub)
         Assert.IsFalse(RunTemplate())
         Assert.AreEqual((5.25).ToString(), total)
+        CollectionAssert.Contains(Messages, StringUtilities.GetStringResource("SimpleDEEIsNumericError"))
         Assert.AreEqual(80, updated)
         Assert.AreEqual(100, afterBack)
     End Sub
