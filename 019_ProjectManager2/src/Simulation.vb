@@ -296,6 +296,8 @@ Public Class Simulation
                 End With
                 Return True
             Catch ex As Exception
+                GeneratedDataset.Utilities.RollbackTransaction()
+                Throw
             End Try
         Finally
             ' Runs in Finally so Options point back to the previous input DB whichever branch

@@ -301,6 +301,15 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
+    Public Sub SavingASimulationWhoseInputDbIsGoneFailsAloud()
+        Dim db As String = TestBed.NewInputDb("SaveGone")
+        Dim sim As New Simulation(GeneratedDataset.SimulationAssumptionForm.Table, GeneratedDataset.StandInitializationForm.Table, GeneratedDataset.RunTableForm.Table, 0, "simulation", "", Path.GetDirectoryName(db), Path.GetFileName(db), 1, 1, "", "", 1, 1)
+        GeneratedDataset.Utilities.EnsureConnectionIsClosed()
+        File.Delete(db)
+        Assert.That(Sub() sim.Save(), Throws.Exception)
+    End Sub
+
+    <Test>
     Public Sub ContextMenuOffersWhatTheButtonsOfferForTheSelectedProject()
         Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("Menu"), True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
