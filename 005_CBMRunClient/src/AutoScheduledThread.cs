@@ -13,6 +13,10 @@ namespace CBMRunClient
     /// </summary>
     public class AutoScheduledThread
     {
+        /// <summary>
+        /// Set once this worker has taken a simulation from the queue; a worker that found it empty
+        /// never sets it.
+        /// </summary>
         public bool HasBeenStarted { get; private set; }
         private HashSet<string> SentProjectDBs = new HashSet<string>();
         private bool AIDBSent = false;
