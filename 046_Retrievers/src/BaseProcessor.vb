@@ -127,7 +127,7 @@ Public MustInherit Class BaseProcessor
             ' False.
             If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then
                 ok = DbXmlUtilities.DBUtil.commitTable(_archiveDs, cn, tblName)
-
+                cn.Close()
             End If
             If Not ok And newRecord Then
                 dr.Delete()
@@ -162,7 +162,7 @@ Public MustInherit Class BaseProcessor
 
             If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then
                 ok = DbXmlUtilities.DBUtil.commitTable(_inputDs, cn, tblName)
-
+                cn.Close()
             End If
             If Not ok And newRecord Then
                 dr.Delete()
@@ -188,6 +188,7 @@ Public MustInherit Class BaseProcessor
         DbXmlUtilities.DBUtil.delRecord(_archiveDs, cn, tblName, keyId) Then
             ok = True
         End If
+        If Not cn Is Nothing Then cn.Close()
 
         Return ok
 
@@ -203,6 +204,7 @@ Public MustInherit Class BaseProcessor
         DbXmlUtilities.DBUtil.delRecord(_inputDs, cn, tblName, keyId) Then
             ok = True
         End If
+        If Not cn Is Nothing Then cn.Close()
 
         Return ok
 
@@ -226,6 +228,7 @@ Public MustInherit Class BaseProcessor
                         dr.RejectChanges()
                     End If
                 Next
+                cn.Close()
             End If
 
         Catch ex As Exception
