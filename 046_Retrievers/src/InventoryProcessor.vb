@@ -144,6 +144,9 @@ Public Class InventoryProcessor
             myDataAdapter.Update(_dbInventoryDataSet, updTblName)
             dataSet.Tables(updTblName).AcceptChanges()
         Catch ex As Exception
+            ' A write the database refuses is taken back from the cache, so that the row is not
+            ' kept as saved nor sent again, and refused again, with the next update of the table.
+            If dataSet.Tables(updTblName) IsNot Nothing Then dataSet.Tables(updTblName).RejectChanges()
         Finally
             If _dbConnection IsNot Nothing Then _dbConnection.Close()
             _dbConnected = False

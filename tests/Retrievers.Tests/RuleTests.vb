@@ -104,6 +104,14 @@ Imports NUnit.Framework
         Assert.IsFalse(New Processor().deleteArchiveRecord("tblSimulation", 1))
     End Sub
 
+    <Test()> Public Sub AnInventoryRowTheDbRefuses_DoesNotBlockTheNextOne()
+        Dim inv As New Retrievers.InventoryProcessor(dbFile)
+        inv.getinv(Retrievers.InventoryProcessor.table.tblEcoBoundary)
+        inv.addNewEcoBoundary(New Object() {1, 1, "Eco Boundary 1"}, "tblEcoBoundary")
+        inv.addNewEcoBoundary(New Object() {3, 3, "Eco Boundary 3"}, "tblEcoBoundary")
+        Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblEcoBoundary WHERE EcoBoundaryID = 3").Rows.Count)
+    End Sub
+
     Private Class Processor
         Inherits Retrievers.BaseProcessor
         Public Sub New()
