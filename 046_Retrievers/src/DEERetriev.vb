@@ -163,11 +163,12 @@ Public Class DEERetriev
     Public Sub New(Optional ByVal path As String = "")
         MyBase.New(path)
         Try
-            ' getDTable handles its own errors, so the object is always created, possibly with
-            ' empty or partial maps.
+            ' A failure of getDTable is passed on, so no object is created with empty or partial
+            ' maps.
             getDTable()
         Catch ex As Exception
             Trace.WriteLine("Error creating DEEREtriever object! ")
+            Throw
         End Try
     End Sub
 #End Region
@@ -221,7 +222,7 @@ Public Class DEERetriev
                 For Each row In ds.Tables(tblCSet).Rows
                     Try
                         ' Maps column 1 to column 0; a duplicate value in column 1 stops the loop
-                        ' and the outer handler swallows it.
+                        ' and is passed on by the outer handler.
                         _htCSetIDs.Add(row.Item(1), row.Item(0))
                     Catch ex As Exception
                         Trace.WriteLine("Error retrieving information from classifier set hash tables!")
@@ -241,9 +242,10 @@ Public Class DEERetriev
                 Next
             End If
         Catch ex As Exception
-            ' Every failure ends here and is only traced, including the rethrows from the loops
-            ' above, so callers never learn that loading stopped part way.
+            ' Every failure ends here, including the rethrows from the loops above, and is passed
+            ' on, so callers learn that loading stopped part way.
             Trace.WriteLine("Error in the getDTable Sub of the DEE Retriever! ")
+            Throw
         End Try
     End Sub
 

@@ -112,6 +112,11 @@ Imports NUnit.Framework
         Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblEcoBoundary WHERE EcoBoundaryID = 3").Rows.Count)
     End Sub
 
+    <Test()> Public Sub TwoClassifierSetsOfOneName_StopTheDEERetriever()
+        Execute(dbFile, "INSERT INTO tblClassifierSets (ClassifierSetID, HasGrowthCurve, Name) VALUES (3, 0, 'Spruce,Good')")
+        Assert.Throws(Of ArgumentException)(Sub() Call New Retrievers.DEERetriev(dbFile).Dispose())
+    End Sub
+
     Private Class Processor
         Inherits Retrievers.BaseProcessor
         Public Sub New()
