@@ -470,6 +470,10 @@ Public Class GrowthCurveRetriever
 
     Public Sub changeDataBase(ByVal path As String)
         Try
+            ' As in the constructor, a path that does not exist keeps the current database; the
+            ' tables are created afresh, empty, for the get methods to fill from it.
+            If IO.File.Exists(path) Then _db = path
+            ds.Tables.Clear()
             ds.Tables.Add(New DataTable("tblTreeView"))
 
             ds.Tables.Add(New DataTable("tblRunGrowthScenario"))

@@ -117,6 +117,16 @@ Imports NUnit.Framework
         Assert.Throws(Of ArgumentException)(Sub() Call New Retrievers.DEERetriev(dbFile).Dispose())
     End Sub
 
+    <Test()> Public Sub GrowthCurvesOfAnotherDatabase_AreReadAfterChangeDataBase()
+        Dim other As String = Path.Combine(dbDir, "Other.mdb")
+        File.Copy(dbFile, other)
+        Execute(other, "INSERT INTO tblRunGrowthScenario (RunGrowthScenarioID, Name, Description) VALUES (2, 'Other growth', '')")
+        Dim gc As New Retrievers.GrowthCurveRetriever(dbFile)
+        gc.changeDataBase(other)
+        gc.getTable("tblRunGrowthScenario")
+        Assert.AreEqual(1, gc.ds.Tables("tblRunGrowthScenario").Select("Name = 'Other growth'").Length)
+    End Sub
+
     Private Class Processor
         Inherits Retrievers.BaseProcessor
         Public Sub New()
