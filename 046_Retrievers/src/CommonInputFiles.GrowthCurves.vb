@@ -346,15 +346,15 @@ Partial Public Class CommonInputFiles
                   Dim currRow As Integer = 0
                   While iGCID1 = iGCIDTarget
                     currRow = ds.Tables("tblGC").Rows(rowIx)(1)
-                    ' A change in column 1 closes the previous type's block. Its header takes
-                    ' its age from GCI rather than from a row. The new type is then padded from
-                    ' its own first age, so rows of one type must be contiguous within a GC.
+                    ' A change in column 1 closes the previous type's block. Its header takes the
+                    ' age of the row before, its last point. The new type is then padded from its
+                    ' own first age, so rows of one type must be contiguous within a GC.
                     If currRow <> prevRow Then
                       Dim sbPrev As New StringBuilder
                       If prevRow = 1 Then
-                        sbPrev.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, GCI.MaxSoftwoodAge, iUsedAgeClasses, GCI.SoftwoodID)
+                        sbPrev.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx - 1)(2), iUsedAgeClasses, GCI.SoftwoodID)
                       Else
-                        sbPrev.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, GCI.MaxHardwoodAge, iUsedAgeClasses, GCI.HardwoodID)
+                        sbPrev.AppendFormat("{0} {1} {2} {3} 1 0" & vbCrLf, GCI.intGCID, ds.Tables("tblGC").Rows(rowIx - 1)(2), iUsedAgeClasses, GCI.HardwoodID)
                       End If
                       sb.Insert(0, sbPrev.ToString)
                       If swGrowthCurves IsNot Nothing Then
@@ -384,6 +384,7 @@ Partial Public Class CommonInputFiles
                         iNext += 1
                       End While
                       If iNext <= tblSz AndAlso CInt(ds.Tables("tblGC").Rows(iNext)(0)) = iGCIDTarget Then
+                        ds.Tables("tblGC").Rows(iNext - 1)(2) = ds.Tables("tblGC").Rows(rowIx)(2)
                         rowIx = iNext
                         Continue While
                       End If

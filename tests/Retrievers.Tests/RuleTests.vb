@@ -89,6 +89,16 @@ Imports NUnit.Framework
         StringAssert.Contains("40 120" & vbCrLf & "1 30 10 2 1 0" & vbCrLf & "0 0" & vbCrLf & "10 0" & vbCrLf & "20 10" & vbCrLf & "30 40" & vbCrLf, gc)
     End Sub
 
+    <Test()> Public Sub ACurveWithBothTypes_HeadsTheSoftwoodBlockWithItsLastPointBeforeAZeroVolume()
+        Execute(dbFile, _
+            "INSERT INTO tblGCSpecies (GCSpeciesID, GCID, GCType, SpeciesTypeID, MerchantabilityID, SpeciesComposition) VALUES (2, 1, 2, 2, 1, 50)", _
+            "INSERT INTO tblYieldLookup (GCSpeciesID, Age, Volume) VALUES (1, 50, 0)", _
+            "INSERT INTO tblYieldLookup (GCSpeciesID, Age, Volume) VALUES (1, 60, 0)", _
+            "INSERT INTO tblYieldLookup (GCSpeciesID, Age, Volume) VALUES (2, 10, 5)")
+        Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
+        StringAssert.Contains("1 40 10 1 1 0" & vbCrLf & "0 0" & vbCrLf & "10 20", File.ReadAllText(Path.Combine(workDir, "CBMRun", "input", "gc.inf")))
+    End Sub
+
     <Test()> Public Sub RemovingTheForestStands_TakesTheirSpeciesRows()
         AddStand()
         Assert.AreEqual(0, New Retrievers.SVLDumper("", "", 1, "").RemoveAllForestSVLs(dbFile))
