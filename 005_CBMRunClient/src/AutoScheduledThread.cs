@@ -104,21 +104,21 @@ namespace CBMRunClient
         }
         private void Run()
         {
-            // AIDBSent is never set to true, so each run sends the database again.
-            if (!AIDBSent)
-            {
-                MoveAIDB(this.ExecutionIP, this.Connection);
-            }
-            // The scheduler decides which simulation this thread runs; one thread runs one
-            // simulation.
-            SimulationDescription desc = Scheduler.GetNext();
-            if (desc == null)
-            {
-                return;
-            }
-            HasBeenStarted = true;
             try
             {
+                // AIDBSent is never set to true, so each run sends the database again.
+                if (!AIDBSent)
+                {
+                    MoveAIDB(this.ExecutionIP, this.Connection);
+                }
+                // The scheduler decides which simulation this thread runs; one thread runs one
+                // simulation.
+                SimulationDescription desc = Scheduler.GetNext();
+                if (desc == null)
+                {
+                    return;
+                }
+                HasBeenStarted = true;
                 // Unlike SimulationSet, this keys on the project directory, so two project files
                 // in one folder send only the first.
                 if (!SentProjectDBs.Contains(desc.ProjectDirectory))
@@ -149,10 +149,9 @@ namespace CBMRunClient
             }
             catch (Exception ex)
             {
+                // Logged only, as rethrown on this worker thread it would end the process; the
+                // scheduler counts a run taken as processed and starts a new worker.
                 LogWriter.WriteLine(DateTime.Now + " " + ex.Message + " " + ex.StackTrace); 
-                // Rethrown after logging; on a worker thread an unhandled exception ends the
-                // process.
-                throw ex;
             }
 
 

@@ -148,6 +148,17 @@ namespace RunService.Tests
 		}
 
 		[Test]
+		public void AWorkerWhoseServerIsGoneLogsItAndEndsWithoutEndingTheClient()
+		{
+			string log = Path.Combine(dir, "worker.txt");
+			AutoScheduledThread worker = new AutoScheduledThread("127.0.0.1", new AutoScheduler(new System.Collections.Generic.List<SimulationDescription>()), new ClientConnection(Connect(FreeAddress())), new LogFile(log));
+			worker.Start();
+			Assert.IsTrue(Wait(() => !worker.IsAlive, 60));
+			Thread.Sleep(1000);
+			StringAssert.Contains("at CBMRunClient.ClientConnection.SendFile", Text(log));
+		}
+
+		[Test]
 		public void AutoSchedulingCountsNoRunForAServerThatGotNoSimulation()
 		{
 			string ip = FreeServerIP();
