@@ -178,10 +178,16 @@ namespace CBMRunClient
 
         #region DISPOSE
         /// <summary>
-        /// Aborts the live worker threads; the processes they started are not killed here.
+        /// Stops the schedule loop first, so it starts no new worker for the ones aborted here,
+        /// then aborts the live worker threads; the processes they started are not killed here.
         /// </summary>
         public void Dispose()
         {
+            if (ScheduleThread.IsAlive)
+            {
+                ScheduleThread.Abort();
+                ScheduleThread.Join();
+            }
             foreach (string ip in IPs)
             {
                 lock (ExecutionThreadCollectionLock)

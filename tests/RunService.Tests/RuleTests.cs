@@ -178,6 +178,27 @@ namespace RunService.Tests
 			}
 		}
 
+		[Test]
+		public void DisposingTheSchedulerStopsItsScheduleLoop()
+		{
+			AddProject();
+			string ip = FreeServerIP();
+			HostService(ServerAddress(ip));
+			Off(() => ConnectionPool.TryAddConnection(ip, "client"));
+			SimulationDescription simulation = new SimulationDescription { SimulationID = 1, InputSimulationID = 1, ProjectDirectory = dir, FileName = Path.GetFileName(projectDb) };
+			AutoScheduler scheduler = new AutoScheduler(new System.Collections.Generic.List<SimulationDescription> { simulation });
+			scheduler.Run();
+			try
+			{
+				Off(scheduler.Dispose);
+				Assert.IsFalse(((Thread)typeof(AutoScheduler).GetField("ScheduleThread", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(scheduler)).IsAlive);
+			}
+			finally
+			{
+				foreach (string log in Directory.GetFiles(Global.Options.StartupPath, "Log_*_" + ip + ".txt")) File.Delete(log);
+			}
+		}
+
 		/// <summary>The log as written so far ("" while its writer holds it open).</summary>
 		private static string Text(string log)
 		{
