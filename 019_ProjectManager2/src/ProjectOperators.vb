@@ -517,12 +517,13 @@ Public Class ProjectOperators
             Call UpdateSimulationTable(proj)
          Catch ex As Exception
             ' On any failure the project file gets back the archive index path and name it had
-            ' before this call. The exception is not rethrown, so callers see Connect as
-            ' completed.
+            ' before this call, and the exception is passed on to the caller, which shows it
+            ' (Copy then returns Nothing, so Relocate keeps the source).
             [Global].Options.getInstance(proj.CBMProjFilePathnName).ArchiveIndexDbPath = projAIDBpath
             [Global].Options.getInstance(proj.CBMProjFilePathnName).ArchiveIndexDbFileName = projAIDBName
             [Global].Options.getInstance(proj.CBMProjFilePathnName).Save()
             Dim projSavedArchiveIndexDBpathnNameTemp As String = [Global].Options.getInstance(UserProjFile).AiDbPath
+            Throw
          End Try
       Else
          Throw New Exception(String.Format(StringUtilities.GetStringResource("ProjectManagerError33"), iDBpathnName, proj.CBMProjFilePathnName))

@@ -310,6 +310,23 @@ Public Class ProjectManagerTests
     End Sub
 
     <Test>
+    Public Sub RelocatingToAPlaceTheArchiveCannotIndexKeepsTheSource()
+        Dim db As String = TestBed.NewInputDb("RelocateUnindexed")
+        Dim aiDb As New ArchiveIndexDB(TestBed.Work, "ArchiveIndex_Beta_Install.mdb")
+        Dim proj As New Project(aiDb, New InputDB(db, False))
+        ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.CreateArchiveIndexRecord, db, aiDb)
+        Dim moveTo As String = Directory.CreateDirectory(Path.Combine(TestBed.Work, "MoveTo")).FullName
+        ' Two stale archive records for the destination: indexing the moved copy fails.
+        For i As Integer = 1 To 2
+            Insert(Path.Combine(TestBed.Work, "ArchiveIndex_Beta_Install.mdb"), "tblInputDB", {"Name", "Path"}, "RelocateUnindexed.mdb", moveTo)
+        Next
+        Using New TestBed.DialogDriver(Sub(f As Form) TestBed.Press(f, "OK"))
+            Assert.That(ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.Relocate, moveTo, aiDb), [Is].Null)
+        End Using
+        Assert.That(File.Exists(db), [Is].True)
+    End Sub
+
+    <Test>
     Public Sub ContextMenuOffersWhatTheButtonsOfferForTheSelectedProject()
         Dim pm As frmProjectManager = StartWith(TestBed.NewInputDb("Menu"), True)
         Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
