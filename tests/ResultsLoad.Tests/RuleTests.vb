@@ -56,6 +56,16 @@ Imports PostProcessorLoader
         Assert.IsFalse(File.Exists(resultsFile))
     End Sub
 
+    <Test()> Public Sub AMissingOutputFolderIsRefusedBeforeAnythingIsWritten()
+        AnswerMessageBoxes(DialogResult.OK)
+        outputDir = Path.Combine(dbDir, "missing")
+        Dim failure As Exception = Load()
+        Assert.IsInstanceOf(Of LoaderException)(failure)
+        StringAssert.Contains("missing does not exist", failure.Message)
+        Assert.IsEmpty(messages, "the scheduler's load asks nothing")
+        Assert.IsFalse(File.Exists(resultsFile))
+    End Sub
+
     <Test()> Public Sub StandsOfANewClassifierCombinationGetANewClassifierSet()
         Assert.IsNull(Load())
         Dim aspenSet As Integer = CInt(Scalar(resultsFile, "SELECT UserDefdClassSetID FROM tblAgeIndicators WHERE SPUID = 2 AND TimeStep = 0"))
