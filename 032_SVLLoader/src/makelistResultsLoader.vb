@@ -427,8 +427,7 @@ Public Class MakelistResultsLoader
     ''' <summary>
     ''' Fields 0 to FirstClassifierToProcess are classifier values, and field i is looked up as
     ''' ClassifierID i + 1. Their names are joined with commas, e.g. "AB,CD", and matched against
-    ''' tblClassifierSets. An unknown value throws. An unknown set shows a message box and returns
-    ''' 1. The result is cached for the next call.
+    ''' tblClassifierSets. An unknown value or set throws. The result is cached for the next call.
     ''' </summary>
     Public Function GetClassifierSetID(ByRef StrFldArray As Array, ByVal KyotoFlags As Boolean)
         Dim NumberOfClassifiers As Integer = StrFldArray.GetUpperBound(0)
@@ -475,12 +474,12 @@ Public Class MakelistResultsLoader
                 id = htClassifierSetNameLookup(name.ToUpper)
                 GoTo Finished
             Else
-                MsgBox("Unknown Classifier Set: " & name)
+                Throw New ApplicationException("Unknown Classifier Set: " & name)
             End If
         Catch
             'Unknown Classifier Set
             Logger.Log.WriteLine("exception while looking for classifier set id with name: " & name, Logger.EnumModule.LogIcons.SevereError)
-            id = 1
+            Throw
         End Try
 
 Finished:

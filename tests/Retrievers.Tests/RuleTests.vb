@@ -68,6 +68,14 @@ Imports NUnit.Framework
         Assert.AreEqual(1, Query(dbFile, "SELECT * FROM tblSVLAttributes WHERE SVOArea = 0.25").Rows.Count)
     End Sub
 
+    <Test()> Public Sub MakelistOutputWithAnUnknownClassifierSet_StopsTheLoad()
+        WriteMakelistOutput()
+        Dim svl As String = Path.Combine(workDir, "Makelist", "output", "svl001.dat")
+        File.WriteAllText(svl, File.ReadAllText(svl).Replace("2 2 0 0 1990", "3 1 0 0 1990"))
+        AnswerMessageBox(DialogResult.OK)
+        Assert.That(Sub() MakelistSVLLoader.SVLLoader.Main(New String() {"1"}), Throws.Exception.With.Message.Contains("Aspen,?"))
+    End Sub
+
     <Test()> Public Sub MissingGrowthCurveIDs_GetFlatCurves()
         Execute(dbFile, "INSERT INTO tblGCAssociation (SPUGroupGrowthScenarioID, ClassifierSetID, GCID) VALUES (1, 2, 3)")
         Assert.AreEqual(0, createCBMFiles.CBMFileCreator.Main(New String() {"1"}))
