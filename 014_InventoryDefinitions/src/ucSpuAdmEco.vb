@@ -133,12 +133,13 @@ Partial Public Class ucSpuAdmEco
         lstSPUs.DisplayMember = "AdminEcoName"
 
         lstAvaSPUs.BindingContext = New BindingContext
-        dvAvaSPUs = New DataView(dtSPUDetails)
+        ' The new views keep the group filters that DisplaySPUGrp set on the old ones.
+        dvAvaSPUs = New DataView(dtSPUDetails, dvAvaSPUs.RowFilter, "", DataViewRowState.CurrentRows)
         lstAvaSPUs.DataSource = dvAvaSPUs
         lstAvaSPUs.ValueMember = "SPUID"
         lstAvaSPUs.DisplayMember = "AdminEcoName"
 
-        dvAppSPUs = New DataView(dtSPUDetails)
+        dvAppSPUs = New DataView(dtSPUDetails, dvAppSPUs.RowFilter, "", DataViewRowState.CurrentRows)
         lstAppSPUs.DataSource = dvAppSPUs
         lstAppSPUs.ValueMember = "SPUID"
         lstAppSPUs.DisplayMember = "AdminEcoName"

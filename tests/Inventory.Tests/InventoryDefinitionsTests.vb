@@ -185,6 +185,17 @@ Imports InventoryDefinitions
         Assert.AreEqual(1, tree.Nodes(1).Nodes.Count)
     End Sub
 
+    <Test()> Public Sub GroupTabListsStayFilteredAfterADeclinedDelete()
+        Dim editor As New ucSpuAdmEco
+        Host(editor)
+        Dim tree = Find(Of TreeView)(editor, "trvSPUGrp")
+        tree.SelectedNode = tree.Nodes(0)
+        AnswerMessageBox(DialogResult.No)
+        Click(editor, "btnDel")
+        Assert.AreEqual(1, Find(Of ListBox)(editor, "lstAppSPUs").Items.Count)
+        Assert.AreEqual(0, Find(Of ListBox)(editor, "lstAvaSPUs").Items.Count, "the group's SPU is not offered again")
+    End Sub
+
     <Test()> Public Sub AddForestTypeWithThePicker()
         Dim editor As New FrmForestType
         Host(editor)
