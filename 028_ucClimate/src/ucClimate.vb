@@ -112,7 +112,7 @@ Public Class ucClimate
         End Try
     End Sub
 
-    Private Sub SaveUpdates()
+    Private Function SaveUpdates() As Boolean
         Dim dtr As DataRow
         Try
             ' Saving replaces rather than merges: all stored rows for the scenario are removed,
@@ -122,15 +122,16 @@ Public Class ucClimate
                 ' Reading fields of a row marked Deleted throws, and such rows stay in Rows until
                 ' changes are accepted.
                 If dtr.RowState <> DataRowState.Deleted Then
-                    GeneratedDataset.ClimateForm.AddRow(dtr("SPUGroupClimateScenarioID"), dtr("TimeStep"), dtr("MeanAnnualPrecip"), dtr("MeanAnnualTemp"))
+                    If Not GeneratedDataset.ClimateForm.AddRow(dtr("SPUGroupClimateScenarioID"), dtr("TimeStep"), dtr("MeanAnnualPrecip"), dtr("MeanAnnualTemp")) Then Return False
                 End If
             Next
             dtClimate.AcceptChanges()
+            Return True
         Catch ex As Exception
             Logger.Log.WriteLine(ex.ToString(), EnumModule.LogIcons.Error)
         End Try
-
-    End Sub
+        Return False
+    End Function
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         dgClimate.ReadOnly = False
@@ -149,7 +150,8 @@ Public Class ucClimate
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        SaveUpdates()
+        ' A failed save keeps the grid in edit, so the rows can be corrected and saved again.
+        If Not SaveUpdates() Then Return
         dgClimate.ReadOnly = True
         btnSave.Enabled = False
         btnDel.Enabled = True

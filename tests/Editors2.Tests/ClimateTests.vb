@@ -56,6 +56,24 @@ Public Class ClimateTests
     End Sub
 
     <Test>
+    Public Sub SaveRefusedForARepeatedTimeStepStaysInEditAndTheCorrectedRowsAreAllStored()
+        AddClimateAssumption()
+        Dim editor As New ucClimate.ucClimate(scenario)
+        Dim host As New Form
+        host.Controls.Add(editor)
+        host.Show()
+        Dim table As DataTable = CType(CType(Field(editor, "dgClimate"), DataGrid).DataSource, DataTable)
+        Click(editor, "btnEdit")
+        table.Rows(0)("TimeStep") = 2
+        Click(editor, "btnSave")
+        Assert.IsTrue(CType(Field(editor, "btnSave"), Button).Enabled, "the failed save is not shown as done")
+        table.Rows(0)("TimeStep") = 3
+        Click(editor, "btnSave")
+        host.Close()
+        Assert.AreEqual(2, Query(ProjectDb, "SELECT * FROM tblClimate WHERE SPUGroupClimateScenarioID = " & scenario).Rows.Count)
+    End Sub
+
+    <Test>
     Public Sub DeleteRemovesTheCurrentRowAndSavesAtOnceWhileCancelledEditsAreNotSaved()
         AddClimateAssumption()
         Dim editor As New ucClimate.ucClimate(scenario)
