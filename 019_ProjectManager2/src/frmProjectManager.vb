@@ -499,9 +499,12 @@ Public Class frmProjectManager
                 Not fcp.txtTo.Text.Trim = "" Then
                 Dim dir As String = fcp.txtTo.Text
                 Dim relocatedProj As Project = ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.Relocate, dir, _aiDB)
-                ' The relocated project replaces the old entry and goes to the end of the list.
-                lstConnecteds.Items.Remove(lstConnecteds.SelectedItem)
-                lstConnecteds.Items.Add(relocatedProj)
+                ' The relocated project replaces the old entry and goes to the end of the list. A
+                ' Nothing result (the copy failed and showed its error) leaves the list unchanged.
+                If Not relocatedProj Is Nothing Then
+                    lstConnecteds.Items.Remove(lstConnecteds.SelectedItem)
+                    lstConnecteds.Items.Add(relocatedProj)
+                End If
             End If
         End If
         Me.Cursor = Cursors.Default
@@ -534,8 +537,8 @@ Public Class frmProjectManager
                Not fcp.txtTo.Text.Trim = "" Then
                 Dim dir As String = fcp.txtTo.Text
                 Dim copiedProj As Project = ProjectOperators.PerformOperation(CType(lstConnecteds.SelectedItem, Project), ProjectOperators.ProjectOperationType.Copy, dir, _aiDB)
-                ' The source stays in the list and the copy is appended.
-                lstConnecteds.Items.Add(copiedProj)
+                ' The source stays in the list and the copy, unless it failed, is appended.
+                If Not copiedProj Is Nothing Then lstConnecteds.Items.Add(copiedProj)
             End If
         End If
         Me.Cursor = Cursors.Default

@@ -312,18 +312,26 @@ Public Class ProjectManagerTests
     <Test>
     Public Sub RelocatingToAPlaceTheArchiveCannotIndexKeepsTheSource()
         Dim db As String = TestBed.NewInputDb("RelocateUnindexed")
-        Dim aiDb As New ArchiveIndexDB(TestBed.Work, "ArchiveIndex_Beta_Install.mdb")
-        Dim proj As New Project(aiDb, New InputDB(db, False))
-        ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.CreateArchiveIndexRecord, db, aiDb)
+        Dim pm As frmProjectManager = StartWith(db, True)
+        Dim connected As ListBox = TestBed.Find(Of ListBox)(pm, "lstConnecteds")
         Dim moveTo As String = Directory.CreateDirectory(Path.Combine(TestBed.Work, "MoveTo")).FullName
         ' Two stale archive records for the destination: indexing the moved copy fails.
         For i As Integer = 1 To 2
             Insert(Path.Combine(TestBed.Work, "ArchiveIndex_Beta_Install.mdb"), "tblInputDB", {"Name", "Path"}, "RelocateUnindexed.mdb", moveTo)
         Next
-        Using New TestBed.DialogDriver(Sub(f As Form) TestBed.Press(f, "OK"))
-            Assert.That(ProjectOperators.PerformOperation(proj, ProjectOperators.ProjectOperationType.Relocate, moveTo, aiDb), [Is].Null)
+        Using New TestBed.DialogDriver(Sub(f As Form)
+                                           If TypeOf f Is frmCopy Then
+                                               TestBed.Find(Of TextBox)(f, "txtTo").Text = moveTo
+                                               TestBed.Find(Of Button)(f, "btnOK").PerformClick()
+                                           Else
+                                               TestBed.Press(f, "OK")
+                                           End If
+                                       End Sub, _tb, pm.FindForm())
+            connected.SelectedItem = Listed(connected, "RelocateUnindexed")
+            TestBed.Find(Of Button)(pm, "btnMove").PerformClick()
         End Using
         Assert.That(File.Exists(db), [Is].True)
+        Assert.That(Listed(connected, "RelocateUnindexed"), [Is].Not.Null)
     End Sub
 
     <Test>
