@@ -392,13 +392,15 @@ Public Class Loader
         Dim spuIDInFileName As Object
         Dim lenOfStringForSpuID As Integer
         If Not IO.Directory.Exists(_cbmOutputDirectory) Then
+            Dim refusal As String = String.Format([Global].StringUtilities.GetStringResource("FolderDoesnotExist"), _cbmOutputDirectory, ControlChars.NewLine & ControlChars.NewLine)
             ' Load's window is never shown and no one there handles the cancel, so Load's caller gets the refusal.
-            If Not _loaderGui.Visible Then Throw New LoaderException(String.Format([Global].StringUtilities.GetStringResource("FolderDoesnotExist"), _cbmOutputDirectory, ControlChars.NewLine & ControlChars.NewLine))
-            Log.getInstance.showMessage(String.Format([Global].StringUtilities.GetStringResource("FolderDoesnotExist"), _cbmOutputDirectory, ControlChars.NewLine & ControlChars.NewLine), [Global].StringUtilities.GetStringResource("FolderError"), MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2)
+            If Not _loaderGui.Visible Then Throw New LoaderException(refusal)
+            Log.getInstance.showMessage(refusal, [Global].StringUtilities.GetStringResource("FolderError"), MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2)
             RaiseEvent CBMOutputDirectoryValidated(String.Empty, True)
         ElseIf Not FolderReadPermissions(_cbmOutputDirectory) Then
-            If Not _loaderGui.Visible Then Throw New LoaderException(String.Format([Global].StringUtilities.GetStringResource("FolderAccessDenied"), _cbmOutputDirectory))
-            Log.getInstance.showMessage(String.Format([Global].StringUtilities.GetStringResource("FolderAccessDenied"), _cbmOutputDirectory), [Global].StringUtilities.GetStringResource("FolderError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Dim refusal As String = String.Format([Global].StringUtilities.GetStringResource("FolderAccessDenied"), _cbmOutputDirectory)
+            If Not _loaderGui.Visible Then Throw New LoaderException(refusal)
+            Log.getInstance.showMessage(refusal, [Global].StringUtilities.GetStringResource("FolderError"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             RaiseEvent CBMOutputDirectoryValidated(String.Empty, True)
         Else
             Dim tmpStr As String
