@@ -543,15 +543,11 @@ namespace ArchiveIndexDataset
                 //don't do not equals (<>). that would not work for Access *= operator syntax -- biosim_empty_database= -9999, but *= would calc before we can do where
                 string filter = string.Format("{0:G} >= 0", columnName);
                 object max = table.Compute(maxSpec, filter);
-                // Compute returns DBNull when every key is negative; that case throws instead of
-                // falling back to 1.
+                // Compute returns DBNull when every key is negative; that case keeps 1, as an
+                // empty table does.
                 if (max != System.Convert.DBNull)
                 {
                     nextIndex = Convert.ToInt32(max) + 1;
-                }
-                else
-                {
-                    throw new ApplicationException(StringUtilities.GetStringResource("ArchiveIndexMaxKey") + columnName);
                 }
             }
 
@@ -590,12 +586,9 @@ namespace ArchiveIndexDataset
                 object min = table.Compute(minSpec, filter);
                 if(min != System.Convert.DBNull)
                 {
-                    // Keys {-9999, 3, 7} give 3; when the table is empty the result is 1.
+                    // Keys {-9999, 3, 7} give 3; when the table is empty or every key is negative
+                    // the result is 1.
                     firstIndex = Convert.ToInt32(min);
-                }
-                else
-                {
-                    throw new ApplicationException(StringUtilities.GetStringResource("ArchiveIndexMinKey") + columnName);
                 }
             }
 

@@ -104,6 +104,17 @@ namespace Archive.Tests
 		}
 
 		[Test]
+		public void ATableHoldingOnlyTheEmptyDatabasePlaceholderStartsAtKeyOne()
+		{
+			DataTable table = new DataTable("tblCBMRun");
+			table.Columns.Add("CBMRunID", typeof(int));
+			table.PrimaryKey = new DataColumn[] { table.Columns[0] };
+			table.Rows.Add(-9999);
+			Assert.AreEqual(1, Utilities.GetNextIndex(table));
+			Assert.AreEqual(1, Utilities.GetFirstIndex(table));
+		}
+
+		[Test]
 		public void ZeroDatesBecomeNullOnlyWhenTheTransactionCommits()
 		{
 			int simulationId = AddProjectRecords("Dates", 2, ZeroDate);
