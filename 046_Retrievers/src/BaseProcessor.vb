@@ -68,7 +68,7 @@ Public MustInherit Class BaseProcessor
                 Next
 
             Catch ex As Exception
-
+                Throw
             Finally
                 cn.Close()
 
@@ -88,7 +88,7 @@ Public MustInherit Class BaseProcessor
                 Next
 
             Catch ex As Exception
-
+                Throw
             Finally
                 cn.Close()
             End Try

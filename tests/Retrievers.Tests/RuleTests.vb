@@ -145,6 +145,11 @@ Imports NUnit.Framework
         Assert.AreEqual(1, gc.ds.Tables("tblRunGrowthScenario").Select("Name = 'Other growth'").Length)
     End Sub
 
+    <Test()> Public Sub ATableThatCannotBeLoaded_StopsInitQryDb()
+        Assert.Catch(Sub() Call New Processor().initQryDb(New String() {"tblMissing", "tblEcoBoundary"}, Nothing))
+        Assert.Catch(Sub() Call New Processor().initQryDb(Nothing, New String() {"tblMissing", "tblSimulation"}))
+    End Sub
+
     Private Class Processor
         Inherits Retrievers.BaseProcessor
         Public Sub New()
